@@ -1,0 +1,18 @@
+Option Explicit On
+Option Strict On
+
+Namespace AducPlus
+Public Class myPictureBox
+    Inherits PictureBox
+
+    Public Builder As BuildControl
+
+    ''' <summary>
+    ''' Every instance gets a Builder bound to this control.
+    ''' </summary>
+    Public Sub New()
+        Me.Builder = New BuildControl(Me)
+    End Sub
+
+End Class
+End Namespace
