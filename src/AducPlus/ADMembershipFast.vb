@@ -483,7 +483,7 @@ Public Class ADMembershipFast
     End Property
 
     'Error Item
-    Default Public Property ErrorItem(sIsAdded As Boolean) As myListViewItem
+    Default Public Property ErrorItemAdded(sIsAdded As Boolean) As myListViewItem
         Get
             ' Only reading with an argument sets IsAdded and IsRemoved. The setter stores the item
             ' only.

@@ -189,7 +189,7 @@ Public Class AddAdTokenSID
     ''' <summary>
     ''' Builds a fresh item on every call and replaces the one cached for lItem.
     ''' </summary>
-    Default Public ReadOnly Property lItem(ByVal sListView As myListView) As myListViewItem
+    Default Public ReadOnly Property lItemInListView(ByVal sListView As myListView) As myListViewItem
         Get
             If IsAlive Then
                 myItem = New ADListView(AdsPath, sListView).RetItem

@@ -15,7 +15,6 @@ Partial Public Class FormSecond
     ''' Read only by FillScan, where it must not be Nothing because its Count is read before
     ''' anything else.
     ''' </summary>
-    Public Property InheritedarrLitems As ArrayList
 
 #End Region
 

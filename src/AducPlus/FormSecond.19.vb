@@ -5,7 +5,6 @@ Partial Public Class FormSecond
     Inherits System.Windows.Forms.Form
 
 #Region "    Public Var"
-    Public Property InheritedarrLitems As ArrayList
 
 #End Region
 

@@ -6,32 +6,13 @@ Partial Public Class FormSecond
 
 
 
-    Public myButton1 As myButton, _
-           myButton2 As myButton, _
-           myButton3 As myButton, _
-           myButton4 As myButton, _
-           myButton5 As myButton, _
-           myButton6 As myButton
-    Public myTextbox1 As myTextbox, _
-           myTextbox2 As myTextbox, _
-           myTextbox3 As myTextbox
+    Public myButton1 As myButton
+    Public myTextbox1 As myTextbox
 
-    Public myLabel1 As myLabel, _
-           myLabel2 As myLabel, _
-           myLabel3 As myLabel
+    Public myLabel1 As myLabel
 
 
-    Public myGroupBox1 As myGroupBox, _
-           myGroupBox2 As myGroupBox, _
-           myGroupBox3 As myGroupBox, _
-           myGroupBox4 As myGroupBox, _
-           myGroupBox5 As myGroupBox, _
-           myGroupBox6 As myGroupBox, _
-           myGroupBox7 As myGroupBox, _
-           myGroupBox8 As myGroupBox, _
-           myGroupBox9 As myGroupBox, _
-           myGroupBox10 As myGroupBox, _
-           myGroupBox11 As myGroupBox
+    Public myGroupBox1 As myGroupBox
 
 
     ''' <summary>

@@ -104,7 +104,7 @@ Public Class myPrintDocument : Inherits PrintDocument
             Dim PrintDlg As New PrintDialog
             ' The extended dialog is requested only when Litem.IsWin7 is true.
             If Helpers.AppHelper.AppComputer.Litem.IsWin7 Then PrintDlg.UseEXDialog = True
-            Dim DocumentI As Printing.PrintDocument
+            Dim DocumentI As System.Drawing.Printing.PrintDocument
             DocumentI = Me
             PrintDlg.Document = DocumentI
             Dim DialogResultI As DialogResult = _
@@ -129,7 +129,7 @@ Public Class myPrintDocument : Inherits PrintDocument
         Try
             Dim PrintDlg As New PrintDialog
             If Helpers.AppHelper.AppComputer.Litem.IsWin7 Then PrintDlg.UseEXDialog = True
-            Dim DocumentI As Printing.PrintDocument
+            Dim DocumentI As System.Drawing.Printing.PrintDocument
             DocumentI = Me
             PrintDlg.Document = DocumentI
             Dim DialogResultI As DialogResult = _
@@ -185,7 +185,7 @@ Public Class myPrintDocument : Inherits PrintDocument
         AddHandler Me.PrintPage, AddressOf PrintBitMapHandler
     End Sub
 
-    Public Sub PrintLineHandler(ByVal sender As Object, ByVal args As Printing.PrintPageEventArgs)
+    Public Sub PrintLineHandler(ByVal sender As Object, ByVal args As System.Drawing.Printing.PrintPageEventArgs)
         Try
             Dim FontI As New Font(StringTableOne2.Value, 10)
             args.Graphics.DrawString(Line, New Font(FontI, FontStyle.Regular), Brushes.Black, 50, 50)

@@ -1,0 +1,4 @@
+Namespace AducPlus
+Public Class AddFilSysObj
+End Class
+End Namespace

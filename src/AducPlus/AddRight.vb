@@ -1,0 +1,4 @@
+Namespace AducPlus
+Public Class AddRight
+End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace AducPlus
+Public Class AddRightsOwners
+End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace AducPlus
+Public Class AddRollBack
+End Class
+End Namespace

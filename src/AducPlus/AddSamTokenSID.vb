@@ -1,0 +1,4 @@
+Namespace AducPlus
+Public Class AddSamTokenSID
+End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace AducPlus
+Public Class AddSchema
+End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace AducPlus
+Public Class AddWmiProcess
+End Class
+End Namespace

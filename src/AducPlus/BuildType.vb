@@ -1,0 +1,4 @@
+Namespace AducPlus
+Public Class BuildType
+End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace AducPlus
+Public Class FileQueue
+End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace AducPlus
+Public Class Form1
+End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace AducPlus
+Public Class FormRDPFileWindow
+End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace AducPlus
+Public Class FormRemoteDesktopUploadFiles
+End Class
+End Namespace

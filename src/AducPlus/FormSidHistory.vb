@@ -1,0 +1,4 @@
+Namespace AducPlus
+Public Class FormSidHistory
+End Class
+End Namespace

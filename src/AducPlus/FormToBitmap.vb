@@ -1,0 +1,4 @@
+Namespace AducPlus
+Public Class FormToBitmap
+End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace AducPlus
+Public Class FormTutorial
+End Class
+End Namespace

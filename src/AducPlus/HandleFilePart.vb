@@ -1,0 +1,4 @@
+Namespace AducPlus
+Public Class HandleFilePart
+End Class
+End Namespace

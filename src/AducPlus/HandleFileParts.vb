@@ -1,0 +1,4 @@
+Namespace AducPlus
+Public Class HandleFileParts
+End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace AducPlus
+Public Class LoadRDPReact
+End Class
+End Namespace

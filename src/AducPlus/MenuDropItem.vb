@@ -1,0 +1,4 @@
+Namespace AducPlus
+Public Class MenuDropItem
+End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace AducPlus
+Public Class RDP
+End Class
+End Namespace

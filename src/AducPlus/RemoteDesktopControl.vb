@@ -1,0 +1,4 @@
+Namespace AducPlus
+Public Class RemoteDesktopControl
+End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace AducPlus
+Public Class SendFiles
+End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace AducPlus
+Public Class Sender
+End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace AducPlus
+Public Class StreamToData
+End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace AducPlus
+Public Class myTriStateTreeView
+End Class
+End Namespace
