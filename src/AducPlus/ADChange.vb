@@ -13,6 +13,28 @@ Partial Public Class ADChange
     ''' </summary>
     Public myInfo As ADChange.Info
 
+    ''' <summary>
+    ''' Fills myInfo from the item, grid, node or row; sIsMessage shows the messages,
+    ''' sIsToOutPutBox sends them to the output box, sIsKeepConnOpen leaves Conn open.
+    ''' </summary>
+    Public Sub New(ByVal slItem As myListViewItem, ByVal sIsMessage As Boolean, Optional ByVal sIsToOutPutBox As Boolean = False, Optional ByVal sIsKeepConnOpen As Boolean = False)
+        myInfo = New Info(slItem) : SetFlags(sIsMessage, sIsToOutPutBox, sIsKeepConnOpen)
+    End Sub
+    Public Sub New(ByVal sDataGrid As myDataGridView, ByVal sIsMessage As Boolean, Optional ByVal sIsToOutPutBox As Boolean = False, Optional ByVal sIsKeepConnOpen As Boolean = False)
+        myInfo = New Info(sDataGrid) : SetFlags(sIsMessage, sIsToOutPutBox, sIsKeepConnOpen)
+    End Sub
+    Public Sub New(ByVal sNode As myTreeNode, ByVal sIsMessage As Boolean, Optional ByVal sIsToOutPutBox As Boolean = False, Optional ByVal sIsKeepConnOpen As Boolean = False)
+        myInfo = New Info(sNode) : SetFlags(sIsMessage, sIsToOutPutBox, sIsKeepConnOpen)
+    End Sub
+    Public Sub New(ByVal sRow As myDataGridViewRow, ByVal sIsMessage As Boolean, Optional ByVal sIsToOutPutBox As Boolean = False, Optional ByVal sIsKeepConnOpen As Boolean = False)
+        myInfo = New Info(sRow) : SetFlags(sIsMessage, sIsToOutPutBox, sIsKeepConnOpen)
+    End Sub
+    Private Sub SetFlags(ByVal sIsMessage As Boolean, ByVal sIsToOutPutBox As Boolean, ByVal sIsKeepConnOpen As Boolean)
+        myInfo.IsMessage = sIsMessage
+        myInfo.IsToOutPutBox = sIsToOutPutBox
+        myInfo.IsKeepConnOpen = sIsKeepConnOpen
+    End Sub
+
 #Region "Structure"
     ''' <summary>
     ''' Info is a Structure, so every ByVal parameter and every assignment copies it. A helper that

@@ -75,6 +75,12 @@ Namespace AducPlus
 		''' here throws into the error handler.
 		''' </summary>
 		Private CurrentInfo As Info
+		Public Sub New(ByVal strAdsPath As String)
+			CurrentInfo = New Info(strAdsPath)
+		End Sub
+		Public Sub New(ByVal sNode As myTreeNode)
+			CurrentInfo = New Info(sNode)
+		End Sub
 #Region "Public"
 		Public Sub AllChildren(ByVal sListView As myListView, ByVal sToolLabel As ToolStripStatusLabel)
 			Try

@@ -76,6 +76,12 @@ Public Class ADCreate
 #End Region
 #Region "Fields"
     Private sw As WorkingSet
+    Public Sub New(ByVal sDataGrid As myDataGridView, ByVal strMotherAdPath As String)
+        sw = New WorkingSet(sDataGrid, strMotherAdPath)
+    End Sub
+    Public Sub New(ByVal slItem As myListViewItem, ByVal strMotherAdPath As String, ByVal sIsMessage As Boolean, Optional ByVal sIsToOutputBox As Boolean = False)
+        sw = New WorkingSet(slItem, strMotherAdPath, sIsMessage, sIsToOutputBox)
+    End Sub
 #End Region
 #Region "Methods"
     Public Function CreateFromGrid() As Boolean
@@ -715,7 +721,7 @@ Public Class ADCreate
 
         If b.ObjCategory <> StringTableTwo.Message03 Then Exit Sub
 
-        AddAttributeMessage(b.ObjChild.Path, LocalizedStrings.strFrGroupType, b.Conn.Path, GroupTypeStrings.strFrGroupTypeSecurityGroupGlobal)
+        AddAttributeMessage(b.ObjChild.Path, LocalizedStrings.strFrGroupType, b.Conn.Path, Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupGlobal)
 
         '------------------------
     End Sub

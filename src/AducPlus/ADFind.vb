@@ -13,6 +13,25 @@ Public Class ADFind
     Private objInfo As Info
 
     ''' <summary>
+    ''' Fills objInfo through the Info constructor; the optional flags mark a tombstone search,
+    ''' turn on the not-found messages and send them to the output box, and set the search scope.
+    ''' </summary>
+    Public Sub New(ByVal strAdsRoot As String, _
+                   ByVal strObjCategory As String, _
+                   Optional ByVal strIdentifier As String = "", _
+                   Optional ByVal strSearchEntry As String = "", _
+                   Optional ByVal sIsTombstone As Boolean = False, _
+                   Optional ByVal sIsMessage As Boolean = False, _
+                   Optional ByVal sIsToOutputbox As Boolean = False, _
+                   Optional ByVal sScope As SearchScope = SearchScope.Subtree)
+        objInfo = New Info(strAdsRoot, strObjCategory, strIdentifier, strSearchEntry)
+        If sIsTombstone Then objInfo.Searcher.Tombstone = True
+        objInfo.IsMessage = sIsMessage
+        objInfo.IsToOutputbox = sIsToOutputbox
+        objInfo.Searcher.SearchScope = sScope
+    End Sub
+
+    ''' <summary>
     ''' Adds each match to the list view through Add_Items_One_By_One, which applies the IsInstring
     ''' test.
     ''' </summary>

@@ -140,8 +140,8 @@ Public Class ADGroupType
 
         '   create a new ADEntry object, fill the members and memberof arraylists and set the connection.
         objData.Entry = New ADEntry(RunItem.AdsPath, True)
-        objData.ArrMembers = objData.Entry.RetMembershipPropsToArray(PropName.strFrAdMembers)
-        objData.ArrMemberOf = objData.Entry.RetMembershipPropsToArray(PropName.strFrAdMemberOf)
+        objData.ArrMembers = objData.Entry.RetMembershipPropsToArray(Localization.LocalizedStrings.strFrAdMembers)
+        objData.ArrMemberOf = objData.Entry.RetMembershipPropsToArray(Localization.LocalizedStrings.strFrAdMemberOf)
         objData.Conn = objData.Entry.RetConn()
     End Sub
 
@@ -173,52 +173,52 @@ Public Class ADGroupType
         If objData.IsExit Then Return
 
         '   Are we changing to a security group?
-        If Not (objData.NewGrouptype = GroupType.strFrGroupTypeSecurityGroupDomainLocal Or _
-                objData.NewGrouptype = GroupType.strFrGroupTypeSecurityGroupGlobal Or _
-                objData.NewGrouptype = GroupType.strFrGroupTypeSecurityGroupUniversal) Then Return
+        If Not (objData.NewGrouptype = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupDomainLocal Or _
+                objData.NewGrouptype = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupGlobal Or _
+                objData.NewGrouptype = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupUniversal) Then Return
 
         '   We become a domain local security group. A global group first needs the Universal Security Group Scope
         '   before we change it to a domain local security group.
-        If objData.NewGrouptype = GroupType.strFrGroupTypeSecurityGroupDomainLocal Then
+        If objData.NewGrouptype = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupDomainLocal Then
 
             ' The directory will not move a group straight between global and domain local scope,
             ' so it passes through universal first. That step needs its own CommitChanges, because
             ' a second assignment before one commit would replace the first and only the last
             ' value would be sent. Each security value is the distribution value with bit
             ' &H80000000 set, e.g. &H80000000 + 8 = -2147483640.
-            If objData.OldGrouptype = GroupType.strFrGroupTypeSecurityGroupGlobal Or _
-                objData.OldGrouptype = GroupType.strFrGroupTypeDistributionGroupGlobal Then
+            If objData.OldGrouptype = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupGlobal Or _
+                objData.OldGrouptype = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupGlobal Then
 
                 '   set the type to universal security group
-                objData.Conn.Properties(New AddProp(PropName.strFrGroupType).PropName).Value = -2147483640
+                objData.Conn.Properties(New AddProp(Localization.LocalizedStrings.strFrGroupType).PropName).Value = -2147483640
                 '   commit the changes
                 objData.Conn.CommitChanges()
             End If
 
             '   domain local security group
-            objData.Conn.Properties(New AddProp(PropName.strFrGroupType).PropName).Value = -2147483644
+            objData.Conn.Properties(New AddProp(Localization.LocalizedStrings.strFrGroupType).PropName).Value = -2147483644
 
             '   We become a global security group. A domain local group first needs the Universal Security Group Scope.
-        ElseIf objData.NewGrouptype = GroupType.strFrGroupTypeSecurityGroupGlobal Then
+        ElseIf objData.NewGrouptype = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupGlobal Then
 
             '   if we have a domain local group
-            If objData.OldGrouptype = GroupType.strFrGroupTypeSecurityGroupDomainLocal Or _
-                objData.OldGrouptype = GroupType.strFrGroupTypeDistributionGroupDomainLocal Then
+            If objData.OldGrouptype = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupDomainLocal Or _
+                objData.OldGrouptype = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupDomainLocal Then
 
                 '   set the type to universal security group
-                objData.Conn.Properties(New AddProp(PropName.strFrGroupType).PropName).Value = -2147483640
+                objData.Conn.Properties(New AddProp(Localization.LocalizedStrings.strFrGroupType).PropName).Value = -2147483640
                 '   commit the changes
                 objData.Conn.CommitChanges()
             End If
 
             '   global security group
-            objData.Conn.Properties(New AddProp(PropName.strFrGroupType).PropName).Value = -2147483646
+            objData.Conn.Properties(New AddProp(Localization.LocalizedStrings.strFrGroupType).PropName).Value = -2147483646
 
             '   universal security groups can be set immediately.
-        ElseIf objData.NewGrouptype = GroupType.strFrGroupTypeSecurityGroupUniversal Then
+        ElseIf objData.NewGrouptype = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupUniversal Then
 
             '   Universal Security Group Scope
-            objData.Conn.Properties(New AddProp(PropName.strFrGroupType).PropName).Value = -2147483640
+            objData.Conn.Properties(New AddProp(Localization.LocalizedStrings.strFrGroupType).PropName).Value = -2147483640
         End If
 
         '   commit the changes.
@@ -239,52 +239,52 @@ Public Class ADGroupType
         If objData.IsExit Then Return
 
         '   Are we changing to a distribution group?
-        If Not (objData.NewGrouptype = GroupType.strFrGroupTypeDistributionGroupDomainLocal Or _
-                objData.NewGrouptype = GroupType.strFrGroupTypeDistributionGroupGlobal Or _
-                objData.NewGrouptype = GroupType.strFrGroupTypeDistributionGroupUniversal) Then Return
+        If Not (objData.NewGrouptype = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupDomainLocal Or _
+                objData.NewGrouptype = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupGlobal Or _
+                objData.NewGrouptype = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupUniversal) Then Return
 
         '   We become a domain local distribution group. A global group first needs to be converted to
         '   universal distribution before we change it to a domain local distribution group.
-        If objData.NewGrouptype = GroupType.strFrGroupTypeDistributionGroupDomainLocal Then
+        If objData.NewGrouptype = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupDomainLocal Then
 
             ' Same path through universal scope as for security groups. The distribution values 2,
             ' 4 and 8 (global, domain local, universal) have no security bit, so an old security
             ' group of either scope loses it in the intermediate step.
-            If objData.OldGrouptype = GroupType.strFrGroupTypeSecurityGroupGlobal Or _
-                objData.OldGrouptype = GroupType.strFrGroupTypeDistributionGroupGlobal Then
+            If objData.OldGrouptype = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupGlobal Or _
+                objData.OldGrouptype = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupGlobal Then
 
                 '   set the type to universal distribution group
-                objData.Conn.Properties(New AddProp(PropName.strFrGroupType).PropName).Value = 8
+                objData.Conn.Properties(New AddProp(Localization.LocalizedStrings.strFrGroupType).PropName).Value = 8
                 '   commit the changes
                 objData.Conn.CommitChanges()
             End If
 
             '   domain local distribution group
-            objData.Conn.Properties(New AddProp(PropName.strFrGroupType).PropName).Value = 4
+            objData.Conn.Properties(New AddProp(Localization.LocalizedStrings.strFrGroupType).PropName).Value = 4
 
             '   We become a global distribution group. A domain local group first needs to be converted to
             '   universal distribution before we change it to a global distribution group.
-        ElseIf objData.NewGrouptype = GroupType.strFrGroupTypeDistributionGroupGlobal Then
+        ElseIf objData.NewGrouptype = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupGlobal Then
 
             ' A domain local security group also loses its security bit at the universal step,
             ' before the global value is written.
-            If objData.OldGrouptype = GroupType.strFrGroupTypeSecurityGroupDomainLocal Or _
-                objData.OldGrouptype = GroupType.strFrGroupTypeDistributionGroupDomainLocal Then
+            If objData.OldGrouptype = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupDomainLocal Or _
+                objData.OldGrouptype = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupDomainLocal Then
 
                 '   set the type to universal distribution group
-                objData.Conn.Properties(New AddProp(PropName.strFrGroupType).PropName).Value = 8
+                objData.Conn.Properties(New AddProp(Localization.LocalizedStrings.strFrGroupType).PropName).Value = 8
                 '   commit the changes
                 objData.Conn.CommitChanges()
             End If
 
             '   global distribution group
-            objData.Conn.Properties(New AddProp(PropName.strFrGroupType).PropName).Value = 2
+            objData.Conn.Properties(New AddProp(Localization.LocalizedStrings.strFrGroupType).PropName).Value = 2
 
             '   universal distribution groups can be set immediately.
-        ElseIf objData.NewGrouptype = GroupType.strFrGroupTypeDistributionGroupUniversal Then
+        ElseIf objData.NewGrouptype = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupUniversal Then
 
             '   Universal Distribution Group Scope
-            objData.Conn.Properties(New AddProp(PropName.strFrGroupType).PropName).Value = 8
+            objData.Conn.Properties(New AddProp(Localization.LocalizedStrings.strFrGroupType).PropName).Value = 8
         End If
 
         '   commit the changes.
@@ -305,7 +305,7 @@ Public Class ADGroupType
         If Not objData.IsChanged Then Return
 
         '   set the new value
-        objData.NewValue = New ADEntry(RunItem.AdsPath).RetAttrToString(PropName.strFrGroupType)
+        objData.NewValue = New ADEntry(RunItem.AdsPath).RetAttrToString(Localization.LocalizedStrings.strFrGroupType)
     End Sub
 
     '    Add a message to the messagelog
@@ -322,7 +322,7 @@ Public Class ADGroupType
         If Not objData.IsChanged Then Return
 
         '   create a property object
-        Dim myAddProp As New AddProp(PropName.strFrGroupType)
+        Dim myAddProp As New AddProp(Localization.LocalizedStrings.strFrGroupType)
 
         '   log our message
         Dim myMessaging As New Messaging(myAddProp.Identifier, _
@@ -349,10 +349,10 @@ Public Class ADGroupType
         If Not objData.IsChanged Then Return
 
         '   Add our adjustment for group type and type
-        AddGroupTypeAdjustment(PropName.strFrGroupType)
+        AddGroupTypeAdjustment(Localization.LocalizedStrings.strFrGroupType)
         ' Both attributes are recorded with the same NewValue as separate entries, so each
         ' successful change adds two adjustments.
-        AddGroupTypeAdjustment(PropName.strFrType)
+        AddGroupTypeAdjustment(Localization.LocalizedStrings.strFrType)
     End Sub
 
     '    Add an adjustment to the array
@@ -405,11 +405,11 @@ Public Class ADGroupType
 
         ' A global group may not contain domain local or universal groups or foreign security
         ' principals, so those members block this change.
-        If Not (objData.OldGrouptype = GroupType.strFrGroupTypeSecurityGroupDomainLocal Or _
-                objData.OldGrouptype = GroupType.strFrGroupTypeDistributionGroupDomainLocal) Then Return
+        If Not (objData.OldGrouptype = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupDomainLocal Or _
+                objData.OldGrouptype = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupDomainLocal) Then Return
 
-        If Not (objData.NewGrouptype = GroupType.strFrGroupTypeSecurityGroupGlobal Or _
-                objData.NewGrouptype = GroupType.strFrGroupTypeDistributionGroupGlobal) Then Return
+        If Not (objData.NewGrouptype = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupGlobal Or _
+                objData.NewGrouptype = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupGlobal) Then Return
 
         ' These checks do not stop one another. Each one that finds a problem writes its own
         ' message, so one run can show up to three messages.
@@ -424,11 +424,11 @@ Public Class ADGroupType
 
         ' A universal group may not contain domain local groups or foreign security principals.
         ' Universal members are allowed here.
-        If Not (objData.OldGrouptype = GroupType.strFrGroupTypeSecurityGroupDomainLocal Or _
-                objData.OldGrouptype = GroupType.strFrGroupTypeDistributionGroupDomainLocal) Then Return
+        If Not (objData.OldGrouptype = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupDomainLocal Or _
+                objData.OldGrouptype = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupDomainLocal) Then Return
 
-        If Not (objData.NewGrouptype = GroupType.strFrGroupTypeSecurityGroupUniversal Or _
-                objData.NewGrouptype = GroupType.strFrGroupTypeDistributionGroupUniversal) Then Return
+        If Not (objData.NewGrouptype = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupUniversal Or _
+                objData.NewGrouptype = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupUniversal) Then Return
 
         CheckMemberDomainGroup()
         CheckMemberForeignGroupPrincipal()
@@ -440,11 +440,11 @@ Public Class ADGroupType
 
         ' A domain local group may not be a member of a global or universal group, or of a group
         ' from another domain.
-        If Not (objData.OldGrouptype = GroupType.strFrGroupTypeSecurityGroupGlobal Or _
-                objData.OldGrouptype = GroupType.strFrGroupTypeDistributionGroupGlobal) Then Return
+        If Not (objData.OldGrouptype = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupGlobal Or _
+                objData.OldGrouptype = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupGlobal) Then Return
 
-        If Not (objData.NewGrouptype = GroupType.strFrGroupTypeSecurityGroupDomainLocal Or _
-                objData.NewGrouptype = GroupType.strFrGroupTypeDistributionGroupDomainLocal) Then Return
+        If Not (objData.NewGrouptype = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupDomainLocal Or _
+                objData.NewGrouptype = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupDomainLocal) Then Return
 
         CheckMemberOfGlobalGroup()
         CheckMemberOfUniversalGroup()
@@ -456,11 +456,11 @@ Public Class ADGroupType
     Private Sub PrepareGlobalToUniversal()
 
         ' A group that is itself a member of a global group cannot become universal.
-        If Not (objData.OldGrouptype = GroupType.strFrGroupTypeSecurityGroupGlobal Or _
-                objData.OldGrouptype = GroupType.strFrGroupTypeDistributionGroupGlobal) Then Return
+        If Not (objData.OldGrouptype = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupGlobal Or _
+                objData.OldGrouptype = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupGlobal) Then Return
 
-        If Not (objData.NewGrouptype = GroupType.strFrGroupTypeSecurityGroupUniversal Or _
-                objData.NewGrouptype = GroupType.strFrGroupTypeDistributionGroupUniversal) Then Return
+        If Not (objData.NewGrouptype = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupUniversal Or _
+                objData.NewGrouptype = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupUniversal) Then Return
 
         CheckMemberOfGlobalGroup()
     End Sub
@@ -470,11 +470,11 @@ Public Class ADGroupType
     Private Sub PrepareUniversalToDomainLocal()
 
         ' Same membership rules as the global to domain local path, except for global groups.
-        If Not (objData.OldGrouptype = GroupType.strFrGroupTypeSecurityGroupUniversal Or _
-                objData.OldGrouptype = GroupType.strFrGroupTypeDistributionGroupUniversal) Then Return
+        If Not (objData.OldGrouptype = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupUniversal Or _
+                objData.OldGrouptype = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupUniversal) Then Return
 
-        If Not (objData.NewGrouptype = GroupType.strFrGroupTypeSecurityGroupDomainLocal Or _
-                objData.NewGrouptype = GroupType.strFrGroupTypeDistributionGroupDomainLocal) Then Return
+        If Not (objData.NewGrouptype = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupDomainLocal Or _
+                objData.NewGrouptype = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupDomainLocal) Then Return
 
         CheckMemberOfUniversalGroup()
         CheckMemberOfSameDomain()
@@ -485,11 +485,11 @@ Public Class ADGroupType
     Private Sub PrepareUniversalToGlobal()
 
         ' A global group may not contain universal groups.
-        If Not (objData.OldGrouptype = GroupType.strFrGroupTypeSecurityGroupUniversal Or _
-                objData.OldGrouptype = GroupType.strFrGroupTypeDistributionGroupUniversal) Then Return
+        If Not (objData.OldGrouptype = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupUniversal Or _
+                objData.OldGrouptype = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupUniversal) Then Return
 
-        If Not (objData.NewGrouptype = GroupType.strFrGroupTypeSecurityGroupGlobal Or _
-                objData.NewGrouptype = GroupType.strFrGroupTypeDistributionGroupGlobal) Then Return
+        If Not (objData.NewGrouptype = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupGlobal Or _
+                objData.NewGrouptype = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupGlobal) Then Return
 
         CheckMemberUniversalGroup()
     End Sub
@@ -538,7 +538,7 @@ Public Class ADGroupType
         objData.IsExit = True
 
         '   Write our message to the MessageBox or outputBox
-        DoWriteMessage(ErrString.strFrInterfaceisnotrecognizedasavalidGroupType)
+        DoWriteMessage(Localization.InterfaceStrings.strFrInterfaceisnotrecognizedasavalidGroupType)
 
         '   return true, for invalid
         Return True
@@ -571,16 +571,16 @@ Public Class ADGroupType
                 Dim myADEntry As New ADEntry(mProp.AdsPath)
 
                 '   get the groupType
-                Dim strGroupType As String = myADEntry.RetAttrToString(PropName.strFrGroupType)
+                Dim strGroupType As String = myADEntry.RetAttrToString(Localization.LocalizedStrings.strFrGroupType)
 
                 '   if the grouptype is a domain local
-                If strGroupType = GroupType.strFrGroupTypeSecurityGroupDomainLocal Or _
-                    strGroupType = GroupType.strFrGroupTypeDistributionGroupDomainLocal Then
+                If strGroupType = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupDomainLocal Or _
+                    strGroupType = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupDomainLocal Then
 
                     '   set that we want to exit.
                     objData.IsExit = True
                     '   Write our message to the MessageBox or outputBox
-                    DoWriteMessage(ErrString.strFrInterfacehasaDomainLocalgroupasmember)
+                    DoWriteMessage(Localization.InterfaceStrings.strFrInterfacehasaDomainLocalgroupasmember)
 
                     Return
                 End If
@@ -610,16 +610,16 @@ Public Class ADGroupType
                 Dim myADEntry As New ADEntry(mProp.AdsPath)
 
                 '   get the grouptype
-                Dim strGroupType As String = myADEntry.RetAttrToString(PropName.strFrGroupType)
+                Dim strGroupType As String = myADEntry.RetAttrToString(Localization.LocalizedStrings.strFrGroupType)
 
                 '   if grouptype is universal group then exit.
-                If strGroupType = GroupType.strFrGroupTypeSecurityGroupUniversal Or _
-                    strGroupType = GroupType.strFrGroupTypeDistributionGroupUniversal Then
+                If strGroupType = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupUniversal Or _
+                    strGroupType = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupUniversal Then
 
                     '   set that we want to exit.
                     objData.IsExit = True
                     '   Write our message to the MessageBox or outputBox
-                    DoWriteMessage(ErrString.strFrInterfacehasaUniversalgroupasmember)
+                    DoWriteMessage(Localization.InterfaceStrings.strFrInterfacehasaUniversalgroupasmember)
                     Return
                 End If
 
@@ -649,7 +649,7 @@ Public Class ADGroupType
                 '   set that we want to exit.
                 objData.IsExit = True
                 '   Write our message to the MessageBox or outputBox
-                DoWriteMessage(ErrString.strFrInterfacehasaForeignSecurityPrincipalasmember)
+                DoWriteMessage(Localization.InterfaceStrings.strFrInterfacehasaForeignSecurityPrincipalasmember)
                 Return
             End If
 
@@ -678,16 +678,16 @@ Public Class ADGroupType
             '   create an ADEntry object for each member
             Dim myEntry As New ADEntry(mProp.AdsPath)
             '   get the groupType
-            strGroupType = myEntry.RetAttrToString(PropName.strFrGroupType)
+            strGroupType = myEntry.RetAttrToString(Localization.LocalizedStrings.strFrGroupType)
 
             '   if we're a member of a universal group then exit
-            If strGroupType = GroupType.strFrGroupTypeSecurityGroupUniversal Or _
-                strGroupType = GroupType.strFrGroupTypeDistributionGroupUniversal Then
+            If strGroupType = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupUniversal Or _
+                strGroupType = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupUniversal Then
 
                 '   set that we want to exit.
                 objData.IsExit = True
                 '   Write our message to the MessageBox or outputBox
-                DoWriteMessage(ErrString.strFrInterfaceismemberofaUniversalgroup)
+                DoWriteMessage(Localization.InterfaceStrings.strFrInterfaceismemberofaUniversalgroup)
                 Return
             End If
 
@@ -707,16 +707,16 @@ Public Class ADGroupType
             '   create an ADEntry object for each member
             Dim myEntry As New ADEntry(mProp.AdsPath)
             '   get the groupType
-            strGroupType = myEntry.RetAttrToString(PropName.strFrGroupType)
+            strGroupType = myEntry.RetAttrToString(Localization.LocalizedStrings.strFrGroupType)
 
             '   if we're a member of a global group then exit
-            If strGroupType = GroupType.strFrGroupTypeSecurityGroupGlobal Or _
-                strGroupType = GroupType.strFrGroupTypeDistributionGroupGlobal Then
+            If strGroupType = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupGlobal Or _
+                strGroupType = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupGlobal Then
 
                 '   set that we want to exit.
                 objData.IsExit = True
                 '   Write our message to the MessageBox or outputBox
-                DoWriteMessage(ErrString.strFrInterfaceismemberofaGlobalgroup)
+                DoWriteMessage(Localization.InterfaceStrings.strFrInterfaceismemberofaGlobalgroup)
                 Return
             End If
 
@@ -739,7 +739,7 @@ Public Class ADGroupType
                 '   set that we want to exit.
                 objData.IsExit = True
                 '   Write our message to the MessageBox or outputBox
-                DoWriteMessage(ErrString.strFrInterfaceismemberofagroupfromanotherdomain)
+                DoWriteMessage(Localization.InterfaceStrings.strFrInterfaceismemberofagroupfromanotherdomain)
                 Return
             End If
         Next
@@ -759,7 +759,7 @@ Public Class ADGroupType
         If Not myRestrict.GetIsRestricted Then Return False
 
         '   write out that it is restricted
-        DoWriteMessage(ErrString.strFrInterfaceisprohibitedbyaccessrestrictionswhichhavebeensetbyprofile)
+        DoWriteMessage(Localization.InterfaceStrings.strFrInterfaceisprohibitedbyaccessrestrictionswhichhavebeensetbyprofile)
         ' Stops the routine without setting IsExit. This check runs before any data is read, so
         ' the Finally steps find no entry to close and no change to record.
         Return True
@@ -770,15 +770,15 @@ Public Class ADGroupType
     Private Sub DoWriteMessage(ByVal sMessage As String)
 
         '   assign the message
-        sMessage = New AddProp(PropName.strFrGroupType).Identifier & _
-                   ErrString.strFrInterfaceofcannotbeconvertedtobecauseit(RunItem.Text, objData.NewGrouptype, sMessage)
+        sMessage = New AddProp(Localization.LocalizedStrings.strFrGroupType).Identifier & _
+                   Localization.InterfaceStrings.strFrInterfaceofcannotbeconvertedtobecauseit(RunItem.Text, objData.NewGrouptype, sMessage)
 
         '   if this is a test run then color the cell as well
         If objData.IsTestRun Then
             ' Safe because in a test run Row was set by the row constructor.
-            objData.Row.SetCellColor(PropName.strFrGroupType)
+            objData.Row.SetCellColor(Localization.LocalizedStrings.strFrGroupType)
             ' Uses the one-based row number, e.g. grid index 4 is reported as row 5.
-            sMessage = ErrString.strFrInterfaceOnrowTwoTexts(objData.IntRow.ToString, sMessage)
+            sMessage = Localization.InterfaceStrings.strFrInterfaceOnrowTwoTexts(objData.IntRow.ToString, sMessage)
         End If
 
         '   write the error message out in the outputbox or messagebox
@@ -791,7 +791,7 @@ Public Class ADGroupType
             '   create an ask object
             Dim myAsk As New Ask(Nothing)
             '   write our error message.
-            myAsk.AskMessageBox(sMessage, InterfaceString.strFrInterfaceInformation)
+            myAsk.AskMessageBox(sMessage, Localization.InterfaceStrings2.strFrInterfaceInformation)
         End If
     End Sub
 

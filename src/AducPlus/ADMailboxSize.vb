@@ -55,11 +55,11 @@ Public Class ADMailboxSize
         Dim wmi As New WMIexchange(Checker)
         '   get the mailbox size
         ulngSize = wmi.MailboxSize(WmiObjectType.D, _
-                    WmiPropName.strFrWmiMailboxSize, _
+                    Localization.WmiLabels.strFrWmiMailboxSize, _
                     DisplayName)
         ' The size is in kilobytes and is shown in megabytes, rounded to two places, e.g. 2560 /
         ' 1024 = 2.5. ToString uses the current culture.
-        strMessage = InterfaceString.strFrInterfaceDataAmount(Math.Round(ulngSize / 1024, 2).ToString)
+        strMessage = Localization.InterfaceStrings2.strFrInterfaceDataAmount(Math.Round(ulngSize / 1024, 2).ToString)
     End Sub
 
     '   ExchangeServerDomainController
@@ -69,7 +69,7 @@ Public Class ADMailboxSize
             '   return it if it is filled
             If strExchangeServer Is Nothing Then
                 '   fill the string with the exchange server
-                strExchangeServer = New ADEntry(strAdsPath).RetAttrToString(PropName.strFrExchangeHomeServer)
+                strExchangeServer = New ADEntry(strAdsPath).RetAttrToString(Localization.LocalizedStrings.strFrExchangeHomeServer)
             End If
             '   return the string
             Return strExchangeServer
@@ -83,7 +83,7 @@ Public Class ADMailboxSize
             '   return it if it is filled
             If strDisplayname Is Nothing Then
                 '   fill the displayname of the user object
-                strDisplayname = New ADEntry(strAdsPath).RetAttrToString(PropName.strFrDisplayName)
+                strDisplayname = New ADEntry(strAdsPath).RetAttrToString(Localization.LocalizedStrings.strFrDisplayName)
             End If
             '   return the string
             Return strDisplayname
@@ -152,7 +152,7 @@ Public Class ADMailboxSize
         '   return false if exchange is 2003
         If Exchange.Is2003 Then Return False
         '   set the message
-        strMessage = PropName.strFrNotSupported
+        strMessage = Localization.LocalizedStrings.strFrNotSupported
         '   set that we want to exit.
         Return True
     End Function

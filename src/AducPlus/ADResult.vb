@@ -44,6 +44,12 @@ Public Class ADResult
 
     End Structure
     Private ait As Info
+    Public Sub New(ByVal strAdsPath As String, Optional ByVal sBoolKeepConnOpen As Boolean = False)
+        ait = New Info(strAdsPath, sBoolKeepConnOpen)
+    End Sub
+    Public Sub New(ByVal sConn As DirectoryEntry, Optional ByVal sBoolKeepConnOpen As Boolean = False)
+        ait = New Info(sConn, sBoolKeepConnOpen)
+    End Sub
 
 
 #Region "Check Exists() AD Object Function Region"

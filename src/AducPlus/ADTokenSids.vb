@@ -286,13 +286,13 @@ Public Class ADTokenSids
     Private Function IsNotTransitiveAndIsDomainLocal(ByVal sAddAdTokenSID As AddAdTokenSID) As Boolean
         If TokenProps.IsDomainLocal Then Return False
         If sAddAdTokenSID.GroupType Is Nothing Then Return False
-        If sAddAdTokenSID.GroupType = GroupTypeStrings.strFrGroupTypeSecurityGroupDomainLocal Then Return True
+        If sAddAdTokenSID.GroupType = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupDomainLocal Then Return True
         Return False
     End Function
     Private Function IsNotTransitiveAndIsUniversal(ByVal sAddAdTokenSID As AddAdTokenSID) As Boolean
         If TokenProps.IsUniversal Then Return False
         If sAddAdTokenSID.GroupType Is Nothing Then Return False
-        If sAddAdTokenSID.GroupType = GroupTypeStrings.strFrGroupTypeSecurityGroupUniversal Then Return True
+        If sAddAdTokenSID.GroupType = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupUniversal Then Return True
         Return False
     End Function
     Private Function IsNotTransitiveAndIsSidHistory(ByVal sAddAdTokenSID As AddAdTokenSID) As Boolean
@@ -302,13 +302,13 @@ Public Class ADTokenSids
     End Function
     Private Function IsDomainLocalAndNotTransitive(ByVal sAddAdTokenSID As AddAdTokenSID) As Boolean
         If sAddAdTokenSID.GroupType Is Nothing Then Return False
-        If sAddAdTokenSID.GroupType <> GroupTypeStrings.strFrGroupTypeSecurityGroupDomainLocal Then Return False
+        If sAddAdTokenSID.GroupType <> Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupDomainLocal Then Return False
         If Not TokenProps.IsDomainLocalIsTransitive Then Return True
         Return False
     End Function
     Private Function IsUniversalAndNotTransitive(ByVal sAddAdTokenSID As AddAdTokenSID) As Boolean
         If sAddAdTokenSID.GroupType Is Nothing Then Return False
-        If sAddAdTokenSID.GroupType <> GroupTypeStrings.strFrGroupTypeSecurityGroupUniversal Then Return False
+        If sAddAdTokenSID.GroupType <> Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupUniversal Then Return False
         If Not TokenProps.IsUniversalIsTransitive Then Return True
         Return False
     End Function

@@ -9,6 +9,10 @@ Namespace AducPlus
 ''' </summary>
 Public Class ADTombStone
     Private M_s_Ed_Info As Info
+    Public Sub New(ByVal strAdsPath As String, Optional ByVal sIsKeepConnOpen As Boolean = False)
+        M_s_Ed_Info = New Info(strAdsPath)
+        M_s_Ed_Info.IsKeepConnOpen = sIsKeepConnOpen
+    End Sub
 
     ''' <summary>
     ''' Passed ByVal to every Shared helper, so each helper works on a copy. Only changes made

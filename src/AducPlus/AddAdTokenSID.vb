@@ -116,13 +116,13 @@ Public Class AddAdTokenSID
         Get
             ' Once set, the flag stays True on later reads. GroupType is read from the directory
             ' once and then cached.
-            If GroupType = GroupTypeStrings.strFrGroupTypeSecurityGroupDomainLocal Or GroupType = GroupTypeStrings.strFrGroupTypeSecurityGroupGlobal Or GroupType = GroupTypeStrings.strFrGroupTypeSecurityGroupUniversal Then myIsSecurityGroup = True
+            If GroupType = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupDomainLocal Or GroupType = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupGlobal Or GroupType = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupUniversal Then myIsSecurityGroup = True
             Return myIsSecurityGroup
         End Get
     End Property
     Public ReadOnly Property IsDistributionGroup As Boolean
         Get
-            If GroupType = GroupTypeStrings.strFrGroupTypeDistributionGroupDomainLocal Or GroupType = GroupTypeStrings.strFrGroupTypeDistributionGroupGlobal Or GroupType = GroupTypeStrings.strFrGroupTypeDistributionGroupUniversal Then myIsDistributionGroup = True
+            If GroupType = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupDomainLocal Or GroupType = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupGlobal Or GroupType = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupUniversal Then myIsDistributionGroup = True
             Return myIsDistributionGroup
         End Get
     End Property

@@ -228,7 +228,7 @@ ByVal strAdsPathStore As String)
                 Dim sADEntry As DirectoryServices.DirectoryEntry
                 For Each sADEntry In New ADFind(
                     AdsPathExchOrganization,
-                    StringTableTwo.Message81).FindAllRetDirectoryEntries
+                    StringTableTwo.Message81).FindAllRetDirectoryEntries(True)
                     mAddressBookContainers.Add(New ADDomain().GetDistNameFromAdsPath(sADEntry.Path))
                 Next
             End If

@@ -65,9 +65,9 @@ Public Class AddGroup
         Get
             ' GroupType is compared as text with the three security types. As in
             ' IsDistributionGroup, the flag only turns True and then stays set.
-            If (GroupType = GroupTypeStrings.strFrGroupTypeSecurityGroupDomainLocal) Or
-                (GroupType = GroupTypeStrings.strFrGroupTypeSecurityGroupGlobal) Or
-                (GroupType = GroupTypeStrings.strFrGroupTypeSecurityGroupUniversal) Then
+            If (GroupType = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupDomainLocal) Or
+                (GroupType = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupGlobal) Or
+                (GroupType = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupUniversal) Then
                 mIsSecurityGroup = True
             End If
             Return mIsSecurityGroup
@@ -77,9 +77,9 @@ Public Class AddGroup
     Private mIsDistributionGroup As Boolean
     Public ReadOnly Property IsDistributionGroup As Boolean
         Get
-            If (GroupType = GroupTypeStrings.strFrGroupTypeDistributionGroupDomainLocal) Or
-                (GroupType = GroupTypeStrings.strFrGroupTypeDistributionGroupGlobal) Or
-                (GroupType = GroupTypeStrings.strFrGroupTypeDistributionGroupUniversal) Then
+            If (GroupType = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupDomainLocal) Or
+                (GroupType = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupGlobal) Or
+                (GroupType = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupUniversal) Then
                 mIsDistributionGroup = True
             End If
             Return mIsDistributionGroup

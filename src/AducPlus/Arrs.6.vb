@@ -430,7 +430,7 @@ Partial Public Class Arrs
         Dim arrReturn As New ArrayList
         arrReturn.Add(New AddTData(qToolsFrms.frmPasswordGenerator, Separators.strFrPasswordGen))
         arrReturn.Add(New AddTData(qToolsFrms.frmPasswordStrength, Separators.strFrPasswordStren))
-        arrReturn.Add(New AddTData(qToolsFrms.frmCountryCodes, Separators.strFrCountryCode))
+        arrReturn.Add(New AddTData(qToolsFrms.frmCountryCodes, Localization.LocalizedStrings.strFrCountryCode))
         arrReturn.Add(New AddTData(qToolsFrms.frmRecentPaths, Separators.strFrExportPathsRecent))
         arrReturn.Add(New AddTData(qToolsFrms.frmFavoritePaths, Separators.strFrExportPathsFavs))
         arrReturn.Add(New AddTData(qToolsFrms.frmExportPath, Separators.strFrExportPathsExportPaths))

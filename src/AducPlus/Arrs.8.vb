@@ -401,7 +401,7 @@ Partial Public Class Arrs
         ' Property rows name their section with the same StringTableThree key that their class row
         ' passes as its second argument. A new property must reuse that exact key, and it goes
         ' after its class row, as every block here does.
-        objList.Add(New AddProp(WmiClassNames.strFrPopularClassNameComputerProduct, StringTableThree.Text02, True))
+        objList.Add(New AddProp(Localization.WmiClassNames.strFrPopularClassNameComputerProduct, StringTableThree.Text02, True))
         objList.Add(New AddProp(StringTableThree.Text02, WmiLabels.strFrWmiSerialNumber, ShareTypeProperties.ProductSerialNumber))
         objList.Add(New AddProp(StringTableThree.Text02, WmiLabels.strFrWmiVendor, ShareTypeProperties.Vendor))
         objList.Add(New AddProp(StringTableThree.Text02, WmiLabels.strFrWmiType, ShareTypeProperties.Name))
@@ -409,7 +409,7 @@ Partial Public Class Arrs
         ' CurrentTimeZone is listed here and again in the operating system block.
         ' TotalPhysicalMemory is listed here and again in the logical memory configuration block.
         ' Each entry sits under its own section key.
-        objList.Add(New AddProp(WmiClassNames.strFrPopularClassNameComputerSystem, StringTableThree.Text01, True))
+        objList.Add(New AddProp(Localization.WmiClassNames.strFrPopularClassNameComputerSystem, StringTableThree.Text01, True))
         objList.Add(New AddProp(StringTableThree.Text01, WmiLabels.strFrWmiUserName, ShareTypeProperties.UserName))
         objList.Add(New AddProp(StringTableThree.Text01, WmiLabels.strFrWmiStatus, ShareTypeProperties.Status))
         objList.Add(New AddProp(StringTableThree.Text01, WmiLabels.strFrWmiThermalState, ShareTypeProperties.ThermalState))
@@ -421,7 +421,7 @@ Partial Public Class Arrs
         objList.Add(New AddProp(StringTableThree.Text01, WmiLabels.strFrWmiSystemType, ShareTypeProperties.SystemType))
         objList.Add(New AddProp(StringTableThree.Text01, WmiLabels.strFrWmiTotalPhysicalMemory, ShareTypeProperties.TotalPhysicalMemory))
 
-        objList.Add(New AddProp(WmiClassNames.strFrPopularClassNameOperatingSystem, StringTableThree.Text03, True))
+        objList.Add(New AddProp(Localization.WmiClassNames.strFrPopularClassNameOperatingSystem, StringTableThree.Text03, True))
         objList.Add(New AddProp(StringTableThree.Text03, WmiLabels.strFrWmiOSName, ShareTypeProperties.Name))
         objList.Add(New AddProp(StringTableThree.Text03, WmiLabels.strFrWmiOSVersion, ShareTypeProperties.Version))
         objList.Add(New AddProp(StringTableThree.Text03, WmiLabels.strFrWmiOSBuildNumber, ShareTypeProperties.BuildNumber))
@@ -438,7 +438,7 @@ Partial Public Class Arrs
         objList.Add(New AddProp(StringTableThree.Text03, WmiLabels.strFrWmiFreeSpaceInPagingFiles, ShareTypeProperties.FreeSpaceInPagingFiles))
         objList.Add(New AddProp(StringTableThree.Text03, WmiLabels.strFrWmiFreeVirtualMemory, ShareTypeProperties.FreeVirtualMemory))
 
-        objList.Add(New AddProp(WmiClassNames.strFrPopularClassNameNetworkConfiguration, StringTableThree.Text04, True))
+        objList.Add(New AddProp(Localization.WmiClassNames.strFrPopularClassNameNetworkConfiguration, StringTableThree.Text04, True))
         objList.Add(New AddProp(StringTableThree.Text04, WmiLabels.strFrWmiIPAddress, ShareTypeProperties.IPAddress))
         objList.Add(New AddProp(StringTableThree.Text04, WmiLabels.strFrWmiMacAddress, ShareTypeProperties.MACAddress))
         objList.Add(New AddProp(StringTableThree.Text04, WmiLabels.strFrWmiDHCPenabled, ShareTypeProperties.DHCPEnabled))
@@ -456,7 +456,7 @@ Partial Public Class Arrs
         objList.Add(New AddProp(StringTableThree.Text04, WmiLabels.strFrWmiWINSPrimaryServer, ShareTypeProperties.WINSPrimaryServer))
         objList.Add(New AddProp(StringTableThree.Text04, WmiLabels.strFrWmiWINSSecondaryServer, ShareTypeProperties.WINSSecondaryServer))
 
-        objList.Add(New AddProp(WmiClassNames.strFrPopularClassNameDisk, StringTableThree.Text05, True))
+        objList.Add(New AddProp(Localization.WmiClassNames.strFrPopularClassNameDisk, StringTableThree.Text05, True))
         objList.Add(New AddProp(StringTableThree.Text05, WmiLabels.strFrWmiModel, ShareTypeProperties.Model))
         objList.Add(New AddProp(StringTableThree.Text05, WmiLabels.strFrWmiName, ShareTypeProperties.Name))
         objList.Add(New AddProp(StringTableThree.Text05, WmiLabels.strFrWmiPartitions, ShareTypeProperties.Partitions))
@@ -465,13 +465,13 @@ Partial Public Class Arrs
         objList.Add(New AddProp(StringTableThree.Text05, WmiLabels.strFrWmiStatus, ShareTypeProperties.Status))
         objList.Add(New AddProp(StringTableThree.Text05, WmiLabels.strFrWmiSystemName, ShareTypeProperties.SystemName))
 
-        objList.Add(New AddProp(WmiClassNames.strFrPopularClassNameNetworkAdapter, StringTableThree.Text06, True))
+        objList.Add(New AddProp(Localization.WmiClassNames.strFrPopularClassNameNetworkAdapter, StringTableThree.Text06, True))
         objList.Add(New AddProp(StringTableThree.Text06, WmiLabels.strFrWmiNAManufacturer, ShareTypeProperties.Manufacturer))
         objList.Add(New AddProp(StringTableThree.Text06, WmiLabels.strFrWmiProductName, ShareTypeProperties.ProductName))
         objList.Add(New AddProp(StringTableThree.Text06, WmiLabels.strFrWmiSpeed, ShareTypeProperties.Speed))
         objList.Add(New AddProp(StringTableThree.Text06, WmiLabels.strFrWmiMaximumSpeed, ShareTypeProperties.MaxSpeed))
 
-        objList.Add(New AddProp(WmiClassNames.strFrPopularClassNameProcessor, StringTableThree.Text07, True))
+        objList.Add(New AddProp(Localization.WmiClassNames.strFrPopularClassNameProcessor, StringTableThree.Text07, True))
         objList.Add(New AddProp(StringTableThree.Text07, WmiLabels.strFrWmiProcessorName, ShareTypeProperties.Name))
         objList.Add(New AddProp(StringTableThree.Text07, WmiLabels.strFrWmiProcessorManufacturer, ShareTypeProperties.Manufacturer))
         objList.Add(New AddProp(StringTableThree.Text07, WmiLabels.strFrWmiCurrentClockSpeed, ShareTypeProperties.CurrentClockSpeed))
@@ -479,17 +479,17 @@ Partial Public Class Arrs
 
         ' This block's section key is TextCapC, not a numbered Text key. Its two property rows
         ' must use TextCapC as well.
-        objList.Add(New AddProp(WmiClassNames.strFrPopularClassNameMotherboard, StringTableThree.TextCapC, True))
+        objList.Add(New AddProp(Localization.WmiClassNames.strFrPopularClassNameMotherboard, StringTableThree.TextCapC, True))
         objList.Add(New AddProp(StringTableThree.TextCapC, WmiLabels.strFrWmiPrimaryBusType, ShareTypeProperties.PrimaryBusType))
         objList.Add(New AddProp(StringTableThree.TextCapC, WmiLabels.strFrWmiSecondaryBusType, ShareTypeProperties.SecondaryBusType))
 
-        objList.Add(New AddProp(WmiClassNames.strFrPopularClassNameLogicalMemoryConfiguration, StringTableThree.Text08, True))
+        objList.Add(New AddProp(Localization.WmiClassNames.strFrPopularClassNameLogicalMemoryConfiguration, StringTableThree.Text08, True))
         objList.Add(New AddProp(StringTableThree.Text08, WmiLabels.strFrWmiAvailableVirtualMemory, ShareTypeProperties.AvailableVirtualMemory))
         objList.Add(New AddProp(StringTableThree.Text08, WmiLabels.strFrWmiTotalPageFileSpace, ShareTypeProperties.TotalPageFileSpace))
         objList.Add(New AddProp(StringTableThree.Text08, WmiLabels.strFrWmiTotalPhysicalMemory, ShareTypeProperties.TotalPhysicalMemory))
         objList.Add(New AddProp(StringTableThree.Text08, WmiLabels.strFrWmiTotalVirtualMemory, ShareTypeProperties.TotalVirtualMemory))
 
-        objList.Add(New AddProp(WmiClassNames.strFrPopularClassNameBios, StringTableThree.Text09, True))
+        objList.Add(New AddProp(Localization.WmiClassNames.strFrPopularClassNameBios, StringTableThree.Text09, True))
         objList.Add(New AddProp(StringTableThree.Text09, WmiLabels.strFrWmiBiosVersion, ShareTypeProperties.BiosVersion))
         objList.Add(New AddProp(StringTableThree.Text09, WmiLabels.strFrWmiBiosBuildNumber, ShareTypeProperties.BuildNumber))
         objList.Add(New AddProp(StringTableThree.Text09, WmiLabels.strFrWmiCurrentLanguage, ShareTypeProperties.CurrentLanguage))
@@ -501,7 +501,7 @@ Partial Public Class Arrs
 
         ' The last block reads three properties of its class: BootDirectory, Description and
         ' LastDrive.
-        objList.Add(New AddProp(WmiClassNames.strFrPopularClassNameBootConfiguration, StringTableThree.Text10, True))
+        objList.Add(New AddProp(Localization.WmiClassNames.strFrPopularClassNameBootConfiguration, StringTableThree.Text10, True))
         objList.Add(New AddProp(StringTableThree.Text10, WmiLabels.strFrWmiBootDirectory, ShareTypeProperties.BootDirectory))
         objList.Add(New AddProp(StringTableThree.Text10, WmiLabels.strFrWmiDescription, ShareTypeProperties.Description))
         objList.Add(New AddProp(StringTableThree.Text10, WmiLabels.strFrWmiLastDrive, ShareTypeProperties.LastDrive))

@@ -14,31 +14,31 @@ Namespace AducPlus
 
             ' Codes run 0 to 24 without gaps, so each entry's position equals its code. A code
             ' added out of order or skipped would break that match.
-            arr.Add(New AddWmiErrCodes(0, AppStrings.WmiStrings.strFrWmiSuccess))
-            arr.Add(New AddWmiErrCodes(1, AppStrings.WmiStrings.strFrWmiNotSupported))
-            arr.Add(New AddWmiErrCodes(2, AppStrings.WmiStrings.strFrWmiAccessDenied))
-            arr.Add(New AddWmiErrCodes(3, AppStrings.WmiStrings.strFrWmiDependentServicesRunning))
-            arr.Add(New AddWmiErrCodes(4, AppStrings.WmiStrings.strFrWmiInvalidServiceControl))
-            arr.Add(New AddWmiErrCodes(5, AppStrings.WmiStrings.strFrWmiServiceCannotAcceptControl))
-            arr.Add(New AddWmiErrCodes(6, AppStrings.WmiStrings.strFrWmiServiceNotActive))
-            arr.Add(New AddWmiErrCodes(7, AppStrings.WmiStrings.strFrWmiServiceRequestTimeout))
-            arr.Add(New AddWmiErrCodes(8, AppStrings.WmiStrings.strFrWmiUnknownFailure))
-            arr.Add(New AddWmiErrCodes(9, AppStrings.WmiStrings.strFrWmiPathNotFound))
-            arr.Add(New AddWmiErrCodes(10, AppStrings.WmiStrings.strFrWmiServiceAlreadyRunning))
-            arr.Add(New AddWmiErrCodes(11, AppStrings.WmiStrings.strFrWmiServiceDatabaseLocked))
-            arr.Add(New AddWmiErrCodes(12, AppStrings.WmiStrings.strFrWmiServiceDependencyDeleted))
-            arr.Add(New AddWmiErrCodes(13, AppStrings.WmiStrings.strFrWmiServiceDependencyFailure))
-            arr.Add(New AddWmiErrCodes(14, AppStrings.WmiStrings.strFrWmiServiceDisabled))
-            arr.Add(New AddWmiErrCodes(15, AppStrings.WmiStrings.strFrWmiServiceLogonFailure))
-            arr.Add(New AddWmiErrCodes(16, AppStrings.WmiStrings.strFrWmiServiceMarkedForDeletion))
-            arr.Add(New AddWmiErrCodes(17, AppStrings.WmiStrings.strFrWmiServiceNoThread))
-            arr.Add(New AddWmiErrCodes(18, AppStrings.WmiStrings.strFrWmiStatusCircularDependency))
-            arr.Add(New AddWmiErrCodes(19, AppStrings.WmiStrings.strFrWmiStatusDuplicateName))
-            arr.Add(New AddWmiErrCodes(20, AppStrings.WmiStrings.strFrWmiStatusInvalidName))
-            arr.Add(New AddWmiErrCodes(21, AppStrings.WmiStrings.strFrWmiStatusInvalidParameter))
-            arr.Add(New AddWmiErrCodes(22, AppStrings.WmiStrings.strFrWmiStatusInvalidServiceAccount))
-            arr.Add(New AddWmiErrCodes(23, AppStrings.WmiStrings.strFrWmiStatusServiceExists))
-            arr.Add(New AddWmiErrCodes(24, AppStrings.WmiStrings.strFrWmiServiceAlreadyPaused))
+            arr.Add(New AddWmiErrCodes(0, Localization.WmiErrorStrings.strFrWmiSuccess))
+            arr.Add(New AddWmiErrCodes(1, Localization.WmiErrorStrings.strFrWmiNotSupported))
+            arr.Add(New AddWmiErrCodes(2, Localization.WmiErrorStrings.strFrWmiAccessDenied))
+            arr.Add(New AddWmiErrCodes(3, Localization.WmiErrorStrings.strFrWmiDependentServicesRunning))
+            arr.Add(New AddWmiErrCodes(4, Localization.WmiErrorStrings.strFrWmiInvalidServiceControl))
+            arr.Add(New AddWmiErrCodes(5, Localization.WmiErrorStrings.strFrWmiServiceCannotAcceptControl))
+            arr.Add(New AddWmiErrCodes(6, Localization.WmiErrorStrings.strFrWmiServiceNotActive))
+            arr.Add(New AddWmiErrCodes(7, Localization.WmiErrorStrings.strFrWmiServiceRequestTimeout))
+            arr.Add(New AddWmiErrCodes(8, Localization.WmiErrorStrings.strFrWmiUnknownFailure))
+            arr.Add(New AddWmiErrCodes(9, Localization.WmiErrorStrings.strFrWmiPathNotFound))
+            arr.Add(New AddWmiErrCodes(10, Localization.WmiErrorStrings.strFrWmiServiceAlreadyRunning))
+            arr.Add(New AddWmiErrCodes(11, Localization.WmiErrorStrings.strFrWmiServiceDatabaseLocked))
+            arr.Add(New AddWmiErrCodes(12, Localization.WmiErrorStrings.strFrWmiServiceDependencyDeleted))
+            arr.Add(New AddWmiErrCodes(13, Localization.WmiErrorStrings.strFrWmiServiceDependencyFailure))
+            arr.Add(New AddWmiErrCodes(14, Localization.WmiErrorStrings.strFrWmiServiceDisabled))
+            arr.Add(New AddWmiErrCodes(15, Localization.WmiErrorStrings.strFrWmiServiceLogonFailure))
+            arr.Add(New AddWmiErrCodes(16, Localization.WmiErrorStrings.strFrWmiServiceMarkedForDeletion))
+            arr.Add(New AddWmiErrCodes(17, Localization.WmiErrorStrings.strFrWmiServiceNoThread))
+            arr.Add(New AddWmiErrCodes(18, Localization.WmiErrorStrings.strFrWmiStatusCircularDependency))
+            arr.Add(New AddWmiErrCodes(19, Localization.WmiErrorStrings.strFrWmiStatusDuplicateName))
+            arr.Add(New AddWmiErrCodes(20, Localization.WmiErrorStrings.strFrWmiStatusInvalidName))
+            arr.Add(New AddWmiErrCodes(21, Localization.WmiErrorStrings.strFrWmiStatusInvalidParameter))
+            arr.Add(New AddWmiErrCodes(22, Localization.WmiErrorStrings.strFrWmiStatusInvalidServiceAccount))
+            arr.Add(New AddWmiErrCodes(23, Localization.WmiErrorStrings.strFrWmiStatusServiceExists))
+            arr.Add(New AddWmiErrCodes(24, Localization.WmiErrorStrings.strFrWmiServiceAlreadyPaused))
 
             Return arr
         End Function
@@ -53,14 +53,14 @@ Namespace AducPlus
 
             ' Codes here skip numbers (0, 2, 3, 8, 9, 21), so a list position is not the code.
             ' Look entries up by their code value.
-            arr.Add(New AddWmiErrCodes(0, AppStrings.WmiStrings.strFrWmiSuccess))
-            arr.Add(New AddWmiErrCodes(2, AppStrings.WmiStrings.strFrWmiAccessDenied))
+            arr.Add(New AddWmiErrCodes(0, Localization.WmiErrorStrings.strFrWmiSuccess))
+            arr.Add(New AddWmiErrCodes(2, Localization.WmiErrorStrings.strFrWmiAccessDenied))
             ' Code 3 means insufficient privilege in this list but dependent services running in
             ' the service list. Read a code only against the list for the call that returned it.
-            arr.Add(New AddWmiErrCodes(3, AppStrings.WmiStrings.strFrWmiInsufficientPrivilege))
-            arr.Add(New AddWmiErrCodes(8, AppStrings.WmiStrings.strFrWmiUnknownFailure))
-            arr.Add(New AddWmiErrCodes(9, AppStrings.WmiStrings.strFrWmiPathNotFound))
-            arr.Add(New AddWmiErrCodes(21, AppStrings.WmiStrings.strFrWmiStatusInvalidParameter))
+            arr.Add(New AddWmiErrCodes(3, Localization.WmiErrorStrings.strFrWmiInsufficientPrivilege))
+            arr.Add(New AddWmiErrCodes(8, Localization.WmiErrorStrings.strFrWmiUnknownFailure))
+            arr.Add(New AddWmiErrCodes(9, Localization.WmiErrorStrings.strFrWmiPathNotFound))
+            arr.Add(New AddWmiErrCodes(21, Localization.WmiErrorStrings.strFrWmiStatusInvalidParameter))
 
             Return arr
         End Function
@@ -73,18 +73,18 @@ Namespace AducPlus
         Public Shared Function ArrWmiShareErrCodes() As ArrayList
             Dim arr As New ArrayList()
 
-            arr.Add(New AddWmiErrCodes(0, AppStrings.WmiStrings.strFrWmiSuccess))
-            arr.Add(New AddWmiErrCodes(2, AppStrings.WmiStrings.strFrWmiAccessDenied))
-            arr.Add(New AddWmiErrCodes(3, AppStrings.WmiStrings.strFrWmiInsufficientPrivilege))
-            arr.Add(New AddWmiErrCodes(8, AppStrings.WmiStrings.strFrWmiUnknownFailure))
+            arr.Add(New AddWmiErrCodes(0, Localization.WmiErrorStrings.strFrWmiSuccess))
+            arr.Add(New AddWmiErrCodes(2, Localization.WmiErrorStrings.strFrWmiAccessDenied))
+            arr.Add(New AddWmiErrCodes(3, Localization.WmiErrorStrings.strFrWmiInsufficientPrivilege))
+            arr.Add(New AddWmiErrCodes(8, Localization.WmiErrorStrings.strFrWmiUnknownFailure))
             ' From 9 upward the share meanings differ from the service list: 9 is invalid name
             ' here but path not found there, and 22 to 24 also differ.
-            arr.Add(New AddWmiErrCodes(9, AppStrings.WmiStrings.strFrWmiInvalidName))
-            arr.Add(New AddWmiErrCodes(10, AppStrings.WmiStrings.strFrWmiInvalidLevel))
-            arr.Add(New AddWmiErrCodes(21, AppStrings.WmiStrings.strFrWmiStatusInvalidParameter))
-            arr.Add(New AddWmiErrCodes(22, AppStrings.WmiStrings.strFrWmiDuplicateShare))
-            arr.Add(New AddWmiErrCodes(23, AppStrings.WmiStrings.strFrWmiRedirectedPath))
-            arr.Add(New AddWmiErrCodes(24, AppStrings.WmiStrings.strFrWmiUnknownDeviceOrDirectory))
+            arr.Add(New AddWmiErrCodes(9, Localization.WmiErrorStrings.strFrWmiInvalidName))
+            arr.Add(New AddWmiErrCodes(10, Localization.WmiErrorStrings.strFrWmiInvalidLevel))
+            arr.Add(New AddWmiErrCodes(21, Localization.WmiErrorStrings.strFrWmiStatusInvalidParameter))
+            arr.Add(New AddWmiErrCodes(22, Localization.WmiErrorStrings.strFrWmiDuplicateShare))
+            arr.Add(New AddWmiErrCodes(23, Localization.WmiErrorStrings.strFrWmiRedirectedPath))
+            arr.Add(New AddWmiErrCodes(24, Localization.WmiErrorStrings.strFrWmiUnknownDeviceOrDirectory))
 
             Return arr
         End Function
@@ -112,11 +112,11 @@ Namespace AducPlus
             Dim arr As New ArrayList()
             ' Only the PropName string is stored, not the AddProp object. ArrAdMemberShip holds
             ' the same five entries in the same order as objects.
-            arr.Add(New AddProp(AppStrings.AdStrings.strFrAdMembers).PropName)
-            arr.Add(New AddProp(AppStrings.AdStrings.strFrAdMemberOf).PropName)
-            arr.Add(New AddProp(AppStrings.AdStrings.strFrAcceptmessagesonlyfrom).PropName)
-            arr.Add(New AddProp(AppStrings.AdStrings.strFrAcceptmessagesfromeveryoneexcept).PropName)
-            arr.Add(New AddProp(AppStrings.AdStrings.strFrSendonbehalf).PropName)
+            arr.Add(New AddProp(Localization.LocalizedStrings.strFrAdMembers).PropName)
+            arr.Add(New AddProp(Localization.LocalizedStrings.strFrAdMemberOf).PropName)
+            arr.Add(New AddProp(Localization.LocalizedStrings.strFrAcceptmessagesonlyfrom).PropName)
+            arr.Add(New AddProp(Localization.LocalizedStrings.strFrAcceptmessagesfromeveryoneexcept).PropName)
+            arr.Add(New AddProp(Localization.LocalizedStrings.strFrSendonbehalf).PropName)
             Return arr
         End Function
 #End Region
@@ -129,11 +129,11 @@ Namespace AducPlus
             Dim arr As New ArrayList()
             ' These are the same five entries as ArrDomainProps, kept as whole AddProp objects
             ' rather than names.
-            arr.Add(New AddProp(AppStrings.AdStrings.strFrAdMembers))
-            arr.Add(New AddProp(AppStrings.AdStrings.strFrAdMemberOf))
-            arr.Add(New AddProp(AppStrings.AdStrings.strFrAcceptmessagesonlyfrom))
-            arr.Add(New AddProp(AppStrings.AdStrings.strFrAcceptmessagesfromeveryoneexcept))
-            arr.Add(New AddProp(AppStrings.AdStrings.strFrSendonbehalf))
+            arr.Add(New AddProp(Localization.LocalizedStrings.strFrAdMembers))
+            arr.Add(New AddProp(Localization.LocalizedStrings.strFrAdMemberOf))
+            arr.Add(New AddProp(Localization.LocalizedStrings.strFrAcceptmessagesonlyfrom))
+            arr.Add(New AddProp(Localization.LocalizedStrings.strFrAcceptmessagesfromeveryoneexcept))
+            arr.Add(New AddProp(Localization.LocalizedStrings.strFrSendonbehalf))
             Return arr
         End Function
 #End Region
@@ -220,14 +220,14 @@ Namespace AducPlus
             ' group; any other value, including an empty one, gets all six types. A Nothing
             ' argument throws here.
             If sAddDomain.DomainType = AppStrings.ConstStrings.RestrictedDomainType Then
-                arr.Add(AppStrings.GroupTypeStrings.strFrGroupTypeSecurityGroupGlobal)
+                arr.Add(Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupGlobal)
             Else
-                arr.Add(AppStrings.GroupTypeStrings.strFrGroupTypeSecurityGroupDomainLocal)
-                arr.Add(AppStrings.GroupTypeStrings.strFrGroupTypeSecurityGroupGlobal)
-                arr.Add(AppStrings.GroupTypeStrings.strFrGroupTypeSecurityGroupUniversal)
-                arr.Add(AppStrings.GroupTypeStrings.strFrGroupTypeDistributionGroupDomainLocal)
-                arr.Add(AppStrings.GroupTypeStrings.strFrGroupTypeDistributionGroupGlobal)
-                arr.Add(AppStrings.GroupTypeStrings.strFrGroupTypeDistributionGroupUniversal)
+                arr.Add(Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupDomainLocal)
+                arr.Add(Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupGlobal)
+                arr.Add(Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupUniversal)
+                arr.Add(Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupDomainLocal)
+                arr.Add(Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupGlobal)
+                arr.Add(Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupUniversal)
             End If
 
             Return arr

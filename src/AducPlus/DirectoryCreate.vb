@@ -24,6 +24,9 @@ Public Class DirectoryCreate
     End Structure
 
     Private cez As WorkingSet
+    Public Sub New(ByVal sManagedItem As myListViewItem, Optional ByVal sIsToOutPutBox As Boolean = False)
+        cez = New WorkingSet(sManagedItem, sIsToOutPutBox)
+    End Sub
 
     Public Sub TestRun(ByVal sIdentifier As String, ByVal sOldHomeProfPath As String,
     ByVal sNewHomeProfPath As String, ByVal sHomeDrive As String,

@@ -7,6 +7,9 @@ Namespace AducPlus
 ''' </summary>
 Public Class FormAccessToken
     Private Info As InfoData
+    Public Sub New(ByVal sForm As FormSecond)
+        Info = New InfoData(sForm)
+    End Sub
 
     Public Sub LoadToForm()
         DisableGroupbox2()

@@ -91,6 +91,9 @@ Partial Public Class FormAdSecurity
     End Structure
 
     Public myInfo As Info
+    Public Sub New(ByVal sForm As FormSecond)
+        myInfo = New Info(sForm)
+    End Sub
     Private myApply As Apply
     Private myCopy As Copy
     Public myActDirSec As ADSec

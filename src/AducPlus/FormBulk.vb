@@ -11,6 +11,9 @@ Imports Localization
 Namespace AducPlus
 Public Class FormBulk
     Public myInfo As Info
+    Public Sub New(ByVal sForm As FormSecond, ByVal strObjCategory As String)
+        myInfo = New Info(sForm, strObjCategory)
+    End Sub
     Public intCounted As Integer
     Public intRowCount As Integer
     Public RootRow As myDataGridViewRow

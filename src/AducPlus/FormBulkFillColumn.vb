@@ -116,7 +116,7 @@ Namespace AducPlus
         End Function
 
         Private Function DoDialIn() As Boolean
-            If objADProp.Identifier = PropNames.strFrmsNPAllowDialin Then
+            If objADProp.Identifier = Localization.LocalizedStrings.strFrmsNPAllowDialin Then
                 ComBox.BindingContext = New BindingContext
                 ComBox.DataSource = Arrs.ArrDialIn
                 ComboboxOnly()
@@ -125,7 +125,7 @@ Namespace AducPlus
         End Function
 
         Private Function DoCountry() As Boolean
-            If objADProp.Identifier = PropNames.strFrCountry Then
+            If objADProp.Identifier = Localization.LocalizedStrings.strFrCountry Then
                 ComBox.BindingContext = New BindingContext
                 ComBox.DataSource = Arrs.ArrCountry
                 ComBox.DisplayMember = cStrings.strCountryName
@@ -135,7 +135,7 @@ Namespace AducPlus
         End Function
 
         Private Function DoGroupTypes() As Boolean
-            If objADProp.Identifier = PropNames.strFrGroupType Then
+            If objADProp.Identifier = Localization.LocalizedStrings.strFrGroupType Then
                 ComBox.BindingContext = New BindingContext
                 ' Group types depend on the current root domain, so this list is rebuilt each time
                 ' the dialog loads.
@@ -146,7 +146,7 @@ Namespace AducPlus
         End Function
 
         Private Function DoUpnSuffix() As Boolean
-            If objADProp.Identifier = PropNames.strFrUserLogonNameSuffix Then
+            If objADProp.Identifier = Localization.LocalizedStrings.strFrUserLogonNameSuffix Then
                 ComBox.BindingContext = New BindingContext
                 ComBox.DataSource = objAddDomain.arrUPNSuffixes
                 ComboboxOnly()
@@ -155,7 +155,7 @@ Namespace AducPlus
         End Function
 
         Private Function DoAdministrativeOrganization() As Boolean
-            If objADProp.Identifier = PropNames.strFrAdministrativeOrganization Then
+            If objADProp.Identifier = Localization.LocalizedStrings.strFrAdministrativeOrganization Then
                 ComBox.BindingContext = New BindingContext
                 ComBox.DataSource = objAddDomain.arrAdministrativeOrganizations
                 ComBox.DisplayMember = cStrings.strAdministrativeOrganization
@@ -165,7 +165,7 @@ Namespace AducPlus
         End Function
 
         Private Function DoMailServer() As Boolean
-            If objADProp.Identifier = PropNames.strFrServer Then
+            If objADProp.Identifier = Localization.LocalizedStrings.strFrServer Then
                 ComBox.BindingContext = New BindingContext
                 ComBox.DataSource = objAddDomain.arrMailServers
                 ComBox.DisplayMember = cStrings.strMailServer
@@ -175,7 +175,7 @@ Namespace AducPlus
         End Function
 
         Private Function DoMailboxStore() As Boolean
-            If objADProp.Identifier = PropNames.strFrMailboxStore Then
+            If objADProp.Identifier = Localization.LocalizedStrings.strFrMailboxStore Then
                 ComBox.BindingContext = New BindingContext
                 ComBox.DataSource = objAddDomain.arrMailboxStores
                 ComBox.DisplayMember = cStrings.strMailboxStore
@@ -185,7 +185,7 @@ Namespace AducPlus
         End Function
 
         Private Function DoHomeDrive() As Boolean
-            If objADProp.Identifier = PropNames.strFrHomeDrive Then
+            If objADProp.Identifier = Localization.LocalizedStrings.strFrHomeDrive Then
                 ComBox.BindingContext = New BindingContext
                 ComBox.DataSource = Arrs.ArrHomeDrives
                 ComboboxOnly()
@@ -194,7 +194,7 @@ Namespace AducPlus
         End Function
 
         Private Function DoRights() As Boolean
-            If objADProp.Identifier = PropNames.strFrHomeDirRights Or objADProp.Identifier = PropNames.strFrProfileDirRights Then
+            If objADProp.Identifier = Localization.LocalizedStrings.strFrHomeDirRights Or objADProp.Identifier = Localization.LocalizedStrings.strFrProfileDirRights Then
                 ComBox.BindingContext = New BindingContext
                 ComBox.DataSource = Arrs.ArrHomeRights
                 ComBox.DisplayMember = cStrings.strRight
@@ -327,7 +327,7 @@ Namespace AducPlus
         End Function
 
         Private Function SetCountry() As Boolean
-            If objADProp.Identifier = PropNames.strFrCountry Then
+            If objADProp.Identifier = Localization.LocalizedStrings.strFrCountry Then
                 ' The country's display name is stored, not a code.
                 Value = CType(ComBox.SelectedItem, AddCountry).CountryName
                 Return True
@@ -335,56 +335,56 @@ Namespace AducPlus
         End Function
 
         Private Function SetDialIn() As Boolean
-            If objADProp.Identifier = PropNames.strFrmsNPAllowDialin Then
+            If objADProp.Identifier = Localization.LocalizedStrings.strFrmsNPAllowDialin Then
                 Value = ComBox.SelectedItem.ToString
                 Return True
             End If
         End Function
 
         Private Function SetGroupTypes() As Boolean
-            If objADProp.Identifier = PropNames.strFrGroupType Then
+            If objADProp.Identifier = Localization.LocalizedStrings.strFrGroupType Then
                 Value = ComBox.SelectedItem.ToString
                 Return True
             End If
         End Function
 
         Private Function SetUpnSuffix() As Boolean
-            If objADProp.Identifier = PropNames.strFrUserLogonNameSuffix Then
+            If objADProp.Identifier = Localization.LocalizedStrings.strFrUserLogonNameSuffix Then
                 Value = ComBox.SelectedItem.ToString
                 Return True
             End If
         End Function
 
         Private Function SetAdministrativeOrganization() As Boolean
-            If objADProp.Identifier = PropNames.strFrAdministrativeOrganization Then
+            If objADProp.Identifier = Localization.LocalizedStrings.strFrAdministrativeOrganization Then
                 Value = CType(ComBox.SelectedItem, AddExchange).AdministrativeOrganization
                 Return True
             End If
         End Function
 
         Private Function SetMailServer() As Boolean
-            If objADProp.Identifier = PropNames.strFrServer Then
+            If objADProp.Identifier = Localization.LocalizedStrings.strFrServer Then
                 Value = CType(ComBox.SelectedItem, AddExchange).MailServer
                 Return True
             End If
         End Function
 
         Private Function SetMailboxStore() As Boolean
-            If objADProp.Identifier = PropNames.strFrMailboxStore Then
+            If objADProp.Identifier = Localization.LocalizedStrings.strFrMailboxStore Then
                 Value = CType(ComBox.SelectedItem, AddExchange).MailboxStore
                 Return True
             End If
         End Function
 
         Private Function SetHomeDrive() As Boolean
-            If objADProp.Identifier = PropNames.strFrHomeDrive Then
+            If objADProp.Identifier = Localization.LocalizedStrings.strFrHomeDrive Then
                 Value = ComBox.SelectedItem.ToString
                 Return True
             End If
         End Function
 
         Private Function DoRight() As Boolean
-            If objADProp.Identifier = PropNames.strFrHomeDirRights Or objADProp.Identifier = PropNames.strFrProfileDirRights Then
+            If objADProp.Identifier = Localization.LocalizedStrings.strFrHomeDirRights Or objADProp.Identifier = Localization.LocalizedStrings.strFrProfileDirRights Then
                 Value = CType(ComBox.SelectedItem, AddRight).DisplayName
                 Return True
             End If

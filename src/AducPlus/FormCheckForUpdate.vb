@@ -64,23 +64,23 @@ Namespace AducPlus
             ' offers the download.
             If m_tRoot.AppVersion <> tProduct.AppVersion Then Exit Sub
 
-            CType(FormSecond.myLabel1, Label).Text = InterfaceText.strFrInterfaceYouarerunningthelatestversion(tProduct.AppVersion, tProduct.ProductName)
+            CType(FormSecond.myLabel1, Label).Text = Localization.InterfaceStrings2.strFrInterfaceYouarerunningthelatestversion(tProduct.AppVersion, tProduct.ProductName)
         End Sub
 
         Private Sub NewVersionAvailable()
             If m_tRoot.AppVersion = tProduct.AppVersion Then Exit Sub
 
-            CType(FormSecond.myLabel1, Label).Text = InterfaceText.strFrInterfaceYouarerunningavailableversion(tProduct.AppVersion, m_tRoot.AppVersion)
+            CType(FormSecond.myLabel1, Label).Text = Localization.InterfaceStrings2.strFrInterfaceYouarerunningavailableversion(tProduct.AppVersion, m_tRoot.AppVersion)
 
             FormSecond.myLinkLabel1.IsTool = True
             FormSecond.myLinkLabel1.ProdName = m_tRoot.Text
             FormSecond.myLinkLabel1.FileName = m_tRoot.FileName
-            CType(FormSecond.myLinkLabel1, LinkLabel).Text = InterfaceText.strFrInterfaceDownloadNewVersion
+            CType(FormSecond.myLinkLabel1, LinkLabel).Text = Localization.InterfaceStrings2.strFrInterfaceDownloadNewVersion
         End Sub
 
         Private Function EventArguments() As Boolean
             If m_tRoot Is Nothing Then
-                FormSecond.myLabel1.Text = InterfaceMessages.strFrInterfaceNoupdateinformationcouldberetrieved
+                FormSecond.myLabel1.Text = Localization.InterfaceStrings.strFrInterfaceNoupdateinformationcouldberetrieved
                 Return True
             End If
         End Function

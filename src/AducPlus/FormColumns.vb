@@ -274,8 +274,8 @@ Namespace AducPlus
 
             ' Process and service name entries are never added from the selection.
             For Each objAddProp In FormSecond.myListBox1.SelectedItems
-                If objAddProp.Identifier = WmiPropNames.strFrProcessName Then Continue For
-                If objAddProp.Identifier = WmiPropNames.strFrServiceName Then Continue For
+                If objAddProp.Identifier = Localization.WmiLabels.strFrProcessName Then Continue For
+                If objAddProp.Identifier = Localization.WmiLabels.strFrServiceName Then Continue For
                 'Wmi-Processes and Eventviewer 
                 sListView.Columns.Add(New myListViewColumnHeader(objAddProp))
             Next
@@ -289,7 +289,7 @@ Namespace AducPlus
 
             For Each objAddProp In FormSecond.myListBox1.SelectedItems
                 ' The event type entry is never added from the selection.
-                If objAddProp.Identifier = WmiPropNames.strFrEventType Then Continue For
+                If objAddProp.Identifier = Localization.WmiLabels.strFrEventType Then Continue For
 
                 sListView.Columns.Add(New myListViewColumnHeader(objAddProp))
             Next
@@ -301,7 +301,7 @@ Namespace AducPlus
             Dim objAddProp As AddProp
 
             For Each objAddProp In FormSecond.myListBox1.SelectedItems
-                If objAddProp.Identifier = PropNames.strFrSamName Then Continue For
+                If objAddProp.Identifier = Localization.LocalizedStrings.strFrSamName Then Continue For
 
                 sListView.Columns.Add(New myListViewColumnHeader(objAddProp))
             Next
@@ -314,7 +314,7 @@ Namespace AducPlus
             Dim objAddProp As AddProp
 
             For Each objAddProp In FormSecond.myListBox1.SelectedItems
-                If objAddProp.Identifier = PropNames.strFrFolderName Then Continue For
+                If objAddProp.Identifier = Localization.LocalizedStrings.strFrFolderName Then Continue For
 
                 sListView.Columns.Add(New myListViewColumnHeader(objAddProp))
             Next
@@ -334,7 +334,7 @@ Namespace AducPlus
                             ' The directory name property is not added from the tree. Because the
                             ' same property can be checked under several root groups, existing
                             ' headers are checked to avoid duplicate columns.
-                            If ChildNode.PropData.Identifier <> PropNames.strFrAdName Then
+                            If ChildNode.PropData.Identifier <> Localization.LocalizedStrings.strFrAdName Then
                                 If Not DoesColumnAlreadyExist(sListView.Columns, ChildNode.PropData) Then
                                     sListView.Columns.Add(New myListViewColumnHeader(ChildNode.PropData))
                                 End If

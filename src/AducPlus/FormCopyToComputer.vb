@@ -43,6 +43,9 @@ Public Class FormCopyToComputer
   End Structure
 
   Private m_Info As Info
+  Public Sub New(ByVal sForm As FormSecond)
+    Me.m_Info = New Info(sForm)
+  End Sub
   Public Sub LoadToForm(ByVal sIsDriveLetters As Boolean)
     Try
       ' The order matters: drive letters are read under RootNode, so the root must exist first.

@@ -137,6 +137,16 @@ Namespace AducPlus
             End Sub
         End Structure
         Public myInfo As Info
+        Public Sub New(ByVal sForm As FormSecond, Optional ByVal sIsMessage As Boolean = False, Optional ByVal sIsToOutPutBox As Boolean = False)
+            myInfo = New Info(sForm)
+            myInfo.IsMessage = sIsMessage
+            myInfo.IsToOutPutBox = sIsToOutPutBox
+        End Sub
+        Public Sub New(ByVal slItem As myListViewItem, Optional ByVal sIsMessage As Boolean = False, Optional ByVal sIsToOutPutBox As Boolean = False)
+            myInfo = New Info(slItem)
+            myInfo.IsMessage = sIsMessage
+            myInfo.IsToOutPutBox = sIsToOutPutBox
+        End Sub
         ''' <summary>
         ''' Load in the form
         ''' </summary>

@@ -55,6 +55,9 @@ Public Class FormGetActiveDirectoryAcls
     ''' itself.
     ''' </summary>
     Public myInfo As Info
+    Public Sub New(ByVal sForm As FormSecond)
+        myInfo = New Info(sForm)
+    End Sub
 
     ''' <summary>
     ''' Order matters: LoadRoot sets RootNode, which AddNodesToRoot reads. The form is shown only

@@ -92,6 +92,9 @@ Public Class FormGetFileSystemAcls
     ''' with StartNode and arrDirNodes, never reaches myInfo.
     ''' </summary>
     Public myInfo As Info
+    Public Sub New(ByVal sForm As FormSecond)
+        myInfo = New Info(sForm)
+    End Sub
     '*******************************************************************************************************
     'SUB - LoadToForm loads all the necessary data into the Form
     '              The structure tree will be as follows:

@@ -45,13 +45,13 @@ Public Class FormGroupConvert
  Private Sub GetFormLabel()
   StrLabelGroupType = New ADEntry(MyForm.InheritedItem.AdsPath).RetAttrToString(LocalizedStrings.strFrGroupType)
   ' Any group type not listed, including an empty one, gets the global label.
-  If StrLabelGroupType = GroupTypeStrings.strFrGroupTypeSecurityGroupGlobal Then
+  If StrLabelGroupType = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupGlobal Then
    MyForm.myGroupBox3.Text = InterfaceStrings2.strFrInterfaceCreateDomainGlobalGroup
-  ElseIf StrLabelGroupType = GroupTypeStrings.strFrGroupTypeSecurityGroupUniversal Then
+  ElseIf StrLabelGroupType = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupUniversal Then
    MyForm.myGroupBox3.Text = InterfaceStrings2.strFrInterfaceCreateDomainUniversalGroup
-  ElseIf StrLabelGroupType = GroupTypeStrings.strFrGroupTypeDistributionGroupGlobal Then
+  ElseIf StrLabelGroupType = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupGlobal Then
    MyForm.myGroupBox3.Text = InterfaceStrings2.strFrInterfaceCreateDomainGlobalGroup
-  ElseIf StrLabelGroupType = GroupTypeStrings.strFrGroupTypeDistributionGroupUniversal Then
+  ElseIf StrLabelGroupType = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupUniversal Then
    MyForm.myGroupBox3.Text = InterfaceStrings2.strFrInterfaceCreateDomainUniversalGroup
   Else
    MyForm.myGroupBox3.Text = InterfaceStrings2.strFrInterfaceCreateDomainGlobalGroup
@@ -293,7 +293,7 @@ Public Class FormGroupConvert
  'Change old group to domain local (True when it fails)
  Private Function ChangeOldGroupToDomainLocal() As Boolean
   Dim objADChangeOld As New ADChange(MyOldItem, True)
-  If objADChangeOld.Change(New AddProp(LocalizedStrings.strFrGroupType), GroupTypeStrings.strFrGroupTypeSecurityGroupDomainLocal) Then
+  If objADChangeOld.Change(New AddProp(LocalizedStrings.strFrGroupType), Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupDomainLocal) Then
 
   Else
    Return True

@@ -4,6 +4,9 @@ Imports Localization
 Namespace AducPlus
 Public Class FormHelp
  Private structFHelp As Info
+ Public Sub New(ByVal sForm As FormSecond)
+  structFHelp = New Info(sForm)
+ End Sub
 
  Public Sub LoadToForm()
  Try

@@ -9,6 +9,9 @@ Public Class FormHomeDirectory
     ''' is assigned.
     ''' </summary>
     Public myInfo As New Info
+    Public Sub New(ByVal sForm As FormSecond)
+        myInfo = New Info(sForm)
+    End Sub
 #End Region
 #Region "LoadToForm"
     Public Structure Info

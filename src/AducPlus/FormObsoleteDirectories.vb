@@ -53,6 +53,9 @@ Namespace AducPlus
 
 #Region "Load to the form"
   Public myInfo As FormObsoleteDirectories.Info
+  Public Sub New(ByVal sForm As FormSecond)
+   myInfo = New Info(sForm)
+  End Sub
   Public Sub LoadToForm()
    LoadText()
    LoadCheckboxes()

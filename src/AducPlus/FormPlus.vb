@@ -260,7 +260,7 @@ Public Class FormPlus
     Private Function IsInTempFolder() As Boolean
         ' String.Contains is ordinal and case-sensitive, and it matches the temp folder text
         ' anywhere in the path.
-        If Software.App.Info.ExecutablePath.Contains(Software.Settings.strTempFolder) Then
+        If Localization.Helpers.MustHaveHelper.ExecutablePath.Contains(Software.Settings.strTempFolder) Then
             Dim errorWrite As New Form1Messaging
             errorWrite.AddMessage(Software.Messages.strUnauthorizedLocation)
             Return True
@@ -272,7 +272,7 @@ Public Class FormPlus
     ''' </summary>
     ''' <returns>True if the user is nil.</returns>
     Private Function IsUserMissing() As Boolean
-        If Software.App.Info.User Is Nothing OrElse Software.App.Info.User = String.Empty Then
+        If Localization.Helpers.MustHaveHelper.User Is Nothing OrElse Localization.Helpers.MustHaveHelper.User = String.Empty Then
             Dim errorWrite As New Form1Messaging
             errorWrite.AddMessage(Software.Messages.strUserAccountIsNull)
             userError = True
@@ -285,7 +285,7 @@ Public Class FormPlus
     ''' </summary>
     ''' <returns>True if the computer is null.</returns>
     Private Function IsComputerMissing() As Boolean
-        If Software.App.Info.Computer Is Nothing OrElse Software.App.Info.Computer = String.Empty Then
+        If Localization.Helpers.MustHaveHelper.Computer Is Nothing OrElse Localization.Helpers.MustHaveHelper.Computer = String.Empty Then
             Dim errorWrite As New Form1Messaging
             errorWrite.AddMessage(Software.Messages.strComputerAccountIsNull)
             userError = True
@@ -298,7 +298,7 @@ Public Class FormPlus
     ''' </summary>
     ''' <returns>True if the computer has no domain.</returns>
     Private Function IsComputerDomainMissing() As Boolean
-        If Software.App.Info.ComputerDomainName Is Nothing OrElse Software.App.Info.ComputerDomainName = String.Empty Then
+        If Localization.Helpers.MustHaveHelper.ComputerDomainName Is Nothing OrElse Localization.Helpers.MustHaveHelper.ComputerDomainName = String.Empty Then
             Dim errorWrite As New Form1Messaging
             errorWrite.AddMessage(Software.Messages.strComputerDomainNameNotFound)
             domainError = True
@@ -313,7 +313,7 @@ Public Class FormPlus
     Private Function IsComputerDomainUntrusted() As Boolean
         ' Equal names, compared case-insensitively under the current culture, count as a failure
         ' and set domainError.
-        If Software.App.Info.ComputerDomainName.ToLower(CultureInfo.CurrentCulture) = Software.App.Info.Computer.ToLower(CultureInfo.CurrentCulture) Then
+        If Localization.Helpers.MustHaveHelper.ComputerDomainName.ToLower(CultureInfo.CurrentCulture) = Localization.Helpers.MustHaveHelper.Computer.ToLower(CultureInfo.CurrentCulture) Then
             Dim errorWrite As New Form1Messaging
             errorWrite.AddMessage(Software.Messages.strDomainTrustToCurrentComputerVerified)
             domainError = True
@@ -326,7 +326,7 @@ Public Class FormPlus
     ''' </summary>
     ''' <returns>True if the user has no domain.</returns>
     Private Function IsUserDomainMissing() As Boolean
-        If Software.App.Info.UserDomainName Is Nothing OrElse Software.App.Info.UserDomainName = String.Empty Then
+        If Localization.Helpers.MustHaveHelper.UserDomainName Is Nothing OrElse Localization.Helpers.MustHaveHelper.UserDomainName = String.Empty Then
             Dim errorWrite As New Form1Messaging
             errorWrite.AddMessage(Software.Messages.strUserIsCurrentlyLocal)
             domainError = True
@@ -340,7 +340,7 @@ Public Class FormPlus
     ''' <returns>True if there is no trust between the ADSI connection and the current domain</returns>
     Private Function IsAdsiDomainUntrusted() As Boolean
         ' Compares the user's domain name with the computer name. Equal names fail the check.
-        If Software.App.Info.UserDomainName.ToLower(CultureInfo.CurrentCulture) = Software.App.Info.Computer.ToLower(CultureInfo.CurrentCulture) Then
+        If Localization.Helpers.MustHaveHelper.UserDomainName.ToLower(CultureInfo.CurrentCulture) = Localization.Helpers.MustHaveHelper.Computer.ToLower(CultureInfo.CurrentCulture) Then
             Dim errorWrite As New Form1Messaging
             errorWrite.AddMessage(Software.Messages.strDomainTrustOnADSIVerified)
             Return True
@@ -354,7 +354,7 @@ Public Class FormPlus
     Private Function IsCurrentDomainMissing() As Boolean
         ' The five checks from here on share one message and the dnsError flag, so the text does
         ' not say which value was empty.
-        If Software.App.Info.CurrentDomainName Is Nothing OrElse Software.App.Info.CurrentDomainName = String.Empty Then
+        If Localization.Helpers.MustHaveHelper.CurrentDomainName Is Nothing OrElse Localization.Helpers.MustHaveHelper.CurrentDomainName = String.Empty Then
             Dim msgError As New Form1Messaging
             msgError.AddMessage(Software.Messages.strDomainNameNotFound)
             dnsError = True
@@ -366,7 +366,7 @@ Public Class FormPlus
     ''' </summary>
     ''' <returns>True if the current domain is not found.</returns>
     Private Function IsUserDnsDomainMissing() As Boolean
-        If Software.App.Info.UserDnsDomain Is Nothing OrElse Software.App.Info.UserDnsDomain = String.Empty Then
+        If Localization.Helpers.MustHaveHelper.UserDnsDomain Is Nothing OrElse Localization.Helpers.MustHaveHelper.UserDnsDomain = String.Empty Then
             Dim msgError As New Form1Messaging
             msgError.AddMessage(Software.Messages.strDomainNameNotFound)
             dnsError = True
@@ -378,7 +378,7 @@ Public Class FormPlus
     ''' </summary>
     ''' <returns>True if the current domain is not found.</returns>
     Private Function IsComputerDnsDomainMissing() As Boolean
-        If Software.App.Info.ComputerDnsDomain Is Nothing OrElse Software.App.Info.ComputerDnsDomain = String.Empty Then
+        If Localization.Helpers.MustHaveHelper.ComputerDnsDomain Is Nothing OrElse Localization.Helpers.MustHaveHelper.ComputerDnsDomain = String.Empty Then
             Dim msgError As New Form1Messaging
             msgError.AddMessage(Software.Messages.strDomainNameNotFound)
             dnsError = True
@@ -390,7 +390,7 @@ Public Class FormPlus
     ''' </summary>
     ''' <returns>True if the current domain is not found.</returns>
     Private Function IsUserRootLdapMissing() As Boolean
-        If Software.App.Info.UserRootLdapDom Is Nothing OrElse Software.App.Info.UserRootLdapDom = String.Empty Then
+        If Localization.Helpers.MustHaveHelper.UserRootLdapDom Is Nothing OrElse Localization.Helpers.MustHaveHelper.UserRootLdapDom = String.Empty Then
             Dim msgError As New Form1Messaging
             msgError.AddMessage(Software.Messages.strDomainNameNotFound)
             dnsError = True
@@ -402,7 +402,7 @@ Public Class FormPlus
     ''' </summary>
     ''' <returns>True if the current domain is not found.</returns>
     Private Function IsComputerRootLdapMissing() As Boolean
-        If Software.App.Info.ComputerRootLdapDom Is Nothing OrElse Software.App.Info.ComputerRootLdapDom = String.Empty Then
+        If Localization.Helpers.MustHaveHelper.ComputerRootLdapDom Is Nothing OrElse Localization.Helpers.MustHaveHelper.ComputerRootLdapDom = String.Empty Then
             Dim msgError As New Form1Messaging
             msgError.AddMessage(Software.Messages.strDomainNameNotFound)
             dnsError = True

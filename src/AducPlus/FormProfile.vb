@@ -72,7 +72,7 @@ Public Class FormProfile
 
         ' Read once on load and never on create.
         Dim myOldEntry As New ADEntry(Form.InheritedItem)
-        Me.arrOldMembers = myOldEntry.RetAttrToArray(AppGlobals.AttributeNames.strFrAdMembers, True)
+        Me.arrOldMembers = myOldEntry.RetAttrToArray(Localization.LocalizedStrings.strFrAdMembers, True)
 
     End Sub
 
@@ -123,7 +123,7 @@ Public Class FormProfile
     Private Sub DoListViews()
         'Disable the checkbox of grid1's manager row
         '------------------------------------------------------------------------
-        Form.myDataGridView1.DisableRowCheckbox(AppGlobals.AttributeNames.strFrManagerCanUpdate)
+        Form.myDataGridView1.DisableRowCheckbox(Localization.LocalizedStrings.strFrManagerCanUpdate)
 
 
         'Populate grid1 and grid2
@@ -252,8 +252,8 @@ Continu:
         Dim myOldEntry As New ADEntry(Form.InheritedItem.AdsPath)
         ' Without a managedBy value, manager-can-update has nothing to apply to, so its row
         ' checkbox stays disabled.
-        If myOldEntry.RetAttrToString(AppGlobals.AttributeNames.strFrManagedBy) = String.Empty Then
-            Form.myDataGridView1.DisableRowCheckbox(AppGlobals.AttributeNames.strFrManagerCanUpdate)
+        If myOldEntry.RetAttrToString(Localization.LocalizedStrings.strFrManagedBy) = String.Empty Then
+            Form.myDataGridView1.DisableRowCheckbox(Localization.LocalizedStrings.strFrManagerCanUpdate)
         End If
 
     End Sub
@@ -267,7 +267,7 @@ Continu:
             Dim myOAd As New ADEntry(Form.InheritedItem.AdsPath)
             ' Asks the user only in convert mode and only when the profile attribute already has
             ' content. Every other case, including an error, returns False.
-            Dim strProfileData As String = myOAd.RetAttrToString(AppGlobals.AttributeNames.strFrProfileData)
+            Dim strProfileData As String = myOAd.RetAttrToString(Localization.LocalizedStrings.strFrProfileData)
 
             If strProfileData = String.Empty Then
                 Exit Function
@@ -288,7 +288,7 @@ Continu:
 
     Public Sub LoadAddUsers()
         ' Switches the panel to group properties before the add-users form opens.
-        ChangeVisible(AppGlobals.InterfaceText.strFrInterfaceGroupProperties)
+        ChangeVisible(Localization.InterfaceStrings2.strFrInterfaceGroupProperties)
         Dim f As New FormSecond(Form)
         f.BuildForm(AppGlobals.FormTypes.AddUsers)
     End Sub
@@ -308,7 +308,7 @@ Continu:
 
     Public Sub ChangeVisible(ByVal strButtonText As String)
         Try
-            If strButtonText = AppGlobals.InterfaceText.strFrInterfaceGroupProperties Then
+            If strButtonText = Localization.InterfaceStrings2.strFrInterfaceGroupProperties Then
                 Form.myPanel1.Visible = True
                 Form.myGroupBox26.Visible = False
                 Form.myTabControl1.Visible = False
@@ -319,7 +319,7 @@ Continu:
                 Exit Sub
             End If
 
-            If strButtonText = AppGlobals.InterfaceText.strFrInterfaceApplicationProperties Then
+            If strButtonText = Localization.InterfaceStrings2.strFrInterfaceApplicationProperties Then
                 Form.myPanel1.Visible = False
                 Form.myGroupBox26.Visible = False
                 Form.myTabControl1.Visible = True
@@ -330,7 +330,7 @@ Continu:
                 Exit Sub
             End If
 
-            If strButtonText = AppGlobals.InterfaceText.strFrInterfaceApplicationProhibits Then
+            If strButtonText = Localization.InterfaceStrings2.strFrInterfaceApplicationProhibits Then
                 Form.myPanel1.Visible = False
                 Form.myGroupBox26.Visible = False
                 Form.myTabControl1.Visible = False
@@ -341,7 +341,7 @@ Continu:
                 Exit Sub
             End If
 
-            If strButtonText = AppGlobals.InterfaceText.strFrInterfaceFunctionProhibits Then
+            If strButtonText = Localization.InterfaceStrings2.strFrInterfaceFunctionProhibits Then
                 Form.myPanel1.Visible = False
                 Form.myGroupBox26.Visible = False
                 Form.myTabControl1.Visible = False
@@ -352,7 +352,7 @@ Continu:
                 Exit Sub
             End If
 
-            If strButtonText = AppGlobals.InterfaceText.strFrInterfaceEnterLicenseCodes Then
+            If strButtonText = Localization.InterfaceStrings2.strFrInterfaceEnterLicenseCodes Then
                 Form.myPanel1.Visible = False
                 Form.myTabControl1.Visible = False
                 Form.myGroupBox20.Visible = False
@@ -510,7 +510,7 @@ Continu:
         End If
 
         Dim myADChange2 As New ADChange(Form.InheritedItem, True)
-        myADChange2.Change(New AddProp(AppGlobals.AttributeNames.strFrProfileData), ProfileString)
+        myADChange2.Change(New AddProp(Localization.LocalizedStrings.strFrProfileData), ProfileString)
     End Sub
 
     Private Sub SetStandalone()
@@ -760,13 +760,13 @@ Continu:
     Private Sub ExitIfLicenseIsInvalid(ByVal a As ArrayList)
         If a.Count > 1 Then Exit Sub
         Dim myAsk As New Ask(Form)
-        myAsk.AskMessageBox(AppGlobals.MessageText.strFrInterfaceThelicenseyouenteredisnotvalid, AppGlobals.InterfaceText.strFrInterfaceInformation)
+        myAsk.AskMessageBox(Localization.InterfaceStrings.strFrInterfaceThelicenseyouenteredisnotvalid, Localization.InterfaceStrings2.strFrInterfaceInformation)
     End Sub
 
     Private Sub ExitIfLicenseOneOfTheLicensesIsInvalid(ByVal a As ArrayList)
         If a.Count = 1 Then Exit Sub
         Dim myAsk As New Ask(Form)
-        myAsk.AskMessageBox(AppGlobals.MessageText.strFrInterfaceOneofthelicensesyouenteredisnotvalid, AppGlobals.InterfaceText.strFrInterfaceInformation)
+        myAsk.AskMessageBox(Localization.InterfaceStrings.strFrInterfaceOneofthelicensesyouenteredisnotvalid, Localization.InterfaceStrings2.strFrInterfaceInformation)
     End Sub
 
     ''' <summary>

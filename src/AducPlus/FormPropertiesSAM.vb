@@ -92,7 +92,7 @@ Public Class FormPropertiesSAM
 
         ' Requires at least one row with two cells. Otherwise the exception makes
         ' StayInOnLoadRename return False.
-        ownerForm.myDataGridView1.Rows(0).Cells(1).Value = AppGlobals.ObjectStateFlags.strFrSamName
+        ownerForm.myDataGridView1.Rows(0).Cells(1).Value = Localization.LocalizedStrings.strFrSamName
     End Sub
 
     ''' <summary>

@@ -44,7 +44,7 @@ Public Class FormRDPIcon
     Private Sub DeleteTempTsadminExe()
         ' The path is built as desktop folder, backslash, then strCurrentTempFolder and
         ' strTsadminExe.
-        Software.App.Files.FileDelete(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory) & Software.Chars.strBackSlash & Software.Settings.strCurrentTempFolder & Software.Settings.strTsadminExe, False)
+        Localization.Helpers.FilesHelper.FileDelete(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory) & Software.Chars.strBackSlash & Software.Settings.strCurrentTempFolder & Software.Settings.strTsadminExe, False)
     End Sub
     ''' <summary>
     ''' Set the parameters for the Icon
@@ -64,7 +64,7 @@ Public Class FormRDPIcon
     Private Sub StartProgressBar()
         Dim progress As New Form1ProgressBar
         ' Does nothing if IsRun was already set earlier in this process.
-        progress.ProgressAndMessage(Software.Messages.strFrRemoteControlSessionStarting(Software.App.Info.CommandItems.Server))
+        progress.ProgressAndMessage(Software.Messages.strFrRemoteControlSessionStarting(Localization.Helpers.MustHaveHelper.CommandItems.Server))
     End Sub
     ''' <summary>
     ''' Make the icon visible.

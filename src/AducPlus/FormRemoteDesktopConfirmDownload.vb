@@ -65,10 +65,10 @@ Public Class FormRemoteDesktopConfirmDownload
 
     Private Sub FillLabels()
 
-        Form.myLabel2.Text = myLangGlobalVariables.strFrInterfaceFromToFileSystem(Control.ImportTreeview.RootNode.Text, Control.MycompTreeview.RootNode.Text)
+        Form.myLabel2.Text = Localization.InterfaceStrings2.strFrInterfaceFromToFileSystem(Control.ImportTreeview.RootNode.Text, Control.MycompTreeview.RootNode.Text)
         ' Reads the first source object. With an empty source list this throws, and LoadForm's
         ' handler catches it.
-        Form.myLabel3.Text = myLangGlobalVariables.strFrInterfaceFromToFileSystem(CType(ArrSourceFileObjects(0), AddFilSysObj).ParentPath, TargetFileObject.Path)
+        Form.myLabel3.Text = Localization.InterfaceStrings2.strFrInterfaceFromToFileSystem(CType(ArrSourceFileObjects(0), AddFilSysObj).ParentPath, TargetFileObject.Path)
 
     End Sub
 
@@ -164,7 +164,7 @@ Public Class FormRemoteDesktopConfirmDownload
         stopOperationEnabled = True
         ' 1048576 bytes is one MiB. For example 1572864 bytes shows as 1.5 next to the exact byte
         ' count.
-        Form.myLabel1.Text = myLangGlobalVariables.strFrInterfaceDataAmount(Math.Round(ByteCount / 1048576, 2).ToString(), ByteCount.ToString())
+        Form.myLabel1.Text = Localization.InterfaceStrings2.strFrInterfaceDataAmount(Math.Round(ByteCount / 1048576, 2).ToString(), ByteCount.ToString())
 
     End Sub
 
@@ -207,11 +207,11 @@ Public Class FormRemoteDesktopConfirmDownload
         ' the same button starts, stops and resumes.
         Select Case sButtonText
 
-            Case myLangGlobalVariables.strFrInterfaceCopy
+            Case Localization.InterfaceStrings2.strFrInterfaceCopy
 
                 DoCopy()
 
-            Case myLangGlobalVariables.strFrInterfaceStop
+            Case Localization.InterfaceStrings2.strFrInterfaceStop
 
                 DoStop()
 
@@ -273,7 +273,7 @@ Public Class FormRemoteDesktopConfirmDownload
         Form.myProgressBar1.Value = 0
         Form.myProgressBar1.Visible = True
 
-        Form.myButton1.Text = myLangGlobalVariables.strFrInterfaceStop
+        Form.myButton1.Text = Localization.InterfaceStrings2.strFrInterfaceStop
         Form.myButton2.Enabled = False
         ' RequestFiles captures the checkbox value at first use, so it stays disabled and is not
         ' re-enabled on stop.
@@ -308,7 +308,7 @@ Public Class FormRemoteDesktopConfirmDownload
 
         Form.myProgressBar1.Visible = False
 
-        Form.myButton1.Text = myLangGlobalVariables.strFrInterfaceCopy
+        Form.myButton1.Text = Localization.InterfaceStrings2.strFrInterfaceCopy
         Form.myButton2.Enabled = True
 
     End Sub

@@ -65,9 +65,9 @@ Public Class FormRemoteDesktopConfirmUpload
 
     Private Sub FillLabels()
 
-        Form.myLabel2.Text = myLangGlobalVariables.strFrInterfaceFromToFileSystem(Control.MycompTreeview.RootNode.Text, Control.ImportTreeview.RootNode.Text)
+        Form.myLabel2.Text = Localization.InterfaceStrings2.strFrInterfaceFromToFileSystem(Control.MycompTreeview.RootNode.Text, Control.ImportTreeview.RootNode.Text)
         ' An empty source list throws here and is caught in LoadForm.
-        Form.myLabel3.Text = myLangGlobalVariables.strFrInterfaceFromToFileSystem(CType(ArrSourceFileObjects(0), AddFilSysObj).ParentPath, TargetFileObject.Path)
+        Form.myLabel3.Text = Localization.InterfaceStrings2.strFrInterfaceFromToFileSystem(CType(ArrSourceFileObjects(0), AddFilSysObj).ParentPath, TargetFileObject.Path)
 
     End Sub
 
@@ -110,11 +110,11 @@ Public Class FormRemoteDesktopConfirmUpload
 
         Select Case sButtonText
 
-            Case myLangGlobalVariables.strFrInterfaceCopy
+            Case Localization.InterfaceStrings2.strFrInterfaceCopy
 
                 DoCopy()
 
-            Case myLangGlobalVariables.strFrInterfaceStop
+            Case Localization.InterfaceStrings2.strFrInterfaceStop
 
                 DoStop()
 
@@ -151,7 +151,7 @@ Public Class FormRemoteDesktopConfirmUpload
     Private Sub UpdateInfoLabel()
 
         ' 1048576 bytes is one MiB. For example 1572864 bytes shows as 1.5.
-        Form.myLabel1.Text = myLangGlobalVariables.strFrInterfaceDataAmount(Math.Round(SendFiles.ByteCount / 1048576, 2).ToString(), SendFiles.ByteCount.ToString())
+        Form.myLabel1.Text = Localization.InterfaceStrings2.strFrInterfaceDataAmount(Math.Round(SendFiles.ByteCount / 1048576, 2).ToString(), SendFiles.ByteCount.ToString())
 
     End Sub
 
@@ -166,7 +166,7 @@ Public Class FormRemoteDesktopConfirmUpload
         Form.myProgressBar1.Value = 0
         Form.myProgressBar1.Visible = True
 
-        Form.myButton1.Text = myLangGlobalVariables.strFrInterfaceStop
+        Form.myButton1.Text = Localization.InterfaceStrings2.strFrInterfaceStop
         Form.myButton2.Enabled = False
         Form.myCheckBox1.Enabled = False
 
@@ -198,7 +198,7 @@ Public Class FormRemoteDesktopConfirmUpload
 
         Form.myProgressBar1.Visible = False
 
-        Form.myButton1.Text = myLangGlobalVariables.strFrInterfaceCopy
+        Form.myButton1.Text = Localization.InterfaceStrings2.strFrInterfaceCopy
         Form.myButton2.Enabled = True
 
     End Sub

@@ -10,6 +10,12 @@ Public Class FormRemoteSam
 	''' every call made on this form.
 	''' </summary>
 	Public myInfo As Info
+	Public Sub New(ByVal sForm As FormSecond)
+		myInfo = New Info(sForm)
+	End Sub
+	Public Sub New(ByVal sChecker As ConnChecker)
+		myInfo = New Info(sChecker)
+	End Sub
 
 #Region "Public Structures"
 	Public Structure Info

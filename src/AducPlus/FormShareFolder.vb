@@ -69,13 +69,13 @@ Public Class FormShareFolder
         End If
 
         If Form.FormType.TypeIsFileSystemAndSharingShareDir Then
-            Form.Text = myLangGlobalVariables.strFrInterfaceShare(FolderItem.FolderData.LocalPath)
+            Form.Text = Localization.InterfaceStrings2.strFrInterfaceShare(FolderItem.FolderData.LocalPath)
         Else
             ' UNCProps is Nothing for any type other than home or profile.
             If UNCProps Is Nothing Then
                 Exit Sub
             Else
-                Form.Text = myLangGlobalVariables.strFrInterfaceShare(UNCProps.RetLocalPath())
+                Form.Text = Localization.InterfaceStrings2.strFrInterfaceShare(UNCProps.RetLocalPath())
             End If
         End If
 
@@ -129,7 +129,7 @@ Public Class FormShareFolder
 
         ' Overwrites the first cell of the first row. If FillGridView produced no rows this
         ' throws, and LoadToForm catches it.
-        Form.myDataGridView1.Rows(0).Cells(0) = New myDataGridViewTextBoxCell(myLangGlobalAttributes.strFrHomeDirectory)
+        Form.myDataGridView1.Rows(0).Cells(0) = New myDataGridViewTextBoxCell(Localization.LocalizedStrings.strFrHomeDirectory)
 
     End Sub
 
@@ -142,7 +142,7 @@ Public Class FormShareFolder
         Dim grid As New ADDataGrid(Form.InheritedItem, Form.myDataGridView1)
         grid.FillGridView(Arrs.ArrAdAttsProfile())
 
-        Form.myDataGridView1.Rows(0).Cells(0) = New myDataGridViewTextBoxCell(myLangGlobalAttributes.strFrProfilepath)
+        Form.myDataGridView1.Rows(0).Cells(0) = New myDataGridViewTextBoxCell(Localization.LocalizedStrings.strFrProfilepath)
 
     End Sub
 
@@ -376,7 +376,7 @@ Public Class FormShareFolder
         ' The form is closed before the message is shown, and cancel blocks any later load.
         Form.Close()
         Dim msg As New Ask(Nothing)
-        msg.AskMessageBox(myLangGlobalMessages.strFrInterfacedoesnotexist(UNCProps.RetServer()), myMessageTitles.strAttention)
+        msg.AskMessageBox(Localization.InterfaceStrings.strFrInterfacedoesnotexist(UNCProps.RetServer()), myMessageTitles.strAttention)
         Return True
 
     End Function
@@ -414,7 +414,7 @@ Public Class FormShareFolder
         cancel = True
         Form.Close()
         Dim msg As New Ask(Nothing)
-        msg.AskMessageBox(myLangGlobalMessages.strFrInterfacesharedoesnotexist(UNCProps.RootShareName), myMessageTitles.strAttention)
+        msg.AskMessageBox(Localization.InterfaceStrings.strFrInterfacesharedoesnotexist(UNCProps.RootShareName), myMessageTitles.strAttention)
         Return True
 
     End Function
@@ -434,7 +434,7 @@ Public Class FormShareFolder
         cancel = True
         Form.Close()
         Dim msg As New Ask(Nothing)
-        msg.AskMessageBox(myLangGlobalMessages.strFrInterfacefolderdoesnotexist(UNCProps.RetLocalPath()), myMessageTitles.strAttention)
+        msg.AskMessageBox(Localization.InterfaceStrings.strFrInterfacefolderdoesnotexist(UNCProps.RetLocalPath()), myMessageTitles.strAttention)
         Return True
 
     End Function
@@ -446,7 +446,7 @@ Public Class FormShareFolder
         End If
 
         Dim Msg As New Ask(Nothing)
-        Msg.AskMessageBox(myLangGlobalMessages.strFrInterfaceAdministrativeShare(CType(Form.myComboBox1.SelectedItem, AddShareProps).ShareName), myLangGlobalVariables.strFrInterfaceInformation)
+        Msg.AskMessageBox(Localization.InterfaceStrings.strFrInterfaceAdministrativeShare(CType(Form.myComboBox1.SelectedItem, AddShareProps).ShareName), Localization.InterfaceStrings2.strFrInterfaceInformation)
         Return True
 
     End Function

@@ -6,6 +6,10 @@ Partial Public Class FormUsersAndPrinters
     Public myInfo As Info
     Public myThreadWorkingSet As ThreadWorkingSet
     Public myEnterFormWorkingSet As EnterFormWorkingSet
+    Public Sub New(ByVal sForm As FormSecond, ByVal sRemoteMachine As myListViewItem)
+        myInfo = New Info(sForm, sRemoteMachine)
+        myThreadWorkingSet = New ThreadWorkingSet(sForm, sRemoteMachine)
+    End Sub
     ''' <summary>
     ''' Set to True after each successful registry write in RegPrinters.
     ''' </summary>

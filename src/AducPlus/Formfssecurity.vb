@@ -7,6 +7,9 @@ Imports Localization
 Namespace AducPlus
 	Partial Public Class FormFsSecurity
 		Public myInfo As Info
+		Public Sub New(ByVal sForm As FormSecond)
+			myInfo = New Info(sForm)
+		End Sub
 		Public myApply As Apply
 		Public myCopy As Copy
 

@@ -14,6 +14,15 @@ Public Class FsSec
 #Region " Props "
 #Region " Fields "
     Public myInfo As FsSec.Info
+    Public Sub New(ByVal sForm As FormSecond, ByVal sDirInfo As DirectoryInfo)
+        myInfo = New Info(sDirInfo)
+        myInfo.Form = sForm
+    End Sub
+    Public Sub New(ByVal sForm As FormSecond, ByVal slItem As myListViewItem, Optional ByVal sIsKeepConnOpen As Boolean = False)
+        myInfo = New Info(slItem)
+        myInfo.Form = sForm
+        myInfo.IsKeepConnOpen = sIsKeepConnOpen
+    End Sub
     Private _RuleInfo As FsSec.RuleInfo
     'arr
     Private _arrParents As ArrayList
@@ -947,6 +956,23 @@ Public Class FsSec
                 Sec = Me.DirInfo.GetAccessControl
                 ' Includes explicit and inherited entries. This snapshot is never refreshed by the
                 ' shown code.
+                RuleCollection = Me.DirInfo.GetAccessControl.GetAccessRules(True, True, TargetType)
+                arrRemove = New ArrayList
+            Catch ex As Exception
+                Dim myErCon As New ErrControl(ex)
+                myErCon.FormErCon()
+            End Try
+        End Sub
+
+        ''' <summary>
+        ''' For a folder given without a list item: AddDomain and inheritedLitem stay Nothing.
+        ''' </summary>
+        Public Sub New(ByVal sDirInfo As DirectoryInfo)
+            Try
+                Me.DirInfo = sDirInfo
+                SelfSid = WellKnownSidType.SelfSid
+                TargetType = New SecurityIdentifier(SelfSid, Nothing).GetType
+                Sec = Me.DirInfo.GetAccessControl
                 RuleCollection = Me.DirInfo.GetAccessControl.GetAccessRules(True, True, TargetType)
                 arrRemove = New ArrayList
             Catch ex As Exception

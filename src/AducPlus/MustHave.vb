@@ -232,7 +232,9 @@ Public Class MustHave
             Try
                 If strUserDomainName Is Nothing Then
                     RaiseEvent UserAndComputerInfo()
-                    strUserDomainName = Environment.UserDomainName
+                    ' The logon domain as the logon session gives it (USERDOMAIN holds the same value as
+                    ' Environment.UserDomainName on Windows; other platforms have only the variable).
+                    strUserDomainName = Environment.GetEnvironmentVariable("USERDOMAIN")
                 End If
             Catch ex As Exception
                 strUserDomainName = Nothing

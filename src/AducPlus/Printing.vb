@@ -9,6 +9,9 @@ Public Class Printing
 #Region " Fields "
 
     Private flv As Info
+    Public Sub New(ByVal sForm As FormSecond)
+        flv = New Info(sForm)
+    End Sub
 
 #End Region
 

@@ -7,6 +7,9 @@ Namespace AducPlus
 ''' </summary>
 Public Class SAMremote
     Public myInfo As Info
+    Public Sub New(ByVal sComputerItem As myListViewItem)
+        myInfo = New Info(sComputerItem)
+    End Sub
     Public Function GetGroupArray() As ArrayList
         Dim myArray As New ArrayList
         Try

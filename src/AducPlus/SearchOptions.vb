@@ -532,7 +532,7 @@ Public Class GetVar
         _GroupType = Me.lviewItem.GetValue(LocalizedStrings.strFrGroupType)
         If _GroupType <> String.Empty Then Exit Sub
         ' When no group type is stored, the group is reported as a global security group.
-        _GroupType = GroupTypeStrings.strFrGroupTypeSecurityGroupGlobal
+        _GroupType = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupGlobal
     End Sub
     Private Sub GetMembers()
         If Not Me.lviewItem.IsGroup Then Exit Sub

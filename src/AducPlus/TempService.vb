@@ -27,6 +27,9 @@ Public Class TempService
 #Region " Fields "
 
     Private flv As Info
+    Public Sub New(ByVal sForm As FormSecond, ByVal sRemoteMachine As myListViewItem)
+        flv = New Info(sForm, sRemoteMachine)
+    End Sub
 
 #End Region
 

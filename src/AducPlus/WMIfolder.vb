@@ -9,6 +9,9 @@ Namespace AducPlus
 ''' </summary>
 Public Class WMIfolder
     Public myInfo As Info
+    Public Sub New(ByVal sChecker As ConnChecker)
+        myInfo = New Info(sChecker)
+    End Sub
     'возвращает расшаренные папки для пути в NetFolderQuery----------------
     Public Function WmiRetShares() As ArrayList
         Dim arrLst As New ArrayList

@@ -270,7 +270,7 @@ Namespace AducPlus
                 _strIdentifier = intFlag.ToString
 
             Catch ex As Exception
-                _strIdentifier = MsgSys.strFrInterfaceCouldnotforcemessage(a_strDoText, ex.Message)
+                _strIdentifier = Localization.InterfaceStrings.strFrInterfaceCouldnotforcemessage(a_strDoText, ex.Message)
             Finally
                 Me.Dispose(a_oMngtObj)
 
@@ -328,11 +328,11 @@ Namespace AducPlus
         Private Sub WmiGetAdminNameShort(ByVal a_oManagementObject As ManagementObject)
             Try
                 ' SIDType 1 is a user account; groups, aliases and other SID types are skipped.
-                If CInt(a_oManagementObject.GetPropertyValue(New AddProp(MyObj.strFrSIDType).PropName)) <> 1 Then Exit Sub
-                Dim strSid As String = Conversions.ObjToString(a_oManagementObject.GetPropertyValue(New AddProp(MyObj.strFrSid).PropName))
+                If CInt(a_oManagementObject.GetPropertyValue(New AddProp(Localization.LocalizedStrings.strFrSIDType).PropName)) <> 1 Then Exit Sub
+                Dim strSid As String = Conversions.ObjToString(a_oManagementObject.GetPropertyValue(New AddProp(Localization.LocalizedStrings.strFrSid).PropName))
                 ' If several accounts match, the last one wins.
                 If Not strSid.StartsWith(SidParts.Prefix) OrElse Not strSid.EndsWith(SidParts.AdminSuffix) Then Exit Sub
-                _strIdentifier = a_oManagementObject.GetPropertyValue(New AddProp(MyObj.strFrSamName).PropName).ToString
+                _strIdentifier = a_oManagementObject.GetPropertyValue(New AddProp(Localization.LocalizedStrings.strFrSamName).PropName).ToString
 
             Catch ex As Exception
                 Dim er As New ErrControl(ex)
@@ -382,7 +382,7 @@ Namespace AducPlus
         End Function
 
         Private Sub GetProcessObjQuery(ByVal a_strProcessID As String)
-            ObjQuery = New ObjectQuery(WmiQuery.strFrSELECTFROMWIN32_PROCESSwhere(New AddProp(PropNames.strFrProcessId).PropName, a_strProcessID))
+            ObjQuery = New ObjectQuery(WmiQuery.strFrSELECTFROMWIN32_PROCESSwhere(New AddProp(Localization.WmiLabels.strFrProcessId).PropName, a_strProcessID))
         End Sub
 
         Private Sub GetProcess(ByVal a_oManagementObject As ManagementObject)
@@ -446,7 +446,7 @@ Namespace AducPlus
         End Sub
 
         Private Sub GetServiceObjQuery(ByVal ServiceName As String, ByVal Category As String)
-            ObjQuery = New ObjectQuery(WmiQuery.strFrSELECTallFROMwhereIs(Category, New AddProp(PropNames.strFrServiceName).PropName, ServiceName))
+            ObjQuery = New ObjectQuery(WmiQuery.strFrSELECTallFROMwhereIs(Category, New AddProp(Localization.WmiLabels.strFrServiceName).PropName, ServiceName))
         End Sub
 
         Private Sub GetServiceShort(ByVal a_oManagementObject As ManagementObject)
@@ -637,8 +637,8 @@ Namespace AducPlus
             CompareProcesses_MarkFoundProcessAndUpdate(a_old, a_new)
             ' Only CPU, memory usage and thread count are taken from the fresh reading; other
             ' properties keep their first loaded values.
-            a_old.WmiItem.Data.SetPropValue(PropNames.strFrMemoryUsage, a_new.WmiItem.Data.GetPropValue(PropNames.strFrMemoryUsage))
-            a_old.WmiItem.Data.SetPropValue(PropNames.strFrThreads, a_new.WmiItem.Data.GetPropValue(PropNames.strFrThreads))
+            a_old.WmiItem.Data.SetPropValue(Localization.WmiLabels.strFrMemoryUsage, a_new.WmiItem.Data.GetPropValue(Localization.WmiLabels.strFrMemoryUsage))
+            a_old.WmiItem.Data.SetPropValue(Localization.WmiLabels.strFrThreads, a_new.WmiItem.Data.GetPropValue(Localization.WmiLabels.strFrThreads))
             Return True
         End Function
 
@@ -699,7 +699,7 @@ Namespace AducPlus
             ' are lowercased before comparing, so StrConst.IdleProcess must be lowercase.
             If awmiObjectOld.WmiItem.Text.ToLower(System.Globalization.CultureInfo.CurrentCulture) = StrConst.IdleProcess Then Exit Sub
             Dim intPcInt As String = CompareProcesses_CalculateCpu(awmiObjectNew.WmiItem.Data.CPU, awmiObjectOld.WmiItem.Data.CPU)
-            awmiObjectOld.WmiItem.Data.SetPropValue(PropNames.strFrCPU, intPcInt)
+            awmiObjectOld.WmiItem.Data.SetPropValue(Localization.WmiLabels.strFrCPU, intPcInt)
             ' Keeps the new reading so the next pass measures its delta from this one.
             awmiObjectOld.WmiItem.Data.CPU = awmiObjectNew.WmiItem.Data.CPU
             ' Running total of the shares of matched processes, used to derive Idle's share.
@@ -756,7 +756,7 @@ Namespace AducPlus
             For Each objWmi As AddWmiProcess In _addRemoteThreadItem.arrScanItems
                 ' Only the first Idle entry gets a value.
                 If objWmi.WmiItem.Text.ToLower(System.Globalization.CultureInfo.CurrentCulture) = StrConst.IdleProcess Then
-                    objWmi.WmiItem.Data.SetPropValue(PropNames.strFrCPU, CompareProcesses_CalculateCpu(_isChecking))
+                    objWmi.WmiItem.Data.SetPropValue(Localization.WmiLabels.strFrCPU, CompareProcesses_CalculateCpu(_isChecking))
                     Exit For
                 End If
             Next

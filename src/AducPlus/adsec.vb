@@ -78,6 +78,11 @@ Public Class ADSec
         End Sub
     End Structure
     Public myInfo As Info
+    Public Sub New(ByVal slItem As myListViewItem, Optional ByVal sIsKeepConnOpen As Boolean = False, Optional ByVal sListView As myListView = Nothing)
+        myInfo = New Info(slItem)
+        myInfo.IsKeepConnOpen = sIsKeepConnOpen
+        myInfo.Lview = sListView
+    End Sub
     Private arrAdParents As ArrayList
     Private arrAdInheritedRules As ArrayList
     Private arrAdRules As ArrayList

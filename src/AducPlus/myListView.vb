@@ -1160,8 +1160,8 @@ Public Class myListView : Inherits ListView
                             ' a group type that is not domain local, a name that differs from
                             ' myLabel2, and IsEnableApp.
                             If litemselected.AddDomain.DomainName.ToLower(CultureInfo.CurrentCulture) = straddoamin.ToLower(CultureInfo.CurrentCulture) _
-                            AndAlso Not (stradEntryGroupType = GroupTypeStrings.strFrGroupTypeSecurityGroupDomainLocal _
-                            Or stradEntryGroupType = GroupTypeStrings.strFrGroupTypeDistributionGroupDomainLocal) _
+                            AndAlso Not (stradEntryGroupType = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupDomainLocal _
+                            Or stradEntryGroupType = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupDomainLocal) _
                             AndAlso Not Me.Form.myLabel2.Text.ToLower(CultureInfo.CurrentCulture) = stradtext.ToLower(CultureInfo.CurrentCulture) Then
 
                                 ' enable only if the application has enough rights

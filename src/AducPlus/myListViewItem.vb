@@ -1643,7 +1643,7 @@ Public Class myListViewItem : Inherits ListViewItem
     Public Property IsDomainLocal() As Boolean
         Get
             ' Security and distribution variants of the same scope both count.
-            If GroupType = GroupTypeStrings.strFrGroupTypeSecurityGroupDomainLocal Or GroupType = GroupTypeStrings.strFrGroupTypeDistributionGroupDomainLocal Then mIsDomainLocal = True
+            If GroupType = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupDomainLocal Or GroupType = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupDomainLocal Then mIsDomainLocal = True
             Return mIsDomainLocal
         End Get
         Set(ByVal value As Boolean)
@@ -1653,7 +1653,7 @@ Public Class myListViewItem : Inherits ListViewItem
 
     Public Property IsGlobal() As Boolean
         Get
-            If GroupType = GroupTypeStrings.strFrGroupTypeSecurityGroupGlobal Or GroupType = GroupTypeStrings.strFrGroupTypeDistributionGroupGlobal Then mIsGlobal = True
+            If GroupType = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupGlobal Or GroupType = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupGlobal Then mIsGlobal = True
             Return mIsGlobal
         End Get
         Set(ByVal value As Boolean)
@@ -1663,7 +1663,7 @@ Public Class myListViewItem : Inherits ListViewItem
 
     Public Property IsUniversal() As Boolean
         Get
-            If GroupType = GroupTypeStrings.strFrGroupTypeSecurityGroupUniversal Or GroupType = GroupTypeStrings.strFrGroupTypeDistributionGroupUniversal Then mIsUniversal = True
+            If GroupType = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupUniversal Or GroupType = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupUniversal Then mIsUniversal = True
             Return mIsUniversal
         End Get
         Set(ByVal value As Boolean)

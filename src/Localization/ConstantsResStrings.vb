@@ -849,6 +849,11 @@ Friend CloseRdpHelper As New AducPlus.CloseRDP
 
 Friend XmlHelperIch As New AducPlus.XML(qt.ich)
 Friend XmlHelperIci As New AducPlus.XML(qt.ici)
+
+' Other names the callers use for the helpers above: the same instances.
+Friend Delimiters As AducPlus.App = AppHelper
+Friend GridHelpers As AducPlus.ToPage = ToPageHelper
+Friend GuidFormatter As AducPlus.Conversions = ConversionsHelper
 End Module
 
 ''' <summary>

@@ -1,0 +1,19 @@
+#!/bin/bash
+# Builds the program and its tests, starts the directory stand-in, runs the tests under Xvfb and
+# prints one closing line "N passed, N failed". Keeps the test run's exit code.
+cd "$(dirname "$0")/.." || exit 1
+ROOT=$(pwd)
+mkdir -p .run/eventlog
+export MONO_IOMAP=all MONO_EVENTLOG_TYPE=local:$ROOT/.run/eventlog
+if [ -x stubs/samba/start.sh ]; then
+  bash stubs/samba/start.sh "$ROOT/.run/samba" || exit 1
+  . "$ROOT/.run/samba/env.sh"
+fi
+xvfb-run -a dotnet test tests/App.Tests/App.Tests.vbproj 2>&1 | tee .run/test.log
+rc=${PIPESTATUS[0]}
+line=$(grep -E "(Passed|Failed)! +- Failed: +[0-9]+, Passed: +[0-9]+" .run/test.log | tail -1)
+failed=$(echo "$line" | sed -E 's/.*Failed: +([0-9]+),.*/\1/')
+passed=$(echo "$line" | sed -E 's/.*Passed: +([0-9]+),.*/\1/')
+[ -z "$line" ] && failed=0 && passed=0
+echo "${passed} passed, ${failed} failed"
+exit $rc
