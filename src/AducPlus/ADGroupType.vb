@@ -817,6 +817,27 @@ Public Class ADGroupType
         End Set
     End Property
 
+    '  CompareAndChange  -change the grouptype when the new one differs from the old one
+    '  and return whether the directory was changed.
+    '---------------------------------------------------------------------------
+    Public Function CompareAndChange(ByVal strOldGroupType As String, _
+                                     ByVal strNewGroupType As String) As Boolean
+
+        objData = New Data(strOldGroupType, strNewGroupType)
+        DoConvertGroupType()
+        Return objData.IsChanged
+    End Function
+
+    '  the same, with the adjustments recorded under strCachedAdsPath.
+    '---------------------------------------------------------------------------
+    Public Function CompareAndChange(ByVal strCachedAdsPath As String, _
+                                     ByVal strOldGroupType As String, _
+                                     ByVal strNewGroupType As String) As Boolean
+
+        CachedAdsPath = strCachedAdsPath
+        Return CompareAndChange(strOldGroupType, strNewGroupType)
+    End Function
+
 #Region " Testrun "
     '  Test run
     '---------------------------------------------------------------------------
@@ -838,6 +859,16 @@ Public Class ADGroupType
             '   close the connections.
             DoCloseConn()
         End Try
+    End Sub
+
+    '  TestRun   -report for row sRow what converting the grouptype would meet, writing nothing.
+    '---------------------------------------------------------------------------
+    Public Sub TestRun(ByVal strOldGroupType As String, _
+                       ByVal strNewGroupType As String, _
+                       ByVal sRow As myDataGridViewRow)
+
+        objData = New Data(strOldGroupType, strNewGroupType, sRow)
+        TestConvertGroupType()
     End Sub
 #End Region
 

@@ -950,5 +950,114 @@ Public Class ADMembership
         Dim myAsk As New MessageAsker(Nothing)
         myAsk.AskMessageBox(myWorkingSet.Message, InterfaceStrings2.strFrInterfaceInformation)
     End Sub
+    ''' <summary>
+    ''' Replaces (or, in add mode, extends) the attribute with strNewValue. Only the differences
+    ''' against the directory are written.
+    ''' </summary>
+    Public Sub ChangeValue(ByVal strIdentifier As String, ByVal strNewValue As String, ByVal sIsAddInsteadOfReplace As Boolean)
+        Try
+            myWorkingSet = New WorkingSet(MyItem, strIdentifier, strNewValue, sIsAddInsteadOfReplace)
+            AddRem()
+        Catch ex As Exception
+            Dim errControl As New ErrControl(ex)
+            errControl.FormErCon()
+        Finally
+            CloseEntry()
+        End Try
+    End Sub
+    ''' <summary>
+    ''' As above; the undo entry of the edited object is recorded under strAdsPath.
+    ''' </summary>
+    Public Sub ChangeValue(ByVal strAdsPath As String, ByVal strIdentifier As String, ByVal strNewValue As String, ByVal sIsAddInsteadOfReplace As Boolean)
+        CachedAdsPath = strAdsPath
+        ChangeValue(strIdentifier, strNewValue, sIsAddInsteadOfReplace)
+    End Sub
+    ''' <summary>
+    ''' Applies every membership attribute the item carries (members, memberOf, the two
+    ''' accept-messages lists, send-on-behalf). Each is diffed against the directory, so an
+    ''' unchanged attribute writes nothing.
+    ''' </summary>
+    Public Sub ChangeAll(ByVal sIsAddInsteadOfReplace As Boolean)
+        For Each strIdentifier As String In New String() {LocalizedStrings.strFrAdMembers, LocalizedStrings.strFrAdMemberOf, _
+        LocalizedStrings.strFrAcceptmessagesonlyfrom, LocalizedStrings.strFrAcceptmessagesfromeveryoneexcept, LocalizedStrings.strFrSendonbehalf}
+            If Not MyItem.SubItemExists(strIdentifier) Then Continue For
+            ChangeValue(strIdentifier, MyItem.GetValue(strIdentifier), sIsAddInsteadOfReplace)
+        Next
+    End Sub
+    Public Sub ChangeAll(ByVal strAdsPath As String, ByVal sIsAddInsteadOfReplace As Boolean)
+        CachedAdsPath = strAdsPath
+        ChangeAll(sIsAddInsteadOfReplace)
+    End Sub
+    ''' <summary>
+    ''' Adds one value (domain\name) to the attribute, without restriction check or undo entry.
+    ''' </summary>
+    Public Sub AddValue(ByVal strIdentifier As String, ByVal strValue As String)
+        Try
+            myWorkingSet = New WorkingSet(MyItem, strIdentifier, strValue, True)
+            DoAdd()
+        Catch ex As Exception
+            Dim errControl As New ErrControl(ex)
+            errControl.FormErCon()
+        Finally
+            CloseEntry()
+        End Try
+    End Sub
+    ''' <summary>
+    ''' Removes one value (domain\name) from the attribute, without restriction check or undo
+    ''' entry.
+    ''' </summary>
+    Public Sub RemoveValue(ByVal strIdentifier As String, ByVal strValue As String)
+        Try
+            myWorkingSet = New WorkingSet(MyItem, strIdentifier, String.Empty, False)
+            myWorkingSet.NewValue = ValueWithout(myWorkingSet.OldValue, strValue)
+            DoAdd()
+        Catch ex As Exception
+            Dim errControl As New ErrControl(ex)
+            errControl.FormErCon()
+        Finally
+            CloseEntry()
+        End Try
+    End Sub
+    ''' <summary>
+    ''' Removes slItem from the attribute. True when the directory was changed.
+    ''' </summary>
+    Public Function Remove(ByVal strIdentifier As String, ByVal slItem As myListViewItem) As Boolean
+        Try
+            myWorkingSet = New WorkingSet(MyItem, strIdentifier, String.Empty, False)
+            myWorkingSet.NewValue = ValueWithout(myWorkingSet.OldValue, New Naming(slItem).ReturnDomainNamePlusSamAccountName())
+            AddRem()
+            Return myWorkingSet.IsChanged
+        Catch ex As Exception
+            Dim errControl As New ErrControl(ex)
+            errControl.FormErCon()
+        Finally
+            CloseEntry()
+        End Try
+    End Function
+    ''' <summary>
+    ''' Bulk test run: the same checks as a change, reported for row sRow, with nothing written.
+    ''' </summary>
+    Public Sub TestRun(ByVal strIdentifier As String, ByVal strOldValue As String, ByVal strNewValue As String, _
+    ByVal sIsAddInsteadOfReplace As Boolean, ByVal sRow As myDataGridViewRow, ByVal strGroupType As String)
+        Try
+            myWorkingSet = New WorkingSet(MyItem, strIdentifier, strOldValue, strNewValue, sIsAddInsteadOfReplace, sRow, strGroupType)
+            AddRem()
+        Catch ex As Exception
+            Dim errControl As New ErrControl(ex)
+            errControl.FormErCon()
+        End Try
+    End Sub
+    ''' <summary>
+    ''' The delimited value with every entry equal to strValue (ignoring case) left out.
+    ''' </summary>
+    Private Function ValueWithout(ByVal strOldValue As String, ByVal strValue As String) As String
+        Dim arrKeep As New List(Of String)
+        For Each strEle As String In Split(strOldValue, Helpers.AppHelper.SettingInstringDelimiter)
+            If strEle = String.Empty Then Continue For
+            If String.Compare(strEle, strValue, True, CultureInfo.CurrentCulture) = 0 Then Continue For
+            arrKeep.Add(strEle)
+        Next
+        Return String.Join(Helpers.AppHelper.SettingInstringDelimiter, arrKeep.ToArray())
+    End Function
 End Class
 End Namespace

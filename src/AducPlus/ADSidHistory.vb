@@ -529,6 +529,32 @@ Public Class ADSidHistory
     End Function
 #End Region
 
+#Region "Public"
+    ''' <summary>
+    ''' Writes the SID history only when the new value differs from the old one; True when the
+    ''' directory was changed.
+    ''' </summary>
+    Public Function CompareAndChange(ByVal strOld As String, ByVal strNew As String) As Boolean
+        mData = New Data(strOld, strNew)
+        CheckAdjust()
+        Return mData.IsChanged
+    End Function
+    Public Function CompareAndChange(ByVal strOld As String, ByVal strNew As String, ByVal sIsAddInsteadOfReplace As Boolean) As Boolean
+        mData = New Data(strOld, strNew, sIsAddInsteadOfReplace)
+        CheckAdjust()
+        Return mData.IsChanged
+    End Function
+    ''' <summary>
+    ''' Bulk test run: the checks of a change, reported for row sRow, with nothing written. The
+    ''' group type comes from the row.
+    ''' </summary>
+    Public Sub TestRun(ByVal strOld As String, ByVal strNew As String, ByVal sIsAddInsteadOfReplace As Boolean, _
+    ByVal sRow As myDataGridViewRow, ByVal strGroupType As String)
+        mData = New Data(strOld, strNew, sIsAddInsteadOfReplace, sRow, strGroupType)
+        NewCheckAdjust()
+    End Sub
+#End Region
+
 #Region "TestOrRun"
     ''' <summary>
     ''' In a test run, the SID history cell is coloured and the message is prefixed with the 1-based

@@ -1717,6 +1717,20 @@ Partial Public Class DrawAddMembership
             Return DrawFormatValue
         End Get
     End Property
+    ''' <summary>
+    ''' Will Return The Size Of Image And Text Together: The Text Follows The Image 3 Pixels Down.
+    ''' </summary>
+    Public ReadOnly Property Size() As Size
+        Get
+            If DrawRctangleSize.IsEmpty Then
+                ' Measured without a paint event, so it can be read before the first paint. It is
+                ' measured again after SetBold changes the font.
+                Dim TextSize As Size = TextRenderer.MeasureText(ItemText, Font)
+                DrawRctangleSize = New Size(Image.Width + TextSize.Width, Math.Max(Image.Height, 3 + TextSize.Height))
+            End If
+            Return DrawRctangleSize
+        End Get
+    End Property
 #End Region
 #Region "LocXY"
     ''' <summary>

@@ -28,7 +28,7 @@ Public Class AddCompareStates
     ''' taken at construction. The list must hold the same controls in the same order; a shorter
     ''' list throws ArgumentOutOfRangeException.
     ''' </summary>
-    Default Public ReadOnly Property HasChanged(ByVal sArrObjects As ArrayList) As Boolean
+    Default Public ReadOnly Property Compare(ByVal sArrObjects As ArrayList) As Boolean
         Get
             IsChanged = False
             Dim arrCurrentStates As AddCompareStates = New AddCompareStates(sArrObjects)

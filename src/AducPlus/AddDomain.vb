@@ -389,7 +389,7 @@ Public Class AddDomain
     End Sub
     Private Sub AddHomeMTA(ByVal e As DirectoryEntry, ByVal f As DirectoryEntry, ByVal g As DirectoryEntry)
         Try
-            mHomeMTAs.Add(New AddExchange(Me, g.Path, f.Path, g.Name.Replace(StringResources2.Value003, String.Empty), f.Name.Replace(StringResources2.Value003, String.Empty), GetResponsibleMTAServerName(e), (New Global.ADDomain).GetDistNameFromAdsPath(e.Path))) 'Protocols container   0 fwd key myHomeMTA  1 fwd key MailServers container 2 homeMta name 3 MailServers name 4 homeMTA Server 5 HomeMtA Server's dN
+            mHomeMTAs.Add(New AddExchange(Me, g.Path, f.Path, g.Name.Replace(StringResources2.Value003, String.Empty), f.Name.Replace(StringResources2.Value003, String.Empty), GetResponsibleMTAServerName(e), (New Global.AducPlus.ADDomain).GetDistNameFromAdsPath(e.Path))) 'Protocols container   0 fwd key myHomeMTA  1 fwd key MailServers container 2 homeMta name 3 MailServers name 4 homeMTA Server 5 HomeMtA Server's dN
         Catch ex As Exception
             Dim myEr As New ErrControl(ex) : myEr.FormErCon()
         Finally
@@ -409,7 +409,7 @@ Public Class AddDomain
         Try
             ' e.Parent is read here, before the Finally closes e. The arguments reach AddExchange
             ' by position, so keep their order in step with that constructor.
-            mMailboxStores.Add(New AddExchange(Me, g.Path, f.Path, g.Name.Replace(StringResources2.Value003, String.Empty), f.Name.Replace(StringResources2.Value003, String.Empty), GetOwningServerName(e), GetOwningServerMTA(e), (New Global.ADDomain).GetDistNameFromAdsPath(e.Path), (New ADEntry(e.Parent.Path)).RetAttrToString(LocalizedStrings.strFrAdName), e.Name.Replace(StringResources2.Value003, String.Empty), e.Path))
+            mMailboxStores.Add(New AddExchange(Me, g.Path, f.Path, g.Name.Replace(StringResources2.Value003, String.Empty), f.Name.Replace(StringResources2.Value003, String.Empty), GetOwningServerName(e), GetOwningServerMTA(e), (New Global.AducPlus.ADDomain).GetDistNameFromAdsPath(e.Path), (New ADEntry(e.Parent.Path)).RetAttrToString(LocalizedStrings.strFrAdName), e.Name.Replace(StringResources2.Value003, String.Empty), e.Path))
         Catch ex As Exception
             Dim myEr As New ErrControl(ex) : myEr.FormErCon()
         Finally
@@ -421,15 +421,15 @@ Public Class AddDomain
         Return myEntry.RetAttrToString(LocalizedStrings.strFrmsExchResponsibleMTAServer)
     End Function
     Private Function GetOwningServerName(ByVal e As DirectoryEntry) As String
-        Return (New Global.ADDomain).GetAdNameFromDisName((New ADEntry(e.Path)).RetAttrToString(LocalizedStrings.strFrmsExchOwningServer))
+        Return (New Global.AducPlus.ADDomain).GetAdNameFromDisName((New ADEntry(e.Path)).RetAttrToString(LocalizedStrings.strFrmsExchOwningServer))
     End Function
     Private Function GetResponsibleMTAServerName(ByVal e As DirectoryEntry) As String
-        Return (New Global.ADDomain).GetAdNameFromDisName((New ADEntry(e.Path)).RetAttrToString(LocalizedStrings.strFrmsExchResponsibleMTAServerBL))
+        Return (New Global.AducPlus.ADDomain).GetAdNameFromDisName((New ADEntry(e.Path)).RetAttrToString(LocalizedStrings.strFrmsExchResponsibleMTAServerBL))
     End Function
     Private Function GetOwningServerMTA(ByVal e As DirectoryEntry) As String
         ' Takes two lookups. The store's owning server distinguished name is turned into an ADs
         ' path, then the responsible MTA attribute is read from that server object.
-        Return (New ADEntry((New Global.ADDomain).GetAdsPathFromDistName((New ADEntry(e.Path)).RetAttrToString(LocalizedStrings.strFrmsExchOwningServer)))).RetAttrToString(LocalizedStrings.strFrmsExchResponsibleMTAServer)
+        Return (New ADEntry((New Global.AducPlus.ADDomain).GetAdsPathFromDistName((New ADEntry(e.Path)).RetAttrToString(LocalizedStrings.strFrmsExchOwningServer)))).RetAttrToString(LocalizedStrings.strFrmsExchResponsibleMTAServer)
     End Function
     '==========================================================================================================================================
     Private mStringGlobalCatalogs As String
@@ -561,7 +561,7 @@ Public Class AddDomain
                 For Each strDistName In (New ADFind(LdapDom, StringTableTwo.Message18, String.Empty, String.Empty)).FindAllRetDirectToArray(LocalizedStrings.strFrDistinguishedName, True)
                     ' Each distinguished name found is converted to an ADs path. AddDfs reads its
                     ' attributes only when they are asked for.
-                    mDfs.Add(New AddDfs((New Global.ADDomain).GetAdsPathFromDistName(strDistName)))
+                    mDfs.Add(New AddDfs((New Global.AducPlus.ADDomain).GetAdsPathFromDistName(strDistName)))
                 Next
             End If
             Return mDfs

@@ -139,7 +139,7 @@ Public Class AddGroup
         End Get
     End Property
 
-    Public ReadOnly Property lItem(ByVal sListView As myListView) As myListViewItem
+    Default Public ReadOnly Property lItemInListView(ByVal sListView As myListView) As myListViewItem
         Get
             ' Builds a new item on every read and replaces the cached one, so the parameterless
             ' lItem afterwards returns this item.

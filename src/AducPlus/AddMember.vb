@@ -127,7 +127,7 @@ Namespace AducPlus
          End Get
      End Property
 
-     Public ReadOnly Property lItem(ByVal sListView As myListView) As myListViewItem
+     Default Public ReadOnly Property lItemInListView(ByVal sListView As myListView) As myListViewItem
          Get
              m_lItem = New ADListView(AdsPath, sListView).RetItem
              Return m_lItem

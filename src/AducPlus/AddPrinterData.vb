@@ -76,7 +76,7 @@ Public Class AddPrinterData
     End Property
 
     Private m_Remark As String
-    Public Property [Remark](ByVal strImageKey As String) As String
+    Default Public Property [Remark](ByVal strImageKey As String) As String
         Get
             If strImageKey.ToLower(CultureInfo.CurrentCulture) = SecondaryStrings.Text031 Then
                 Dim sAddDomain As AddDomain = New ADDomain().GetDomainFromDnsName(PrintServer)

@@ -493,7 +493,7 @@ Public Class AdjustAd
     End Sub
     Private Sub IsRestoredAdjust(ByVal node As myTreeNode, ByVal adjust As AddAdjust)
         If Not adjust.IsReStored Then Exit Sub
-        Dim mydomain As ADDomain = New ADDomain().GetDomainFromPath(adjust.AdsPath)
+        Dim mydomain As AddDomain = New ADDomain().GetDomainFromPath(adjust.AdsPath)
         ' If the domain can't be found, a message is written and the node is left unchanged.
         If mydomain Is Nothing Then
             Dim myoutput As New WriteOutput

@@ -293,7 +293,7 @@ Public Class AppComputerProps
             ' cache is never cleared, so changes in the directory after the first read are not
             ' seen.
             If ArrEffMemberShips Is Nothing Then
-                ArrEffMemberShips = New ADEffMemberOf(AdsPath).ArrEffectiveMemberOfAsEntries(False, False)
+                ArrEffMemberShips = New ADEffMemberOf(AdsPath).EffectiveMemberOfAsAddGroups(False, False)
 
             End If
             Return ArrEffMemberShips
@@ -431,7 +431,7 @@ Public Class AppDropDomains
     ''' <summary>
     ''' Passing True puts an empty AddDomain first, for example as a blank choice in a drop-down.
     ''' </summary>
-    Default Public ReadOnly Property ArrDropDomains(ByVal sIsAddEmpty As Boolean) As ArrayList
+    Default Public ReadOnly Property List(ByVal sIsAddEmpty As Boolean) As ArrayList
         Get
             Exec(sIsAddEmpty)
             Return ArrDropDomainList
@@ -498,7 +498,7 @@ Public Class AppArrDomainsPlus
     ''' Same caching rules as AppDropDomains, but no restriction filter is applied: every known
     ''' domain is returned.
     ''' </summary>
-    Default Public ReadOnly Property ArrDomains(ByVal sIsAddEmpty As Boolean) As ArrayList
+    Default Public ReadOnly Property List(ByVal sIsAddEmpty As Boolean) As ArrayList
         Get
             Exec(sIsAddEmpty)
             Return ArrDomainList

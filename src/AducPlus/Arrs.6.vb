@@ -445,7 +445,7 @@ Partial Public Class Arrs
         Dim arrReturn As New ArrayList
         ' The range includes ProgressMax, so ProgressMax + 1 entries are made. Every entry gets
         ' the same domain name.
-        For I = 0 To NumericLimits.ProgressMax
+        For I As Integer = 0 To NumericLimits.ProgressMax
             ' Indices 0 to 9 get the default key prefix plus their single digit. From 10 up the
             ' bare number is the key. Example: with ProgressMax at 12 the keys are the prefix with
             ' "0" to "9", then "10", "11" and "12".
@@ -466,12 +466,12 @@ Partial Public Class Arrs
         Dim arrFieldStart As New ArrayList
         ' Both bounds are included, so the list has DelayMedium - DelayShort + 1 entries. If
         ' DelayMedium is below DelayShort, the list is empty and so is the result.
-        For I = NumericLimits.DelayShort To NumericLimits.DelayMedium
+        For I As Integer = NumericLimits.DelayShort To NumericLimits.DelayMedium
             arrFieldStart.Add(I.ToString)
         Next
 
         Dim arrFieldEnd As New ArrayList
-        For I = NumericLimits.TimeoutShort To NumericLimits.TimeoutMedium
+        For I As Integer = NumericLimits.TimeoutShort To NumericLimits.TimeoutMedium
             arrFieldEnd.Add(I.ToString)
         Next
 
@@ -479,7 +479,7 @@ Partial Public Class Arrs
         Dim strString As String
         ' The loop counts only the start list. The end range must yield at least as many values as
         ' the start range, or Item throws ArgumentOutOfRangeException on the first index it lacks.
-        For I = 0 To arrFieldStart.Count - 1
+        For I As Integer = 0 To arrFieldStart.Count - 1
             ' The start and end values are paired by position. Example: a start range of 3..5 and
             ' an end range of 20..22 give "320", "421" and "522" before the replacements.
             strString = arrFieldStart.Item(I).ToString & arrFieldEnd.Item(I).ToString

@@ -289,6 +289,17 @@ Public Class ConnChecker
     End Property
 
     ''' <summary>
+    ''' Default member, so item.Checker(sBoolMessage, sBoolOutPutBox) asks whether the computer
+    ''' answers, reporting a failure as IsWmiConnected does.
+    ''' </summary>
+    Default Public ReadOnly Property IsConnected(ByVal sBoolMessage As Boolean, _
+                                                 ByVal sBoolOutPutBox As Boolean) As Boolean
+        Get
+            Return IsWmiConnected(sBoolMessage, sBoolOutPutBox)
+        End Get
+    End Property
+
+    ''' <summary>
     ''' a shows Message in a message box and b writes it to the output box. Both can be set.
     ''' </summary>
     Private Sub wmiCheck(ByVal a As Boolean, _

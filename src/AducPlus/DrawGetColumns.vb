@@ -9,7 +9,7 @@ Public Class DrawGetColumns
     ''' <summary>
     ''' Built on the first read only. Later arguments are ignored.
     ''' </summary>
-    Public ReadOnly Property AsArray(ByVal sIntMaxAggregateNumber As Integer, ByVal sArrDrawItems As ArrayList) As ArrayList
+    Default Public ReadOnly Property AsArray(ByVal sIntMaxAggregateNumber As Integer, ByVal sArrDrawItems As ArrayList) As ArrayList
         Get
             If _MyColumns Is Nothing = True Then
                 _IntMaxAggregateNumber = sIntMaxAggregateNumber

@@ -7,7 +7,7 @@ Public Class DrawGetDistanceNumber
     Private _IsDone As Boolean
     Private _HighestNumber As Integer
     '** Main
-    Public ReadOnly Property Value(ByVal sArrEffMemberships As ArrayList) As Integer
+    Default Public ReadOnly Property Value(ByVal sArrEffMemberships As ArrayList) As Integer
         Get
             DoSelectHighestNumber(sArrEffMemberships)
             Return _HighestNumber

@@ -7,7 +7,7 @@ Public Class DrawGetExtraWidth
     Private _IsDone As Boolean
     Private _ExtraWidth As Integer
 
-    Public ReadOnly Property Value(ByVal sCount As Integer) As Integer
+    Default Public ReadOnly Property Value(ByVal sCount As Integer) As Integer
         Get
             DoSelect(sCount)
             Return _ExtraWidth

@@ -25,7 +25,7 @@ Public Class DrawGetItems
     ''' <summary>
     ''' Built once. Red marking must run before the orange pass, because orange skips red items.
     ''' </summary>
-    Public ReadOnly Property AsArray(sForm As FormSecond, ByVal sMemberShips As DrawGetMemberShips) As ArrayList
+    Default Public ReadOnly Property AsArray(sForm As FormSecond, ByVal sMemberShips As DrawGetMemberShips) As ArrayList
         Get
             If ArrDrawItems Is Nothing = True Then
                 Me.Form = sForm

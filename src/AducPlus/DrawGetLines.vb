@@ -17,7 +17,7 @@ Public Class DrawGetLines
     ''' <summary>
     ''' Built once from the first item list passed.
     ''' </summary>
-    Public ReadOnly Property AsArray(ByVal sArrDrawItems As ArrayList) As ArrayList
+    Default Public ReadOnly Property AsArray(ByVal sArrDrawItems As ArrayList) As ArrayList
         Get
             If _MyLines Is Nothing = True Then
                 Me.ArrDrawItems = sArrDrawItems

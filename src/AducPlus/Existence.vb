@@ -26,6 +26,16 @@ Public Class Existence
     Public Sub New(ByVal sAskingForm As FormSecond)
         askingForm = sAskingForm
     End Sub
+    ''' <summary>
+    ''' Searches slItem as an active object first, then as a deleted one, and reports when it is
+    ''' neither.
+    ''' </summary>
+    Public Sub CheckItem(ByVal slItem As myListViewItem)
+        itemData = New Data(slItem)
+        SearchActive()
+        SearchDeleted()
+        ReportNotFound()
+    End Sub
     Private Sub SearchActive()
         If itemData.boolFound = True Then Exit Sub
         ' The order sets priority: strFrObjectSID, then strFrAdName, then strFrSamAccountName. The

@@ -2192,5 +2192,56 @@ Partial Public Class FormAdSecurity
         Return False
     End Function
 
+    '::::::::::::::::::::::::APPLY ADD / EDIT RIGHT::::::::::::::::::::::::
+
+    ''' <summary>
+    ''' The rule being edited is replaced by the rules the four grids now hold. Apply is built
+    ''' first, because it finds the principal's row in arrItems by SID.
+    ''' </summary>
+    Private Sub DoEditRight(sForm As FormSecond)
+        Try
+            myApply = New Apply(myActDirSec.arrItems, sForm)
+            RemoveMatchingRule(sForm.InheritedItem.ActiveDirectoryRule)
+            AddRulesFromGrids(sForm)
+        Catch ex As Exception
+            Dim myError As New ErrControl(ex)
+            myError.FormErCon()
+        End Try
+    End Sub
+
+    Private Sub DoAddRight(sForm As FormSecond)
+        Try
+            myApply = New Apply(myActDirSec.arrItems, sForm)
+            AddRulesFromGrids(sForm)
+        Catch ex As Exception
+            Dim myError As New ErrControl(ex)
+            myError.FormErCon()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Adds the checked rows of the four grids as pending rules of the principal and shows them
+    ''' in the root window. Nothing is written until apply.
+    ''' </summary>
+    Private Sub AddRulesFromGrids(sForm As FormSecond)
+        GenericRules(sForm)
+        ClassRules(sForm)
+        ExtendedRules(sForm)
+        PropertyRules(sForm)
+        myRuleChanges.CheckArrItems(myActDirSec, myApply.InheritedLItem)
+        Reload(sForm)
+    End Sub
+
+    '::::::::::::::::::::::::LOAD COPY WINDOW::::::::::::::::::::::::
+
+    ''' <summary>
+    ''' The copy window browses to the target object; the selections of the root window say
+    ''' which principals or rules are copied when OK or Apply is pressed.
+    ''' </summary>
+    Public Sub LoadCopy(sForm As FormSecond)
+        myCopy = New Copy(myInfo, sForm)
+        sForm.Show()
+    End Sub
+
 End Class
 End Namespace

@@ -44,7 +44,7 @@ Namespace AducPlus
                 If Not selectedItem.Checker.IsWmiConnected Then
                     Exit Sub
                 End If
-                If Not EventViewer.CheckLogExists(selectedItem.Text) Then
+                If Not EventViewer.CheckLogExists(selectedItem.Text, True) Then
                     Exit Sub
                 End If
                 oForm.ArrEvents = EventViewer.AddItemsToArray(selectedItem.Text)

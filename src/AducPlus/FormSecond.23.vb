@@ -126,7 +126,7 @@ Partial Public Class FormSecond
         Me.myButton4.ControlBuilder.SetControl(New System.Drawing.Point(12, 25), New System.Drawing.Size(426, 23), AnchorLayouts.AnchorBottomLeftRight, InterfaceStrings2.strFrInterfaceNew)
 
         Me.myGroupBox3.FScs.SetControl(New System.Drawing.Point(0, 223), New System.Drawing.Size(450, 66), AnchorLayouts.AnchorTopLeftRight, InterfaceStrings2.strFrInterfaceSubfolders, System.Drawing.FontStyle.Bold)
-        Me.myButton5.ControlBuilder.SetControl(New System.Drawing.Point(12, 25), New System.Drawing.Size(426, 23), AnchorLayouts.AnchorBottomLeftRight, InterfaceStrings2.strFrInterfaceShareSubfolders)
+        Me.myButton5.ControlBuilder.SetControl(New System.Drawing.Point(12, 25), New System.Drawing.Size(426, 23), AnchorLayouts.AnchorBottomLeftRight, MenuText.strFrMenuShareSubfolders)
 
         Me.myButton1.ControlBuilder.SetControl(New System.Drawing.Point(320, 306), New System.Drawing.Size(100, 23), AnchorLayouts.AnchorBottomRight, InterfaceStrings2.strFrInterfaceCancel)
 
@@ -178,7 +178,7 @@ Partial Public Class FormSecond
         Me.myButton4.ControlBuilder.SetControl(New System.Drawing.Point(12, 25), New System.Drawing.Size(426, 23), AnchorLayouts.AnchorBottomLeftRight, InterfaceStrings2.strFrInterfaceNew)
 
         Me.myGroupBox3.FScs.SetControl(New System.Drawing.Point(0, 363), New System.Drawing.Size(450, 66), AnchorLayouts.AnchorBottomLeftRight, InterfaceStrings2.strFrInterfaceSubfolders, System.Drawing.FontStyle.Bold)
-        Me.myButton5.ControlBuilder.SetControl(New System.Drawing.Point(12, 25), New System.Drawing.Size(426, 23), AnchorLayouts.AnchorBottomLeftRight, InterfaceStrings2.strFrInterfaceShareSubfolders)
+        Me.myButton5.ControlBuilder.SetControl(New System.Drawing.Point(12, 25), New System.Drawing.Size(426, 23), AnchorLayouts.AnchorBottomLeftRight, MenuText.strFrMenuShareSubfolders)
 
         Me.myButton1.ControlBuilder.SetControl(New System.Drawing.Point(320, 456), New System.Drawing.Size(100, 23), AnchorLayouts.AnchorBottomRight, InterfaceStrings2.strFrInterfaceCancel)
 

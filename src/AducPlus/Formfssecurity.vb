@@ -1473,6 +1473,34 @@ Namespace AducPlus
 				myErrorHandler.FormErCon()
 			End Try
 		End Sub
+		''' <summary>
+		''' The checked rows of the grid become pending entries of the account shown on the form;
+		''' nothing is written until apply.
+		''' </summary>
+		Private Sub DoAddRight(ByVal sForm As FormSecond)
+			Try
+				myApply = New Apply(myFsSec.arrItems, sForm)
+				DoEditRight(sForm)
+				myArrCheck.CheckArrItems(myFsSec, myApply.InheritedLItem)
+				Reload(sForm)
+			Catch ex As Exception
+				Dim myErrorHandler = New ErrControl(ex)
+				myErrorHandler.FormErCon()
+			End Try
+		End Sub
+		''' <summary>
+		''' The copy window browses to the target; the selections of the root window say what is
+		''' copied when OK or Apply is pressed.
+		''' </summary>
+		Sub LoadCopy(ByVal sForm As FormSecond)
+			Try
+				myCopy = New Copy(myInfo, sForm)
+				sForm.Show()
+			Catch ex As Exception
+				Dim myErrorHandler = New ErrControl(ex)
+				myErrorHandler.FormErCon()
+			End Try
+		End Sub
 		Private Sub SetGenericRights(ByVal sForm As FormSecond)
 			Try
 				For Each myrow As myDataGridViewRow In sForm.myDataGridView1.Rows

@@ -1122,7 +1122,7 @@ Public Class MenuToolstrip
         If Not (item.GetType() Is GetType(ToolStripSeparator)) Then
 
             If (item.GetType() Is GetType(ToolStripDropDownButton)) Then
-                For Each a In (CType(item, ToolStripDropDownButton)).DropDownItems
+                For Each a As Object In (CType(item, ToolStripDropDownButton)).DropDownItems
                     ToolStripDeActSubItem2(a)
                 Next
             End If
@@ -1146,7 +1146,7 @@ Public Class MenuToolstrip
 
                 ' Recursion covers nested sub-menus at any depth, although the entries built here
                 ' have none.
-                For Each a In (CType(item, ToolStripMenuItem)).DropDownItems
+                For Each a As Object In (CType(item, ToolStripMenuItem)).DropDownItems
                     ToolStripDeActSubItem2(a)
                 Next
             End If

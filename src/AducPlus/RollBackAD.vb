@@ -389,7 +389,7 @@ Public Class RollBackAD
                 ElseIf mData.EventId = 1007 Then
 
                     Dim addDom As New ADDomain
-                    Dim dom As Domain = addDom.GetDomainFromDnsName(mData.NewValue.ToString)
+                    Dim dom As AddDomain = addDom.GetDomainFromDnsName(mData.NewValue.ToString)
 
                     If dom Is Nothing = False Then
                         mRoot = mData.NewValue.ToString

@@ -69,7 +69,7 @@ Public Class RollBackFile
         Select Case mData.EventId
 
             Case 5002
-                Dim sFileListView As FileListView = Helpers.FilesHelper
+                Dim sFileListView As Files = Helpers.FilesHelper
                 sFileListView.FileDelete(mData.FilePath, True)
 
             Case 5004
@@ -81,16 +81,16 @@ Public Class RollBackFile
                 sShare.CreateShare(String.Empty, -1, (New Everyone())(HomeRightsSets.g), Nothing)
 
             Case 5006
-                Dim sFileListView As FileListView = Helpers.FilesHelper
+                Dim sFileListView As Files = Helpers.FilesHelper
                 sFileListView.DirDelete(mData.DirPath, mData.Computer, mData.DnsDomain, True)
 
             Case 5007
-                Dim sFileListView As FileListView = Helpers.FilesHelper
+                Dim sFileListView As Files = Helpers.FilesHelper
                 sFileListView.DirCreate(mData.DirPath, mData.Computer, mData.DnsDomain, True)
 
             ' 5009 is reverted by deleting DirPath, the same way as 5006.
             Case 5009  'Raw Copy
-                Dim sFileListView As FileListView = Helpers.FilesHelper
+                Dim sFileListView As Files = Helpers.FilesHelper
                 sFileListView.DirDelete(mData.DirPath, mData.Computer, mData.DnsDomain, True)
 
             Case 5011
@@ -148,7 +148,7 @@ Public Class RollBackFile
     Private Function ExitOnNoDomain() As Boolean
         'check that domain was returned when info was read
         Dim addDom As New ADDomain
-        Dim Dom As Domain = addDom.GetDomainFromDnsName(mData.DnsDomain)
+        Dim Dom As AddDomain = addDom.GetDomainFromDnsName(mData.DnsDomain)
         If Dom Is Nothing = True Then
             Dim WriteOutput As New WriteOutput
             WriteOutput.WriteToOutputBox(InterfaceStrings.strFrInterfaceDomaincouldnotbecontacted(mData.DnsDomain))

@@ -186,7 +186,7 @@ Public Class RollBackProcess
     Private Function ExitOnNoDomain() As Boolean
 
         'check that domain was returned when info was read
-        Dim Dom As Domain = New ADDomain().GetDomainFromDnsName(mData.DnsDomain)
+        Dim Dom As AddDomain = New ADDomain().GetDomainFromDnsName(mData.DnsDomain)
         If Dom Is Nothing = True Then
             Dim WriteOutput As New WriteOutput
             WriteOutput.WriteToOutputBox(InterfaceStrings.strFrInterfaceDomaincouldnotbecontacted(mData.DnsDomain))

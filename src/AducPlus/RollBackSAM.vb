@@ -235,7 +235,7 @@ Public Class RollBackSAM
 
         'check that domain was returned when info was read
         Dim addDom As New ADDomain
-        Dim Dom As Domain = addDom.GetDomainFromDnsName(mData.DnsDomain)
+        Dim Dom As AddDomain = addDom.GetDomainFromDnsName(mData.DnsDomain)
 
         If Dom Is Nothing = True Then
             Dim WriteOutput As New WriteOutput

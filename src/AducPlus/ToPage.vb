@@ -11,7 +11,7 @@ Public Class ToPage
     ''' ADChange. Items whose category equals StringTableTwo.Message63 go through the form's
     ''' FormRemoteSam. Any other item is left untouched.
     ''' </summary>
-    Public Sub ApplyEnableDisable( _
+    Public Sub FEnaDis( _
         ByVal sForm As FormSecond, ByVal strDoType As String)
         Try
             Dim slRemoveTouchedItems As Boolean
@@ -216,7 +216,7 @@ Public Class ToPage
                     ElseIf sProp.Identifier = LocalizedStrings.strFrSourceAccount Then
                         ' Cache3 is cleared first so it holds only this one item when the source
                         ' account form is built. This replaces whatever the shared cache held
-                        ' before, including items gathered for ApplyEnableDisable.
+                        ' before, including items gathered for FEnaDis.
                         ListCaches.Cache3.Clear()
                         ListCaches.Cache3.Add(New Naming( _
                             sDataGrid.myCurrentRow.Cells(1).Value.

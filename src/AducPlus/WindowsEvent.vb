@@ -91,8 +91,8 @@ Public Class FormEventEnter
             End If
             Dim lviSource As myListViewItem
             Dim lviDestination As myListViewItem
-            lviSource = New Naming(ownerForm.myTextbox1.Text, True, False, AddressOf Naming.GetItem).ReturnItem
-            lviDestination = New Naming(ownerForm.myTextbox2.Text, True, False, AddressOf Naming.GetItem).ReturnItem
+            lviSource = New Naming(ownerForm.myTextbox1.Text, True, False, StringTableTwo.Message04).ReturnItem
+            lviDestination = New Naming(ownerForm.myTextbox2.Text, True, False, StringTableTwo.Message04).ReturnItem
             ' Or evaluates both sides, which is harmless here since both are plain Nothing tests.
             If lviSource Is Nothing Or lviDestination Is Nothing Then Return
 
@@ -162,7 +162,7 @@ Public Class FormEventEnter
             If ownerForm.FormType.TypeIsEventViewerAndDelete = Nothing Then
                 Return
             End If
-            Dim lviTarget As myListViewItem = New Naming(ownerForm.myTextbox1.Text, True, False, AddressOf Naming.GetItem).ReturnItem
+            Dim lviTarget As myListViewItem = New Naming(ownerForm.myTextbox1.Text, True, False, StringTableTwo.Message04).ReturnItem
             If lviTarget Is Nothing Then Return
             ' With the box unchecked the form just closes and the log is left as it is.
             If ownerForm.myCheckBox1.Checked = True Then
@@ -200,7 +200,7 @@ Public Class FormEventEnter
             If ownerForm.FormType.TypeIsEventViewerAndClear = Nothing Then
                 Return
             End If
-            Dim lviTarget As myListViewItem = New Naming(ownerForm.myTextbox1.Text, True, False, AddressOf Naming.GetItem).ReturnItem
+            Dim lviTarget As myListViewItem = New Naming(ownerForm.myTextbox1.Text, True, False, StringTableTwo.Message04).ReturnItem
             If lviTarget Is Nothing Then Return
             ' With the box unchecked the form just closes and the log is left as it is.
             If ownerForm.myCheckBox1.Checked = True Then

@@ -9,6 +9,15 @@ Namespace AducPlus
 Partial Public Class TViewDataProcessing
     Partial Public Structure TreeViewTutorialData
         Public Nodes() As TreeNodeTutorial
+        ''' <summary>
+        ''' Takes every top-level node of the tree with its whole subtree.
+        ''' </summary>
+        Public Sub New(ByVal sTreeView As myTreeView)
+            ReDim Nodes(sTreeView.Nodes.Count - 1)
+            For Ctr As Integer = 0 To sTreeView.Nodes.Count - 1
+                Nodes(Ctr) = New TreeNodeTutorial(CType(sTreeView.Nodes(Ctr), myTreeNode))
+            Next
+        End Sub
         Public Sub PopulateTree(ByVal treeView As myTreeView)
             Try
                 ' A missing or empty Nodes array leaves the tree untouched.
@@ -35,6 +44,15 @@ Partial Public Class TViewDataProcessing
 
     Partial Public Structure TreeViewDataHelp
         Public Nodes() As TreeNodeDataHelp
+        ''' <summary>
+        ''' Takes every top-level node of the tree with its whole subtree.
+        ''' </summary>
+        Public Sub New(ByVal sTreeView As myTreeView)
+            ReDim Nodes(sTreeView.Nodes.Count - 1)
+            For Ctr As Integer = 0 To sTreeView.Nodes.Count - 1
+                Nodes(Ctr) = New TreeNodeDataHelp(CType(sTreeView.Nodes(Ctr), myTreeNode))
+            Next
+        End Sub
         Public Sub PopulateTree(ByVal treeView As myTreeView)
             Try
                 If Nodes Is Nothing Then Return
@@ -74,6 +92,33 @@ Partial Public Class TViewDataProcessing
         Public IsHelpDesk As Boolean
         Public IsPrint As Boolean
         Public Nodes() As TreeNodeDataHelp
+        ''' <summary>
+        ''' The reverse of ToTreeNode: copies the node and its children for saving; the node's
+        ''' IsExternal flag is kept as IsHelp.
+        ''' </summary>
+        Public Sub New(ByVal sNode As myTreeNode)
+            Text = sNode.Text
+            ImageKey = sNode.ImageKey
+            SelectedImageKey = sNode.SelectedImageKey
+            ObjCategory = sNode.ObjCategory
+            FormType = sNode.FormType
+            DoType = sNode.DoType
+            Header = sNode.Header
+            DisplayText = sNode.DisplayText
+            IsCloneKids = sNode.IsCloneKids
+            IsHelp = sNode.IsExternal
+            IsAducPlus = sNode.IsAducPlus
+            IsGetAcls = sNode.IsGetAcls
+            IsAdBulk = sNode.IsAdBulk
+            IsFindCurrentUser = sNode.IsFindCurrentUser
+            IsScanner = sNode.IsScanner
+            IsHelpDesk = sNode.IsHelpdesk
+            IsPrint = sNode.IsPrint
+            ReDim Nodes(sNode.Nodes.Count - 1)
+            For Ctr As Integer = 0 To sNode.Nodes.Count - 1
+                Nodes(Ctr) = New TreeNodeDataHelp(CType(sNode.Nodes(Ctr), myTreeNode))
+            Next
+        End Sub
 
         ''' <summary>
         ''' This builds the node and its filtered subtree, recursing through each child's
@@ -140,6 +185,35 @@ Partial Public Class TViewDataProcessing
         Public IsHelpdesk As Boolean
         Public Isprint As Boolean
         Public Nodes() As TreeNodeTutorial
+        ''' <summary>
+        ''' The reverse of ToTreeNode: copies the node and its children for saving.
+        ''' </summary>
+        Public Sub New(ByVal sNode As myTreeNode)
+            Text = sNode.Text
+            ImageKey = sNode.ImageKey
+            SelectedImageKey = sNode.SelectedImageKey
+            ObjCategory = sNode.ObjCategory
+            FormType = sNode.FormType
+            DoType = sNode.DoType
+            ForeColor = sNode.ForeColor
+            URL = sNode.URL
+            IsExternal = sNode.IsExternal
+            IsCloneKids = sNode.IsCloneKids
+            IsAudioExists = sNode.IsAudioExists
+            Header = sNode.Header
+            DisplayText = sNode.DisplayText
+            IsAducPlus = sNode.IsAducPlus
+            IsGetAcls = sNode.IsGetAcls
+            IsAdBulk = sNode.IsAdBulk
+            IsFindCurrentUser = sNode.IsFindCurrentUser
+            IsScanner = sNode.IsScanner
+            IsHelpdesk = sNode.IsHelpdesk
+            Isprint = sNode.IsPrint
+            ReDim Nodes(sNode.Nodes.Count - 1)
+            For Ctr As Integer = 0 To sNode.Nodes.Count - 1
+                Nodes(Ctr) = New TreeNodeTutorial(CType(sNode.Nodes(Ctr), myTreeNode))
+            Next
+        End Sub
 
         ''' <summary>
         ''' This builds the node with its complete subtree. Children are not filtered.
@@ -224,6 +298,15 @@ Partial Public Class TViewDataProcessing
     End Structure
     Partial Public Structure TreeViewAclData
         Public Nodes() As TreeNodeAcl
+        ''' <summary>
+        ''' Takes every top-level node of the tree with its whole subtree.
+        ''' </summary>
+        Public Sub New(ByVal sTreeView As myTreeView)
+            ReDim Nodes(sTreeView.Nodes.Count - 1)
+            For Ctr As Integer = 0 To sTreeView.Nodes.Count - 1
+                Nodes(Ctr) = New TreeNodeAcl(CType(sTreeView.Nodes(Ctr), myTreeNode))
+            Next
+        End Sub
         Public Sub PopulateTree(ByVal treeView As myTreeView)
             Try
                 If Nodes Is Nothing Then Return
@@ -270,6 +353,33 @@ Partial Public Class TViewDataProcessing
         Public SID As String
         Public IsChecked As Boolean
         Public Nodes() As TreeNodeAcl
+        ''' <summary>
+        ''' The reverse of ToTreeNode: copies the node and its children for saving.
+        ''' </summary>
+        Public Sub New(ByVal sNode As myTreeNode)
+            Text = sNode.Text
+            ImageKey = sNode.ImageKey
+            SelectedImageKey = sNode.SelectedImageKey
+            ObjCategory = sNode.ObjCategory
+            ForeColor = sNode.ForeColor
+            [Checked] = sNode.Checked
+            Expanded = sNode.IsExpanded
+            AdsPath = sNode.AdsPath
+            IsUserAndGroup = sNode.IsUserAndGroup
+            IsDoNotOpen = sNode.IsDoNotOpen
+            IsOwner = sNode.IsOwner
+            IsRightsOwner = sNode.IsRightsOwner
+            IsIncluded = sNode.IsIncluded
+            IsExcluded = sNode.IsExcluded
+            IsGetAcl = sNode.IsGetAcl
+            IsLocal = sNode.IsLocal
+            SID = sNode.SID
+            IsChecked = sNode.IsChecked
+            ReDim Nodes(sNode.Nodes.Count - 1)
+            For Ctr As Integer = 0 To sNode.Nodes.Count - 1
+                Nodes(Ctr) = New TreeNodeAcl(CType(sNode.Nodes(Ctr), myTreeNode))
+            Next
+        End Sub
 
         Public Function ToTreeNode() As myTreeNode
             Dim mTreeNode As New myTreeNode

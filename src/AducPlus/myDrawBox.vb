@@ -105,7 +105,7 @@ Public Class myDrawBox
         For Each aItem As DrawAddMembership In ArrDrawItems
             ' Paths are compared case-insensitively, and only the first match is selected, as if
             ' left-clicked.
-            If aItem.lItem.AdsPath.ToLower(CurrentCulture) = sItem.AdsPath.ToLower(CurrentCulture) Then
+            If aItem.lItem.AdsPath.ToLower(Globalization.CultureInfo.CurrentCulture) = sItem.AdsPath.ToLower(Globalization.CultureInfo.CurrentCulture) Then
                 Dim aEventMouseMembershipDown As New DrawBoxEventMousedown_Membership(Me)
                 aEventMouseMembershipDown.Down(aItem, MouseButtons.Left)
                 Exit For

@@ -1772,7 +1772,7 @@ Public Class myListViewItem : Inherits ListViewItem
         End Set
     End Property
 
-    Public Property IsDC(ByVal sAddDomain As AddDomain) As Boolean
+    Default Public Property IsDC(ByVal sAddDomain As AddDomain) As Boolean
         Get
             ' sAddDomain must not be Nothing. Because the flag latches, a True from one domain is
             ' still returned when the property is later asked with a different domain.
@@ -1967,6 +1967,17 @@ Public Class myListViewItem : Inherits ListViewItem
 #End Region
 
 #End Region
+
+    ''' <summary>
+    ''' True for a domain controller of the item's own domain: its local groups are the domain's
+    ''' built-in groups, so the computer adds no built-in groups of its own to a token.
+    ''' </summary>
+    Public ReadOnly Property IsAddDomainComputer() As Boolean
+        Get
+            If Me.AddDomain Is Nothing Then Return False
+            Return Me.IsDC(Me.AddDomain)
+        End Get
+    End Property
 
 End Class
 End Namespace

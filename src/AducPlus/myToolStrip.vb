@@ -38,6 +38,7 @@ Namespace AducPlus
         ''' Sets Form directly so FindForm is not needed before the strip is placed on a form.
         ''' </summary>
         Public Sub New(ByVal sForm As FormSecond)
+            MyClass.New()
             Form = sForm
             AutoSize = True
         End Sub

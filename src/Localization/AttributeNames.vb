@@ -1,0 +1,5 @@
+Namespace Localization
+Partial Module AttributeNames
+End Module
+
+End Namespace

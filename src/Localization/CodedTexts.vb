@@ -1,0 +1,372 @@
+Namespace Localization
+''' <summary>
+''' Texts read through coded names. Each returns a text made from its own name (S2 from its index),
+''' so every text stays distinct.
+''' </summary>
+Partial Module InterfaceStrings2
+    Friend Function S2(ByVal index As Integer) As String
+        Return "S2_" & index
+    End Function
+End Module
+
+''' <summary>
+''' Account and object type texts per directory language. TranslateOut hands a text on as it is.
+''' </summary>
+Module m
+    Friend Function TranslateOut(ByVal text As String) As String
+        Return text
+    End Function
+    ReadOnly Property strNLAccountPopularNameUsers As String = "m.strNLAccountPopularNameUsers"
+    ReadOnly Property strNLFromLoadedHive As String = "m.strNLFromLoadedHive"
+    ReadOnly Property strNLFromRemoteRegistry As String = "m.strNLFromRemoteRegistry"
+    ReadOnly Property strNLPopularObjTypeMembers As String = "m.strNLPopularObjTypeMembers"
+    ReadOnly Property strNLPopularObjTypeMembership As String = "m.strNLPopularObjTypeMembership"
+    ReadOnly Property strNLPopularObjTypeObject As String = "m.strNLPopularObjTypeObject"
+    ReadOnly Property strNLPopularObjTypeSubFolders As String = "m.strNLPopularObjTypeSubFolders"
+    ReadOnly Property strNLPopularObjTypeUsername As String = "m.strNLPopularObjTypeUsername"
+    ReadOnly Property strNLPopularObjTypeUsers As String = "m.strNLPopularObjTypeUsers"
+    Class nl
+        Public Const strNLAccountPopularNameAdministrators As String = "m.nl.strNLAccountPopularNameAdministrators"
+        Public Const strNLAccountPopularNameAuthenticatedUsers As String = "m.nl.strNLAccountPopularNameAuthenticatedUsers"
+        Public Const strNLAccountPopularNameCreatorAuthorityS13 As String = "m.nl.strNLAccountPopularNameCreatorAuthorityS13"
+        Public Const strNLAccountPopularNameCreatorGroupS131 As String = "m.nl.strNLAccountPopularNameCreatorGroupS131"
+        Public Const strNLAccountPopularNameCreatorGroupServerS133 As String = "m.nl.strNLAccountPopularNameCreatorGroupServerS133"
+        Public Const strNLAccountPopularNameCreatorOwnerS130 As String = "m.nl.strNLAccountPopularNameCreatorOwnerS130"
+        Public Const strNLAccountPopularNameCreatorOwnerServerS132 As String = "m.nl.strNLAccountPopularNameCreatorOwnerServerS132"
+        Public Const strNLAccountPopularNameEveryone As String = "m.nl.strNLAccountPopularNameEveryone"
+        Public Const strNLAccountPopularNameEveryoneS110 As String = "m.nl.strNLAccountPopularNameEveryoneS110"
+        Public Const strNLAccountPopularNameGuests As String = "m.nl.strNLAccountPopularNameGuests"
+        Public Const strNLAccountPopularNameLocalAuthorityS12 As String = "m.nl.strNLAccountPopularNameLocalAuthorityS12"
+        Public Const strNLAccountPopularNameNobodyS100 As String = "m.nl.strNLAccountPopularNameNobodyS100"
+        Public Const strNLAccountPopularNameNonuniqueAuthorityS14 As String = "m.nl.strNLAccountPopularNameNonuniqueAuthorityS14"
+        Public Const strNLAccountPopularNameNTAuthorityAnonymousLogonS157 As String = "m.nl.strNLAccountPopularNameNTAuthorityAnonymousLogonS157"
+        Public Const strNLAccountPopularNameNTAuthorityAuthenticatedUsers As String = "m.nl.strNLAccountPopularNameNTAuthorityAuthenticatedUsers"
+        Public Const strNLAccountPopularNameNTAuthorityAuthenticatedUsersS1511 As String = "m.nl.strNLAccountPopularNameNTAuthorityAuthenticatedUsersS1511"
+        Public Const strNLAccountPopularNameNTAuthorityBatchS153 As String = "m.nl.strNLAccountPopularNameNTAuthorityBatchS153"
+        Public Const strNLAccountPopularNameNTAuthorityDialup As String = "m.nl.strNLAccountPopularNameNTAuthorityDialup"
+        Public Const strNLAccountPopularNameNTAuthorityDialupS151 As String = "m.nl.strNLAccountPopularNameNTAuthorityDialupS151"
+        Public Const strNLAccountPopularNameNTAuthorityEnterpriseDomainControllersS159 As String = "m.nl.strNLAccountPopularNameNTAuthorityEnterpriseDomainControllersS159"
+        Public Const strNLAccountPopularNameNTAuthorityInteractiveS154 As String = "m.nl.strNLAccountPopularNameNTAuthorityInteractiveS154"
+        Public Const strNLAccountPopularNameNTAuthorityIUSRS1517 As String = "m.nl.strNLAccountPopularNameNTAuthorityIUSRS1517"
+        Public Const strNLAccountPopularNameNTAuthorityLocalServiceS1519 As String = "m.nl.strNLAccountPopularNameNTAuthorityLocalServiceS1519"
+        Public Const strNLAccountPopularNameNTAuthorityNetwork As String = "m.nl.strNLAccountPopularNameNTAuthorityNetwork"
+        Public Const strNLAccountPopularNameNTAuthorityNetworkS152 As String = "m.nl.strNLAccountPopularNameNTAuthorityNetworkS152"
+        Public Const strNLAccountPopularNameNTAuthorityNetworkServiceS1520 As String = "m.nl.strNLAccountPopularNameNTAuthorityNetworkServiceS1520"
+        Public Const strNLAccountPopularNameNTAuthorityProxyS158 As String = "m.nl.strNLAccountPopularNameNTAuthorityProxyS158"
+        Public Const strNLAccountPopularNameNTAuthorityRestrictedCodeS1512 As String = "m.nl.strNLAccountPopularNameNTAuthorityRestrictedCodeS1512"
+        Public Const strNLAccountPopularNameNTAuthorityS15 As String = "m.nl.strNLAccountPopularNameNTAuthorityS15"
+        Public Const strNLAccountPopularNameNTAuthoritySelfS1510 As String = "m.nl.strNLAccountPopularNameNTAuthoritySelfS1510"
+        Public Const strNLAccountPopularNameNTAuthorityServiceS156 As String = "m.nl.strNLAccountPopularNameNTAuthorityServiceS156"
+        Public Const strNLAccountPopularNameNTAuthoritySystemS1518 As String = "m.nl.strNLAccountPopularNameNTAuthoritySystemS1518"
+        Public Const strNLAccountPopularNameNTAuthorityTerminalServerUsers As String = "m.nl.strNLAccountPopularNameNTAuthorityTerminalServerUsers"
+        Public Const strNLAccountPopularNameNTAuthorityTerminalServerUsersS1513 As String = "m.nl.strNLAccountPopularNameNTAuthorityTerminalServerUsersS1513"
+        Public Const strNLAccountPopularNameNTAuthorityThisOrganizationS1515 As String = "m.nl.strNLAccountPopularNameNTAuthorityThisOrganizationS1515"
+        Public Const strNLAccountPopularNameNullAuthorityS10 As String = "m.nl.strNLAccountPopularNameNullAuthorityS10"
+        Public Const strNLAccountPopularNamePowerUsers As String = "m.nl.strNLAccountPopularNamePowerUsers"
+        Public Const strNLAccountPopularNameSlashAdministrators As String = "m.nl.strNLAccountPopularNameSlashAdministrators"
+        Public Const strNLAccountPopularNameSlashGuests As String = "m.nl.strNLAccountPopularNameSlashGuests"
+        Public Const strNLAccountPopularNameSlashPowerUsers As String = "m.nl.strNLAccountPopularNameSlashPowerUsers"
+        Public Const strNLAccountPopularNameSlashUsers As String = "m.nl.strNLAccountPopularNameSlashUsers"
+        Public Const strNLAccountPopularNameWorldAuthorityS11 As String = "m.nl.strNLAccountPopularNameWorldAuthorityS11"
+        Public Const strNLFromLoadedHive As String = "m.nl.strNLFromLoadedHive"
+        Public Const strNLFromRemoteRegistry As String = "m.nl.strNLFromRemoteRegistry"
+        Public Const strNLPopularObjTypeComputers As String = "m.nl.strNLPopularObjTypeComputers"
+        Public Const strNLPopularObjTypeContacts As String = "m.nl.strNLPopularObjTypeContacts"
+        Public Const strNLPopularObjTypeContainers As String = "m.nl.strNLPopularObjTypeContainers"
+        Public Const strNLPopularObjTypeDelObjects As String = "m.nl.strNLPopularObjTypeDelObjects"
+        Public Const strNLPopularObjTypeDirectories As String = "m.nl.strNLPopularObjTypeDirectories"
+        Public Const strNLPopularObjTypeDistributionGroup As String = "m.nl.strNLPopularObjTypeDistributionGroup"
+        Public Const strNLPopularObjTypeDomainGlobalGroup As String = "m.nl.strNLPopularObjTypeDomainGlobalGroup"
+        Public Const strNLPopularObjTypeDomainGroup As String = "m.nl.strNLPopularObjTypeDomainGroup"
+        Public Const strNLPopularObjTypeDomainLocalGroup As String = "m.nl.strNLPopularObjTypeDomainLocalGroup"
+        Public Const strNLPopularObjTypeDomainLocalSecurityGroup As String = "m.nl.strNLPopularObjTypeDomainLocalSecurityGroup"
+        Public Const strNLPopularObjTypeDomainUniversalGroup As String = "m.nl.strNLPopularObjTypeDomainUniversalGroup"
+        Public Const strNLPopularObjTypeDynamicDistributionLists As String = "m.nl.strNLPopularObjTypeDynamicDistributionLists"
+        Public Const strNLPopularObjTypeEventLog As String = "m.nl.strNLPopularObjTypeEventLog"
+        Public Const strNLPopularObjTypeEvents As String = "m.nl.strNLPopularObjTypeEvents"
+        Public Const strNLPopularObjTypeEventviewer As String = "m.nl.strNLPopularObjTypeEventviewer"
+        Public Const strNLPopularObjTypeEventviewers As String = "m.nl.strNLPopularObjTypeEventviewers"
+        Public Const strNLPopularObjTypeFile As String = "m.nl.strNLPopularObjTypeFile"
+        Public Const strNLPopularObjTypeFiles As String = "m.nl.strNLPopularObjTypeFiles"
+        Public Const strNLPopularObjTypeForeignSecurityPrincipals As String = "m.nl.strNLPopularObjTypeForeignSecurityPrincipals"
+        Public Const strNLPopularObjTypeGlobalGroup As String = "m.nl.strNLPopularObjTypeGlobalGroup"
+        Public Const strNLPopularObjTypeGroups As String = "m.nl.strNLPopularObjTypeGroups"
+        Public Const strNLPopularObjTypeHomeDirectories As String = "m.nl.strNLPopularObjTypeHomeDirectories"
+        Public Const strNLPopularObjTypeHomeDirectory As String = "m.nl.strNLPopularObjTypeHomeDirectory"
+        Public Const strNLPopularObjTypeLocalGroups As String = "m.nl.strNLPopularObjTypeLocalGroups"
+        Public Const strNLPopularObjTypeLocalUsers As String = "m.nl.strNLPopularObjTypeLocalUsers"
+        Public Const strNLPopularObjTypeMember As String = "m.nl.strNLPopularObjTypeMember"
+        Public Const strNLPopularObjTypeMembers As String = "m.nl.strNLPopularObjTypeMembers"
+        Public Const strNLPopularObjTypeMembership As String = "m.nl.strNLPopularObjTypeMembership"
+        Public Const strNLPopularObjTypeMemberships As String = "m.nl.strNLPopularObjTypeMemberships"
+        Public Const strNLPopularObjTypeObjects As String = "m.nl.strNLPopularObjTypeObjects"
+        Public Const strNLPopularObjTypeOUs As String = "m.nl.strNLPopularObjTypeOUs"
+        Public Const strNLPopularObjTypePasswords As String = "m.nl.strNLPopularObjTypePasswords"
+        Public Const strNLPopularObjTypePolicies As String = "m.nl.strNLPopularObjTypePolicies"
+        Public Const strNLPopularObjTypePrintQueues As String = "m.nl.strNLPopularObjTypePrintQueues"
+        Public Const strNLPopularObjTypeProfileDirectories As String = "m.nl.strNLPopularObjTypeProfileDirectories"
+        Public Const strNLPopularObjTypeProfileDirectory As String = "m.nl.strNLPopularObjTypeProfileDirectory"
+        Public Const strNLPopularObjTypeProfileGroup As String = "m.nl.strNLPopularObjTypeProfileGroup"
+        Public Const strNLPopularObjTypeProfileGroups As String = "m.nl.strNLPopularObjTypeProfileGroups"
+        Public Const strNLPopularObjTypePublicFolders As String = "m.nl.strNLPopularObjTypePublicFolders"
+        Public Const strNLPopularObjTypeRule As String = "m.nl.strNLPopularObjTypeRule"
+        Public Const strNLPopularObjTypeRules As String = "m.nl.strNLPopularObjTypeRules"
+        Public Const strNLPopularObjTypeSecurityGroup As String = "m.nl.strNLPopularObjTypeSecurityGroup"
+        Public Const strNLPopularObjTypeServers As String = "m.nl.strNLPopularObjTypeServers"
+        Public Const strNLPopularObjTypeSubFolders As String = "m.nl.strNLPopularObjTypeSubFolders"
+        Public Const strNLPopularObjTypeUniversalGroup As String = "m.nl.strNLPopularObjTypeUniversalGroup"
+        Public Const strNLPopularObjTypeUsername As String = "m.nl.strNLPopularObjTypeUsername"
+        Public Const strNLPopularObjTypeUsernames As String = "m.nl.strNLPopularObjTypeUsernames"
+        Public Const strNLPopularObjTypeUsers As String = "m.nl.strNLPopularObjTypeUsers"
+    End Class
+    Class de
+        Public Const strNLAccountPopularNameAdministrators As String = "m.de.strNLAccountPopularNameAdministrators"
+        Public Const strNLAccountPopularNameAuthenticatedUsers As String = "m.de.strNLAccountPopularNameAuthenticatedUsers"
+        Public Const strNLAccountPopularNameCreatorAuthorityS13 As String = "m.de.strNLAccountPopularNameCreatorAuthorityS13"
+        Public Const strNLAccountPopularNameCreatorGroupS131 As String = "m.de.strNLAccountPopularNameCreatorGroupS131"
+        Public Const strNLAccountPopularNameCreatorGroupServerS133 As String = "m.de.strNLAccountPopularNameCreatorGroupServerS133"
+        Public Const strNLAccountPopularNameCreatorOwnerS130 As String = "m.de.strNLAccountPopularNameCreatorOwnerS130"
+        Public Const strNLAccountPopularNameCreatorOwnerServerS132 As String = "m.de.strNLAccountPopularNameCreatorOwnerServerS132"
+        Public Const strNLAccountPopularNameEveryone As String = "m.de.strNLAccountPopularNameEveryone"
+        Public Const strNLAccountPopularNameEveryoneS110 As String = "m.de.strNLAccountPopularNameEveryoneS110"
+        Public Const strNLAccountPopularNameGuests As String = "m.de.strNLAccountPopularNameGuests"
+        Public Const strNLAccountPopularNameLocalAuthorityS12 As String = "m.de.strNLAccountPopularNameLocalAuthorityS12"
+        Public Const strNLAccountPopularNameNobodyS100 As String = "m.de.strNLAccountPopularNameNobodyS100"
+        Public Const strNLAccountPopularNameNonuniqueAuthorityS14 As String = "m.de.strNLAccountPopularNameNonuniqueAuthorityS14"
+        Public Const strNLAccountPopularNameNTAuthorityAnonymousLogonS157 As String = "m.de.strNLAccountPopularNameNTAuthorityAnonymousLogonS157"
+        Public Const strNLAccountPopularNameNTAuthorityAuthenticatedUsers As String = "m.de.strNLAccountPopularNameNTAuthorityAuthenticatedUsers"
+        Public Const strNLAccountPopularNameNTAuthorityAuthenticatedUsersS1511 As String = "m.de.strNLAccountPopularNameNTAuthorityAuthenticatedUsersS1511"
+        Public Const strNLAccountPopularNameNTAuthorityBatchS153 As String = "m.de.strNLAccountPopularNameNTAuthorityBatchS153"
+        Public Const strNLAccountPopularNameNTAuthorityDialup As String = "m.de.strNLAccountPopularNameNTAuthorityDialup"
+        Public Const strNLAccountPopularNameNTAuthorityDialupS151 As String = "m.de.strNLAccountPopularNameNTAuthorityDialupS151"
+        Public Const strNLAccountPopularNameNTAuthorityEnterpriseDomainControllersS159 As String = "m.de.strNLAccountPopularNameNTAuthorityEnterpriseDomainControllersS159"
+        Public Const strNLAccountPopularNameNTAuthorityInteractiveS154 As String = "m.de.strNLAccountPopularNameNTAuthorityInteractiveS154"
+        Public Const strNLAccountPopularNameNTAuthorityIUSRS1517 As String = "m.de.strNLAccountPopularNameNTAuthorityIUSRS1517"
+        Public Const strNLAccountPopularNameNTAuthorityLocalServiceS1519 As String = "m.de.strNLAccountPopularNameNTAuthorityLocalServiceS1519"
+        Public Const strNLAccountPopularNameNTAuthorityNetwork As String = "m.de.strNLAccountPopularNameNTAuthorityNetwork"
+        Public Const strNLAccountPopularNameNTAuthorityNetworkS152 As String = "m.de.strNLAccountPopularNameNTAuthorityNetworkS152"
+        Public Const strNLAccountPopularNameNTAuthorityNetworkServiceS1520 As String = "m.de.strNLAccountPopularNameNTAuthorityNetworkServiceS1520"
+        Public Const strNLAccountPopularNameNTAuthorityProxyS158 As String = "m.de.strNLAccountPopularNameNTAuthorityProxyS158"
+        Public Const strNLAccountPopularNameNTAuthorityRestrictedCodeS1512 As String = "m.de.strNLAccountPopularNameNTAuthorityRestrictedCodeS1512"
+        Public Const strNLAccountPopularNameNTAuthorityS15 As String = "m.de.strNLAccountPopularNameNTAuthorityS15"
+        Public Const strNLAccountPopularNameNTAuthoritySelfS1510 As String = "m.de.strNLAccountPopularNameNTAuthoritySelfS1510"
+        Public Const strNLAccountPopularNameNTAuthorityServiceS156 As String = "m.de.strNLAccountPopularNameNTAuthorityServiceS156"
+        Public Const strNLAccountPopularNameNTAuthoritySystemS1518 As String = "m.de.strNLAccountPopularNameNTAuthoritySystemS1518"
+        Public Const strNLAccountPopularNameNTAuthorityTerminalServerUsers As String = "m.de.strNLAccountPopularNameNTAuthorityTerminalServerUsers"
+        Public Const strNLAccountPopularNameNTAuthorityTerminalServerUsersS1513 As String = "m.de.strNLAccountPopularNameNTAuthorityTerminalServerUsersS1513"
+        Public Const strNLAccountPopularNameNTAuthorityThisOrganizationS1515 As String = "m.de.strNLAccountPopularNameNTAuthorityThisOrganizationS1515"
+        Public Const strNLAccountPopularNameNullAuthorityS10 As String = "m.de.strNLAccountPopularNameNullAuthorityS10"
+        Public Const strNLAccountPopularNamePowerUsers As String = "m.de.strNLAccountPopularNamePowerUsers"
+        Public Const strNLAccountPopularNameSlashAdministrators As String = "m.de.strNLAccountPopularNameSlashAdministrators"
+        Public Const strNLAccountPopularNameSlashGuests As String = "m.de.strNLAccountPopularNameSlashGuests"
+        Public Const strNLAccountPopularNameSlashPowerUsers As String = "m.de.strNLAccountPopularNameSlashPowerUsers"
+        Public Const strNLAccountPopularNameSlashUsers As String = "m.de.strNLAccountPopularNameSlashUsers"
+        Public Const strNLAccountPopularNameWorldAuthorityS11 As String = "m.de.strNLAccountPopularNameWorldAuthorityS11"
+        Public Const strNLPopularObjTypeContacts As String = "m.de.strNLPopularObjTypeContacts"
+        Public Const strNLPopularObjTypeDelObjects As String = "m.de.strNLPopularObjTypeDelObjects"
+        Public Const strNLPopularObjTypeDirectories As String = "m.de.strNLPopularObjTypeDirectories"
+        Public Const strNLPopularObjTypeDistributionGroup As String = "m.de.strNLPopularObjTypeDistributionGroup"
+        Public Const strNLPopularObjTypeDomainGlobalGroup As String = "m.de.strNLPopularObjTypeDomainGlobalGroup"
+        Public Const strNLPopularObjTypeDomainGroup As String = "m.de.strNLPopularObjTypeDomainGroup"
+        Public Const strNLPopularObjTypeDomainLocalGroup As String = "m.de.strNLPopularObjTypeDomainLocalGroup"
+        Public Const strNLPopularObjTypeDomainLocalSecurityGroup As String = "m.de.strNLPopularObjTypeDomainLocalSecurityGroup"
+        Public Const strNLPopularObjTypeDomainUniversalGroup As String = "m.de.strNLPopularObjTypeDomainUniversalGroup"
+        Public Const strNLPopularObjTypeDynamicDistributionLists As String = "m.de.strNLPopularObjTypeDynamicDistributionLists"
+        Public Const strNLPopularObjTypeEventLog As String = "m.de.strNLPopularObjTypeEventLog"
+        Public Const strNLPopularObjTypeEventviewer As String = "m.de.strNLPopularObjTypeEventviewer"
+        Public Const strNLPopularObjTypeEventviewers As String = "m.de.strNLPopularObjTypeEventviewers"
+        Public Const strNLPopularObjTypeFile As String = "m.de.strNLPopularObjTypeFile"
+        Public Const strNLPopularObjTypeFiles As String = "m.de.strNLPopularObjTypeFiles"
+        Public Const strNLPopularObjTypeFolders As String = "m.de.strNLPopularObjTypeFolders"
+        Public Const strNLPopularObjTypeForeignSecurityPrincipals As String = "m.de.strNLPopularObjTypeForeignSecurityPrincipals"
+        Public Const strNLPopularObjTypeGlobalGroup As String = "m.de.strNLPopularObjTypeGlobalGroup"
+        Public Const strNLPopularObjTypeGroups As String = "m.de.strNLPopularObjTypeGroups"
+        Public Const strNLPopularObjTypeHomeDirectories As String = "m.de.strNLPopularObjTypeHomeDirectories"
+        Public Const strNLPopularObjTypeHomeDirectory As String = "m.de.strNLPopularObjTypeHomeDirectory"
+        Public Const strNLPopularObjTypeLocalGroups As String = "m.de.strNLPopularObjTypeLocalGroups"
+        Public Const strNLPopularObjTypeLocalUsers As String = "m.de.strNLPopularObjTypeLocalUsers"
+        Public Const strNLPopularObjTypeMember As String = "m.de.strNLPopularObjTypeMember"
+        Public Const strNLPopularObjTypeMemberships As String = "m.de.strNLPopularObjTypeMemberships"
+        Public Const strNLPopularObjTypeObjects As String = "m.de.strNLPopularObjTypeObjects"
+        Public Const strNLPopularObjTypeOUs As String = "m.de.strNLPopularObjTypeOUs"
+        Public Const strNLPopularObjTypePasswords As String = "m.de.strNLPopularObjTypePasswords"
+        Public Const strNLPopularObjTypeProfileDirectories As String = "m.de.strNLPopularObjTypeProfileDirectories"
+        Public Const strNLPopularObjTypeProfileDirectory As String = "m.de.strNLPopularObjTypeProfileDirectory"
+        Public Const strNLPopularObjTypeProfileGroup As String = "m.de.strNLPopularObjTypeProfileGroup"
+        Public Const strNLPopularObjTypeProfileGroups As String = "m.de.strNLPopularObjTypeProfileGroups"
+        Public Const strNLPopularObjTypePublicFolders As String = "m.de.strNLPopularObjTypePublicFolders"
+        Public Const strNLPopularObjTypeRule As String = "m.de.strNLPopularObjTypeRule"
+        Public Const strNLPopularObjTypeRules As String = "m.de.strNLPopularObjTypeRules"
+        Public Const strNLPopularObjTypeSecurityGroup As String = "m.de.strNLPopularObjTypeSecurityGroup"
+        Public Const strNLPopularObjTypeServers As String = "m.de.strNLPopularObjTypeServers"
+        Public Const strNLPopularObjTypeUniversalGroup As String = "m.de.strNLPopularObjTypeUniversalGroup"
+        Public Const strNLPopularObjTypeUsernames As String = "m.de.strNLPopularObjTypeUsernames"
+    End Class
+End Module
+
+Partial Module AppConstants
+    ReadOnly Property hgq As String = "AppConstants.hgq"
+End Module
+
+Partial Module ApplyToNames
+    ReadOnly Property A As String = "ApplyToNames.A"
+    ReadOnly Property b As String = "ApplyToNames.b"
+    ReadOnly Property c As String = "ApplyToNames.c"
+    ReadOnly Property ier As String = "ApplyToNames.ier"
+    ReadOnly Property ieu As String = "ApplyToNames.ieu"
+    ReadOnly Property iev As String = "ApplyToNames.iev"
+    ReadOnly Property iex As String = "ApplyToNames.iex"
+End Module
+
+Partial Module ControlNames
+    ReadOnly Property gla As String = "ControlNames.gla"
+    ReadOnly Property hwf As String = "ControlNames.hwf"
+    ReadOnly Property hwg As String = "ControlNames.hwg"
+    ReadOnly Property hwh As String = "ControlNames.hwh"
+    ReadOnly Property hwj As String = "ControlNames.hwj"
+    ReadOnly Property hwk As String = "ControlNames.hwk"
+    ReadOnly Property hwl As String = "ControlNames.hwl"
+    ReadOnly Property hwm As String = "ControlNames.hwm"
+    ReadOnly Property hwn As String = "ControlNames.hwn"
+    ReadOnly Property hwo As String = "ControlNames.hwo"
+    ReadOnly Property hwp As String = "ControlNames.hwp"
+    ReadOnly Property hwq As String = "ControlNames.hwq"
+    ReadOnly Property hwr As String = "ControlNames.hwr"
+    ReadOnly Property hws As String = "ControlNames.hws"
+    ReadOnly Property hwt As String = "ControlNames.hwt"
+    ReadOnly Property hwu As String = "ControlNames.hwu"
+    ReadOnly Property hwv As String = "ControlNames.hwv"
+    ReadOnly Property hww As String = "ControlNames.hww"
+    ReadOnly Property hwx As String = "ControlNames.hwx"
+    ReadOnly Property hwy As String = "ControlNames.hwy"
+    ReadOnly Property hwz As String = "ControlNames.hwz"
+    ReadOnly Property hxa As String = "ControlNames.hxa"
+    ReadOnly Property hxb As String = "ControlNames.hxb"
+    ReadOnly Property hxf As String = "ControlNames.hxf"
+    ReadOnly Property hzg As String = "ControlNames.hzg"
+    ReadOnly Property hzh As String = "ControlNames.hzh"
+    ReadOnly Property hzi As String = "ControlNames.hzi"
+    ReadOnly Property hzj As String = "ControlNames.hzj"
+    ReadOnly Property hzk As String = "ControlNames.hzk"
+    ReadOnly Property hzl As String = "ControlNames.hzl"
+    ReadOnly Property hzm As String = "ControlNames.hzm"
+    ReadOnly Property hzn As String = "ControlNames.hzn"
+    ReadOnly Property hzo As String = "ControlNames.hzo"
+    ReadOnly Property hzp As String = "ControlNames.hzp"
+    ReadOnly Property hzq As String = "ControlNames.hzq"
+    ReadOnly Property hzr As String = "ControlNames.hzr"
+    ReadOnly Property hzs As String = "ControlNames.hzs"
+    ReadOnly Property hzt As String = "ControlNames.hzt"
+    ReadOnly Property hzu As String = "ControlNames.hzu"
+    ReadOnly Property hzv As String = "ControlNames.hzv"
+    ReadOnly Property hzw As String = "ControlNames.hzw"
+    ReadOnly Property hzx As String = "ControlNames.hzx"
+    ReadOnly Property hzy As String = "ControlNames.hzy"
+    ReadOnly Property iaa As String = "ControlNames.iaa"
+    ReadOnly Property iab As String = "ControlNames.iab"
+    ReadOnly Property iac As String = "ControlNames.iac"
+    ReadOnly Property iad As String = "ControlNames.iad"
+    ReadOnly Property iae As String = "ControlNames.iae"
+    ReadOnly Property iaf As String = "ControlNames.iaf"
+    ReadOnly Property iag As String = "ControlNames.iag"
+    ReadOnly Property ibp As String = "ControlNames.ibp"
+End Module
+
+Partial Module HomeRightsSets
+    ReadOnly Property a As String = "HomeRightsSets.a"
+    ReadOnly Property b As String = "HomeRightsSets.b"
+    ReadOnly Property e As String = "HomeRightsSets.e"
+    ReadOnly Property g As String = "HomeRightsSets.g"
+    ReadOnly Property ixn As String = "HomeRightsSets.ixn"
+    ReadOnly Property ixo As String = "HomeRightsSets.ixo"
+    ReadOnly Property ixp As String = "HomeRightsSets.ixp"
+    ReadOnly Property ixq As String = "HomeRightsSets.ixq"
+    ReadOnly Property ixr As String = "HomeRightsSets.ixr"
+    ReadOnly Property ixs As String = "HomeRightsSets.ixs"
+    ReadOnly Property ixt As String = "HomeRightsSets.ixt"
+    ReadOnly Property ixu As String = "HomeRightsSets.ixu"
+    ReadOnly Property ixv As String = "HomeRightsSets.ixv"
+    ReadOnly Property ixw As String = "HomeRightsSets.ixw"
+End Module
+
+Partial Module Labels
+    ReadOnly Property c As String = "Labels.c"
+    ReadOnly Property D As String = "Labels.D"
+    ReadOnly Property e As String = "Labels.e"
+    ReadOnly Property f As String = "Labels.f"
+    ReadOnly Property idp As String = "Labels.idp"
+    ReadOnly Property idq As String = "Labels.idq"
+    ReadOnly Property idr As String = "Labels.idr"
+    ReadOnly Property J As String = "Labels.J"
+    ReadOnly Property k As String = "Labels.k"
+    ReadOnly Property M As String = "Labels.M"
+    ReadOnly Property N As String = "Labels.N"
+    ReadOnly Property o As String = "Labels.o"
+    ReadOnly Property p As String = "Labels.p"
+    ReadOnly Property Q As String = "Labels.Q"
+    ReadOnly Property R As String = "Labels.R"
+End Module
+
+Partial Module LdapFilterBuilder
+    ReadOnly Property iyk As String = "LdapFilterBuilder.iyk"
+    ReadOnly Property iyl As String = "LdapFilterBuilder.iyl"
+    ReadOnly Property iym As String = "LdapFilterBuilder.iym"
+    ReadOnly Property iyn As String = "LdapFilterBuilder.iyn"
+    ReadOnly Property iyo As String = "LdapFilterBuilder.iyo"
+    ReadOnly Property iyp As String = "LdapFilterBuilder.iyp"
+End Module
+
+Partial Module LocalNameMarkers
+    ReadOnly Property iff As String = "LocalNameMarkers.iff"
+    ReadOnly Property ifg As String = "LocalNameMarkers.ifg"
+    ReadOnly Property ifh As String = "LocalNameMarkers.ifh"
+    ReadOnly Property ifi As String = "LocalNameMarkers.ifi"
+End Module
+
+Partial Module ObjectStateFlags
+    ReadOnly Property hgn As String = "ObjectStateFlags.hgn"
+    ReadOnly Property hgo As String = "ObjectStateFlags.hgo"
+    ReadOnly Property hgq As String = "ObjectStateFlags.hgq"
+End Module
+
+Partial Module ProcessNames
+    ReadOnly Property izp As String = "ProcessNames.izp"
+    ReadOnly Property izr As String = "ProcessNames.izr"
+End Module
+
+Partial Module Separators
+    ReadOnly Property A As String = "Separators.A"
+    ReadOnly Property B As String = "Separators.B"
+    ReadOnly Property c As String = "Separators.c"
+    ReadOnly Property I As String = "Separators.I"
+    ReadOnly Property iyu As String = "Separators.iyu"
+    ReadOnly Property iyv As String = "Separators.iyv"
+    ReadOnly Property iyw As String = "Separators.iyw"
+    ReadOnly Property iyx As String = "Separators.iyx"
+    ReadOnly Property iyy As String = "Separators.iyy"
+    ReadOnly Property iza As String = "Separators.iza"
+    ReadOnly Property izb As String = "Separators.izb"
+    ReadOnly Property izc As String = "Separators.izc"
+End Module
+
+Module qt
+    ReadOnly Property ich As String = "qt.ich"
+    ReadOnly Property ici As String = "qt.ici"
+End Module
+
+''' <summary>
+''' Coded switches and layout values. The switches are False until code sets them.
+''' </summary>
+Partial Module AnchorLayouts
+    Friend hex As System.Windows.Forms.AnchorStyles = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right
+End Module
+
+Partial Module RollbackFlags
+    Friend hfh As Boolean
+End Module
+
+Module iRightCharacter
+    Friend ico As Boolean
+End Module
+
+End Namespace

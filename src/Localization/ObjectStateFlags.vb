@@ -1,0 +1,32 @@
+Namespace Localization
+Partial Module ObjectStateFlags
+    Friend Const AppName As String = "AppName"
+    Friend Const CstrInvalidLicense As String = "CstrInvalidLicense"
+    Friend Const DoubleNewLine As String = "DoubleNewLine"
+    Friend Const EventSource As String = "EventSource"
+    Friend Const gstrfrnwnm1 As String = "gstrfrnwnm1"
+    Friend Const gstrfrnwnm2 As String = "gstrfrnwnm2"
+    Friend Const imgGlControl As String = "imgGlControl"
+    Friend Const Indent As String = "Indent"
+    Friend Const InputToolKey As String = "InputToolKey"
+    Friend Const intStringDelimiter As String = "intStringDelimiter"
+    Friend Const KeyInstallDate As String = "KeyInstallDate"
+    Friend Const LaunchArgument As String = "LaunchArgument"
+    Friend Const LicenseMarker As String = "LicenseMarker"
+    Friend Const ProductEdition As String = "ProductEdition"
+    Friend Const ProductName As String = "ProductName"
+    Friend Const ProfileIdentifier As String = "ProfileIdentifier"
+    Friend Const ProfileMarker As String = "ProfileMarker"
+    Friend Const RegistryRootKey As String = "RegistryRootKey"
+    Friend Const RegKey As String = "RegKey"
+    Friend Const RegKeyMain As String = "RegKeyMain"
+    Friend Const RegRemoteListener As String = "RegRemoteListener"
+    Friend Const RegSubKeyDate As String = "RegSubKeyDate"
+    Friend Const RegSubkeyLocm As String = "RegSubkeyLocm"
+    Friend Const strFrPopularObjTypeDomain As String = "strFrPopularObjTypeDomain"
+    Friend Const strLo As String = "strLo"
+    Friend Const strZero As String = "strZero"
+    Friend Const WindowShowCondition As String = "WindowShowCondition"
+End Module
+
+End Namespace

@@ -1,0 +1,6 @@
+Namespace Localization
+Partial Module PropertyNames
+    Friend Const License As String = "License"
+End Module
+
+End Namespace

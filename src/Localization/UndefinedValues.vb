@@ -1,0 +1,6 @@
+Namespace Localization
+Partial Module UndefinedValues
+    Friend Const intFind As String = "intFind"
+End Module
+
+End Namespace

@@ -1,0 +1,6 @@
+Namespace Localization
+Partial Module Web
+    Friend Const Bugged As String = "Bugged"
+End Module
+
+End Namespace
