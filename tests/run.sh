@@ -5,10 +5,8 @@ cd "$(dirname "$0")/.." || exit 1
 ROOT=$(pwd)
 mkdir -p .run/eventlog
 export MONO_IOMAP=all MONO_EVENTLOG_TYPE=local:$ROOT/.run/eventlog
-if [ -x stubs/samba/start.sh ]; then
-  bash stubs/samba/start.sh "$ROOT/.run/samba" || exit 1
-  . "$ROOT/.run/samba/env.sh"
-fi
+bash stubs/samba/samba.sh start "$ROOT/.run/samba" || exit 1
+. "$ROOT/.run/samba/env.sh"
 xvfb-run -a dotnet test tests/App.Tests/App.Tests.vbproj 2>&1 | tee .run/test.log
 rc=${PIPESTATUS[0]}
 line=$(grep -E "(Passed|Failed)! +- Failed: +[0-9]+, Passed: +[0-9]+" .run/test.log | tail -1)

@@ -93,6 +93,9 @@ Partial Public Class FormAdSecurity
     Public myInfo As Info
     Public Sub New(ByVal sForm As FormSecond)
         myInfo = New Info(sForm)
+        ' The object's security is read at once; LoadToForm first checks whether it was denied.
+        myActDirSec = New ADSec(myInfo.InheritedLitem, True, myInfo.Form.myListView1)
+        myRuleChanges = New GetRuleChanges
     End Sub
     Private myApply As Apply
     Private myCopy As Copy

@@ -9,6 +9,8 @@ Namespace AducPlus
 		Public myInfo As Info
 		Public Sub New(ByVal sForm As FormSecond)
 			myInfo = New Info(sForm)
+			myFsSec = New FsSec(myInfo.Form, myInfo.InheritedLitem, True)
+			myArrCheck = New GetRuleChanges
 		End Sub
 		Public myApply As Apply
 		Public myCopy As Copy
@@ -1474,19 +1476,39 @@ Namespace AducPlus
 			End Try
 		End Sub
 		''' <summary>
-		''' The checked rows of the grid become pending entries of the account shown on the form;
-		''' nothing is written until apply.
+		''' The checked rows of the grid become at most one Allow and one Deny entry of the
+		''' account shown on the form, with the inheritance chosen there. Gray cells are left out.
+		''' Nothing is written until apply.
 		''' </summary>
 		Private Sub DoAddRight(ByVal sForm As FormSecond)
 			Try
 				myApply = New Apply(myFsSec.arrItems, sForm)
-				DoEditRight(sForm)
+				Dim myAllowRights As FileSystemRights = CType(0, FileSystemRights)
+				Dim myDenyRights As FileSystemRights = CType(0, FileSystemRights)
+				For Each myrow As myDataGridViewRow In sForm.myDataGridView1.Rows
+					Dim myAllowCell As myDataGridViewCheckBoxCell = DirectCast(myrow.Cells(1), myDataGridViewCheckBoxCell)
+					Dim myDenyCell As myDataGridViewCheckBoxCell = DirectCast(myrow.Cells(2), myDataGridViewCheckBoxCell)
+					If CBool(myAllowCell.Value) AndAlso Not myAllowCell.IsGray Then myAllowRights = myAllowRights Or myrow.Right.FileSystemRights
+					If CBool(myDenyCell.Value) AndAlso Not myDenyCell.IsGray Then myDenyRights = myDenyRights Or myrow.Right.FileSystemRights
+				Next myrow
+				AddFsRule(myAllowRights, AccessControlType.Allow)
+				AddFsRule(myDenyRights, AccessControlType.Deny)
 				myArrCheck.CheckArrItems(myFsSec, myApply.InheritedLItem)
 				Reload(sForm)
 			Catch ex As Exception
 				Dim myErrorHandler = New ErrControl(ex)
 				myErrorHandler.FormErCon()
 			End Try
+		End Sub
+		Private Sub AddFsRule(ByVal sRights As FileSystemRights, ByVal sControlType As AccessControlType)
+			' An empty mask means no box of that column was checked.
+			If (sRights = 0) Then Exit Sub
+			Dim myItemStrip As myListViewItem = myApply.InheritedLItem.CloneAndStrip
+			Dim myRule As New myFileSystemAccessRule(myApply.Ref, sRights, sControlType, myApply.sInheritanceFlags, myApply.sPropagationFlags, False)
+			myRule.SetPropsAndBind(myItemStrip)
+			Helpers.ToPageHelper.RegenerateItem(myItemStrip, myInfo.Form.myListView1)
+			myItemStrip.FileSystemRule.IsAdded = True
+			myFsSec.arrItems.Add(myItemStrip)
 		End Sub
 		''' <summary>
 		''' The copy window browses to the target; the selections of the root window say what is

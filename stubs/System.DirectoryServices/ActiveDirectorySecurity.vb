@@ -139,14 +139,6 @@ Namespace System.DirectoryServices
             MyBase.AddAccessRule(rule)
         End Sub
 
-        Public Overloads Sub SetAccessRule(ByVal rule As ActiveDirectoryAccessRule)
-            MyBase.SetAccessRule(rule)
-        End Sub
-
-        Public Overloads Sub ResetAccessRule(ByVal rule As ActiveDirectoryAccessRule)
-            MyBase.ResetAccessRule(rule)
-        End Sub
-
         Public Overloads Function RemoveAccessRule(ByVal rule As ActiveDirectoryAccessRule) As Boolean
             Return MyBase.RemoveAccessRule(rule)
         End Function
@@ -155,17 +147,6 @@ Namespace System.DirectoryServices
             MyBase.RemoveAccessRuleSpecific(rule)
         End Sub
 
-        Public Sub RemoveAccess(ByVal identity As IdentityReference, ByVal type As AccessControlType)
-            MyBase.RemoveAccessRuleAll(New ActiveDirectoryAccessRule(identity, ActiveDirectoryRights.GenericAll, type))
-        End Sub
-
-        Public Overloads Sub AddAuditRule(ByVal rule As ActiveDirectoryAuditRule)
-            MyBase.AddAuditRule(rule)
-        End Sub
-
-        Public Overloads Function RemoveAuditRule(ByVal rule As ActiveDirectoryAuditRule) As Boolean
-            Return MyBase.RemoveAuditRule(rule)
-        End Function
 #End Region
 
 #Region "Factories"

@@ -37,7 +37,6 @@ Namespace System.DirectoryServices
         Private mProps As PropertyCollection
         Private mSec As ActiveDirectorySecurity
         Private mSecSet As Boolean
-        Private mOptions As DirectoryEntryConfiguration
 
 #Region "Constructors"
         Public Sub New()
@@ -229,21 +228,6 @@ Namespace System.DirectoryServices
             End Get
         End Property
 
-        Public ReadOnly Property NativeGuid As String
-            Get
-                Dim v As Object = Properties("objectGUID").Value
-                If Not TypeOf v Is Byte() Then Return String.Empty
-                Return BitConverter.ToString(DirectCast(v, Byte())).Replace("-", String.Empty).ToLowerInvariant()
-            End Get
-        End Property
-
-        Public ReadOnly Property NativeObject As Object
-            Get
-                Bind()
-                Return Me
-            End Get
-        End Property
-
         Public ReadOnly Property Parent As DirectoryEntry
             Get
                 Return New DirectoryEntry(mParsed.PathOf(StubConnection.ParentDn(DistinguishedName)), mUser, mPass, mAuth)
@@ -255,15 +239,6 @@ Namespace System.DirectoryServices
                 Return New DirectoryEntries(Me)
             End Get
         End Property
-
-        Public ReadOnly Property Options As DirectoryEntryConfiguration
-            Get
-                If mOptions Is Nothing Then mOptions = New DirectoryEntryConfiguration()
-                Return mOptions
-            End Get
-        End Property
-
-        Public Property UsePropertyCache As Boolean = True
 
         Public Shared Function Exists(ByVal path As String) As Boolean
             Try
@@ -330,17 +305,19 @@ Namespace System.DirectoryServices
             If mSec IsNot Nothing AndAlso (mSecSet OrElse mSec.IsModified) Then
                 Dim a As New LdapAttribute("nTSecurityDescriptor", StubConnection.ToSBytes(mSec.GetSecurityDescriptorBinaryForm()))
                 Modify(New LdapModification() {New LdapModification(LdapModification.REPLACE, a)},
-                       New LdapControl() {StubConnection.SdFlagsControl(mSec.WrittenParts(CInt(Options.SecurityMasks)))})
+                       New LdapControl() {StubConnection.SdFlagsControl(mSec.WrittenParts(SecurityParts))})
             End If
             mSec = Nothing : mSecSet = False
             mProps = Nothing
         End Sub
 
+        ''' <summary>The parts of the security descriptor read: owner, group and DACL.</summary>
+        Private Const SecurityParts As Integer = SecurityMasks.Owner Or SecurityMasks.Group Or SecurityMasks.Dacl
+
         Public Property ObjectSecurity As ActiveDirectorySecurity
             Get
                 If mSec Is Nothing Then
-                    Dim masks As Integer = CInt(Options.SecurityMasks)
-                    Dim attrs As LdapAttributeSet = ReadAttributes(New String() {"nTSecurityDescriptor"}, New LdapControl() {StubConnection.SdFlagsControl(masks)})
+                    Dim attrs As LdapAttributeSet = ReadAttributes(New String() {"nTSecurityDescriptor"}, New LdapControl() {StubConnection.SdFlagsControl(SecurityParts)})
                     Dim a As LdapAttribute = attrs.getAttribute("nTSecurityDescriptor")
                     mSec = New ActiveDirectorySecurity()
                     If a IsNot Nothing Then mSec.SetSecurityDescriptorBinaryForm(StubConnection.ToBytes(a.ByteValue))
@@ -420,7 +397,7 @@ Namespace System.DirectoryServices
 #End Region
 
 #Region "Invoke"
-        ''' <summary>The ADSI methods the program calls: SetPassword, ChangePassword, Add, Remove, IsMember, Members, Groups.</summary>
+        ''' <summary>The ADSI methods the program calls: SetPassword, ChangePassword, Add, Remove, IsMember.</summary>
         Public Function Invoke(ByVal methodName As String, ByVal ParamArray args As Object()) As Object
             Try
                 Select Case methodName.ToLowerInvariant()
@@ -444,16 +421,6 @@ Namespace System.DirectoryServices
                             If LdapDN.equals(CStr(v), dn) Then Return True
                         Next
                         Return False
-                    Case "members", "groups"
-                        Dim list As New List(Of DirectoryEntry)
-                        For Each v As Object In Properties(If(methodName.ToLowerInvariant() = "members", "member", "memberOf"))
-                            list.Add(New DirectoryEntry(mParsed.PathOf(CStr(v)), mUser, mPass, mAuth))
-                        Next
-                        Return list
-                    Case "get" : Return InvokeGet(CStr(args(0)))
-                    Case "put" : InvokeSet(CStr(args(0)), args(1)) : Return Nothing
-                    Case "setinfo" : CommitChanges() : Return Nothing
-                    Case "getinfo" : RefreshCache() : Return Nothing
                     Case Else
                         Throw New COMException("Unknown name.", &H80020006I)
                 End Select
@@ -498,7 +465,6 @@ Namespace System.DirectoryServices
                 Case "adspath" : Return Path
                 Case "name" : Return Name
                 Case "class" : Return SchemaClassName
-                Case "guid" : Return NativeGuid
                 Case "parent" : Return Parent.Path
             End Select
             Dim pvc As PropertyValueCollection = Properties(propertyName)
@@ -526,29 +492,15 @@ Namespace System.DirectoryServices
 
     End Class
 
-    ''' <summary>The options of an entry (IADsObjectOptions).</summary>
-    Public Class DirectoryEntryConfiguration
-        Public Property SecurityMasks As SecurityMasks = SecurityMasks.Owner Or SecurityMasks.Group Or SecurityMasks.Dacl
-        Public Property PageSize As Integer
-        Public Property Referral As ReferralChasingOption = ReferralChasingOption.External
-    End Class
-
     ''' <summary>The children of an entry (IADsContainer).</summary>
     Public Class DirectoryEntries
         Implements IEnumerable
 
         Private ReadOnly mParent As DirectoryEntry
-        Private ReadOnly mFilter As New Specialized.StringCollection()
 
         Friend Sub New(ByVal parent As DirectoryEntry)
             mParent = parent
         End Sub
-
-        Public ReadOnly Property SchemaFilter As Specialized.StringCollection
-            Get
-                Return mFilter
-            End Get
-        End Property
 
         Public Function Add(ByVal name As String, ByVal schemaClassName As String) As DirectoryEntry
             Return New DirectoryEntry(mParent, name, schemaClassName)
@@ -576,16 +528,8 @@ Namespace System.DirectoryServices
         End Sub
 
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Dim filter As String = "(objectClass=*)"
-            If mFilter.Count > 0 Then
-                filter = "(|"
-                For Each c As String In mFilter
-                    filter &= "(objectClass=" & c & ")"
-                Next
-                filter &= ")"
-            End If
             Dim list As New List(Of DirectoryEntry)
-            Dim s As New DirectorySearcher(mParent, filter, New String() {"1.1"}, SearchScope.OneLevel)
+            Dim s As New DirectorySearcher(mParent, "(objectClass=*)", New String() {"1.1"}, SearchScope.OneLevel)
             s.PageSize = 500
             For Each r As SearchResult In s.FindAll()
                 list.Add(r.GetDirectoryEntry())
@@ -596,7 +540,6 @@ Namespace System.DirectoryServices
 
     ''' <summary>The property cache of an entry.</summary>
     Public Class PropertyCollection
-        Implements IDictionary
 
         Private ReadOnly mEntry As DirectoryEntry
         Private ReadOnly mValues As New Dictionary(Of String, PropertyValueCollection)(StringComparer.OrdinalIgnoreCase)
@@ -683,81 +626,11 @@ Namespace System.DirectoryServices
             End Get
         End Property
 
-        Public ReadOnly Property Count As Integer Implements ICollection.Count
+        Public ReadOnly Property Count As Integer
             Get
                 Return PropertyNames.Count
             End Get
         End Property
-
-        Public Sub CopyTo(ByVal array As PropertyValueCollection(), ByVal index As Integer)
-            CType(Values, List(Of PropertyValueCollection)).CopyTo(array, index)
-        End Sub
-
-        Private Function IDictionary_GetEnumerator() As IDictionaryEnumerator Implements IDictionary.GetEnumerator
-            Dim h As New Hashtable()
-            For Each v As PropertyValueCollection In Values
-                h(v.PropertyName) = v
-            Next
-            Return h.GetEnumerator()
-        End Function
-
-        Private Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return Values.GetEnumerator()
-        End Function
-
-        Private Property IDictionary_Item(ByVal key As Object) As Object Implements IDictionary.Item
-            Get
-                Return Item(CStr(key))
-            End Get
-            Set(ByVal value As Object)
-                Throw New NotSupportedException()
-            End Set
-        End Property
-        Private ReadOnly Property IDictionary_Keys As ICollection Implements IDictionary.Keys
-            Get
-                Return PropertyNames
-            End Get
-        End Property
-        Private ReadOnly Property IDictionary_Values As ICollection Implements IDictionary.Values
-            Get
-                Return Values
-            End Get
-        End Property
-        Private ReadOnly Property IsReadOnly As Boolean Implements IDictionary.IsReadOnly
-            Get
-                Return False
-            End Get
-        End Property
-        Private ReadOnly Property IsFixedSize As Boolean Implements IDictionary.IsFixedSize
-            Get
-                Return False
-            End Get
-        End Property
-        Private ReadOnly Property IsSynchronized As Boolean Implements ICollection.IsSynchronized
-            Get
-                Return False
-            End Get
-        End Property
-        Private ReadOnly Property SyncRoot As Object Implements ICollection.SyncRoot
-            Get
-                Return Me
-            End Get
-        End Property
-        Private Function IDictionary_Contains(ByVal key As Object) As Boolean Implements IDictionary.Contains
-            Return Contains(CStr(key))
-        End Function
-        Private Sub IDictionary_Add(ByVal key As Object, ByVal value As Object) Implements IDictionary.Add
-            Throw New NotSupportedException()
-        End Sub
-        Private Sub IDictionary_Clear() Implements IDictionary.Clear
-            Throw New NotSupportedException()
-        End Sub
-        Private Sub IDictionary_Remove(ByVal key As Object) Implements IDictionary.Remove
-            Throw New NotSupportedException()
-        End Sub
-        Private Sub ICollection_CopyTo(ByVal array As Array, ByVal index As Integer) Implements ICollection.CopyTo
-            CType(Values, ICollection).CopyTo(array, index)
-        End Sub
     End Class
 
     ''' <summary>The values of one property in the cache, with the changes made to it since the last commit.</summary>

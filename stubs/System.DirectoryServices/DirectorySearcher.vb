@@ -14,13 +14,6 @@ Namespace System.DirectoryServices
         Subtree = 2
     End Enum
 
-    Public Enum ReferralChasingOption
-        None = 0
-        Subordinate = 32
-        External = 64
-        All = 96
-    End Enum
-
     Public Enum SortDirection
         Ascending = 0
         Descending = 1
@@ -111,13 +104,6 @@ Namespace System.DirectoryServices
         Public Property SearchScope As SearchScope = SearchScope.Subtree
         Public Property PageSize As Integer
         Public Property SizeLimit As Integer
-        Public Property ServerTimeLimit As TimeSpan = TimeSpan.FromSeconds(-1)
-        Public Property ClientTimeout As TimeSpan = TimeSpan.FromSeconds(-1)
-        Public Property ServerPageTimeLimit As TimeSpan = TimeSpan.FromSeconds(-1)
-        Public Property ReferralChasing As ReferralChasingOption = ReferralChasingOption.External
-        Public Property CacheResults As Boolean = True
-        Public Property Asynchronous As Boolean
-        Public Property PropertyNamesOnly As Boolean
         Public Property Tombstone As Boolean
         Public Property SecurityMasks As SecurityMasks = SecurityMasks.None
 
@@ -176,9 +162,8 @@ Namespace System.DirectoryServices
                     cons.MaxResults = If(maxResults > 0, maxResults - found.Count, 0)
                     cons.BatchSize = 0
                     cons.ReferralFollowing = False
-                    If ServerTimeLimit.Ticks > 0 Then cons.ServerTimeLimit = CInt(ServerTimeLimit.TotalSeconds)
                     If controls.Count > 0 Then cons.setControls(controls.ToArray())
-                    Dim results As LdapSearchResults = conn.Search(baseDn, CInt(SearchScope), f, attrs, PropertyNamesOnly, cons)
+                    Dim results As LdapSearchResults = conn.Search(baseDn, CInt(SearchScope), f, attrs, False, cons)
                     Dim stopped As Boolean = False
                     While results.hasMore()
                         Try
@@ -200,7 +185,7 @@ Namespace System.DirectoryServices
             Catch ex As LdapException
                 Throw DirectoryEntry.Fail(conn, ex)
             End Try
-            Return New SearchResultCollection(found, mProps)
+            Return New SearchResultCollection(found)
         End Function
 #End Region
 
@@ -210,12 +195,9 @@ Namespace System.DirectoryServices
         Implements ICollection, IDisposable
 
         Private ReadOnly mList As List(Of SearchResult)
-        Private ReadOnly mLoaded As String()
 
-        Friend Sub New(ByVal list As List(Of SearchResult), ByVal props As StringCollection)
+        Friend Sub New(ByVal list As List(Of SearchResult))
             mList = list
-            mLoaded = New String(props.Count - 1) {}
-            props.CopyTo(mLoaded, 0)
         End Sub
 
         Default Public ReadOnly Property Item(ByVal index As Integer) As SearchResult
@@ -227,12 +209,6 @@ Namespace System.DirectoryServices
         Public ReadOnly Property Count As Integer Implements ICollection.Count
             Get
                 Return mList.Count
-            End Get
-        End Property
-
-        Public ReadOnly Property PropertiesLoaded As String()
-            Get
-                Return mLoaded
             End Get
         End Property
 

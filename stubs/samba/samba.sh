@@ -60,6 +60,8 @@ provision() {
 t() { samba-tool "$@" -s "$CONF" || { echo "failed: samba-tool $*"; exit 1; }; }
 
 seed() {
+  # Passwords may be changed again at once (tests change them in a row); complexity stays on.
+  t domain passwordsettings set --min-pwd-age=0
   t ou create "OU=Company" --description="Company"
   t ou create "OU=Staff,OU=Company" --description="Staff accounts"
   t ou create "OU=Groups,OU=Company" --description="Company groups"
