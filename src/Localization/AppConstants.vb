@@ -1,9 +1,9 @@
 Namespace Localization
 Partial Module AppConstants
-    Friend Const AppAlias As String = "AppAlias"
-    Friend Const strAa As String = "strAa"
-    Friend Const strFaq As String = "strFaq"
-    Friend Const strFrAppName As String = "strFrAppName"
+    Friend Const AppAlias As String = "AducPlus"
+    Friend Const strAa As String = "Aa"
+    Friend Const strFaq As String = "FAQ"
+    Friend Const strFrAppName As String = "AducPlus"
 End Module
 
 End Namespace

@@ -1,7 +1,7 @@
 Namespace Localization
 Partial Module AppInitVar
-    Friend Const locvarAllowDrag As String = "locvarAllowDrag"
-    Friend Const locvarAllowDragTutorial As String = "locvarAllowDragTutorial"
+    Friend Const locvarAllowDrag As Boolean = True
+    Friend Const locvarAllowDragTutorial As Boolean = True
 End Module
 
 End Namespace

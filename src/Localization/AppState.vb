@@ -1,7 +1,7 @@
 Namespace Localization
 Partial Module AppState
-    Friend Const IsGetAclsEdition As String = "IsGetAclsEdition"
-    Friend Const SkipNodeItem As String = "SkipNodeItem"
+    Friend Const IsGetAclsEdition As Boolean = False
+    Friend Const SkipNodeItem As Boolean = False
 End Module
 
 End Namespace

@@ -1,7 +1,7 @@
 Namespace Localization
 Partial Module EditModes
-    Friend Const HelpEditing As String = "HelpEditing"
-    Friend Const TutorialEditing As String = "TutorialEditing"
+    Friend Const HelpEditing As Boolean = False
+    Friend Const TutorialEditing As Boolean = False
 End Module
 
 End Namespace

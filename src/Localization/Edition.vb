@@ -1,6 +1,6 @@
 Namespace Localization
 Partial Module Edition
-    Friend Const IsLimited As String = "IsLimited"
+    Friend Const IsLimited As Boolean = False
 End Module
 
 End Namespace

@@ -1,9 +1,9 @@
 Namespace Localization
 Partial Module ExtraStringResources
-    Friend Const Value001 As String = "Value001"
-    Friend Const Value002 As String = "Value002"
-    Friend Const Value003 As String = "Value003"
-    Friend Const Value004 As String = "Value004"
+    Friend Const Value001 As String = "XML files (*.xml)|*.xml|All files (*.*)|*.*"
+    Friend Const Value002 As String = "Text files (*.txt)|*.txt|All files (*.*)|*.*"
+    Friend Const Value003 As String = "CSV files (*.csv)|*.csv|All files (*.*)|*.*"
+    Friend Const Value004 As String = "Excel files (*.xls)|*.xls|All files (*.*)|*.*"
 End Module
 
 End Namespace

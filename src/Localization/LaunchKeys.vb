@@ -1,6 +1,6 @@
 Namespace Localization
 Partial Module LaunchKeys
-    Friend Const MainProgram As String = "MainProgram"
+    Friend Const MainProgram As String = "main"
 End Module
 
 End Namespace

@@ -1,11 +1,11 @@
 Namespace Localization
 Partial Module RegistryStrings
-    Friend Const LocationName As String = "LocationName"
-    Friend Const LocationValue As String = "LocationValue"
-    Friend Const PrinterConnectionsKey As String = "PrinterConnectionsKey"
-    Friend Const PrinterConnectionsPath As String = "PrinterConnectionsPath"
-    Friend Const PrintServerName As String = "PrintServerName"
-    Friend Const VersionName As String = "VersionName"
+    Friend Const LocationName As String = "Location"
+    Friend Const LocationValue As String = ""
+    Friend Const PrinterConnectionsKey As String = "\Printers\Connections"
+    Friend Const PrinterConnectionsPath As String = "\Printers\Connections\"
+    Friend Const PrintServerName As String = "Server"
+    Friend Const VersionName As String = "GuidPrinter"
 End Module
 
 End Namespace

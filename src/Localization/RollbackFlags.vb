@@ -1,27 +1,27 @@
 Namespace Localization
 Partial Module RollbackFlags
-    Friend Const a As String = "a"
-    Friend Const blnAskedOnDefault As String = "blnAskedOnDefault"
-    Friend Const blnCopyDataCanceled As String = "blnCopyDataCanceled"
-    Friend Const blnIgnoreToAll As String = "blnIgnoreToAll"
-    Friend Const blnIsCancelled As String = "blnIsCancelled"
-    Friend Const blnReportLastLogons As String = "blnReportLastLogons"
-    Friend Const blnReportPrinterIsAbsentCanceled As String = "blnReportPrinterIsAbsentCanceled"
-    Friend Const BoolEndCatching As String = "BoolEndCatching"
-    Friend Const BoolEventLogNotCreated As String = "BoolEventLogNotCreated"
-    Friend Const BoolEventRollCreated As String = "BoolEventRollCreated"
-    Friend Const BoolEventRollEdited As String = "BoolEventRollEdited"
-    Friend Const BoolIsLaunched As String = "BoolIsLaunched"
-    Friend Const BoolIsStarted As String = "BoolIsStarted"
-    Friend Const FirstFlag As String = "FirstFlag"
-    Friend Const FormSecondRollBack_bol As String = "FormSecondRollBack_bol"
-    Friend Const gblBoolRegisterValue As String = "gblBoolRegisterValue"
-    Friend Const HasNoClueIfLoading As String = "HasNoClueIfLoading"
-    Friend Const IsAutoCopy As String = "IsAutoCopy"
-    Friend Const IsNoLastLogon As String = "IsNoLastLogon"
-    Friend Const isPreventDoubleForVMC As String = "isPreventDoubleForVMC"
-    Friend Const NoEventLog As String = "NoEventLog"
-    Friend Const SecondFlag As String = "SecondFlag"
+    Friend a As Boolean = False
+    Friend blnAskedOnDefault As Boolean = False
+    Friend blnCopyDataCanceled As Boolean = False
+    Friend blnIgnoreToAll As Boolean = False
+    Friend blnIsCancelled As Boolean = False
+    Friend blnReportLastLogons As Boolean = False
+    Friend blnReportPrinterIsAbsentCanceled As Boolean = False
+    Friend BoolEndCatching As Boolean = False
+    Friend BoolEventLogNotCreated As Boolean = False
+    Friend BoolEventRollCreated As Boolean = False
+    Friend BoolEventRollEdited As Boolean = False
+    Friend BoolIsLaunched As Boolean = False
+    Friend BoolIsStarted As Boolean = False
+    Friend FirstFlag As Object = Nothing
+    Friend FormSecondRollBack_bol As Boolean = False
+    Friend gblBoolRegisterValue As Boolean = False
+    Friend HasNoClueIfLoading As Boolean = False
+    Friend IsAutoCopy As Boolean = False
+    Friend IsNoLastLogon As Boolean = False
+    Friend isPreventDoubleForVMC As Boolean = False
+    Friend NoEventLog As Boolean = False
+    Friend SecondFlag As Object = Nothing
 End Module
 
 End Namespace

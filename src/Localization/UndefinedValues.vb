@@ -1,6 +1,6 @@
 Namespace Localization
 Partial Module UndefinedValues
-    Friend Const intFind As String = "intFind"
+    Friend Const intFind As Integer = -1
 End Module
 
 End Namespace

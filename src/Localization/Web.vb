@@ -1,6 +1,6 @@
 Namespace Localization
 Partial Module Web
-    Friend Const Bugged As String = "Bugged"
+    Friend Const Bugged As Boolean = False
 End Module
 
 End Namespace

@@ -20,8 +20,10 @@ ADMINPASS='Adm1n!Stub.Pass'
 # The account the program runs as (a domain administrator of the test domain).
 APPUSER=${ADSTUB_USER:-appadmin}
 APPPASS=${ADSTUB_PASSWORD:-'App!Stub.Pass1'}
-# Where the program reads profile settings from, and the marker line it looks for.
-PROFILE_ATTR=${ADSTUB_PROFILE_ATTR:-info}
+# The attribute of the profile group that holds the program's profile lines, and those lines
+# (a profile marker and one setting; no licence).
+PROFILE_ATTR=info
+PROFILE_DATA="Profile=True"
 CONF="$DIR/etc/smb.conf"
 PIDFILE="$DIR/samba.pid"
 
@@ -92,11 +94,12 @@ seed() {
 dn: CN=AppProfile,OU=Groups,OU=Company,$BASE
 changetype: modify
 replace: $PROFILE_ATTR
-$PROFILE_ATTR: ${ADSTUB_PROFILE_MARKER:-Profile=True}
+$PROFILE_ATTR: $PROFILE_DATA
 LDIF
   ldbmodify -H "$DIR/private/sam.ldb" "$DIR/profile.ldif" || exit 1
   # A computer object named like this machine, and a workstation in the nested OU.
-  t computer create "$(hostname -s)" --description="This machine"
+  local host; host=$(hostname -s | cut -c1-15)
+  [ "${host,,}" = dc1 ] || t computer create "$host" --description="This machine"
   t computer create "WS001" --computerou="OU=Workstations,OU=Company"
 }
 
