@@ -330,7 +330,7 @@ Public Class ADGroupType
                                         objData.OldGrouptype, _
                                         objData.NewValue, _
                                         RunItem.ObjCategory, _
-                                        RunTypeAttributes.Changed, _
+                                        Localization.StringTableOne.Text01, _
                                         RunItem.AddDomain.DnsDomain)
         myMessaging.DoAddMessage()
     End Sub
@@ -367,7 +367,7 @@ Public Class ADGroupType
         ' the one recorded.
         myAddAdj.IsAttribute = True
         '   Put it in our arraylist
-        RunTypes.SAdjustTypes.Add(myAddAdj)
+        Localization.ListCaches.Cache2.Add(myAddAdj)
     End Sub
 
     '  DoCloseConn       -close the connections

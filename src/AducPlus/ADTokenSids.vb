@@ -159,7 +159,7 @@ Public Class ADTokenSids
         If Not mIsAsync Then Exit Sub
 
         mArrDomainItems.Add(sAddAdTokenSID)
-        mAllThreads.NotifyUIListviewItem(sAddAdTokenSID.Item(mForm.myListView2))
+        mAllThreads.NotifyUIListviewItem(sAddAdTokenSID.lItemInListView(mForm.myListView2))
         sAddAdTokenSID.Close()
     End Sub
 

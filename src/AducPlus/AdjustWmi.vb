@@ -28,7 +28,7 @@ Public Class AdjustWmi
     Private Sub AdjustToTrue()
         ' Every AdjustForWmi entry is marked done, including ones that matched no list entry.
         For Each atAd As AddAdjust In alAn
-            If atAd.AdjustType = s.AdjustForWmi Then
+            If atAd.AdjustType = Localization.MiscTexts.MiscTextTwo Then
                 atAd.IsDone = True
             End If
         Next
@@ -39,7 +39,7 @@ Public Class AdjustWmi
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub AdjustListViewItemArray()
-        For Each objectItem As Object In FrLvItems
+        For Each objectItem As Object In Localization.ListCaches.Cache5
             AdjustListViewItem(objectItem)
         Next
     End Sub
@@ -51,7 +51,7 @@ Public Class AdjustWmi
     ''' <remarks></remarks>
     Private Sub AdjustListViewItem(ByVal objectItem As Object)
         If objectItem Is Nothing Then Exit Sub
-        ' DirectCast throws if an entry of FrLvItems is not a myListView. The error reaches
+        ' DirectCast throws if an entry of Cache5 is not a myListView. The error reaches
         ' RunArray and ends the whole pass.
         Dim objAct As myListView = DirectCast(objectItem, myListView)
         If objAct.Form Is Nothing Then Exit Sub
@@ -93,7 +93,7 @@ Public Class AdjustWmi
     Private Sub AdjustAnItm(ByVal objAct As myListView, ByVal wmiItem As myListViewItem, ByVal atAd As AddAdjust)
         Try
             If atAd.IsDone Then Exit Sub
-            If atAd.AdjustType <> s.AdjustForWmi Then Exit Sub
+            If atAd.AdjustType <> Localization.MiscTexts.MiscTextTwo Then Exit Sub
             'if the computer of the item is null then exit
             If wmiItem.Computer Is Nothing Then Exit Sub
             ' Computer names match ignoring case, and Text and ObjCategory must also be equal.
@@ -119,7 +119,7 @@ Public Class AdjustWmi
 
     Private Sub ObjDataRenewisNam(ByVal objAct As myListView, ByVal wmiItem As myListViewItem, ByVal atAd As AddAdjust)
         'if it is process 
-        If wmiItem.ObjCategory = Category.CatProcess Then Exit Sub
+        If wmiItem.ObjCategory = Localization.StringTableTwo.Message60 Then Exit Sub
         'if it not process .. make all adjust 
         If Adjust_NotProcess(wmiItem, atAd) = True Then Exit Sub
         'adjust wmi item 
@@ -131,7 +131,7 @@ Public Class AdjustWmi
 
     Private Sub ObjDataRenewisPid(ByVal objAct As myListView, ByVal wmiItem As myListViewItem, ByVal atAd As AddAdjust)
         'if it not process exit
-        If wmiItem.ObjCategory <> Category.CatProcess Then Exit Sub
+        If wmiItem.ObjCategory <> Localization.StringTableTwo.Message60 Then Exit Sub
         'if process id is not the same ,exit it 
         If wmiItem.Data.ProcessID <> atAd.lItem.Data.ProcessID Then Exit Sub
         If Adjust_NotProcess(wmiItem, atAd) = True Then Exit Sub

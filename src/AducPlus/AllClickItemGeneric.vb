@@ -34,13 +34,13 @@ Public Class AllClickItemGeneric
 
     Public Sub Clear()
         asForm.myConMenuStrip.Items.Clear()
-        FrLines.Clear()
+        Localization.ListCaches.Cache4.Clear()
     End Sub
 
     Public Sub ClearAll()
         asForm.myConMenuStrip.Items.Clear()
-        FrLItems.Clear()
-        FrLines.Clear()
+        Localization.ListCaches.Cache3.Clear()
+        Localization.ListCaches.Cache4.Clear()
     End Sub
 
     ''' <summary>
@@ -53,7 +53,7 @@ Public Class AllClickItemGeneric
     End Sub
     Public Sub AddToFrLItems()
         'item will add to frlist only otherwise will not 
-        FrLItems.Add(asLitem)
+        Localization.ListCaches.Cache3.Add(asLitem)
     End Sub
     Public Sub SetMenuHandler()
         asDropItem = New MenuDropItem(asForm.myConMenuStrip)

@@ -35,13 +35,13 @@ Public Class AllClickLineGeneric
 
     Public Sub Clear()
         asForm.myConMenuStrip.Items.Clear()
-        FrLItems.Clear()
+        Localization.ListCaches.Cache3.Clear()
     End Sub
 
     Public Sub ClearAll()
         asForm.myConMenuStrip.Items.Clear()
-        FrLItems.Clear()
-        FrLines.Clear()
+        Localization.ListCaches.Cache3.Clear()
+        Localization.ListCaches.Cache4.Clear()
     End Sub
     ''' <summary>
     ''' Converts the screen cursor position to client coordinates of asCntrl, where the menu is
@@ -53,7 +53,7 @@ Public Class AllClickLineGeneric
     End Sub
     Public Sub AddToFrLines()
         'item will add to frlist only otherwise will not 
-        FrLines.Add(asLine)
+        Localization.ListCaches.Cache4.Add(asLine)
     End Sub
     Public Sub SetMenuHandler()
         asDropLine = New MenuDropLine(asForm.myConMenuStrip)

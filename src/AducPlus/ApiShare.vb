@@ -509,9 +509,9 @@ Public Class ApiShare
 
         ' This memory is freed by FreeSrd1 in each public method's Finally. The share info holds
         ' this pointer, so the API call that uses it must run inside the Try, before that free.
-        myOldAcl = Runtime.InteropServices.Marshal.AllocCoTaskMem(Runtime.InteropServices.Marshal.SizeOf(mySecurityDescriptor))
+        myOldAcl = System.Runtime.InteropServices.Marshal.AllocCoTaskMem(System.Runtime.InteropServices.Marshal.SizeOf(mySecurityDescriptor))
 
-        Runtime.InteropServices.Marshal.StructureToPtr(mySecurityDescriptor, myOldAcl, False)
+        System.Runtime.InteropServices.Marshal.StructureToPtr(mySecurityDescriptor, myOldAcl, False)
 
     End Sub
 
@@ -890,7 +890,7 @@ Public Class ApiShare
         If myOldAcl <> IntPtr.Zero Then
 
             ' Free geheugen alloasie
-            Runtime.InteropServices.Marshal.FreeCoTaskMem(myOldAcl)
+            System.Runtime.InteropServices.Marshal.FreeCoTaskMem(myOldAcl)
 
         End If
 

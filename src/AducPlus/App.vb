@@ -180,18 +180,18 @@ Public ReadOnly Property DaysLeft() As Integer
             ' Trial arithmetic, worked with a TrialPeriod of 30. An install date 31 or more days
             ' back gives 0. Exactly 30 days back gives 1, so the last day still counts as inside
             ' the trial. An install date of today gives 30, and one 10 days back gives 20.
-            If InstallDate.AddDays(Localization.Constants.TrialPeriod).Date < Date.Today Then
+            If InstallDate.AddDays(Localization.TrialSettings.TrialPeriod).Date < Date.Today Then
                 _intDaysLeft = 0
-            ElseIf InstallDate.AddDays(Localization.Constants.TrialPeriod).Date = Date.Today Then
+            ElseIf InstallDate.AddDays(Localization.TrialSettings.TrialPeriod).Date = Date.Today Then
                 _intDaysLeft = 1
             Else
                 ' This loop walks back from today one day at a time until it reaches the install
                 ' date. The days walked are taken off TrialPeriod. The equal case was handled
                 ' above, so a match here is found before a reaches TrialPeriod.
-                For a As Integer = 0 To CInt(Localization.Constants.TrialPeriod)
+                For a As Integer = 0 To CInt(Localization.TrialSettings.TrialPeriod)
                     Dim dteDate As Date = Date.Today.AddDays(-a).Date
                     If dteDate = InstallDate.Date Then
-                        _intDaysLeft = CInt(Localization.Constants.TrialPeriod) - a
+                        _intDaysLeft = CInt(Localization.TrialSettings.TrialPeriod) - a
                         Exit For
                     End If
                 Next

@@ -47,9 +47,9 @@ Namespace AducPlus
 
         Private Sub LoadEntries()
             Dim ThrListViewItem As myListViewItem
-            ' The first entry of FGThreads.ADThreadListView must be a myListViewItem. Its children
+            ' The first entry of Cache3 must be a myListViewItem. Its children
             ' become the rows.
-            Dim myRetParent As New ADEntry(CType(FGThreads.ADThreadListView(0), myListViewItem))
+            Dim myRetParent As New ADEntry(CType(Localization.ListCaches.Cache3(0), myListViewItem))
             Dim ADListView As ADListView
 
             For Each ThrListViewItem In myRetParent.RetChildren

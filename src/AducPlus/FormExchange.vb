@@ -620,7 +620,7 @@ Namespace AducPlus
                 'Write the changes to AD and stop if nothing has been changed
                 If Not DoADChangeExchangeProp(myInfo) Then Exit Sub
                 ' Reached only when at least one write succeeded.
-                Refresh()
+                myInfo.Form.Refresh()
             Catch ex As Exception
                 Call New ErrControl(ex).FormErCon()
             Finally

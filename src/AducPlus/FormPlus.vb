@@ -221,7 +221,7 @@ Public Class FormPlus
     ''' Flags are tested in the order user, domain, DNS, system, and only the first one set chooses
     ''' the link.
     ''' </summary>
-    Private Sub RedirectToHelp()
+    Private Sub RedirectToHelp(ByVal sender As Object, ByVal e As EventArgs)
         Select Case True
             Case userError : Urls.Redirect(Software.Messages.strLocationURL)
             Case domainError : Urls.Redirect(Software.Messages.strComputerLocationURL)

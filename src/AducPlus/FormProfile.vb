@@ -216,11 +216,11 @@ Continu:
             Exit Sub
         End If
 
-        If AppGlobals.Runtime.App.AppUser.ProfileGroup Is Nothing Then
+        If AppGlobals.Helpers.AppHelper.AppUser.ProfileGroup Is Nothing Then
             Exit Sub
         End If
 
-        Form.myTextbox5.Text = AppGlobals.Runtime.App.AppUser.ProfileGroup.SettingLicense
+        Form.myTextbox5.Text = AppGlobals.Helpers.AppHelper.AppUser.ProfileGroup.SettingLicense
     End Sub
 
     Private Sub LoadLicense2()
@@ -444,7 +444,7 @@ Continu:
             For Each myTopNode As myTreeNode In Form.myTriStateTreeView1.Nodes
                 ' Only the children of the ProhibitFunctions top node map to profile properties.
                 ' Other top nodes are skipped.
-                If myTopNode.ProhibitData.Name = AppGlobals.Keys.ProhibitFunctions Then
+                If myTopNode.ProhibitData.Name = AppGlobals.Labels.strADSIPropsProfile Then
                     For Each myTreeNodeChild As myTreeNode In myTopNode.Nodes
                         For Each oProfileProp As AddProfileProp In arrProfileData
                             If oProfileProp.PropName = myTreeNodeChild.ProhibitData.Name Then
@@ -532,7 +532,7 @@ Continu:
     End Sub
 
     Private Sub FinishApplicationList()
-        AppGlobals.Runtime.App.ResetAll()
+        AppGlobals.Helpers.AppHelper.ResetAll()
     End Sub
 
     ''' <summary>
@@ -543,8 +543,8 @@ Continu:
         If Not IsLoaded Then Exit Sub
         If Form.FormType.TypeIsProfileAndCreate Then Exit Sub
         If Not sCheckBox.Checked Then Exit Sub
-        If AppGlobals.Runtime.App.AppUser.ProfileGroup Is Nothing Then Exit Sub
-        If Form.InheritedItem.Text.ToLower(System.Globalization.CultureInfo.CurrentCulture) <> AppGlobals.Runtime.App.AppUser.ProfileGroup.AdName.ToLower(System.Globalization.CultureInfo.CurrentCulture) Then Exit Sub
+        If AppGlobals.Helpers.AppHelper.AppUser.ProfileGroup Is Nothing Then Exit Sub
+        If Form.InheritedItem.Text.ToLower(System.Globalization.CultureInfo.CurrentCulture) <> AppGlobals.Helpers.AppHelper.AppUser.ProfileGroup.AdName.ToLower(System.Globalization.CultureInfo.CurrentCulture) Then Exit Sub
 
         Dim myAsk As New Ask(Form)
         If myAsk.AskProhibitChange Then Exit Sub
@@ -586,7 +586,7 @@ Continu:
                 ' Each property is written as name, ValueSeparator, value, PropertySeparator,
                 ' including a trailing separator after the last one. Two properties A=True and B=x
                 ' give "A" V "True" P "B" V "x" P.
-                _strProfileString &= oProfileProp.PropName & AppGlobals.Keys.ValueSeparator & oProfileProp.NewValue.ToString & AppGlobals.Keys.PropertySeparator
+                _strProfileString &= oProfileProp.PropName & AppGlobals.Labels.ProfileKeyValueSeparator & oProfileProp.NewValue.ToString & AppGlobals.Labels.PropertySeparator
             Next
             Return _strProfileString
         End Get
@@ -696,7 +696,7 @@ Continu:
 
         ' Duplicates are dropped with case-sensitive string equality. Empty segments are kept, for
         ' example from a doubled separator.
-        Dim myArray As ArrayList = arrGetLicenseArraylist(Split(Form.myTextbox5.Text, AppGlobals.Keys.LicenseSeparator))
+        Dim myArray As ArrayList = arrGetLicenseArraylist(Split(Form.myTextbox5.Text, AppGlobals.Labels.LicenseSeparator))
         ' The textbox is rewritten with the de-duplicated list before validation, so it changes
         ' even when validation then blocks the save. For example, with separator S, "ASBSA"
         ' becomes "ASB".
@@ -731,11 +731,11 @@ Continu:
     Private Function strGetMultipleLicenses(ByVal a As ArrayList) As String
         Dim str As String = String.Empty
         For Each myString As String In a
-            str &= AppGlobals.Keys.LicenseSeparator & myString
+            str &= AppGlobals.Labels.LicenseSeparator & myString
         Next
         ' Every entry was prefixed with the separator, so removing only the first occurrence turns
         ' "SXSY" back into "XSY".
-        str = Replace(str, AppGlobals.Keys.LicenseSeparator, String.Empty, 1, 1)
+        str = Replace(str, AppGlobals.Labels.LicenseSeparator, String.Empty, 1, 1)
         Return str
     End Function
 

@@ -400,7 +400,7 @@ Public Class FormRemoteDesktopConfirmDownload
                     ' its parent path.
                     m_TargetFileObject = New AddFilSysObj(TargetTreeNode.DirInfo.Name, TargetTreeNode.DirInfo.FullName, TargetTreeNode.DirInfo.Parent.FullName, True)
                 Else
-                    m_TargetFileObject = New AddFilSysObj(TargetTreeNode.DirInfo.Name, TargetTreeNode.DirInfo.FullName, myControls.AppControl.AppComputer.Litem.Text, True)
+                    m_TargetFileObject = New AddFilSysObj(TargetTreeNode.DirInfo.Name, TargetTreeNode.DirInfo.FullName, Localization.Helpers.AppHelper.AppComputer.Litem.Text, True)
                 End If
             End If
             Return m_TargetFileObject

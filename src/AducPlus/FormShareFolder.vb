@@ -302,7 +302,7 @@ Public Class FormShareFolder
 
             If m_arr Is Nothing Then
                 ' Read once per load. RefreshMe clears it to query the server again.
-                m_arr = myControls.ADControl.ShareServers.GetShares(ComputerItem.Checker, FolderItem.FolderData.LocalPath)
+                m_arr = Localization.Helpers.MustHaveHelper.ShareServers.GetShares(ComputerItem.Checker, FolderItem.FolderData.LocalPath)
             End If
             Return m_arr
 
@@ -427,7 +427,7 @@ Public Class FormShareFolder
 
         ' Checks the UNC path built from the server and local path, so a missing folder stops the
         ' load before shares are queried.
-        If myControls.FileControl.DirExists(DirInfo.GetUncPath(UNCProps.RetServer(), UNCProps.RetLocalPath())) Then
+        If Localization.Helpers.FilesHelper.DirExists(DirInfo.GetUncPath(UNCProps.RetServer(), UNCProps.RetLocalPath())) Then
             Return False
         End If
 

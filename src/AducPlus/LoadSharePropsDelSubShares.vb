@@ -66,7 +66,7 @@ Namespace AducPlus
             If myForm.myListView2.Items.Count = 0 Then
                 myFormClass.IsClosed = True
                 Dim myMessage As New MessageAsker(Nothing)
-                myMessage.AskMessageBox(FormNoSubFoldersAreShared(myFormClass.FolderItem.Text), strFrInterfaceInformation)
+                myMessage.AskMessageBox(strFrInterfacesNoSubFoldersAreShared(myFormClass.FolderItem.Text), strFrInterfaceInformation)
                 Return True
             End If
         End Function

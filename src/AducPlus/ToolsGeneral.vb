@@ -225,8 +225,8 @@ Public Class ToolsGeneral
                 If child.GetType Is GetType(myButton) Then
                     ' Cancel and No buttons are recognised by their caption and stay usable
                     ' whatever the licence state.
-                    If Not (child.Text = strFrInterfaceCancel Or child.Text = strFrInterfaceNo) Then
-                        If Lic.IsEnableApp Then
+                    If Not (child.Text = Localization.InterfaceStrings2.strFrInterfaceCancel Or child.Text = Localization.InterfaceStrings2.strFrInterfaceNo) Then
+                        If Localization.Helpers.AppHelper.IsEnableApp Then
                             child.Enabled = True
                         Else
                             child.Enabled = False
@@ -247,8 +247,8 @@ Public Class ToolsGeneral
         ' Only tool forms close the application. Every open domain entry is closed before the main
         ' form.
         If Not sForm.FormType.IsTool Then Exit Sub
-        If DomainSetting.myArrDomains IsNot Nothing Then
-            For Each dRow As AddDomain In DomainSetting.myArrDomains
+        If Localization.Helpers.MustHaveHelper.myArrDomains IsNot Nothing Then
+            For Each dRow As AddDomain In Localization.Helpers.MustHaveHelper.myArrDomains
                 dRow.CloseMe()
             Next
         End If
@@ -507,6 +507,62 @@ Public Class ToolsGeneral
     Public Property HelpStart() As String
 
     Public Property ReleaseDate() As String
+#End Region
+
+#Region " Tool Names "
+    ' Names of the running tool, set by Tool1 to Tool7.
+    Public AdProductName As String
+    Public AdShortName As String
+    Public AdSettingsRoot As String
+    Public AdSettingsKey As String
+    Public AdSettingsBase As String
+    Public AdToolKey As String
+
+    Private Const AtSign As String = "@"
+    Private Const xAducPlus As String = ""
+    Private Const xSettingsRoot As String = "Software"
+    Private Const xSettingsBase As String = "AducPlus"
+    Private Const xRegTitle As String = "Title"
+    Private Const xRegProductName As String = "ProductName"
+    Private Const xRegCopyright As String = "Copyright"
+    Private Const xToolHelpAducUsers As String = "AducPlus users"
+    Private Const xToolNameUser As String = "AducPlus user"
+    Private Const xToolName3Ad As String = "AD Bulk"
+    Private Const xToolName As String = "AducPlus"
+    Private Const xToolName2 As String = "GetACLs"
+    Private Const xToolName3 As String = "AdBulk"
+    Private Const xToolName4 As String = "FindCurrentUser"
+    Private Const xToolName5 As String = "Scanner"
+    Private Const xToolName6 As String = "Helpdesk"
+    Private Const xToolName7 As String = "Print"
+    Private Const xProductTool1 As String = xToolName
+    Private Const xProductTool2 As String = xToolName & " " & xToolName2
+    Private Const xProductTool3 As String = xToolName & " " & xToolName3
+    Private Const xProductTool4 As String = xToolName & " " & xToolName4
+    Private Const xProductTool5 As String = xToolName & " " & xToolName5
+    Private Const xProductTool6 As String = xToolName & " " & xToolName6
+    Private Const xProductTool7 As String = xToolName & " " & xToolName7
+    Private Const xShortTool1 As String = xToolName
+    Private Const xShortTool2 As String = xToolName2
+    Private Const xShortTool3 As String = xToolName3
+    Private Const xShortTool4 As String = xToolName4
+    Private Const xShortTool5 As String = xToolName5
+    Private Const xShortTool6 As String = xToolName6
+    Private Const xShortTool7 As String = xToolName7
+    Private Const xSettingsKeyTool1 As String = xShortTool1
+    Private Const xSettingsKeyTool2 As String = xShortTool2
+    Private Const xSettingsKeyTool3 As String = xShortTool3
+    Private Const xSettingsKeyTool4 As String = xShortTool4
+    Private Const xSettingsKeyTool5 As String = xShortTool5
+    Private Const xSettingsKeyTool6 As String = xShortTool6
+    Private Const xSettingsKeyTool7 As String = xShortTool7
+    Private Const xToolKeyTool1 As String = "Tool1"
+    Private Const xToolKeyTool2 As String = "Tool2"
+    Private Const xToolKeyTool3 As String = "Tool3"
+    Private Const xToolKeyTool4 As String = "Tool4"
+    Private Const xToolKeyTool5 As String = "Tool5"
+    Private Const xToolKeyTool6 As String = "Tool6"
+    Private Const xToolKeyTool7 As String = "Tool7"
 #End Region
 
 End Class

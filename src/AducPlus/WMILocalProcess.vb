@@ -43,7 +43,7 @@ Public Class WMILocalProcess
 
     Private Sub DoGetCommandline(ByVal sManObj As ManagementObject)
         Try
-            sRetString = ObjToString(sManObj.GetPropertyValue(sCommandLine))
+            sRetString = Conversions.ObjToString(sManObj.GetPropertyValue(sCommandLine))
         Catch ex As Exception
             Dim DoEx As New ErrControl(ex)
             DoEx.FormErCon()
@@ -70,17 +70,17 @@ Public Class WMILocalProcess
 
     Public Sub DescendOnCommandLine(ByVal sManObj As ManagementObject)
         Try
-            Dim CheckThreadType As String = ObjToString(sManObj.GetPropertyValue(MessageStrings.MessageText001))
+            Dim CheckThreadType As String = Conversions.ObjToString(sManObj.GetPropertyValue(MessageStrings.MessageText001))
             If Not (CheckThreadType = ProcessNames.RemoteClientAgent) Then Exit Sub
 
             ' Only objects whose MessageText001 property exactly equals RemoteClientAgent reach
             ' this point; that comparison is case-sensitive.
-            Dim sThisName As String = ObjToString(sManObj.GetPropertyValue(MessageStrings.MessageText236)).ToLower(System.Globalization.CultureInfo.CurrentCulture)
+            Dim sThisName As String = Conversions.ObjToString(sManObj.GetPropertyValue(MessageStrings.MessageText236)).ToLower(System.Globalization.CultureInfo.CurrentCulture)
             ' This is a case-insensitive substring match, so "abc" matches "xabcx". A Nothing
             ' sProcessName throws here, the error is reported, and the object is still disposed.
             If Not sThisName.Contains(sProcessName.ToLower(System.Globalization.CultureInfo.CurrentCulture)) Then Exit Sub
             ' When several objects match, the last one wins.
-            sRetInt = ObjToString(sManObj.GetPropertyValue(MessageStrings.MessageText238))
+            sRetInt = Conversions.ObjToString(sManObj.GetPropertyValue(MessageStrings.MessageText238))
         Catch ex As Exception
             Dim DoEx As New ErrControl(ex)
             DoEx.FormErCon()

@@ -146,7 +146,7 @@ Namespace AducPlus
             Try
                 ' A name missing from the object makes the first handler throw and return True, so
                 ' that property is skipped.
-                Dim arrWmiStrings() As String = Split(a_aThreadNode.PropData.WmiString, Delimiters.Wmi)
+                Dim arrWmiStrings() As String = Split(a_aThreadNode.PropData.WmiString, Localization.Separators.iyv)
                 For Each str As String In arrWmiStrings
                     WMIgenericToArrayShort(a_oManagementObject, str)
                 Next

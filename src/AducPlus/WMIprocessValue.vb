@@ -83,12 +83,12 @@ Public Class WMIprocessValue
 
     Private Function DoBool() As Boolean
         If Not sPropData.Type = TypeCode.Boolean Then Exit Function
-        sValue = ObjToBoolean(sManObj.GetPropertyValue(sPropData.PropName)).ToString()
+        sValue = Conversions.ObjToBoolean(sManObj.GetPropertyValue(sPropData.PropName)).ToString()
         Return True
     End Function
 
     Private Sub DoDef()
-        sValue = ObjToString(sManObj.GetPropertyValue(sPropData.PropName))
+        sValue = Conversions.ObjToString(sManObj.GetPropertyValue(sPropData.PropName))
     End Sub
 
 End Class

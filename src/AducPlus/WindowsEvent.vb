@@ -329,8 +329,8 @@ Public Class FormEventOpen
         Finally
             ' Both flags are reset even on error so no setting carries into the next rollback.
             ' This path never sets them, so it runs with both cleared.
-            RollbackFlags.FirstFlag = Nothing
-            RollbackFlags.SecondFlag = Nothing
+            RollbackFlags.BoolEventRollCreated = Nothing
+            RollbackFlags.BoolEventRollEdited = Nothing
         End Try
     End Sub
     Public Sub RollbackFromButton()
@@ -344,8 +344,8 @@ Public Class FormEventOpen
             Next
             ' Both flags are set for a rollback started from the button; the Finally clears them
             ' again.
-            RollbackFlags.FirstFlag = True
-            RollbackFlags.SecondFlag = True
+            RollbackFlags.BoolEventRollCreated = True
+            RollbackFlags.BoolEventRollEdited = True
             Dim rlb As New RollBack(ownerForm)
             rlb.DoRollBack(ownerForm.myTreeView1)
         Catch ex As Exception
@@ -353,8 +353,8 @@ Public Class FormEventOpen
             oerr.FormErCon()
         Finally
 
-            RollbackFlags.FirstFlag = Nothing
-            RollbackFlags.SecondFlag = Nothing
+            RollbackFlags.BoolEventRollCreated = Nothing
+            RollbackFlags.BoolEventRollEdited = Nothing
         End Try
     End Sub
     Public Sub UndoRollbackFromButton()
@@ -368,15 +368,15 @@ Public Class FormEventOpen
                 node.Checked = True
             Next
             ' Undo sets only the first flag, which sets it apart from a button rollback.
-            RollbackFlags.FirstFlag = True
+            RollbackFlags.BoolEventRollCreated = True
             Dim rlb As New RollBack(ownerForm)
             rlb.DoRollBack(ownerForm.myTreeView1)
         Catch ex As Exception
             Dim oerr As New ErrControl(ex)
             oerr.FormErCon()
         Finally
-            RollbackFlags.FirstFlag = Nothing
-            RollbackFlags.SecondFlag = Nothing
+            RollbackFlags.BoolEventRollCreated = Nothing
+            RollbackFlags.BoolEventRollEdited = Nothing
         End Try
     End Sub
 

@@ -170,6 +170,45 @@ Module ExchangeQueryStrings
             End Select
         End Get
     End Property
+
+    ' Condition names of the Exchange query builder, as the directory language names them
+    ' (plain) and as Exchange 2007 and 2010 name them (E2K10E2K7).
+    Friend Const frExchangeQueryNodeRecipientisinaStateorProvince As String = "Ontvanger bevindt zich in een staat of provincie"
+    Friend Const frExchangeQueryNodeRecipientisinaStateorProvinceE2K10E2K7 As String = "Recipient is in a State or Province"
+    Friend Const frExchangeQueryNodeRecipientisinaDepartment As String = "Ontvanger bevindt zich in een afdeling"
+    Friend Const frExchangeQueryNodeRecipientisinaDepartmentE2K10E2K7 As String = "Recipient is in a Department"
+    Friend Const frExchangeQueryNodeRecipientisinaCompany As String = "Ontvanger bevindt zich in een bedrijf"
+    Friend Const frExchangeQueryNodeRecipientisinaCompanyE2K10E2K7 As String = "Recipient is in a Company"
+    Friend Const frExchangeQueryNodeCustomAttribute1equalsValue As String = "Aangepast kenmerk 1 is gelijk aan waarde"
+    Friend Const frExchangeQueryNodeCustomAttribute1equalsValueE2K10E2K7 As String = "Custom Attribute 1 equals Value"
+    Friend Const frExchangeQueryNodeCustomAttribute2equalsValue As String = "Aangepast kenmerk 2 is gelijk aan waarde"
+    Friend Const frExchangeQueryNodeCustomAttribute2equalsValueE2K10E2K7 As String = "Custom Attribute 2 equals Value"
+    Friend Const frExchangeQueryNodeCustomAttribute3equalsValue As String = "Aangepast kenmerk 3 is gelijk aan waarde"
+    Friend Const frExchangeQueryNodeCustomAttribute3equalsValueE2K10E2K7 As String = "Custom Attribute 3 equals Value"
+    Friend Const frExchangeQueryNodeCustomAttribute4equalsValue As String = "Aangepast kenmerk 4 is gelijk aan waarde"
+    Friend Const frExchangeQueryNodeCustomAttribute4equalsValueE2K10E2K7 As String = "Custom Attribute 4 equals Value"
+    Friend Const frExchangeQueryNodeCustomAttribute5equalsValue As String = "Aangepast kenmerk 5 is gelijk aan waarde"
+    Friend Const frExchangeQueryNodeCustomAttribute5equalsValueE2K10E2K7 As String = "Custom Attribute 5 equals Value"
+    Friend Const frExchangeQueryNodeCustomAttribute6equalsValue As String = "Aangepast kenmerk 6 is gelijk aan waarde"
+    Friend Const frExchangeQueryNodeCustomAttribute6equalsValueE2K10E2K7 As String = "Custom Attribute 6 equals Value"
+    Friend Const frExchangeQueryNodeCustomAttribute7equalsValue As String = "Aangepast kenmerk 7 is gelijk aan waarde"
+    Friend Const frExchangeQueryNodeCustomAttribute7equalsValueE2K10E2K7 As String = "Custom Attribute 7 equals Value"
+    Friend Const frExchangeQueryNodeCustomAttribute8equalsValue As String = "Aangepast kenmerk 8 is gelijk aan waarde"
+    Friend Const frExchangeQueryNodeCustomAttribute8equalsValueE2K10E2K7 As String = "Custom Attribute 8 equals Value"
+    Friend Const frExchangeQueryNodeCustomAttribute9equalsValue As String = "Aangepast kenmerk 9 is gelijk aan waarde"
+    Friend Const frExchangeQueryNodeCustomAttribute9equalsValueE2K10E2K7 As String = "Custom Attribute 9 equals Value"
+    Friend Const frExchangeQueryNodeCustomAttribute10equalsValue As String = "Aangepast kenmerk 10 is gelijk aan waarde"
+    Friend Const frExchangeQueryNodeCustomAttribute10equalsValueE2K10E2K7 As String = "Custom Attribute 10 equals Value"
+    Friend Const frExchangeQueryNodeCustomAttribute11equalsValue As String = "Aangepast kenmerk 11 is gelijk aan waarde"
+    Friend Const frExchangeQueryNodeCustomAttribute11equalsValueE2K10E2K7 As String = "Custom Attribute 11 equals Value"
+    Friend Const frExchangeQueryNodeCustomAttribute12equalsValue As String = "Aangepast kenmerk 12 is gelijk aan waarde"
+    Friend Const frExchangeQueryNodeCustomAttribute12equalsValueE2K10E2K7 As String = "Custom Attribute 12 equals Value"
+    Friend Const frExchangeQueryNodeCustomAttribute13equalsValue As String = "Aangepast kenmerk 13 is gelijk aan waarde"
+    Friend Const frExchangeQueryNodeCustomAttribute13equalsValueE2K10E2K7 As String = "Custom Attribute 13 equals Value"
+    Friend Const frExchangeQueryNodeCustomAttribute14equalsValue As String = "Aangepast kenmerk 14 is gelijk aan waarde"
+    Friend Const frExchangeQueryNodeCustomAttribute14equalsValueE2K10E2K7 As String = "Custom Attribute 14 equals Value"
+    Friend Const frExchangeQueryNodeCustomAttribute15equalsValue As String = "Aangepast kenmerk 15 is gelijk aan waarde"
+    Friend Const frExchangeQueryNodeCustomAttribute15equalsValueE2K10E2K7 As String = "Custom Attribute 15 equals Value"
 End Module
 ''' <summary>
 ''' This module uses the same selection rule as ExchangeQueryStrings. It covers the three group
@@ -232,5 +271,19 @@ Module GroupTypeStrings
             End Select
         End Get
     End Property
+
+    ' Group type names, as the directory language names them (plain) and in English (E2K10E2K7).
+    Friend Const frGroupTypeSecurityGroupDomainLocal As String = "Beveiligingsgroep - Lokaal domein"
+    Friend Const frGroupTypeSecurityGroupDomainLocalE2K10E2K7 As String = "Security Group - Domain Local"
+    Friend Const frGroupTypeSecurityGroupGlobal As String = "Beveiligingsgroep - Globaal"
+    Friend Const frGroupTypeSecurityGroupGlobalE2K10E2K7 As String = "Security Group - Global"
+    Friend Const frGroupTypeSecurityGroupUniversal As String = "Beveiligingsgroep - Universeel"
+    Friend Const frGroupTypeSecurityGroupUniversalE2K10E2K7 As String = "Security Group - Universal"
+    Friend Const frGroupTypeDistributionGroupDomainLocal As String = "Distributiegroep - Lokaal domein"
+    Friend Const frGroupTypeDistributionGroupDomainLocalE2K10E2K7 As String = "Distribution Group - Domain Local"
+    Friend Const frGroupTypeDistributionGroupGlobal As String = "Distributiegroep - Globaal"
+    Friend Const frGroupTypeDistributionGroupGlobalE2K10E2K7 As String = "Distribution Group - Global"
+    Friend Const frGroupTypeDistributionGroupUniversal As String = "Distributiegroep - Universeel"
+    Friend Const frGroupTypeDistributionGroupUniversalE2K10E2K7 As String = "Distribution Group - Universal"
 End Module
 End Namespace

@@ -280,5 +280,18 @@ Module MenuStrings
 
 #End Region
 
+    ''' <summary>
+    ''' Caption of the menu that holds the base priority levels above.
+    ''' </summary>
+    Public ReadOnly Property strFrMenuProcessbasePriority() As String
+        Get
+            Select Case Helpers.AppHelper.IsDutchMenus
+                Case True
+                    Return "Basisprioriteit"
+                Case Else
+                    Return "Base priority"
+            End Select
+        End Get
+    End Property
 End Module
 End Namespace

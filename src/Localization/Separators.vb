@@ -10,6 +10,7 @@ Partial Module Separators
     Friend Const AtSign As String = "@"
     Friend Const BackSlash As String = "\"
     Friend Const barre As String = "|"
+    Friend Const chrTab As String = vbTab
     Friend Const CloseBrace As String = "}"
     Friend Const CloseBracket As String = ")"
     Friend Const CmdSeperator As String = "/"
@@ -123,6 +124,7 @@ Partial Module Separators
     Friend Const strADDOLLARtag As String = "$"
     Friend Const strBackslash As String = "\"
     Friend Const strcomma As String = ","
+    Friend Const strCrLf As String = vbCrLf
     Friend Const strDivider As String = "\"
     Friend Const strDomUser As String = "\"
     Friend Const strDot As String = "."
