@@ -521,15 +521,15 @@ Public Class ToolsGeneral
     Private Const AtSign As String = "@"
     Private Const xAducPlus As String = ""
     Private Const xSettingsRoot As String = "Software"
-    Private Const xSettingsBase As String = "AducPlus"
+    Private Const xSettingsBase As String = "ADManage"
     Private Const xRegTitle As String = "Title"
     Private Const xRegProductName As String = "ProductName"
     Private Const xRegCopyright As String = "Copyright"
-    Private Const xToolHelpAducUsers As String = "AducPlus users"
-    Private Const xToolNameUser As String = "AducPlus user"
+    Private Const xToolHelpAducUsers As String = "ADManage users"
+    Private Const xToolNameUser As String = "ADManage user"
     Private Const xToolName3Ad As String = "AD Bulk"
-    Private Const xToolName As String = "AducPlus"
-    Private Const xToolName2 As String = "GetACLs"
+    Private Const xToolName As String = "ADManage"
+    Private Const xToolName2 As String = "ACLScans"
     Private Const xToolName3 As String = "AdBulk"
     Private Const xToolName4 As String = "FindCurrentUser"
     Private Const xToolName5 As String = "Scanner"
@@ -556,13 +556,13 @@ Public Class ToolsGeneral
     Private Const xSettingsKeyTool5 As String = xShortTool5
     Private Const xSettingsKeyTool6 As String = xShortTool6
     Private Const xSettingsKeyTool7 As String = xShortTool7
-    Private Const xToolKeyTool1 As String = "Tool1"
-    Private Const xToolKeyTool2 As String = "Tool2"
-    Private Const xToolKeyTool3 As String = "Tool3"
-    Private Const xToolKeyTool4 As String = "Tool4"
-    Private Const xToolKeyTool5 As String = "Tool5"
-    Private Const xToolKeyTool6 As String = "Tool6"
-    Private Const xToolKeyTool7 As String = "Tool7"
+    Private ReadOnly xToolKeyTool1 As String = Localization.PrimaryStrings.Text001
+    Private ReadOnly xToolKeyTool2 As String = Localization.PrimaryStrings.Text002
+    Private ReadOnly xToolKeyTool3 As String = Localization.PrimaryStrings.Text003
+    Private ReadOnly xToolKeyTool4 As String = Localization.PrimaryStrings.Text004
+    Private ReadOnly xToolKeyTool5 As String = Localization.PrimaryStrings.Text005
+    Private ReadOnly xToolKeyTool6 As String = Localization.PrimaryStrings.Text006
+    Private ReadOnly xToolKeyTool7 As String = Localization.PrimaryStrings.Text007
 #End Region
 
 End Class

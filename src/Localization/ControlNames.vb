@@ -253,7 +253,7 @@ Partial Module ControlNames
     Friend Const prunusad As String = "DisableScanCurrentUsers"
     Friend Const PrwToFl As String = "DisableSavetoFile"
     Friend Const prwtofloo As String = "DisableSaveOutputboxtoFile"
-    Friend Const RegistryKeyPath As String = "Software\AducPlus"
+    Friend Const RegistryKeyPath As String = "Software\ADManage"
     Friend Const regKeyDelimiters As String = "Delimiters"
     Friend Const regKeyDomain As String = "Domain"
     Friend Const regKeyEventEntry As String = "EventViewer"

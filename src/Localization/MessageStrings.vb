@@ -14,7 +14,7 @@ Partial Module MessageStrings
     Friend Const MessageText012 As String = "userPrincipalName"
     Friend Const MessageText013 As String = "displayName"
     Friend Const MessageText014 As String = "displayName"
-    Friend Const MessageText015 As String = "adLocation"
+    Friend Const MessageText015 As String = "adspath"
     Friend Const MessageText016 As String = "cn"
     Friend Const MessageText017 As String = "canonicalName"
     Friend Const MessageText018 As String = "domain"

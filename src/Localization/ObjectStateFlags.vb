@@ -1,9 +1,9 @@
 Namespace Localization
 Partial Module ObjectStateFlags
-    Friend Const AppName As String = "AducPlus"
+    Friend Const AppName As String = "ADManage"
     Friend Const CstrInvalidLicense As String = "Invalid license"
     Friend ReadOnly Property DoubleNewLine As String = vbCrLf & vbCrLf
-    Friend Const EventSource As String = "AducPlus"
+    Friend Const EventSource As String = "ADManage"
     Friend gstrfrnwnm1 As String = String.Empty
     Friend gstrfrnwnm2 As String = String.Empty
     Friend imgGlControl As Image = Nothing
@@ -14,15 +14,15 @@ Partial Module ObjectStateFlags
     Friend Const LaunchArgument As String = "main"
     Friend Const LicenseMarker As String = "AppLicense="
     Friend Const ProductEdition As String = "Standard"
-    Friend Const ProductName As String = "AducPlus"
+    Friend Const ProductName As String = "ADManage"
     Friend Const ProfileIdentifier As String = "IsProfile="
     Friend Const ProfileMarker As String = "IsProfile="
-    Friend Const RegistryRootKey As String = "Software\AducPlus"
-    Friend Const RegKey As String = "Software\AducPlus"
-    Friend Const RegKeyMain As String = "Software\AducPlus"
-    Friend Const RegRemoteListener As String = "Software\AducPlus\RemoteListener"
+    Friend Const RegistryRootKey As String = "Software\ADManage"
+    Friend Const RegKey As String = "Software\ADManage"
+    Friend Const RegKeyMain As String = "Software\ADManage"
+    Friend Const RegRemoteListener As String = "Software\ADManage\RemoteListener"
     Friend Const RegSubKeyDate As String = "InstallDate"
-    Friend Const RegSubkeyLocm As String = "Software\AducPlus\Locm"
+    Friend Const RegSubkeyLocm As String = "Software\ADManage\Locm"
     Friend Const strFrPopularObjTypeDomain As String = " domain"
     Friend Const strLo As String = "ne"
     Friend Const strZero As String = "0"

@@ -1,13 +1,13 @@
 Namespace Localization
 Partial Module PrimaryStrings2
-    Friend Const PrimarySlot01 As String = "PrimarySlot01"
-    Friend Const PrimarySlot02 As String = "PrimarySlot02"
-    Friend Const PrimarySlot03 As String = "PrimarySlot03"
-    Friend Const PrimarySlot04 As String = "PrimarySlot04"
-    Friend Const PrimarySlot05 As String = "PrimarySlot05"
-    Friend Const PrimarySlot06 As String = "PrimarySlot06"
-    Friend Const PrimarySlot07 As String = "PrimarySlot07"
-    Friend Const PrimarySlot08 As String = "PrimarySlot08"
+    Friend Const PrimarySlot01 As String = "SystemRoot"
+    Friend Const PrimarySlot02 As String = "Desktop"
+    Friend Const PrimarySlot03 As String = "Documents and Settings"
+    Friend Const PrimarySlot04 As String = "Recent"
+    Friend Const PrimarySlot05 As String = "Users"
+    Friend Const PrimarySlot06 As String = "Share created by ADManage"
+    Friend Const PrimarySlot07 As String = "<FolderName>"
+    Friend Const PrimarySlot08 As String = "%username%"
 End Module
 
 End Namespace

@@ -15,7 +15,7 @@ Partial Module ProcessNames
     Friend Const InstallWaitCount As Integer = 20
     Friend Const InstallWaitInterval As Integer = 500
     Friend Const MaxThreadCount As Integer = 200
-    Friend Const ProcessName01 As String = "AducPlusRemote"
+    Friend Const ProcessName01 As String = "ADManageRemote"
     Friend Const ProcessName016 As String = "-service "
     Friend Const ProcessName017 As String = "-ports "
     Friend Const ProcessName018 As String = "-users "
@@ -25,13 +25,13 @@ Partial Module ProcessNames
     Friend Const ProcessName022 As String = ".lnk"
     Friend Const ProcessName023 As String = ".zip"
     Friend Const ProcessName024 As String = "_"
-    Friend Const ProcessName03 As String = "\AducPlusRemote.exe"
-    Friend Const ProcessName04 As String = "AducPlusRemote"
-    Friend Const RemoteClientAgent As String = "aducplusremote.exe"
+    Friend Const ProcessName03 As String = "\ADManageRemote.exe"
+    Friend Const ProcessName04 As String = "ADManageRemote"
+    Friend Const RemoteClientAgent As String = "admanageremote.exe"
     Friend Const sAddress As String = "/address:"
     Friend Const sComputer As String = "/computer:"
-    Friend Const ServiceDisplayName As String = "AducPlus Remote Desktop Service"
-    Friend Const ServiceName As String = "AducPlusRemote"
+    Friend Const ServiceDisplayName As String = "ADManage Remote Desktop Service"
+    Friend Const ServiceName As String = "ADManageRemote"
     Friend Const sNotify As String = "/notify:"
     Friend Const sPort As String = "/port:"
     Friend Const sServer As String = "/server:"
@@ -44,7 +44,7 @@ Partial Module ProcessNames
     Friend Const strNotify As String = "NOTIFY"
     Friend Const strNoUser As String = "NOUSER"
     Friend Const strRejected As String = "REJECTED"
-    Friend Const strWmiNameServiceAtMachine As String = "AducPlusRemote"
+    Friend Const strWmiNameServiceAtMachine As String = "ADManageRemote"
     Friend Const strWmiProcessRcpPars As String = "-rcp"
     Friend Const sUser As String = "/user:"
 End Module

@@ -13,7 +13,6 @@ Partial Module RollbackFlags
     Friend BoolEventRollEdited As Boolean = False
     Friend BoolIsLaunched As Boolean = False
     Friend BoolIsStarted As Boolean = False
-    Friend FirstFlag As Object = Nothing
     Friend FormSecondRollBack_bol As Boolean = False
     Friend gblBoolRegisterValue As Boolean = False
     Friend HasNoClueIfLoading As Boolean = False
@@ -21,7 +20,6 @@ Partial Module RollbackFlags
     Friend IsNoLastLogon As Boolean = False
     Friend isPreventDoubleForVMC As Boolean = False
     Friend NoEventLog As Boolean = False
-    Friend SecondFlag As Object = Nothing
 End Module
 
 End Namespace

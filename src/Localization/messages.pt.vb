@@ -1,45 +1,43 @@
 Namespace Localization
     Module StringTableOne2
-        Friend Value As String = "AducPlusD - Módulos de desenvolvimento"
+        ' Name of the font the lists, grids and print-outs are drawn with.
+        Friend Value As String = "Microsoft Sans Serif"
     End Module
 
+    ''' <summary>
+    ''' Names the program hands to WMI, ADSI and the resources: WMI method, parameter and property
+    ''' names, ADSI method and attribute names, ProgIds, a resource key, and the format of a ranged
+    ''' attribute read ({0} attribute, {1} first and {2} last value index).
+    ''' </summary>
     Module StringTableTwo2
-        Friend Text01 As String = "Favor, especifique uma UO para criar o usuário."
-        Friend Text02 As String = "Atualizar Subnets"
-        Friend Text03 As String = "Criar Site"
-        Friend Text04 As String = "E-mail:"
-        Friend Text05 As String = "Erro:"
-        ''' <summary>
-        ''' This has the same text as Text05 but is its own field, so editing one leaves the other
-        ''' unchanged. Text09 and Text10 work the same way.
-        ''' </summary>
-        Friend Text06 As String = "Erro:"
-        Friend Text07 As String = "Funções"
-        Friend Text08 As String = "Registros"
-        Friend Text09 As String = "O usuário não foi criado porque nenhum container foi escolhido."
-        Friend Text10 As String = "O usuário não foi criado porque nenhum container foi escolhido."
-        ''' <summary>
-        ''' The %s marker is not a String.Format placeholder, so String.Format leaves it in place.
-        ''' Whatever shows this text must swap in the name itself.
-        ''' </summary>
-        Friend TextA As String = "'%s' não pôde ser resolvido no contexto."
-        Friend TextB As String = "'E-mail' obrigatório."
-        Friend TextC As String = "'Nome e Sobrenome' obrigatório."
-        Friend TextD As String = "'Login do usuário' obrigatório."
-        Friend TextE As String = "'Login' obrigatório."
-        Friend TextF As String = "'Nome do computador' obrigatório."
-        Friend TextG As String = "(i) Main Configuration"
-        Friend TextH As String = "(i) Passwords 1/2"
-        Friend TextI As String = "(i) Passwords 2/2"
-        Friend TextCapA As String = "Solicitar permissão de administrador"
-        Friend TextCapB As String = "Sites foram atualizadas com sucesso."
-        Friend TextCapC As String = "Sites foi criado com sucesso."
-        Friend TextCapD As String = "Sobrenome:"
-        Friend TextCapE As String = "Sugestões de login"
-        Friend TextCapF As String = "Todos os grupos"
-        Friend TextCapG As String = "Todos os usuários"
+        Friend Text01 As String = "GetSecurityDescriptor"
+        Friend Text02 As String = "Descriptor"
+        Friend Text03 As String = "DACL"
+        Friend Text04 As String = "AccessMask"
+        Friend Text05 As String = "AceFlags"
+        Friend Text06 As String = "AceType"
+        Friend Text07 As String = "Trustee"
+        Friend Text08 As String = "ChangeStartMode"
+        Friend Text09 As String = "Delete"
+        Friend Text10 As String = "StartService"
+        Friend TextA As String = "StopService"
+        Friend TextB As String = "ResumeService"
+        Friend TextC As String = "SetPriority"
+        Friend TextD As String = "GetOwner"
+        Friend TextE As String = "Create"
+        Friend TextF As String = "Add"
+        Friend TextG As String = "sIDHistory"
+        Friend TextH As String = "WScript.Shell"
+        Friend TextI As String = "$this.Icon"
+        Friend TextCapA As String = "PauseService"
+        Friend TextCapB As String = "Terminate"
+        Friend TextCapC As String = "AttachDebugger"
+        Friend TextCapD As String = "GetOwnerSid"
+        Friend TextCapE As String = "Change"
+        Friend TextCapF As String = "Remove"
+        Friend TextCapG As String = "DSUtils.ClonePrincipal"
         Friend TextCapH As String = "Usar assistente avançado"
-        Friend TextCapI As String = "Nome de usuário:"
+        Friend TextCapI As String = "{0};range={1}-{2}"
     End Module
 
     ''' <summary>

@@ -1,0 +1,30 @@
+Namespace AducPlus
+Partial Module HomeDriveLetters
+    Friend Const Letter01 As String = "D:"
+    Friend Const Letter02 As String = "E:"
+    Friend Const Letter03 As String = "F:"
+    Friend Const Letter04 As String = "G:"
+    Friend Const Letter05 As String = "H:"
+    Friend Const Letter06 As String = "I:"
+    Friend Const Letter07 As String = "J:"
+    Friend Const Letter08 As String = "K:"
+    Friend Const Letter09 As String = "L:"
+    Friend Const Letter10 As String = "M:"
+    Friend Const Letter11 As String = "N:"
+    Friend Const Letter12 As String = "O:"
+    Friend Const Letter13 As String = "P:"
+    Friend Const Letter14 As String = "Q:"
+    Friend Const Letter15 As String = "R:"
+    Friend Const Letter16 As String = "S:"
+    Friend Const Letter17 As String = "T:"
+    Friend Const Letter18 As String = "U:"
+    Friend Const Letter19 As String = "V:"
+    Friend Const Letter20 As String = "W:"
+    Friend Const Letter21 As String = "X:"
+    Friend Const strBrowseFirstAvailableBracket As String = "(First available)"
+    Friend Const strBrowseLastAvailableBracket As String = "(Last available)"
+    Friend Const strChar As String = "H:"
+    Friend Const strHomeDrive As String = "H:"
+End Module
+
+End Namespace

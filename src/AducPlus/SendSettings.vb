@@ -1,0 +1,6 @@
+Namespace AducPlus
+Partial Module SendSettings
+    Friend bgSendError As Boolean
+End Module
+
+End Namespace

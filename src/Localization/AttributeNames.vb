@@ -1,5 +1,0 @@
-Namespace Localization
-Partial Module AttributeNames
-End Module
-
-End Namespace

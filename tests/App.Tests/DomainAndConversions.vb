@@ -1,0 +1,66 @@
+Imports AducPlus
+Imports Localization
+
+''' <summary>
+''' What MustHave gathers at start from the logon and the ActiveDirectory layer (J01), the schema
+''' lists (J17), and the value conversions attribute display rests on (SIDs for J25, GUIDs for J40,
+''' large-integer dates for J34).
+''' </summary>
+Public Class DomainAndConversionTests
+
+    <Fact>
+    Public Sub J01_LogonDomainIsResolved()
+        Dim m As MustHave = Helpers.MustHaveHelper
+        Dim dns As String = Environment.GetEnvironmentVariable("ADSTUB_DOMAIN")
+        Assert.Equal(dns, m.UserDnsDomain, ignoreCase:=True)
+        Assert.Equal(dns, m.CurrentDomainName, ignoreCase:=True)
+        Assert.Equal(Environment.GetEnvironmentVariable("USERDOMAIN"), m.UserDomainName)
+        Assert.Equal(Environment.MachineName, m.Computer)
+        Assert.True(m.IsTool)
+    End Sub
+
+    <Fact>
+    Public Sub J17_SchemaListsAttributesAndClasses()
+        Dim attrs = Helpers.MustHaveHelper.SchemaAttributes.Cast(Of AddSchema)().ToList()
+        Dim sam = attrs.Single(Function(a) a.Name = "sAMAccountName")
+        Assert.True(sam.IsSingleValued)
+        Assert.False(attrs.Single(Function(a) a.Name = "member").IsSingleValued)
+        Assert.True(Guid.TryParse(sam.Guid, Nothing))
+
+        Dim user = Helpers.MustHaveHelper.SchemaClasses.Cast(Of AddSchema)().Single(Function(c) c.Name = "user")
+        Assert.Equal("organizationalPerson", user.SubclassOf)
+    End Sub
+
+    <Fact>
+    Public Sub SidBytesBecomeSidText()
+        Dim c As New Conversions()
+        Dim sid As New Security.Principal.SecurityIdentifier("S-1-5-21-1004336348-1177238915-682003330-512")
+        Dim b(sid.BinaryLength - 1) As Byte
+        sid.GetBinaryForm(b, 0)
+        Assert.Equal("S-1-5-21-1004336348-1177238915-682003330-512", c.ConvertToOctetString(b))
+        ' Bytes that are no SID give an empty text, not an error.
+        Assert.Equal(String.Empty, c.ConvertToOctetString(New Byte() {9, 9}))
+    End Sub
+
+    <Fact>
+    Public Sub HexGuidGetsItsByteOrderAndHyphens()
+        Dim c As New Conversions()
+        Assert.Equal("33221100-5544-7766-8899-AABBCCDDEEFF", c.ConvertHexToStrGuid("00112233445566778899AABBCCDDEEFF"))
+        Dim g As Guid = Guid.NewGuid()
+        Dim hex As String = String.Concat(g.ToByteArray().Select(Function(x) x.ToString("X2")))
+        Assert.Equal(g.ToString().ToUpperInvariant(), c.ConvertHexToStrGuid(hex).ToUpperInvariant())
+    End Sub
+
+    <Fact>
+    Public Sub LargeIntegerDatesRoundTripAndNeverStaysNever()
+        Dim c As New Conversions()
+        Dim d As New DateTime(2024, 3, 5, 14, 30, 0, DateTimeKind.Local)
+        Dim li As Long = c.ConvertToInt64(d)
+        Assert.Equal(d.ToFileTime(), li)
+        Assert.Equal(d.ToString(), c.ConvertToDateTime(li))
+        Dim never As String = c.ConvertToDateTime(0)
+        Assert.Equal(never, c.ConvertToDateTime(Long.MaxValue))
+        Assert.NotEqual(d.ToString(), never)
+    End Sub
+
+End Class

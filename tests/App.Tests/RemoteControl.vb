@@ -1,0 +1,83 @@
+Imports AducPlus
+Imports Localization
+
+''' <summary>
+''' The remote-control protocol's own encryption and message routing (J72, J75), and the random
+''' local administrator values (J61).
+''' </summary>
+Public Class RemoteControlTests
+
+    ''' <summary>
+    ''' The viewer sends its public key in a SendData; the agent encrypts a line with that key only;
+    ''' the viewer's private key reads it back.
+    ''' </summary>
+    <Fact>
+    Public Sub J72_LineTravelsUnderTheViewersPublicKey()
+        Dim viewer As New Asymmetric()
+        Dim keyMsg As New SendData(False, False, True, False)
+        keyMsg.PublicKey(viewer)
+        Assert.True(keyMsg.IsPublicKey)
+
+        Dim agent As New Asymmetric(keyMsg.ByteArray)
+        Dim lineMsg As New SendData("session line 42", True)
+        lineMsg.Encrypt(agent)
+        Assert.Null(lineMsg.InputString)
+        Assert.Equal("session line 42", viewer.DecryptToString(lineMsg.ByteArray))
+        ' The agent holds the public half only: it cannot read what it sent.
+        Assert.ThrowsAny(Of Exception)(Function() agent.Decrypt(lineMsg.ByteArray))
+    End Sub
+
+    ''' <summary>The agent's command line is encrypted and read back with the program's own key.</summary>
+    <Fact>
+    Public Sub J75_AgentCommandLineRoundTrip()
+        Dim line As String = ProcessNames.ProcessName017 & "5901,5902,5903" & ProcessNames.ProcessName021 & "True"
+        Dim enc As String = Helpers.MustHaveHelper.RCPenc.Encrypt(line)
+        Assert.NotEqual(line, enc)
+        Assert.Equal(line, Helpers.MustHaveHelper.RCPenc.Decrypt(enc))
+
+        Dim other As New Symmetric(New String("k"c, 32), Labels.Label025)
+        Dim read As String = Nothing
+        Try
+            read = other.Decrypt(enc)
+        Catch ex As Security.Cryptography.CryptographicException
+        End Try
+        Assert.NotEqual(line, read)
+    End Sub
+
+    <Fact>
+    Public Sub SymmetricKeyOfWrongLengthFailsOnFirstUse()
+        Dim bad As New Symmetric("short", Labels.Label025)
+        Assert.ThrowsAny(Of Exception)(Function() bad.Encrypt("x"))
+    End Sub
+
+    ''' <summary>Which port a message goes over follows from its kind.</summary>
+    <Fact>
+    Public Sub MessagesAreRoutedByKind()
+        Dim service As New SendData("connect", True, False, False, False)
+        Assert.True(service.IsPort1Only)
+        Assert.True(service.IsString)
+
+        Dim mouse As New SendData(10, 20)
+        Assert.True(mouse.IsPort3Only)
+        Assert.False(mouse.IsPort1Only)
+
+        Dim close As New SendData(True, False, False, False)
+        Assert.True(close.IsType)
+        Assert.False(close.IsPort3Only)
+    End Sub
+
+    ''' <summary>Random local administrator password (with specials) and name (letters and digits).</summary>
+    <Fact>
+    Public Sub J61_RandomAdministratorPasswordAndName()
+        Dim pw As String = RKey.Generate(20, True)
+        Assert.Equal(20, pw.Length)
+        Dim all As String = Labels.Digits & Labels.LowerLetters & Labels.UpperLetters & Labels.SpecialChars
+        Assert.All(pw.ToCharArray(), Sub(c) Assert.True(all.IndexOf(c) >= 0))
+
+        Dim name As String = RKey.Generate(10, False)
+        Assert.Equal(10, name.Length)
+        Assert.All(name.ToCharArray(), Sub(c) Assert.True(Labels.SpecialChars.IndexOf(c) < 0))
+        Assert.Equal(String.Empty, RKey.Generate(0, True))
+    End Sub
+
+End Class

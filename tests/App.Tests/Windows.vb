@@ -1,0 +1,222 @@
+Imports AducPlus
+Imports Localization
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Window dispatch as the program joins it: the tool window is built from its key, and every other
+''' window is opened from it the way MenuRedirect.LoadTheForm does, New FormSecond(asking).BuildForm(key).
+''' Each test checks the kind the key gives and the controller its BuildForm handler creates.
+''' </summary>
+Public Class WindowTests
+
+    Private Shared mTool As FormSecond
+
+    ''' <summary>The Aduc tool window, built once as the start of the program builds it (J01).</summary>
+    Friend Shared ReadOnly Property Tool As FormSecond
+        Get
+            If mTool Is Nothing Then
+                mTool = New FormSecond()
+                mTool.BuildForm(PrimaryStrings.Text001)
+            End If
+            Return mTool
+        End Get
+    End Property
+
+    Private Shared Function Open(ByVal sKey As String) As FormSecond
+        Dim f As New FormSecond(Tool)
+        f.BuildForm(sKey)
+        Return f
+    End Function
+
+    Private Shared Sub Done(ByVal f As FormSecond)
+        f.Close()
+        f.Dispose()
+        Tool.Enabled = True
+    End Sub
+
+    <Fact>
+    Public Sub J01_ToolWindowGetsItsRoot()
+        Assert.True(Tool.FormType.TypeIsToolAduc)
+        Assert.True(Tool.FormType.IsTool)
+        Assert.NotNull(Tool.FormRoot)
+        Assert.NotNull(Tool.myListView1)
+    End Sub
+
+    <Fact>
+    Public Sub J02_ConnectToDomainOpensConnectDialog()
+        Dim f = Open(PrimaryStrings.Text091)
+        Assert.True(f.FormType.TypeIsEnterAndConToDomain)
+        Assert.NotNull(f.FormConnect)
+        Done(f)
+    End Sub
+
+    <Fact>
+    Public Sub J04_AddColumnsOpensColumnPicker()
+        Dim f = Open(PrimaryStrings.Text195)
+        Assert.True(f.FormType.TypeIsColumnsAndAddColumns)
+        Assert.NotNull(f.FormColumns)
+        Done(f)
+    End Sub
+
+    <Fact>
+    Public Sub J05_FindButtonOpensSearch()
+        Dim f = Open(PrimaryStrings.Text296)
+        Assert.True(f.FormType.TypeIsSearchAdAndToolstrip)
+        Assert.True(f.FormType.IsSearchAd)
+        Assert.NotNull(f.FormAdSearch)
+        Done(f)
+    End Sub
+
+    <Fact>
+    Public Sub J23_CompareEffectiveMembersOpensCompare()
+        Dim f = Open(PrimaryStrings.Text320)
+        Assert.True(f.FormType.TypeIsCompareAndEffMembers)
+        Assert.NotNull(f.FormCompare)
+        Done(f)
+    End Sub
+
+    <Fact>
+    Public Sub J24_DrawMembershipsAsksTheObject()
+        Dim f = Open(PrimaryStrings.Text310)
+        Assert.True(f.FormType.IsEnterAndDraw)
+        Assert.NotNull(f.FormEnterDraw)
+        Done(f)
+    End Sub
+
+    <Fact>
+    Public Sub J43_RemoteFileSystemAsksTheComputer()
+        Dim f = Open(PrimaryStrings.Text086)
+        Assert.True(f.FormType.TypeIsEnterAndConnectToRemoteFileSystem)
+        Assert.NotNull(f.FormConnect)
+        Done(f)
+    End Sub
+
+    <Fact>
+    Public Sub J48_RemoteUsersAndGroupsAsksTheComputer()
+        Dim f = Open(PrimaryStrings.Text187)
+        Assert.True(f.FormType.TypeIsEnterAndusersandgroups)
+        Assert.NotNull(f.FormConnect)
+        Done(f)
+    End Sub
+
+    <Fact>
+    Public Sub J50_ServicesAsksTheComputer()
+        Dim f = Open(PrimaryStrings.Text184)
+        Assert.True(f.FormType.TypeIsEnterAndWin32_Service)
+        Assert.NotNull(f.FormConnect)
+        Done(f)
+    End Sub
+
+    <Fact>
+    Public Sub J51_ProcessesAsksTheComputer()
+        Dim f = Open(PrimaryStrings.Text185)
+        Assert.True(f.FormType.TypeIsEnterAndWin32_Process)
+        Assert.NotNull(f.FormConnect)
+        Done(f)
+    End Sub
+
+    <Fact>
+    Public Sub J52_UsersAndPrintersAsksTheComputer()
+        Dim f = Open(PrimaryStrings.Text143)
+        Assert.True(f.FormType.TypeIsEnterAndPrinters)
+        Assert.NotNull(f.FormConnect)
+        Done(f)
+    End Sub
+
+    <Fact>
+    Public Sub J53_AddPrinterToUserAsksTheComputer()
+        Dim f = Open(PrimaryStrings.Text139)
+        Assert.True(f.FormType.TypeIsEnterAndPrintersAddOnly)
+        Assert.NotNull(f.FormConnect)
+        Done(f)
+    End Sub
+
+    <Fact>
+    Public Sub J62_WmiCredentialsWindow()
+        Dim f = Open(PrimaryStrings.Text094)
+        Assert.True(f.FormType.TypeIsEnterAndWmiCreds)
+        Assert.NotNull(f.FormWmiCreds)
+        Done(f)
+    End Sub
+
+    <Fact>
+    Public Sub J64_EventViewerWindow()
+        Dim f = Open(PrimaryStrings.Text167)
+        Assert.True(f.FormType.TypeIsEventviewerAndAll)
+        Assert.NotNull(f.FormEventViewer)
+        Done(f)
+    End Sub
+
+    <Fact>
+    Public Sub J66_ClearAndMergeEventLogsWindows()
+        Dim c = Open(PrimaryStrings.Text168)
+        Assert.True(c.FormType.TypeIsEventViewerAndClear)
+        Assert.NotNull(c.FormEventEnter)
+        Done(c)
+        Dim m = Open(PrimaryStrings.Text170)
+        Assert.True(m.FormType.TypeIsEventViewerAndMerge)
+        Assert.NotNull(m.FormEventEnter)
+        Done(m)
+    End Sub
+
+    <Fact>
+    Public Sub J72_RemoteDesktopStartWindow()
+        Dim f = Open(PrimaryStrings.Text317)
+        Assert.True(f.FormType.TypeIsStartAndRemoteDesktop)
+        Assert.NotNull(f.FormRemoteDesktopStart)
+        Done(f)
+    End Sub
+
+    <Fact>
+    Public Sub J73_DistributeServicesWindow()
+        Dim f = Open(PrimaryStrings.Text328)
+        Assert.True(f.FormType.TypeIsRemoteDesktopAndDistributeServices)
+        Assert.NotNull(f.FormRemoteDesktopDistribute)
+        Done(f)
+    End Sub
+
+    <Fact>
+    Public Sub J76_SettingsWindow()
+        Dim f = Open(PrimaryStrings.Text166)
+        Assert.True(f.FormType.TypeIsSettingsAndSettings)
+        Assert.NotNull(f.FormSettings)
+        Done(f)
+    End Sub
+
+    <Fact>
+    Public Sub J77_CreateProfileWindow()
+        Dim f = Open(PrimaryStrings.Text130)
+        Assert.True(f.FormType.TypeIsProfileAndCreate)
+        Assert.NotNull(f.FormProfile)
+        Done(f)
+    End Sub
+
+    <Fact>
+    Public Sub J78_LicenceWindow()
+        Dim f = Open(PrimaryStrings.Text133)
+        Assert.True(f.FormType.TypeIsLicenseAndEnter)
+        Assert.NotNull(f.FormLicense)
+        Done(f)
+    End Sub
+
+    <Fact>
+    Public Sub J79_HelpWindow()
+        Dim f = Open(PrimaryStrings.Text106)
+        Assert.True(f.FormType.TypeIsHelpAndOpenHelp)
+        Assert.NotNull(f.FormHelp)
+        Done(f)
+    End Sub
+
+    ''' <summary>A key that names no window gives a window of no kind: no handler runs.</summary>
+    <Fact>
+    Public Sub UnknownKeyBuildsNoController()
+        Dim t As New BuildType("no such window")
+        Assert.False(t.IsTool)
+        Assert.False(t.IsSearchAd)
+        Assert.False(t.TypeIsSettingsAndSettings)
+        Dim e As New BuildType(Nothing)
+        Assert.False(e.IsTool)
+    End Sub
+
+End Class
