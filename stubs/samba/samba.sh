@@ -22,8 +22,8 @@ APPUSER=${ADSTUB_USER:-appadmin}
 APPPASS=${ADSTUB_PASSWORD:-'App!Stub.Pass1'}
 # The attribute of the profile group that holds the program's profile lines, and those lines
 # (a profile marker and one setting; no licence).
-PROFILE_ATTR=info
-PROFILE_DATA="Profile=True"
+PROFILE_ATTR=extensionName
+PROFILE_DATA="IsProfile=True"
 CONF="$DIR/etc/smb.conf"
 PIDFILE="$DIR/samba.pid"
 

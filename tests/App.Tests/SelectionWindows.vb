@@ -175,4 +175,120 @@ Public Class SelectionWindowTests
         Done(f)
     End Sub
 
+    ''' <summary>Opens sKey on sRdns and checks the kind and the controller its handler creates.</summary>
+    Private Shared Sub Check(ByVal sKey As String, ByVal sRdns As String, ByVal sKind As Func(Of BuildType, Boolean), ByVal sController As Func(Of FormSecond, Object))
+        Dim f = OpenOn(sKey, sRdns)
+        Assert.True(sKind(f.FormType))
+        Assert.NotNull(sController(f))
+        Done(f)
+    End Sub
+
+    <Fact> Public Sub J08_CreateUserWindow()
+        Check(PrimaryStrings.Text076, "OU=Staff,OU=Company", Function(t) t.TypeIsPropertiesAdAndCreateUser AndAlso t.IsAdCreate, Function(f) f.FormPropertiesAD)
+    End Sub
+    <Fact> Public Sub J16_DeletedObjectsList()
+        Check(PrimaryStrings.Text085, "OU=Company", Function(t) t.TypeIsListAllAndDelObject, Function(f) f.FormListAll)
+    End Sub
+    <Fact> Public Sub J21_EffectiveMembershipsList()
+        Check(PrimaryStrings.Text118, UserRdns, Function(t) t.IsEffectiveMemOf, Function(f) f.FormListAll)
+    End Sub
+    <Fact> Public Sub J22_EffectiveMembersList()
+        Check(PrimaryStrings.Text124, GroupRdns, Function(t) t.IsEffectiveMem, Function(f) f.FormListAll)
+    End Sub
+    <Fact> Public Sub J26_SidHistoryWindow()
+        Check(PrimaryStrings.Text230, UserRdns, Function(t) t.TypeIsSidHistoryAndSidHistory, Function(f) f.FormSidHistory)
+    End Sub
+    <Fact> Public Sub J29_LoadUserToBulk()
+        Check(PrimaryStrings.Text024, UserRdns, Function(t) t.TypeIsBulkModifyAndUserObject, Function(f) f.FormBulk)
+    End Sub
+    <Fact> Public Sub J30_FindAndReplaceWindow()
+        Check(PrimaryStrings.Text156, "OU=Company", Function(t) t.IsFindAndReplace, Function(f) f.FormFindAndReplace)
+    End Sub
+    <Fact> Public Sub J32_ListAllUsers()
+        Check(PrimaryStrings.Text049, "OU=Company", Function(t) t.IsAll, Function(f) f.FormFilterAdAll)
+    End Sub
+    <Fact> Public Sub J33_ListOnAttribute()
+        Check(PrimaryStrings.Text155, "OU=Company", Function(t) t.IsCrissCross, Function(f) f.FormFilterAdCrissCross)
+    End Sub
+    <Fact> Public Sub J34_LastLogons()
+        Check(PrimaryStrings.Text045, "OU=Company", Function(t) t.IsLastLogon, Function(f) f.FormFilterAdLastLogons)
+    End Sub
+    <Fact> Public Sub J35_ObsoleteUsers()
+        Check(PrimaryStrings.Text061, "OU=Company", Function(t) t.IsFilterOnObsolete, Function(f) f.FormFilterOnObsolete)
+    End Sub
+    <Fact> Public Sub J36_DisabledUsers()
+        Check(PrimaryStrings.Text065, "OU=Company", Function(t) t.IsDisabled, Function(f) f.FormFilterDisabled)
+    End Sub
+    <Fact> Public Sub J37_EmptyGroups()
+        Check(PrimaryStrings.Text150, "OU=Company", Function(t) t.IsEmpty, Function(f) f.FormFilterAdEmptyGroups)
+    End Sub
+    <Fact> Public Sub J38_ListServers()
+        Check(PrimaryStrings.Text140, "OU=Company", Function(t) t.TypeIsListAllAndList, Function(f) f.FormListAll)
+    End Sub
+    <Fact> Public Sub J39_HomeDirectoryProps()
+        Check(PrimaryStrings.Text338, "OU=Staff,OU=Company", Function(t) t.TypeIsFileSystemAndSharingListHomeProps, Function(f) f.FormListAdFolderProps)
+    End Sub
+    <Fact> Public Sub J44_ShareFolderWindow()
+        Check(PrimaryStrings.Text343, UserRdns, Function(t) t.IsShare, Function(f) f.FormShareFolder)
+    End Sub
+    <Fact> Public Sub J47_ObsoleteHomeDirectories()
+        Check(PrimaryStrings.Text177, "CN=WS001,OU=Workstations,OU=Company", Function(t) t.TypeIsFolderAndObsoleteHomes, Function(f) f.FormObsoleteDirectories)
+    End Sub
+    <Fact> Public Sub J54_ComputerInformationScan()
+        Check(PrimaryStrings.Text031, "OU=Workstations,OU=Company", Function(t) t.IsComputerInfo, Function(f) f.FormComputerInfo)
+    End Sub
+    <Fact> Public Sub J55_PingComputers()
+        Check(PrimaryStrings.Text032, "OU=Workstations,OU=Company", Function(t) t.IsShut, Function(f) f.FormComputerShut)
+    End Sub
+    <Fact> Public Sub J56_SendDesktopMessage()
+        Check(PrimaryStrings.Text071, "OU=Workstations,OU=Company", Function(t) t.TypeIsThreadedAndSendDesktopMessage, Function(f) f.FormSendDesktopMessage)
+    End Sub
+    <Fact> Public Sub J57_FindWhereUserIsLoggedOn()
+        Check(PrimaryStrings.Text029, "OU=Workstations,OU=Company", Function(t) t.TypeIsThreadedAndCurrentUser, Function(f) f.FormFindCurrentUser)
+    End Sub
+    <Fact> Public Sub J58_CurrentUsersOfComputers()
+        Check(PrimaryStrings.Text030, "OU=Workstations,OU=Company", Function(t) t.TypeIsThreadedAndCurUsers, Function(f) f.FormCurrentUsers)
+    End Sub
+    <Fact> Public Sub J59_ScanForLocalGroup()
+        Check(PrimaryStrings.Text037, "OU=Workstations,OU=Company", Function(t) t.IsScanLocal, Function(f) f.FormFilterRemote)
+    End Sub
+    <Fact> Public Sub J60_ScanForService()
+        Check(PrimaryStrings.Text151, "OU=Workstations,OU=Company", Function(t) t.IsScanWmi, Function(f) f.FormScanRemote)
+    End Sub
+    <Fact> Public Sub J61_SetLocalAdministratorPassword()
+        Check(PrimaryStrings.Text153, "OU=Workstations,OU=Company", Function(t) t.IsRemoteCreds, Function(f) f.FormRemoteCreds)
+    End Sub
+    <Fact> Public Sub J69_CreateMailboxWindow()
+        Check(PrimaryStrings.Text099, UserRdns, Function(t) t.TypeIsExchangeAndCreateFromMenu, Function(f) f.FormExchange)
+    End Sub
+
+    <Fact> Public Sub J45_ShareSubfoldersWindow()
+        Check(PrimaryStrings.Text348, "CN=WS001,OU=Workstations,OU=Company", Function(t) t.TypeIsFileSystemAndSharingShareSubs, Function(f) f.FormShareProps)
+    End Sub
+    <Fact> Public Sub J46_ChangeHomeShareOfManyUsers()
+        Check(PrimaryStrings.Text346, "OU=Staff,OU=Company", Function(t) t.TypeIsFileSystemAndSharingChangeMultipleHomeShare, Function(f) f.FormShareProps)
+    End Sub
+    <Fact> Public Sub J70_DeleteMailboxAsksFirst()
+        Check(PrimaryStrings.Text100, UserRdns, Function(t) t.TypeIsExchangeAndDeleteFromMenu AndAlso Not t.IsAdCreate, Function(f) f.InheritedItem)
+    End Sub
+    <Fact> Public Sub J71_CreateDynamicDistributionList()
+        Check(PrimaryStrings.Text081, "OU=Company", Function(t) t.TypeIsPropertiesAdAndCreateDynamicDisList AndAlso t.IsAdCreate, Function(f) f.FormPropertiesAD)
+    End Sub
+
+    <Fact> Public Sub J41_FolderPermissionsWindow()
+        Dim dir As IO.DirectoryInfo = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "apptests-acl"))
+        ListCaches.Cache3.Clear()
+        ListCaches.Cache3.Add(New myListViewItem(dir))
+        Try
+            Dim f As New FormSecond(WindowTests.Tool)
+            f.BuildForm(PrimaryStrings.Text164)
+            Assert.True(f.FormType.TypeIsFsSecAndChange)
+            Assert.NotNull(f.FormFsSecurity)
+            Done(f)
+        Finally
+            ListCaches.Cache3.Clear()
+            dir.Delete()
+        End Try
+    End Sub
+
 End Class
