@@ -659,6 +659,15 @@ Partial Public Class EventViewer
     End Sub
 
     ''' <summary>
+    ''' Adds one subitem per column the item does not have yet, read from its event entry.
+    ''' </summary>
+    Public Sub DoAddSubitems(ByVal slItem As myListViewItem)
+        For a As Integer = slItem.SubItems.Count To mArrProps.Count - 1
+            slItem.SubItems.Add(New mySubItem(CStr(ReturnEventProp(CType(mArrProps(a), AddProp), slItem.EventEntry))))
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Every column must be a myListViewColumnHeader. Otherwise the cast in the loop throws, and
     ''' only the columns before it are kept.
     ''' </summary>
