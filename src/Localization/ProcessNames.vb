@@ -3,38 +3,38 @@ Partial Module ProcessNames
     Friend ArrList As New ArrayList
     Friend Const DeleteWaitCount As Integer = 20
     Friend Const DeleteWaitInterval As Integer = 500
-    Friend ReadOnly HeaderEncryption As Byte() = {160, 4}
-    Friend ReadOnly HeaderFileSystem As Byte() = {160, 8}
-    Friend ReadOnly HeaderImage As Byte() = {160, 2}
-    Friend ReadOnly HeaderKey As Byte() = {160, 5}
-    Friend ReadOnly HeaderMouse As Byte() = {160, 3}
-    Friend ReadOnly HeaderMouseMove As Byte() = {160, 1}
-    Friend ReadOnly HeaderPublicKey As Byte() = {160, 9}
-    Friend ReadOnly HeaderString As Byte() = {160, 6}
-    Friend ReadOnly HeaderType As Byte() = {160, 7}
+    Friend ReadOnly HeaderEncryption As Byte() = {160, 255, 0, 171, 205, 239, 4, 160}
+    Friend ReadOnly HeaderFileSystem As Byte() = {160, 255, 0, 171, 205, 239, 8, 160}
+    Friend ReadOnly HeaderImage As Byte() = {160, 255, 0, 171, 205, 239, 2, 160}
+    Friend ReadOnly HeaderKey As Byte() = {160, 255, 0, 171, 205, 239, 5, 160}
+    Friend ReadOnly HeaderMouse As Byte() = {160, 255, 0, 171, 205, 239, 3, 160}
+    Friend ReadOnly HeaderMouseMove As Byte() = {160, 255, 0, 171, 205, 239, 1, 160}
+    Friend ReadOnly HeaderPublicKey As Byte() = {160, 255, 0, 171, 205, 239, 9, 160}
+    Friend ReadOnly HeaderString As Byte() = {160, 255, 0, 171, 205, 239, 6, 160}
+    Friend ReadOnly HeaderType As Byte() = {160, 255, 0, 171, 205, 239, 7, 160}
     Friend Const InstallWaitCount As Integer = 20
     Friend Const InstallWaitInterval As Integer = 500
     Friend Const MaxThreadCount As Integer = 200
     Friend Const ProcessName01 As String = "ADManageRemote"
-    Friend Const ProcessName016 As String = "-service "
-    Friend Const ProcessName017 As String = "-ports "
-    Friend Const ProcessName018 As String = "-users "
-    Friend Const ProcessName019 As String = "-computers "
-    Friend Const ProcessName020 As String = "-subnets "
-    Friend Const ProcessName021 As String = "-notify "
+    Friend Const ProcessName016 As String = sServer
+    Friend Const ProcessName017 As String = " " & sPort
+    Friend Const ProcessName018 As String = " " & sUser
+    Friend Const ProcessName019 As String = " " & sComputer
+    Friend Const ProcessName020 As String = " " & sAddress
+    Friend Const ProcessName021 As String = " " & sNotify
     Friend Const ProcessName022 As String = ".lnk"
     Friend Const ProcessName023 As String = ".zip"
     Friend Const ProcessName024 As String = "_"
     Friend Const ProcessName03 As String = "\ADManageRemote.exe"
     Friend Const ProcessName04 As String = "ADManageRemote"
     Friend Const RemoteClientAgent As String = "admanageremote.exe"
-    Friend Const sAddress As String = "/address:"
-    Friend Const sComputer As String = "/computer:"
+    Friend Const sAddress As String = "/ADDRESS:"
+    Friend Const sComputer As String = "/COMPUTER:"
     Friend Const ServiceDisplayName As String = "ADManage Remote Desktop Service"
     Friend Const ServiceName As String = "ADManageRemote"
-    Friend Const sNotify As String = "/notify:"
-    Friend Const sPort As String = "/port:"
-    Friend Const sServer As String = "/server:"
+    Friend Const sNotify As String = "/NOTIFY:"
+    Friend Const sPort As String = "/PORT:"
+    Friend Const sServer As String = "/SERVER:"
     Friend Const strAllowed As String = "ALLOWED"
     Friend Const strCropToSize As String = "CROPTOSIZE"
     Friend Const strFullScreen As String = "FULLSCREEN"
@@ -46,7 +46,7 @@ Partial Module ProcessNames
     Friend Const strRejected As String = "REJECTED"
     Friend Const strWmiNameServiceAtMachine As String = "ADManageRemote"
     Friend Const strWmiProcessRcpPars As String = "-rcp"
-    Friend Const sUser As String = "/user:"
+    Friend Const sUser As String = "/USER:"
 End Module
 
 End Namespace
