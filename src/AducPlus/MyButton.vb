@@ -10,12 +10,14 @@ Public Class myButton
     ''' Created in the constructor and bound to this button.
     ''' </summary>
     Public ControlBuilder As BuildControl
+    Public FScs As BuildControl
     ''' <summary>
     ''' Backing field for Form, filled lazily from FindForm or by the setter.
     ''' </summary>
     Private mForm As FormSecond
     Public Sub New()
         ControlBuilder = New BuildControl(Me)
+        FScs = ControlBuilder
     End Sub
     ''' <summary>
     ''' Routing depends on Text being equal to a localized string. Changing a caption or its

@@ -8,6 +8,7 @@ Namespace AducPlus
 Public Class myDrawDesktop
 
     Public FScs As New BuildControl(Me)
+    Public Builder As BuildControl = FScs
     Public EventPaint As New DrawDesktopPaint(Me)
 
     Public Image As Image

@@ -10,12 +10,14 @@ Public Class myComboBox
     Inherits ComboBox
 
     Public ControlBuilder As BuildControl
+    Public FScs As BuildControl
     Private myForm As FormSecond
     Private TTip As ToolTip
     Private ElemOk As String
 
     Public Sub New()
         ControlBuilder = New BuildControl(Me)
+        FScs = ControlBuilder
         TTip = New ToolTip
         ' DropDownList limits the value to listed items, which lets the steps below cast
         ' SelectedItem to the item type they expect.

@@ -7,6 +7,8 @@ Public Class myGroupBox
     Inherits GroupBox
 
     Public FScs As New BuildControl(Me)
+    Public ControlBuilder As BuildControl = FScs
+    Public Builder As BuildControl = FScs
     Private myForm_ As FormSecond
 
     Public Sub New()

@@ -3,6 +3,8 @@ Public Class myListBox
     Inherits ListBox
 
     Public FScs As New BuildControl(Me)
+    Public ControlBuilder As BuildControl = FScs
+    Public Builder As BuildControl = FScs
     Private myForm_ As FormSecond
 
     Public Sub New()

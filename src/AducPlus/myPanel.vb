@@ -7,6 +7,7 @@ Public Class myPanel : Inherits Panel
     Private Const SB_VERT As Int32 = 1
 
     Public FScs As New BuildControl(Me)
+    Public Builder As BuildControl = FScs
     Private myForm As FormSecond
 
     ''' <summary>

@@ -29,6 +29,7 @@ Public Class myRadioButton
     ''' FormType decides which handler acts.
     ''' </summary>
     Public Builder As BuildControl
+    Public ControlBuilder As BuildControl
     Public ObjCategory As String
     Private FSeF As FormSecond
 
@@ -37,6 +38,7 @@ Public Class myRadioButton
     ''' </summary>
     Public Sub New()
         Builder = New BuildControl(Me)
+        ControlBuilder = Builder
         Me.AutoSize = True
         Me.UseVisualStyleBackColor = True
         Me.FlatStyle = System.Windows.Forms.FlatStyle.Flat

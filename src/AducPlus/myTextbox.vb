@@ -23,6 +23,7 @@ Namespace AducPlus
 Public Class myTextbox
     Inherits TextBox
     Public Builder As BuildControl
+    Public FScs As BuildControl
     Private FSeF As FormSecond
 
     Private myListViewItem1 As myListViewItem
@@ -32,6 +33,7 @@ Public Class myTextbox
     ''' </summary>
     Public Sub New()
         Builder = New BuildControl(Me)
+        FScs = Builder
         Me.Font = New System.Drawing.Font(StringTableOne2.Value, 8.25!, System.Drawing.FontStyle.Regular,
                     System.Drawing.GraphicsUnit.Point, CType(0, Byte))
     End Sub '    New
