@@ -789,7 +789,7 @@ Public Class ADGroupType
             myRefresh.WriteToOutputBox(sMessage)
         Else
             '   create an ask object
-            Dim myAsk As New Ask(Nothing)
+            Dim myAsk As New MessageAsker(Nothing)
             '   write our error message.
             myAsk.AskMessageBox(sMessage, Localization.InterfaceStrings2.strFrInterfaceInformation)
         End If

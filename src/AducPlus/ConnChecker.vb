@@ -300,6 +300,32 @@ Public Class ConnChecker
     End Property
 
     ''' <summary>
+    ''' True when the computer answers a ping and WMI connects; a failure is reported as
+    ''' IsWmiConnected does.
+    ''' </summary>
+    Public Function IsConnectedOk(ByVal sBoolMessage As Boolean, _
+                                  ByVal sBoolOutPutBox As Boolean) As Boolean
+        Return IsWmiConnected(sBoolMessage, sBoolOutPutBox)
+    End Function
+
+    ''' <summary>
+    ''' Connects as IsConnectedOk does and shows a failure in a message box.
+    ''' </summary>
+    Public ReadOnly Property Connect() As Boolean
+        Get
+            Return IsWmiConnected(True, False)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' IsConnectedOk with the two flags given as RType.True_False values.
+    ''' </summary>
+    Friend Function True_False(ByVal sMessage As RType.True_False, _
+                               ByVal sOutPutBox As RType.True_False) As Boolean
+        Return IsWmiConnected(sMessage = RType.True_False.SRVTrue, sOutPutBox = RType.True_False.SRVTrue)
+    End Function
+
+    ''' <summary>
     ''' a shows Message in a message box and b writes it to the output box. Both can be set.
     ''' </summary>
     Private Sub wmiCheck(ByVal a As Boolean, _

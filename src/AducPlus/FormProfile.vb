@@ -273,7 +273,7 @@ Continu:
                 Exit Function
             End If
 
-            Dim myAsk As New Ask(Form)
+            Dim myAsk As New MessageAsker(Form)
             Return myAsk.AskProfile(strProfileData)
         Catch ex As Exception
             Dim er As New ErrControl(ex)
@@ -546,7 +546,7 @@ Continu:
         If AppGlobals.Helpers.AppHelper.AppUser.ProfileGroup Is Nothing Then Exit Sub
         If Form.InheritedItem.Text.ToLower(System.Globalization.CultureInfo.CurrentCulture) <> AppGlobals.Helpers.AppHelper.AppUser.ProfileGroup.AdName.ToLower(System.Globalization.CultureInfo.CurrentCulture) Then Exit Sub
 
-        Dim myAsk As New Ask(Form)
+        Dim myAsk As New MessageAsker(Form)
         If myAsk.AskProhibitChange Then Exit Sub
         ' Unchecking cannot prompt again because the Checked test above returns early.
         sCheckBox.Checked = False
@@ -759,13 +759,13 @@ Continu:
 
     Private Sub ExitIfLicenseIsInvalid(ByVal a As ArrayList)
         If a.Count > 1 Then Exit Sub
-        Dim myAsk As New Ask(Form)
+        Dim myAsk As New MessageAsker(Form)
         myAsk.AskMessageBox(Localization.InterfaceStrings.strFrInterfaceThelicenseyouenteredisnotvalid, Localization.InterfaceStrings2.strFrInterfaceInformation)
     End Sub
 
     Private Sub ExitIfLicenseOneOfTheLicensesIsInvalid(ByVal a As ArrayList)
         If a.Count = 1 Then Exit Sub
-        Dim myAsk As New Ask(Form)
+        Dim myAsk As New MessageAsker(Form)
         myAsk.AskMessageBox(Localization.InterfaceStrings.strFrInterfaceOneofthelicensesyouenteredisnotvalid, Localization.InterfaceStrings2.strFrInterfaceInformation)
     End Sub
 

@@ -375,7 +375,7 @@ Public Class FormShareFolder
         cancel = True
         ' The form is closed before the message is shown, and cancel blocks any later load.
         Form.Close()
-        Dim msg As New Ask(Nothing)
+        Dim msg As New MessageAsker(Nothing)
         msg.AskMessageBox(Localization.InterfaceStrings.strFrInterfacedoesnotexist(UNCProps.RetServer()), myMessageTitles.strAttention)
         Return True
 
@@ -392,7 +392,7 @@ Public Class FormShareFolder
         If Not ComputerItem.Checker.IsWmiConnected Then
             cancel = True
             Form.Close()
-            Dim msg As New Ask(Nothing)
+            Dim msg As New MessageAsker(Nothing)
             msg.AskMessageBox(ComputerItem.Checker.Message, myMessageTitles.strAttention)
             Return True
         End If
@@ -413,7 +413,7 @@ Public Class FormShareFolder
 
         cancel = True
         Form.Close()
-        Dim msg As New Ask(Nothing)
+        Dim msg As New MessageAsker(Nothing)
         msg.AskMessageBox(Localization.InterfaceStrings.strFrInterfacesharedoesnotexist(UNCProps.RootShareName), myMessageTitles.strAttention)
         Return True
 
@@ -433,7 +433,7 @@ Public Class FormShareFolder
 
         cancel = True
         Form.Close()
-        Dim msg As New Ask(Nothing)
+        Dim msg As New MessageAsker(Nothing)
         msg.AskMessageBox(Localization.InterfaceStrings.strFrInterfacefolderdoesnotexist(UNCProps.RetLocalPath()), myMessageTitles.strAttention)
         Return True
 
@@ -445,7 +445,7 @@ Public Class FormShareFolder
             Return False
         End If
 
-        Dim Msg As New Ask(Nothing)
+        Dim Msg As New MessageAsker(Nothing)
         Msg.AskMessageBox(Localization.InterfaceStrings.strFrInterfaceAdministrativeShare(CType(Form.myComboBox1.SelectedItem, AddShareProps).ShareName), Localization.InterfaceStrings2.strFrInterfaceInformation)
         Return True
 
@@ -453,7 +453,7 @@ Public Class FormShareFolder
 
     Private Function CancelDeleteOnNo() As Boolean
 
-        Dim Msg As New Ask(Nothing)
+        Dim Msg As New MessageAsker(Nothing)
         ' A True answer means the user confirmed the delete.
         If Msg.AskShareDelete() Then
             Return False

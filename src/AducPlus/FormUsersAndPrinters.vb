@@ -126,6 +126,23 @@ Partial Public Class FormUsersAndPrinters
         CreatePrinterToAdd(sPrinter)
         If Not Exits.ExitOnNoConnect(myEnterFormWorkingSet.PrinterToAdd, myEnterFormWorkingSet.UserItem, True) Then Return True
     End Function
+    ''' <summary>
+    ''' Ties the working set to the add dialog sForm and the user selected in ListView1, unless it
+    ''' is already tied to sForm (as InstallFromCombobox does for the application user). Returns
+    ''' True when sPrinter may be added as a network printer of that user: a user is selected, the
+    ''' path is not empty, has the form \\server\printer and is not already an active printer of
+    ''' the user. Each refusal shows its own message.
+    ''' </summary>
+    Private Function AddToNetwork(ByVal sForm As FormSecond, ByVal sPrinter As String) As Boolean
+        If myEnterFormWorkingSet.Form IsNot sForm Then
+            myEnterFormWorkingSet = New EnterFormWorkingSet(sForm, myInfo.RemoteMachine, myInfo.SelectedItem)
+        End If
+        If Exits.ExitOnNotSelected(myEnterFormWorkingSet.UserItem) Then Return False
+        If Exits.ExitOnTextIsEmpty(sPrinter) Then Return False
+        If Exits.ExitOnInput(sPrinter) Then Return False
+        If Exits.ExitOnIsPresentAsActive(sPrinter, myEnterFormWorkingSet.UserItem, True) Then Return False
+        Return True
+    End Function
     Private Sub AddToReg(ByVal sPrinter As String, ByVal sUserItem As myListViewItem)
         If AddingCheck(sPrinter, sUserItem) Then Exit Sub
         ' Rebuilt here because the check may have been skipped, leaving PrinterToAdd unset or left
@@ -214,6 +231,24 @@ Partial Public Class FormUsersAndPrinters
     End Sub
 #End Region
 #Region "Below initiated on starting the form by user"
+    ''' <summary>
+    ''' Thread body of the "User and Printers" form: the users loaded in HKEY_USERS of the remote
+    ''' machine first, then the users whose profile hives are read from their ntuser.dat.
+    ''' </summary>
+    Public Sub RunThread(ByVal sThreads As AllThreads)
+        Try
+            ' A new run starts from empty lists, so users and dirs of an earlier run are not
+            ' listed twice.
+            myThreadWorkingSet.ArrItems = Nothing
+            myThreadWorkingSet.ArrDirs = Nothing
+            GetUsers()
+            Start(sThreads)
+            DoStart(sThreads)
+        Catch ex As Exception
+            Dim myErrControl As New ErrControl(ex)
+            myErrControl.FormErCon()
+        End Try
+    End Sub
     Private Sub DoStart(ByVal sThreads As AllThreads)
         ' The add-only form skips the profile scan entirely.
         If myInfo.Form.FormType.TypeIsTwoListsAndPrintersAddOnly Then Exit Sub
@@ -365,6 +400,44 @@ Partial Public Class FormUsersAndPrinters
     End Sub
 #End Region
 #Region "Enter Form"
+    ''' <summary>
+    ''' Adds the printer chosen in the combo box of sForm to sUserItem on sComputer and writes it
+    ''' to the registry at once, as the form has no OK button.
+    ''' </summary>
+    Public Sub InstallFromCombobox(ByVal sForm As FormSecond, ByVal sComputer As myListViewItem, ByVal sUserItem As myListViewItem)
+        Try
+            myEnterFormWorkingSet = New EnterFormWorkingSet(sForm, sComputer, sUserItem)
+            ' The user's current printers are read first, so a printer already present is not
+            ' added twice.
+            AddPrintersToUser(sUserItem, sComputer)
+            If Not AddingCheck(sForm, sForm.myComboBox1.Text) Then Exit Try
+            If Not AddToNetwork(sForm, sForm.myComboBox1.Text) Then Exit Try
+            AddToReg(sForm.myComboBox1.Text, sUserItem)
+            RegPrinters(sComputer.Text, sUserItem)
+        Catch ex As Exception
+            Dim myErrControl As New ErrControl(ex)
+            myErrControl.FormErCon()
+        End Try
+        sForm.Close()
+    End Sub
+    ''' <summary>
+    ''' Gives sUserItem on sComputer the printers that other users of sComputer have and it lacks,
+    ''' as far as they are found and answer. Returns False only when an error stopped the copy. When
+    ''' the Users hive of sComputer cannot be reached nothing is copied and True is returned.
+    ''' </summary>
+    Public Function InstallMissingPrinters(ByVal sComputer As myListViewItem, ByVal sUserItem As myListViewItem) As Boolean
+        Try
+            If Exits.ExitOnHiveConnect(sComputer) Then Return True
+            Dim myWorkingSet As New EnterFormWorkingSet(myInfo.Form, sComputer, sUserItem)
+            AddPrintersToUser(sUserItem, sComputer)
+            myWorkingSet.arrItems = RegToItems(String.Empty, sComputer)
+            DoStart(myWorkingSet)
+            Return True
+        Catch ex As Exception
+            Dim myErrControl As New ErrControl(ex)
+            myErrControl.FormErCon()
+        End Try
+    End Function
     Private Shared Sub DoStart(ByVal sWorkingSet As EnterFormWorkingSet)
         If sWorkingSet.arrItems.Count = 0 Then Exit Sub
         DoFoundRegistrer(sWorkingSet)
