@@ -8,6 +8,7 @@ Imports Localization
 ''' clearing and the refused delete (J66), and LogHandler's rules for the entry it writes.
 ''' </summary>
 Public Class ChangeLogTests
+    Inherits ProgramTest
 
     Private Shared ReadOnly Property EventComputer As String
         Get

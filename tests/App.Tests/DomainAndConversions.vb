@@ -7,6 +7,7 @@ Imports Localization
 ''' large-integer dates for J34).
 ''' </summary>
 Public Class DomainAndConversionTests
+    Inherits ProgramTest
 
     <Fact>
     Public Sub J01_LogonDomainIsResolved()
@@ -29,6 +30,18 @@ Public Class DomainAndConversionTests
 
         Dim user = Helpers.MustHaveHelper.SchemaClasses.Cast(Of AddSchema)().Single(Function(c) c.Name = "user")
         Assert.Equal("organizationalPerson", user.SubclassOf)
+    End Sub
+
+    ''' <summary>
+    ''' Every item gets its domain from its path (myListViewItem.AddDomain): a path in the domain
+    ''' gets that domain, a path in no known domain gets none.
+    ''' </summary>
+    <Fact>
+    Public Sub PathGetsTheDomainItLiesIn()
+        Dim dom As AddDomain = New ADDomain().GetDomainFromPath(DirectoryTests.PathOf("CN=John Doe,OU=Staff,OU=Company"))
+        Assert.NotNull(dom)
+        Assert.Equal(Environment.GetEnvironmentVariable("ADSTUB_DOMAIN"), dom.DnsDomain, ignoreCase:=True)
+        Assert.Null(New ADDomain().GetDomainFromPath("LDAP://CN=Someone,DC=elsewhere,DC=example"))
     End Sub
 
     <Fact>

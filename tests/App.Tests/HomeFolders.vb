@@ -7,6 +7,7 @@ Imports Localization
 ''' made and logged once, and the old folder's data is copied only when every guard passes.
 ''' </summary>
 Public Class HomeFolderTests
+    Inherits ProgramTest
 
     Private Shared Function TempRoot() As String
         Dim p As String = Path.Combine(Path.GetTempPath(), "apptests-" & Guid.NewGuid().ToString("N"))

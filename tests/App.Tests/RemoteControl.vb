@@ -6,6 +6,7 @@ Imports Localization
 ''' local administrator values (J61).
 ''' </summary>
 Public Class RemoteControlTests
+    Inherits ProgramTest
 
     ''' <summary>
     ''' The viewer sends its public key in a SendData; the agent encrypts a line with that key only;

@@ -7,6 +7,7 @@ Imports Localization
 ''' the kind and the controller the handler creates for that object.
 ''' </summary>
 Public Class SelectionWindowTests
+    Inherits ProgramTest
 
     Private Const UserRdns As String = "CN=John Doe,OU=Staff,OU=Company"
     Private Const GroupRdns As String = "CN=Sales,OU=Groups,OU=Company"
@@ -29,6 +30,24 @@ Public Class SelectionWindowTests
         f.Close()
         f.Dispose()
         WindowTests.Tool.Enabled = True
+    End Sub
+
+    ''' <summary>
+    ''' Opens sKey from the properties window of sRdns, as its grid buttons and Functions menu do;
+    ''' DoneWithProperties closes both.
+    ''' </summary>
+    Private Shared Function OpenFromProperties(ByVal sKey As String, ByVal sRdns As String) As FormSecond
+        Dim props = OpenOn(PrimaryStrings.Text082, sRdns)
+        Dim f As New FormSecond(props)
+        f.BuildForm(sKey)
+        Assert.Same(props, f.AskingForm)
+        Return f
+    End Function
+
+    Private Shared Sub DoneWithProperties(ByVal f As FormSecond)
+        Dim props = f.AskingForm
+        Done(f)
+        Done(props)
     End Sub
 
     <Fact>
@@ -105,10 +124,10 @@ Public Class SelectionWindowTests
 
     <Fact>
     Public Sub J18_MembersWindow()
-        Dim f = OpenOn(PrimaryStrings.Text226, GroupRdns)
+        Dim f = OpenFromProperties(PrimaryStrings.Text226, GroupRdns)
         Assert.True(f.FormType.TypeIsMembershipADAndMember)
         Assert.NotNull(f.FormMembershipAD)
-        Done(f)
+        DoneWithProperties(f)
     End Sub
 
     <Fact>
@@ -137,18 +156,18 @@ Public Class SelectionWindowTests
 
     <Fact>
     Public Sub J31_HomeDirectoryWindow()
-        Dim f = OpenOn(PrimaryStrings.Text231, UserRdns)
+        Dim f = OpenFromProperties(PrimaryStrings.Text231, UserRdns)
         Assert.True(f.FormType.TypeIsFolderAndHomeDirectory)
         Assert.NotNull(f.FormHomeDirectory)
-        Done(f)
+        DoneWithProperties(f)
     End Sub
 
     <Fact>
     Public Sub J40_SecurityWindow()
-        Dim f = OpenOn(PrimaryStrings.Text165, UserRdns)
+        Dim f = OpenFromProperties(PrimaryStrings.Text165, UserRdns)
         Assert.True(f.FormType.TypeIsSecurityAndChange)
         Assert.NotNull(f.FormAdSecurity)
-        Done(f)
+        DoneWithProperties(f)
     End Sub
 
     <Fact>
@@ -161,10 +180,10 @@ Public Class SelectionWindowTests
 
     <Fact>
     Public Sub J65_FindLoggedChangesWindow()
-        Dim f = OpenOn(PrimaryStrings.Text109, UserRdns)
+        Dim f = OpenFromProperties(PrimaryStrings.Text109, UserRdns)
         Assert.True(f.FormType.TypeIsEventViewerAndFind)
         Assert.NotNull(f.FormEventEnter)
-        Done(f)
+        DoneWithProperties(f)
     End Sub
 
     <Fact>
@@ -196,7 +215,10 @@ Public Class SelectionWindowTests
         Check(PrimaryStrings.Text124, GroupRdns, Function(t) t.IsEffectiveMem, Function(f) f.FormListAll)
     End Sub
     <Fact> Public Sub J26_SidHistoryWindow()
-        Check(PrimaryStrings.Text230, UserRdns, Function(t) t.TypeIsSidHistoryAndSidHistory, Function(f) f.FormSidHistory)
+        Dim f = OpenFromProperties(PrimaryStrings.Text230, UserRdns)
+        Assert.True(f.FormType.TypeIsSidHistoryAndSidHistory)
+        Assert.NotNull(f.FormSidHistory)
+        DoneWithProperties(f)
     End Sub
     <Fact> Public Sub J29_LoadUserToBulk()
         Check(PrimaryStrings.Text024, UserRdns, Function(t) t.TypeIsBulkModifyAndUserObject, Function(f) f.FormBulk)
@@ -258,6 +280,11 @@ Public Class SelectionWindowTests
     <Fact> Public Sub J61_SetLocalAdministratorPassword()
         Check(PrimaryStrings.Text153, "OU=Workstations,OU=Company", Function(t) t.IsRemoteCreds, Function(f) f.FormRemoteCreds)
     End Sub
+    ''' <summary>A profile is created in the selected container.</summary>
+    <Fact> Public Sub J77_CreateProfileWindow()
+        Check(PrimaryStrings.Text130, "OU=Groups,OU=Company", Function(t) t.TypeIsProfileAndCreate, Function(f) f.FormProfile)
+    End Sub
+
     <Fact> Public Sub J69_CreateMailboxWindow()
         Check(PrimaryStrings.Text099, UserRdns, Function(t) t.TypeIsExchangeAndCreateFromMenu, Function(f) f.FormExchange)
     End Sub
@@ -289,6 +316,24 @@ Public Class SelectionWindowTests
             ListCaches.Cache3.Clear()
             dir.Delete()
         End Try
+    End Sub
+
+    ''' <summary>A new local user is asked for on the computer of the window it is opened from.</summary>
+    <Fact> Public Sub J49_CreateLocalUserWindow()
+        Dim f = OpenFromProperties(PrimaryStrings.Text072, "CN=WS001,OU=Workstations,OU=Company")
+        Assert.True(f.FormType.TypeIsPropertiesSamAndCreateLocalUser AndAlso f.FormType.IsSamCreate)
+        Assert.NotNull(f.FormPropertiesSAM)
+        Assert.Contains("WS001", f.Text, StringComparison.OrdinalIgnoreCase)
+        DoneWithProperties(f)
+    End Sub
+
+    ''' <summary>The service of a computer that does not answer is not opened: the window closes.</summary>
+    <Fact> Public Sub J74_ChangeServiceOfUnreachableComputerCloses()
+        Dim f = OpenOn(PrimaryStrings.Text321, "CN=WS001,OU=Workstations,OU=Company")
+        Assert.True(f.FormType.TypeIsStartAndChangeRCPService)
+        Assert.Null(f.FormRemoteDesktopProps)
+        Assert.True(f.IsDisposed OrElse Not f.Visible)
+        Done(f)
     End Sub
 
 End Class

@@ -1,3 +1,4 @@
+Imports System.Windows.Forms
 Imports AducPlus
 Imports Localization
 
@@ -9,6 +10,7 @@ Imports Localization
 ''' Each test checks the kind the key gives and the controller its BuildForm handler creates.
 ''' </summary>
 Public Class WindowTests
+    Inherits ProgramTest
 
     Private Shared mTool As FormSecond
 
@@ -17,11 +19,20 @@ Public Class WindowTests
         Get
             If mTool Is Nothing Then
                 mTool = New FormSecond()
-                mTool.BuildForm(PrimaryStrings.Text001)
+                ' On the first start the terms of use come up: the user ticks the box and agrees.
+                Dialogs.Answering(AddressOf AgreeToTerms, Sub() mTool.BuildForm(PrimaryStrings.Text001))
             End If
             Return mTool
         End Get
     End Property
+
+    ''' <summary>Agrees to the terms of use; any other window at start is closed as its close box does.</summary>
+    Private Shared Sub AgreeToTerms(ByVal f As Form)
+        Dim terms As FormSecond = TryCast(f, FormSecond)
+        If terms Is Nothing OrElse Not terms.FormType.TypeIsNoShowAndTerms Then Dialogs.Dismiss(f) : Exit Sub
+        terms.myCheckBox1.Checked = True
+        terms.myButton1.PerformClick()
+    End Sub
 
     Private Shared Function Open(ByVal sKey As String) As FormSecond
         Dim f As New FormSecond(Tool)
@@ -185,14 +196,6 @@ Public Class WindowTests
     End Sub
 
     <Fact>
-    Public Sub J77_CreateProfileWindow()
-        Dim f = Open(PrimaryStrings.Text130)
-        Assert.True(f.FormType.TypeIsProfileAndCreate)
-        Assert.NotNull(f.FormProfile)
-        Done(f)
-    End Sub
-
-    <Fact>
     Public Sub J78_LicenceWindow()
         Dim f = Open(PrimaryStrings.Text133)
         Assert.True(f.FormType.TypeIsLicenseAndEnter)
@@ -205,6 +208,27 @@ Public Class WindowTests
         Dim f = Open(PrimaryStrings.Text106)
         Assert.True(f.FormType.TypeIsHelpAndOpenHelp)
         Assert.NotNull(f.FormHelp)
+        Done(f)
+    End Sub
+
+    ''' <summary>Without the online tutorial file the offline notice is given and no tutorial tree is shown.</summary>
+    <Fact>
+    Public Sub J80_TutorialsWithoutTheOnlineFileGiveTheNotice()
+        ListCaches.Cache9.Clear()
+        Dim f = Open(PrimaryStrings.Text107)
+        Assert.True(f.FormType.TypeIsTutorialAndOpenTutorial)
+        Assert.NotNull(f.FormTutorial)
+        Assert.Contains(InterfaceStrings.strFrInterfaceOurwebsiteiscurrentlyofflineSorryfortheinconvenience, ListCaches.Cache9.Cast(Of Object)().Select(Function(m) m.ToString()))
+        Assert.Equal(0, f.myTreeView1.Nodes.Count)
+        Done(f)
+    End Sub
+
+    <Fact>
+    Public Sub J82_CheckForUpdateWindow()
+        Dim f = Open(PrimaryStrings.Text200)
+        Assert.True(f.FormType.TypeIsCheckForUpdateAndCheck)
+        Assert.NotNull(f.FormCheckforUpdate)
+        Assert.True(f.Visible)
         Done(f)
     End Sub
 
