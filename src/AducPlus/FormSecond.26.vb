@@ -294,6 +294,7 @@ Partial Public Class FormSecond
 
     Private Sub RefreshRemoteDesktop()
 
+        If FormType Is Nothing Then Exit Sub
         If FormType.TypeIsRemoteAndRemoteDesktop = False Then Exit Sub
         If FormRemoteDesktop Is Nothing Then Exit Sub
         If myDrawDesktop1.Image Is Nothing Then Exit Sub
