@@ -695,7 +695,7 @@ Public Class BuildType
             Case AppGlobals.PrimaryStrings.Text329 : Return Kind.RemoteDesktopAndChangeServices
             Case AppGlobals.PrimaryStrings.Text330 : Return Kind.RemoteDesktopAndRemoveServices
             Case AppGlobals.PrimaryStrings.Text331 : Return Kind.StartAndRemoteDesktopDistribute
-            Case AppGlobals.PrimaryStrings.Text332 : Return Kind.RemoteDesktopAndFileWindow
+            Case AppGlobals.PrimaryStrings.Text332 : Return Kind.RemoteDesktopAndUploadFiles
             Case AppGlobals.PrimaryStrings.Text333 : Return Kind.RemoteDesktopConfirmUpload
             Case AppGlobals.PrimaryStrings.Text334 : Return Kind.RemoteDesktopConfirmDownload
             Case AppGlobals.PrimaryStrings.Text336 : Return Kind.SearchAdAndShareUsers

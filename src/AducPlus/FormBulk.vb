@@ -18,7 +18,7 @@ Public Class FormBulk
     Public intRowCount As Integer
     Public RootRow As myDataGridViewRow
     Public FirstRow As myDataGridViewRow
-    Private intMaxNumberOfColumns As Integer
+    Private intMaxNumberOfColumns As Integer = 170
     Private intMaxNumberOfStrings As Integer
     Private arrAllObjects() As String
     Private strDelimBetweenProp As String

@@ -63,7 +63,7 @@ Public Class RDP
       For Each item As Object In ListCaches.Cache1
         Dim oForm As FormSecond = TryCast(item, FormSecond)
         If oForm Is Nothing OrElse oForm.IsDisposed Then Continue For
-        If oForm.FormType.TypeIsRemoteDesktopAndFileWindow AndAlso oForm.AskingForm Is Me.FormSecond Then Return oForm
+        If oForm.FormType.TypeIsRemoteDesktopAndUploadFiles AndAlso oForm.AskingForm Is Me.FormSecond Then Return oForm
       Next
       Return Nothing
     End Get

@@ -4,7 +4,7 @@ Partial Module StringResources2
     Friend Const Value003 As String = "CN="
     Friend Const Value004 As String = "cn="
     Friend Const Value005 As String = "LDAP://"
-    Friend Const Value006 As String = "GC://"
+    Friend Const Value006 As String = "ldap://"
     Friend Const Value007 As String = "S-1-"
     Friend Const Value008 As String = "/RootDSE"
     Friend Const Value009 As String = "/CN=Extended-Rights,"

@@ -1,0 +1,33 @@
+Imports System.IO
+Imports System.Runtime.Serialization.Formatters.Binary
+
+Namespace AducPlus
+''' <summary>
+''' Puts the serialized SendData into the bytes to send, in front of the header that AddType adds
+''' after it; the receiving side deserializes the bytes before the header.
+''' </summary>
+Public Class AddSendData
+#Region "Declarations"
+  Private InstanceOverTCP As SendDataOverTCP
+#End Region
+#Region "Constructor"
+  Public Sub New(ByVal sInstanceOverTCP As SendDataOverTCP)
+    Me.InstanceOverTCP = sInstanceOverTCP
+  End Sub
+#End Region
+#Region "Subs"
+  Public Sub DoAdd()
+    Dim bytData As Byte()
+    Using oStream As New MemoryStream()
+      Dim oFormatter As New BinaryFormatter()
+      oFormatter.Serialize(oStream, Me.InstanceOverTCP.SendData)
+      bytData = oStream.ToArray()
+    End Using
+    Dim intStart As Integer = Me.InstanceOverTCP.SendBytes.Length
+    ReDim Preserve Me.InstanceOverTCP.SendBytes(intStart + bytData.Length - 1)
+    Array.Copy(bytData, 0, Me.InstanceOverTCP.SendBytes, intStart, bytData.Length)
+  End Sub
+#End Region
+
+End Class
+End Namespace
