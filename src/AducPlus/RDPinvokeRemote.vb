@@ -53,10 +53,67 @@ Public Class RDPinvokeRemote
       Me.PlayMouse(Me.Data)
     ElseIf Me.Received.IsKey Then
       Me.PlayKey(Me.Data.KeyData)
+    ElseIf Me.Received.IsFileSystem Then
+      Me.InvokeFileSystem(Me.Data)
     ElseIf Me.Received.IsType Then
       If Me.Data.IsClose Then Me.Control.EndSession()
+      If Me.Data.IsReqDrives Then Me.SendDirObject(Me.DrivesObject(), True)
     End If
   End Sub
+  ''' <summary>
+  ''' The viewer's file window: folders and files of this computer are listed for it, its uploads
+  ''' are written here, and the files it asks for go to it through a queue of their own.
+  ''' </summary>
+  Private Sub InvokeFileSystem(ByVal sData As SendData)
+    If sData.IsSendPart Then Me.Control.InvokeFile.AddPart(sData.SendPart)
+    If sData.IsReqSubDirs Then Me.SendDirObject(Me.FolderObject(sData.FileObject.Path, True), True)
+    If sData.IsReqFileWindow Then Me.SendDirObject(Me.FolderObject(sData.FileObject.Path, False), False)
+    If sData.IsReqFiles Then Me.StartRequestedFiles(sData.RequestFiles)
+    If sData.IsStopReqFiles Or sData.IsResumeReqFiles Or sData.IsCancelReqFiles Then
+      For Each oQueue As FileQueue In Me.Control.ArrFileQueues.ToArray()
+        If oQueue.QueueNumber <> sData.RequestFiles.QueueNumber OrElse oQueue.TargetPath <> sData.RequestFiles.TargetFileObject.Path Then Continue For
+        If sData.IsStopReqFiles Then oQueue.StopTimer()
+        If sData.IsResumeReqFiles Then oQueue.StartTimer()
+        If sData.IsCancelReqFiles Then oQueue.Dispose()
+      Next
+    End If
+  End Sub
+  Private Sub StartRequestedFiles(ByVal sRequest As AddRequestFiles)
+    Dim oFiles As New SendFiles(sRequest.ArrSourceFileObjects, sRequest.TargetFileObject, sRequest.IsOverwrite, sRequest.QueueNumber)
+    Dim oQueue As New FileQueue(Me.Control, sRequest.QueueNumber, sRequest.TargetFileObject.Path, True)
+    oQueue.FileQueueArray = oFiles.ArrPartsAsSendData
+    Me.Control.ArrFileQueues.Add(oQueue)
+    oQueue.StartTimer()
+  End Sub
+  Private Sub SendDirObject(ByVal sDirObject As AddDirSysObj, ByVal sIsFolders As Boolean)
+    Dim oSend As New SendDataOverTCP(Me.Control.Sender)
+    oSend.Send(New SendData(sDirObject, sIsFolders, Not sIsFolders))
+  End Sub
+  Private Function DrivesObject() As AddDirSysObj
+    Dim oDir As New AddDirSysObj(Me.Control.LocalComputer, True)
+    For Each oDrive As DriveInfo In DriveInfo.GetDrives()
+      If Not oDrive.IsReady Then Continue For
+      oDir.FileObjectArray.Add(New AddFilSysObj(oDrive.Name, oDrive.RootDirectory.FullName, Me.Control.LocalComputer, True))
+    Next
+    Return oDir
+  End Function
+  ''' <summary>
+  ''' The subfolders of a folder, or with sIsFolders False its files with icon, size and time.
+  ''' </summary>
+  Private Function FolderObject(ByVal strPath As String, ByVal sIsFolders As Boolean) As AddDirSysObj
+    Dim oDir As New AddDirSysObj(strPath, sIsFolders)
+    Dim oInfo As New DirectoryInfo(strPath)
+    If sIsFolders Then
+      For Each oSub As DirectoryInfo In oInfo.GetDirectories()
+        oDir.FileObjectArray.Add(New AddFilSysObj(oSub.Name, oSub.FullName, strPath, True))
+      Next
+    Else
+      For Each oFile As FileInfo In oInfo.GetFiles()
+        oDir.FileObjectArray.Add(New AddFilSysObj(oFile.Name, oFile.FullName, strPath, False, Icon.ExtractAssociatedIcon(oFile.FullName).ToBitmap(), oFile.Length, oFile.LastWriteTime.ToString()))
+      Next
+    End If
+    Return oDir
+  End Function
   Private Sub PlayMouse(ByVal sData As SendData)
     Cursor.Position = New Point(sData.PointerX, sData.PointerY)
     If sData.IsMouseDownLeft Then mouse_event(MOUSEEVENTF_LEFTDOWN, 0, 0, 0, IntPtr.Zero)

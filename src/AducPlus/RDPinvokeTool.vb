@@ -30,6 +30,8 @@ Public Class RDPinvokeTool
       Me.Repaint()
     ElseIf Me.Received.IsFileSystem Then
       If Me.Data.IsSendPart Then Me.AddPart(Me.Data.SendPart)
+      If Me.Data.IsDirObject Then Me.Control.FormSecond.BeginInvoke(New DelShowDirObject(AddressOf Me.ShowFolders), Me.Data.DirObject)
+      If Me.Data.IsDirWindow Then Me.Control.FormSecond.BeginInvoke(New DelShowDirObject(AddressOf Me.ShowFiles), Me.Data.DirObject)
     ElseIf Me.Received.IsString Then
       If Me.Data.IsError Then
         Dim oWriteOutput As New WriteOutput()
@@ -45,6 +47,44 @@ Public Class RDPinvokeTool
   Private Sub AddPart(ByVal sSendPart As AddSendPart)
     For Each oConfirm As FormRemoteDesktopConfirmDownload In Me.Control.ArrConfirmDownloads.ToArray()
       oConfirm.AddPart(sSendPart)
+    Next
+  End Sub
+  Private Delegate Sub DelShowDirObject(ByVal sDirObject As AddDirSysObj)
+  ''' <summary>
+  ''' The remote computer's drives or the subfolders of one of its folders go under their node in
+  ''' the remote pane of the upload window.
+  ''' </summary>
+  Private Sub ShowFolders(ByVal sDirObject As AddDirSysObj)
+    Dim oTview As myTreeView = Me.Control.ImportTreeview
+    If oTview Is Nothing Then Exit Sub
+    oTview.Cursor = Cursors.Default
+    Dim oNode As myTreeNode = Me.FindNode(oTview.RootNode, sDirObject.Path)
+    If oNode Is Nothing Then oNode = oTview.RootNode
+    oNode.Nodes.Clear()
+    For Each oFileObject As AddFilSysObj In sDirObject.FileObjectArray
+      oNode.Nodes.Add(New myTreeNode(oFileObject))
+    Next
+  End Sub
+  Private Function FindNode(ByVal sNode As myTreeNode, ByVal strPath As String) As myTreeNode
+    For Each oChild As myTreeNode In sNode.Nodes
+      If oChild.FileObject IsNot Nothing AndAlso oChild.FileObject.Path = strPath Then Return oChild
+      Dim oFound As myTreeNode = Me.FindNode(oChild, strPath)
+      If oFound IsNot Nothing Then Return oFound
+    Next
+    Return Nothing
+  End Function
+  ''' <summary>
+  ''' The files of a remote folder go to the file window that asked for them.
+  ''' </summary>
+  Private Sub ShowFiles(ByVal sDirObject As AddDirSysObj)
+    For Each item As Object In Localization.ListCaches.Cache1
+      Dim oForm As FormSecond = TryCast(item, FormSecond)
+      If oForm Is Nothing OrElse oForm.IsDisposed OrElse Not oForm.FormType.TypeIsRemoteDesktopAndFileWindow Then Continue For
+      If oForm.InheritedItem.FileObject.Path <> sDirObject.Path Then Continue For
+      Dim oAddFile As New RDPfileAddFile(oForm)
+      For Each oFileObject As AddFilSysObj In sDirObject.FileObjectArray
+        oAddFile.AddFile(oFileObject)
+      Next
     Next
   End Sub
   Private Delegate Sub DelShowImage(ByVal sImage As Image)

@@ -32,6 +32,7 @@ Public Class RemoteDesktopControl
   Public PortArray As ArrayList
   Private od_Listeners As Listeners
   Private od_Close As RDPclose
+  Private od_InvokeFile As RDPInvokeFile
 #End Region
 #Region "Objects"
   ''' <summary>
@@ -138,6 +139,15 @@ Public Class RemoteDesktopControl
     Get
       If Me.od_Listeners Is Nothing Then Me.od_Listeners = New Listeners(Me)
       Return Me.od_Listeners.ArrListeners
+    End Get
+  End Property
+  ''' <summary>
+  ''' Writes the file parts the other side sends; it keeps the files that are not complete yet.
+  ''' </summary>
+  Public ReadOnly Property InvokeFile() As RDPInvokeFile
+    Get
+      If Me.od_InvokeFile Is Nothing Then Me.od_InvokeFile = New RDPInvokeFile(Me.Sender)
+      Return Me.od_InvokeFile
     End Get
   End Property
   Private ReadOnly Property CloseControl() As RDPclose
