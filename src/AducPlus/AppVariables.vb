@@ -276,7 +276,7 @@ Namespace AducPlus
         End Sub
 
         Private Sub CollectSettingObjectLimit(ByVal adProp As AddProfileProp)
-            If Not adProp.PropName = settingsObjectLimit Then Return
+            If Not adProp.PropName = AppObjectLimit Then Return
             Dim v As String = CollectRegValue(regKeyListSizeLimits, regValueObjectLimit)
             If v = String.Empty Then Return
             If v.ToLower(CultureInfo.CurrentCulture) = Me.apropsProfile.SettingObjectLimit.ToString.ToLower(CultureInfo.CurrentCulture) Then Return
@@ -316,7 +316,7 @@ Namespace AducPlus
         End Sub
 
         Private Sub CollectSettingPingRetries(ByVal adProp As AddProfileProp)
-            If Not adProp.PropName = settingsPingRetries Then Return
+            If Not adProp.PropName = AppPingRetries Then Return
             Dim v As String = CollectRegValue(regKeyPing, regValuePingRetries)
             If v = String.Empty Then Return
             If v.ToLower(CultureInfo.CurrentCulture) = Me.apropsProfile.SettingPingRetries.ToString.ToLower(CultureInfo.CurrentCulture) Then Return

@@ -64,11 +64,9 @@ Public Class Form1
         Me.RichTextBox1.ReadOnly = True
         Me.Button1.Location = New Point(12, 55)
         Me.Button1.Size = New Size(75, 25)
-        Me.Button1.Text = Localization.InterfaceStrings2.strFrInterfaceOk
         Me.Button1.Visible = False
         Me.Button4.Location = New Point(397, 55)
         Me.Button4.Size = New Size(75, 25)
-        Me.Button4.Text = Localization.MenuText.strFrMenuHelp
         Me.Button4.Visible = False
         Me.ImageList1.ColorDepth = ColorDepth.Depth32Bit
         Me.ImageList1.ImageSize = New Size(16, 16)
@@ -81,9 +79,12 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Starts the tool, or one of the remote-control agent modes.
+    ''' Starts the tool, or one of the remote-control agent modes. The button texts are read here,
+    ''' not while the form is made: they read the settings, which show their progress on this form.
     ''' </summary>
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+        Me.Button1.Text = Localization.InterfaceStrings2.strFrInterfaceOk
+        Me.Button4.Text = Localization.MenuText.strFrMenuHelp
         If Localization.Helpers.MustHaveHelper.IsTool Then
             Dim plus As New FormPlus(Me)
             Me.Show()

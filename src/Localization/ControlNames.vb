@@ -308,10 +308,10 @@ Partial Module ControlNames
     Friend Const settingsMailServer As String = "AppMailServer"
     Friend Const settingsMembersAsDummy As String = "AppShowMembersFirst"
     Friend Const settingsNetbiosFirst As String = "AppNetbiosFirst"
-    Friend Const SettingsObjectLimit As String = "AppObjectLimit"
+    Friend Const SettingsObjectLimit As Integer = 1000
     Friend Const settingsOnIpAddress As String = "AppOnIP"
     Friend Const settingsOnNetbios As String = "AppOnNetbios"
-    Friend Const SettingsPingRetries As String = "AppPingRetries"
+    Friend Const SettingsPingRetries As Integer = 2
     Friend Const settingsPingTimeOut As String = "AppPingTimeOut"
     Friend Const settingsPortOne As String = "AppPortOne"
     Friend Const settingsPortThree As String = "AppPortThree"

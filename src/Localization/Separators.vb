@@ -16,7 +16,7 @@ Partial Module Separators
     Friend Const CmdSeperator As String = " "
     Friend Const ColumnSeparator As String = ";"
     Friend Const Comma As String = ","
-    Friend Const Comma2 As String = ","
+    Friend Const Comma2 As String = "/"
     Friend Const Comma3 As String = "\"
     Friend Const CommaInRoundbracket As String = " ("
     Friend Const CommandSeparator As String = " "

@@ -38,7 +38,7 @@ Partial Module StringResources2
     Friend Const Value038 As String = "#DELIM#"
     Friend ReadOnly Property Value039 As String = Labels.J
     Friend Const Value040 As String = "#DELIM#"
-    Friend Const Value041 As String = ","
+    Friend Const Value041 As String = "\/"
     Friend Const Value042 As String = "#COMMA#"
     Friend Const Value043 As String = "#EQUALS#"
     Friend Const Value044 As String = ""

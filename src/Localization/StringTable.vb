@@ -1401,7 +1401,7 @@ NotInheritable Class StringTable
     Shared ReadOnly Property LicensedNl As String = "LicensedNl"
     Shared ReadOnly Property LicenseInformationEn As String = "LicenseInformationEn"
     Shared ReadOnly Property LicenseInformationNl As String = "LicenseInformationNl"
-    Shared ReadOnly Property LineBreak As String = "LineBreak"
+    Shared ReadOnly Property LineBreak As String = vbCrLf
     Shared ReadOnly Property LinePropertiesEn As String = "LinePropertiesEn"
     Shared ReadOnly Property LinePropertiesNl As String = "LinePropertiesNl"
     Shared ReadOnly Property LineSeparator As String = vbCrLf
