@@ -67,6 +67,54 @@ Public Class RemoteControlTests
         Assert.False(close.IsPort3Only)
     End Sub
 
+    ''' <summary>
+    ''' A folder sent over the session (J73): SendFiles cuts it into parts that carry the queue and
+    ''' target; the receiving side writes each file whole, whatever order its parts come in; a file
+    ''' already there stays unless the transfer may overwrite.
+    ''' </summary>
+    <Fact>
+    Public Sub J73_FolderSentInPartsArrivesWhole()
+        Dim root As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
+        Dim src As String = IO.Path.Combine(root, "src", "docs")
+        Dim dst As String = IO.Path.Combine(root, "dst")
+        IO.Directory.CreateDirectory(IO.Path.Combine(src, "sub"))
+        IO.Directory.CreateDirectory(dst)
+        Dim big(150000) As Byte
+        Call New Random(7).NextBytes(big)
+        IO.File.WriteAllBytes(IO.Path.Combine(src, "big.bin"), big)
+        IO.File.WriteAllText(IO.Path.Combine(src, "sub", "note.txt"), "note")
+        Dim target As New AddFilSysObj("dst", dst, root, True)
+        Dim sources As New ArrayList({New AddFilSysObj("docs", src, root, True)})
+
+        Dim files As New SendFiles(sources, target, False, 7)
+        Dim parts = files.ArrPartsAsSendData.Cast(Of SendData)().Select(Function(d) d.SendPart).ToList()
+        ' A part for each of the two folders, three for the big file, one for the note.
+        Assert.Equal(6, parts.Count)
+        Assert.Equal(150005, files.ByteCount)
+        Assert.All(parts, Sub(p) Assert.Equal(7, p.QueueNumber))
+        Assert.All(parts, Sub(p) Assert.Equal(dst, p.RootTargetPath))
+        Assert.All(parts, Sub(p) Assert.Equal(6, p.TotalCount))
+
+        For Each p As AddSendPart In parts.Where(Function(x) Not x.IsFile)
+            IO.Directory.CreateDirectory(p.TargetLocation.Path)
+        Next
+        Dim received As New HandleFileParts(Nothing)
+        For Each p As AddSendPart In parts.Where(Function(x) x.IsFile).Reverse()
+            received.AddPart(p)
+        Next
+        Assert.Equal(big, IO.File.ReadAllBytes(IO.Path.Combine(dst, "docs", "big.bin")))
+        Assert.Equal("note", IO.File.ReadAllText(IO.Path.Combine(dst, "docs", "sub", "note.txt")))
+        Assert.All(received.ArrHandleFileParts.Cast(Of HandleFilePart)(), Sub(h) Assert.True(h.IsHandled))
+
+        IO.File.WriteAllText(IO.Path.Combine(dst, "docs", "sub", "note.txt"), "kept")
+        Dim again As New HandleFileParts(Nothing)
+        For Each d As SendData In New SendFiles(sources, target, False, 8).ArrPartsAsSendData
+            If d.SendPart.IsFile Then again.AddPart(d.SendPart)
+        Next
+        Assert.Equal("kept", IO.File.ReadAllText(IO.Path.Combine(dst, "docs", "sub", "note.txt")))
+        IO.Directory.Delete(root, True)
+    End Sub
+
     ''' <summary>Random local administrator password (with specials) and name (letters and digits).</summary>
     <Fact>
     Public Sub J61_RandomAdministratorPasswordAndName()
