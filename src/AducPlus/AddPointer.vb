@@ -23,9 +23,7 @@ Public Class AddPointer
     Dim bytPointer As Byte() = Encoding.ASCII.GetBytes( _
       Me.InstanceOverTCP.SendData.PointerX.ToString.PadLeft(5) & _
       Me.InstanceOverTCP.SendData.PointerY.ToString.PadLeft(5))
-    Dim intStart As Integer = Me.InstanceOverTCP.SendBytes.Length
-    ReDim Preserve Me.InstanceOverTCP.SendBytes(intStart + bytPointer.Length - 1)
-    Array.Copy(bytPointer, 0, Me.InstanceOverTCP.SendBytes, intStart, bytPointer.Length)
+    Me.InstanceOverTCP.AddBytes(bytPointer)
   End Sub
 #End Region
 

@@ -17,15 +17,11 @@ Public Class AddSendData
 #End Region
 #Region "Subs"
   Public Sub DoAdd()
-    Dim bytData As Byte()
     Using oStream As New MemoryStream()
       Dim oFormatter As New BinaryFormatter()
       oFormatter.Serialize(oStream, Me.InstanceOverTCP.SendData)
-      bytData = oStream.ToArray()
+      Me.InstanceOverTCP.AddBytes(oStream.ToArray())
     End Using
-    Dim intStart As Integer = Me.InstanceOverTCP.SendBytes.Length
-    ReDim Preserve Me.InstanceOverTCP.SendBytes(intStart + bytData.Length - 1)
-    Array.Copy(bytData, 0, Me.InstanceOverTCP.SendBytes, intStart, bytData.Length)
   End Sub
 #End Region
 

@@ -20,10 +20,7 @@ Public Class AddType
 #End Region
 #Region "Subs"
   Public Sub DoAdd()
-    Dim bytHeader As Byte() = Me.Header
-    Dim intStart As Integer = Me.InstanceOverTCP.SendBytes.Length
-    ReDim Preserve Me.InstanceOverTCP.SendBytes(intStart + bytHeader.Length - 1)
-    Array.Copy(bytHeader, 0, Me.InstanceOverTCP.SendBytes, intStart, bytHeader.Length)
+    Me.InstanceOverTCP.AddBytes(Me.Header)
   End Sub
 #End Region
 #Region "Properties"

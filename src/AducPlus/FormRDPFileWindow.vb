@@ -1,5 +1,3 @@
-Imports System.IO
-
 Namespace AducPlus
 ''' <summary>
 ''' The window that lists the files of one folder of the file transfer, the folder of the item it
@@ -30,8 +28,8 @@ Public Class FormRDPFileWindow
 
     Private Sub AddLocalFiles()
         Dim oAddFile As New RDPfileAddFile(Form)
-        For Each fi As FileInfo In New DirectoryInfo(Form.InheritedItem.FileObject.Path).GetFiles()
-            oAddFile.AddFile(New AddFilSysObj(fi.Name, fi.FullName, fi.DirectoryName, False, System.Drawing.Icon.ExtractAssociatedIcon(fi.FullName).ToBitmap(), fi.Length, fi.LastWriteTime.ToString()))
+        For Each oFileObject As AddFilSysObj In RDPinvokeRemote.FolderObject(Form.InheritedItem.FileObject.Path, False).FileObjectArray
+            oAddFile.AddFile(oFileObject)
         Next
     End Sub
 

@@ -88,12 +88,6 @@ End Sub
 ''' ignored. The list gets a stripped clone, so the search window keeps its own item.
 ''' </summary>
 Public Sub AddToListview1(ByVal sLitem As myListViewItem)
-  If sLitem Is Nothing Then
-    Exit Sub
-  End If
-  If Form.myListView1.ItemExistsOnPath(sLitem) Then
-    Exit Sub
-  End If
   AddListItem(sLitem, Form.myListView1)
 End Sub
 
@@ -101,16 +95,16 @@ End Sub
 ''' Adds the computers-list entry from a computers search window, unless it is listed by path.
 ''' </summary>
 Public Sub AddToListview2(ByVal sLitem As myListViewItem)
-  If sLitem Is Nothing Then
-    Exit Sub
-  End If
-  If Form.myListView2.ItemExistsOnPath(sLitem) Then
-    Exit Sub
-  End If
   AddListItem(sLitem, Form.myListView2)
 End Sub
 
 Private Sub AddListItem(ByVal sLitem As myListViewItem, ByVal sListView As myListView)
+  If sLitem Is Nothing Then
+    Exit Sub
+  End If
+  If sListView.ItemExistsOnPath(sLitem) Then
+    Exit Sub
+  End If
   Dim NewItem As myListViewItem = sLitem.CloneAndStrip
   Dim Add As New ADListView(NewItem, sListView)
   Add.AddItem()
@@ -168,9 +162,6 @@ Public Sub MyIPsToListbox()
   Try
     For Each Adapter As System.Net.NetworkInformation.NetworkInterface In System.Net.NetworkInformation.NetworkInterface.GetAllNetworkInterfaces()
       If Adapter.OperationalStatus <> System.Net.NetworkInformation.OperationalStatus.Up Then
-        Continue For
-      End If
-      If Adapter.NetworkInterfaceType = System.Net.NetworkInformation.NetworkInterfaceType.Loopback Then
         Continue For
       End If
       For Each Unicast As System.Net.NetworkInformation.UnicastIPAddressInformation In Adapter.GetIPProperties().UnicastAddresses

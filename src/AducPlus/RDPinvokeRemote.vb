@@ -100,7 +100,7 @@ Public Class RDPinvokeRemote
   ''' <summary>
   ''' The subfolders of a folder, or with sIsFolders False its files with icon, size and time.
   ''' </summary>
-  Private Function FolderObject(ByVal strPath As String, ByVal sIsFolders As Boolean) As AddDirSysObj
+  Public Shared Function FolderObject(ByVal strPath As String, ByVal sIsFolders As Boolean) As AddDirSysObj
     Dim oDir As New AddDirSysObj(strPath, sIsFolders)
     Dim oInfo As New DirectoryInfo(strPath)
     If sIsFolders Then

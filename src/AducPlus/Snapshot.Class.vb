@@ -297,6 +297,14 @@ Public Class SendDataOverTCP
   End Sub
 #End Region
 #Region "Subs"
+  ''' <summary>
+  ''' Puts bytes on the end of the bytes to send: the serialized data, a pointer, the header.
+  ''' </summary>
+  Public Sub AddBytes(ByVal bytAdd As Byte())
+    Dim intStart As Integer = Me.SendBytes.Length
+    ReDim Preserve Me.SendBytes(intStart + bytAdd.Length - 1)
+    Array.Copy(bytAdd, 0, Me.SendBytes, intStart, bytAdd.Length)
+  End Sub
   Public Sub Send(ByVal sSendData As SendData)
     Try
       Me.SendData = sSendData
