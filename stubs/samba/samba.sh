@@ -20,10 +20,6 @@ ADMINPASS='Adm1n!Stub.Pass'
 # The account the program runs as (a domain administrator of the test domain).
 APPUSER=${ADSTUB_USER:-appadmin}
 APPPASS=${ADSTUB_PASSWORD:-'App!Stub.Pass1'}
-# The attribute of the profile group that holds the program's profile lines, and those lines
-# (a profile marker and one setting; no licence).
-PROFILE_ATTR=extensionName
-PROFILE_DATA="IsProfile=True"
 CONF="$DIR/etc/smb.conf"
 PIDFILE="$DIR/samba.pid"
 
@@ -61,6 +57,25 @@ provision() {
 
 t() { samba-tool "$@" -s "$CONF" || { echo "failed: samba-tool $*"; exit 1; }; }
 
+computer_ldif() {
+  cat <<LDIF
+dn: $1
+changetype: modify
+replace: userAccountControl
+userAccountControl: 4096
+-
+replace: dNSHostName
+dNSHostName: $2
+-
+replace: operatingSystem
+operatingSystem: Windows 10 Enterprise
+-
+replace: operatingSystemVersion
+operatingSystemVersion: 10.0 (19045)
+
+LDIF
+}
+
 seed() {
   # Passwords may be changed again at once (tests change them in a row); complexity stays on.
   t domain passwordsettings set --min-pwd-age=0
@@ -87,20 +102,14 @@ seed() {
   t group addmembers "IT Staff" asmith,"$APPUSER"
   t group addmembers "All Staff" "Sales","IT Staff",pjansen
   t group addmembers "Newsletter" "All Staff"
-  # A profile group of the program, holding no licence.
-  t group add "AppProfile" --group-scope=Global --group-type=Security --groupou="OU=Groups,OU=Company" --description="Program profile"
-  t group addmembers "AppProfile" "IT Staff"
-  cat > "$DIR/profile.ldif" <<LDIF
-dn: CN=AppProfile,OU=Groups,OU=Company,$BASE
-changetype: modify
-replace: $PROFILE_ATTR
-$PROFILE_ATTR: $PROFILE_DATA
-LDIF
-  ldbmodify -H "$DIR/private/sam.ldb" "$DIR/profile.ldif" || exit 1
-  # A computer object named like this machine, and a workstation in the nested OU.
+  # A computer object named like this machine, and a workstation in the nested OU: enabled, with
+  # an operating system and a DNS host name (this machine's own name, which resolves to loopback).
   local host; host=$(hostname -s | cut -c1-15)
   [ "${host,,}" = dc1 ] || t computer create "$host" --description="This machine"
   t computer create "WS001" --computerou="OU=Workstations,OU=Company"
+  computer_ldif "CN=WS001,OU=Workstations,OU=Company,$BASE" "ws001.$DNSDOMAIN" > "$DIR/computers.ldif"
+  [ "${host,,}" = dc1 ] || computer_ldif "CN=$host,CN=Computers,$BASE" "$(hostname -f)" >> "$DIR/computers.ldif"
+  ldbmodify -H "$DIR/private/sam.ldb" "$DIR/computers.ldif" || exit 1
 }
 
 case "$CMD" in
