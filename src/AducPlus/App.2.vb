@@ -406,9 +406,8 @@ Public Class AppInstallDate
 
     Private Function SetSubkeyValue(ByVal l As Object) As Boolean
         Try
-            ' The key is opened by machine name through the remote registry API. The value is
-            ' written as a 64-bit QWord, so l must hold a value convertible to Int64.
-            Dim rkHKLM As Microsoft.Win32.RegistryKey = Microsoft.Win32.RegistryKey.OpenRemoteBaseKey(UiControls.RegistryRoot, Helpers.MustHaveHelper.Computer)
+            ' The value is written as a 64-bit QWord, so l must hold a value convertible to Int64.
+            Dim rkHKLM As Microsoft.Win32.RegistryKey = Reg.OpenBaseKey(Helpers.MustHaveHelper.Computer, UiControls.RegistryRoot)
             Dim rkApp As Microsoft.Win32.RegistryKey = rkHKLM.CreateSubKey(ObjectStateFlags.RegKey)
             rkApp.SetValue(ObjectStateFlags.KeyInstallDate, l, Microsoft.Win32.RegistryValueKind.QWord)
 

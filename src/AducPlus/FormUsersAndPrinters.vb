@@ -541,13 +541,13 @@ Partial Public Class FormUsersAndPrinters
     ''' Returns String listview items.
     ''' </returns>
     Public Shared Function RegToItems(ByVal sRemoteUser As String, ByVal sRemoteMachine As myListViewItem) As ArrayList
-        ' Exceptions from OpenRemoteBaseKey are not caught here and reach the caller.
-        Dim regkey As RegistryKey = RegistryKey.OpenRemoteBaseKey(RegistryHive.Users, sRemoteMachine.Text)
+        ' Exceptions from opening the base key are not caught here and reach the caller.
+        Dim regkey As RegistryKey = Reg.OpenBaseKey(sRemoteMachine.Text, RegistryHive.Users)
         RegToItems = GetRegStrings(sRemoteUser, regkey)
         CloseRegKey(regkey)
     End Function
     Public Shared Function RegToItem(ByVal sUserItem As myListViewItem, ByVal sRemoteMachine As myListViewItem) As myListViewItem
-        Dim regkey As RegistryKey = RegistryKey.OpenRemoteBaseKey(RegistryHive.Users, sRemoteMachine.Text)
+        Dim regkey As RegistryKey = Reg.OpenBaseKey(sRemoteMachine.Text, RegistryHive.Users)
         Dim myEntry As New ADEntry(sUserItem.AdsPath)
         ' The user's objectSID from the directory is used as the subkey name under HKEY_USERS.
         sUserItem = GetRegString(sUserItem, regkey, myEntry.RetAttrToString(Localization.LocalizedStrings.strFrObjectSID))

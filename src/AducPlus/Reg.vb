@@ -81,7 +81,7 @@ Public Class Reg
                 Not SubkeyExists(strComputer, regHive, strSubKey) Then _
                     Return String.Empty
 
-            objVal = RegistryKey.OpenRemoteBaseKey(regHive, strComputer).OpenSubKey(strSubKey).GetValue(strKey)
+            objVal = OpenBaseKey(strComputer, regHive).OpenSubKey(strSubKey).GetValue(strKey)
             If objVal Is Nothing Then Return String.Empty
             Return objVal.ToString()
 
@@ -104,7 +104,7 @@ Public Class Reg
         Dim objRegKey As RegistryKey = Nothing
         Try
 
-            objRegKey = RegistryKey.OpenRemoteBaseKey(sRegHive, strComputer).OpenSubKey(strSubKey)
+            objRegKey = OpenBaseKey(strComputer, sRegHive).OpenSubKey(strSubKey)
             If objRegKey IsNot Nothing Then
                 Return True   'Subkey exists.
             End If
@@ -129,7 +129,7 @@ Public Class Reg
                              ByVal strSubkey As String) As Boolean
 
         Try
-            Dim objVal As Object = RegistryKey.OpenRemoteBaseKey(sRegHive, strComputer).OpenSubKey(strKey).GetValue(strSubkey)
+            Dim objVal As Object = OpenBaseKey(strComputer, sRegHive).OpenSubKey(strKey).GetValue(strSubkey)
             If objVal Is Nothing Then Exit Function
 
             Return True   'subkey exists
@@ -147,7 +147,7 @@ Public Class Reg
                                               ByVal sRegHive As RegistryHive) _
                     As Boolean
         Try
-            Dim oRegServicesHiveRootKey As RegistryKey = RegistryKey.OpenRemoteBaseKey(sRegHive, slItem.Text)
+            Dim oRegServicesHiveRootKey As RegistryKey = OpenBaseKey(slItem.Text, sRegHive)
             If Not oRegServicesHiveRootKey Is Nothing Then Return True
         Catch ex As Exception
             RegPrintErrors(ex, slItem.Text)
@@ -166,7 +166,7 @@ Public Class Reg
                 As RegistryKey
         Dim oRegServicesHiveRootKey As RegistryKey = Nothing
         Try
-            oRegServicesHiveRootKey = RegistryKey.OpenRemoteBaseKey(sRegHive, slItem.Text)
+            oRegServicesHiveRootKey = OpenBaseKey(slItem.Text, sRegHive)
         Catch ex As Exception
             RegPrintErrors(ex, slItem.Text)
         End Try
@@ -187,9 +187,9 @@ Public Class Reg
                                         ByVal strDnsDomain As String) As Boolean
         Try
             Dim objRegKey As RegistryKey = _
-                RegistryKey.OpenRemoteBaseKey(sRegHive, strComputer).OpenSubKey(strSubKey)
+                OpenBaseKey(strComputer, sRegHive).OpenSubKey(strSubKey)
             If objRegKey Is Nothing Then
-                RegistryKey.OpenRemoteBaseKey(sRegHive, strComputer).CreateSubKey(strSubKey)
+                OpenBaseKey(strComputer, sRegHive).CreateSubKey(strSubKey)
                 Dim objWriteMesssage As _
                     New Messaging(strComputer, strSubKey, String.Empty, String.Empty, String.Empty, _
                                   StringTableOne.Text39, strDnsDomain)
@@ -213,9 +213,9 @@ Public Class Reg
                                         ByVal strSubKey As String) As Boolean
         Try
             Dim objRegKey As RegistryKey = _
-                RegistryKey.OpenRemoteBaseKey(sRegHive, strComputer).OpenSubKey(strSubKey)
+                OpenBaseKey(strComputer, sRegHive).OpenSubKey(strSubKey)
             If objRegKey Is Nothing Then
-                RegistryKey.OpenRemoteBaseKey(sRegHive, strComputer).CreateSubKey(strSubKey)
+                OpenBaseKey(strComputer, sRegHive).CreateSubKey(strSubKey)
             End If
             Return True
         Catch ex As Exception
@@ -243,7 +243,7 @@ Public Class Reg
                                           ByVal strDnsDomain As String) As Boolean
         Try
             If strKeyOldValue <> strKeyNewValue Then
-                RegistryKey.OpenRemoteBaseKey(sRegHive, strComputer). _
+                OpenBaseKey(strComputer, sRegHive). _
                 CreateSubKey(strSubKey).SetValue(strKey, strKeyNewValue)
                 If strKeyOldValue = String.Empty Then
                     Dim objWriteMesssage As _
@@ -281,7 +281,7 @@ Public Class Reg
                                           ByVal strKeyNewValue As String) As Boolean
         Try
             If strKeyOldValue <> strKeyNewValue Then
-                RegistryKey.OpenRemoteBaseKey(sRegHive, strComputer). _
+                OpenBaseKey(strComputer, sRegHive). _
                 CreateSubKey(strSubKey).SetValue(strKey, strKeyNewValue)
                 Return True
             End If
@@ -305,7 +305,7 @@ Public Class Reg
                                             ByVal strKey As String, _
                                             ByVal strKeyValue As String) As Boolean
         Try
-            RegistryKey.OpenRemoteBaseKey(sRegHive, strComputer). _
+            OpenBaseKey(strComputer, sRegHive). _
                 CreateSubKey(strSubKey).SetValue(strKey, strKeyValue)
             Return True
         Catch ex As Exception
@@ -326,7 +326,7 @@ Public Class Reg
 
         Try
             Dim objNewKey As RegistryKey = _
-                RegistryKey.OpenRemoteBaseKey(sRegHive, strComputer).CreateSubKey(strSubKey)
+                OpenBaseKey(strComputer, sRegHive).CreateSubKey(strSubKey)
             Return True
 
         Catch ex As Exception
@@ -345,7 +345,7 @@ Public Class Reg
                         ByVal strSubKey As String) As Boolean
 
         Try
-            RegistryKey.OpenRemoteBaseKey(sRegHive, strComputer).DeleteSubKey(strSubKey)
+            OpenBaseKey(strComputer, sRegHive).DeleteSubKey(strSubKey)
             Return True
 
         Catch ex As Exception
@@ -366,7 +366,7 @@ Public Class Reg
                                                   ByVal strDnsDomain As String) As Boolean
 
         Try
-            RegistryKey.OpenRemoteBaseKey(sRegHive, strComputer).DeleteSubKeyTree(strSubKey)
+            OpenBaseKey(strComputer, sRegHive).DeleteSubKeyTree(strSubKey)
             Dim objWriteMesssage As _
                 New Messaging(strSubKey, strComputer, String.Empty, String.Empty, String.Empty, _
                                       StringTableOne.Text17, strDnsDomain)
@@ -377,6 +377,18 @@ Public Class Reg
         Catch ex As Exception
             RegPrintErrors(ex, strComputer)
         End Try
+    End Function
+
+
+    ''' <summary>Open the base key of a hive: of this computer in its local registry,
+    ''' of another computer through the remote registry.</summary>
+    ''' <param name="strComputer">The computer whose registry is opened.</param>
+    ''' <param name="sRegHive">The hive to open.</param>
+    Public Shared Function OpenBaseKey(ByVal strComputer As String, _
+                                       ByVal sRegHive As RegistryHive) As RegistryKey
+        If String.Equals(strComputer, Environment.MachineName, StringComparison.OrdinalIgnoreCase) Then _
+            Return RegistryKey.OpenBaseKey(sRegHive, RegistryView.Default)
+        Return RegistryKey.OpenRemoteBaseKey(sRegHive, strComputer)
     End Function
 
 
