@@ -96,6 +96,7 @@ Public Class FormPlus
     ''' Richiedere autorizzazioni di lettura e scrittura dei file
     ''' </summary>
     Private Sub RequestFilePermission()
+        If String.IsNullOrEmpty(Environment.SystemDirectory) Then Exit Sub
         Dim FilePermission As New FileIOPermission(FileIOPermissionAccess.AllAccess, Environment.SystemDirectory)
         ' A failed Demand throws, which skips the thread setup, the checks and the second form.
         ' The catch then reports it as an unsupported system.
