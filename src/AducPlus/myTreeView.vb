@@ -339,7 +339,7 @@ Public Class myTreeView : Inherits TreeView
 				If TvIew.StartsWith(Localization.Separators.ColumnSeparator) Then TvIew = Replace(TvIew, Localization.Separators.ColumnSeparator, String.Empty, 1, 1)
 			End If
 			Localization.Helpers.AppHelper.AppProps.DoSetProp(Localization.ControlNames.ColumnHeaders, TvIew)
-			Call Reg.SetRegistry(Localization.ControlNames.RegistryKeyPath, Localization.ControlNames.ColumnsValueName, Localization.Helpers.AppHelper.SettingAdColumns)
+			Call Reg.SetRegistry(Localization.ControlNames.ColumnsValueName, Localization.ControlNames.RegistryKeyPath, Localization.Helpers.AppHelper.SettingAdColumns)
 		Catch ex As Exception
 			Dim ErrObj As New ErrControl(ex)
 			Call ErrObj.FormErCon()

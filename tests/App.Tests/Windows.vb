@@ -18,13 +18,27 @@ Public Class WindowTests
     Friend Shared ReadOnly Property Tool As FormSecond
         Get
             If mTool Is Nothing Then
+                CacheOwnObjects()
                 mTool = New FormSecond()
                 ' On the first start the terms of use come up: the user ticks the box and agrees.
-                Dialogs.Answering(AddressOf AgreeToTerms, Sub() mTool.BuildForm(PrimaryStrings.Text001))
+                Dialogs.Answering(AddressOf AgreeToTerms, Sub() mTool.BuildForm(Software.FormCodes.nCODE_ADSI_FORM))
             End If
             Return mTool
         End Get
     End Property
+
+    ''' <summary>
+    ''' Leaves the logged-on user's and this computer's paths in MustHave as its own lookup would:
+    ''' that lookup's filters are hidden texts, so the seeded objects are found by account name.
+    ''' </summary>
+    Private Shared Sub CacheOwnObjects()
+        Dim m As MustHave = Helpers.MustHaveHelper
+        Dim root As New DirectoryServices.DirectoryEntry(m.UserRootLdapDom)
+        For Each p As String() In {New String() {"strUserAdsPath", m.User}, New String() {"strComputerAdsPath", m.Computer & "$"}}
+            Dim found = New DirectoryServices.DirectorySearcher(root, "(sAMAccountName=" & p(1) & ")").FindOne()
+            GetType(MustHave).GetField(p(0), Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(m, found.Path)
+        Next
+    End Sub
 
     ''' <summary>Agrees to the terms of use; any other window at start is closed as its close box does.</summary>
     Private Shared Sub AgreeToTerms(ByVal f As Form)
@@ -47,15 +61,16 @@ Public Class WindowTests
     End Sub
 
     ''' <summary>
-    ''' The tool window is built as the tool. Its root is not asserted: the logged-on user's and
-    ''' this computer's own objects are looked up with filters whose texts are hidden, so they are
-    ''' not found here and the build stops before the root.
+    ''' The tool window is built as the start builds it: its root is the domain, and its tree and
+    ''' list hold the domain's containers.
     ''' </summary>
     <Fact>
     Public Sub J01_ToolWindowIsBuiltAsTheTool()
         Assert.True(Tool.FormType.TypeIsToolAduc)
-        Assert.True(Tool.FormType.IsTool)
-        Assert.NotNull(Tool.myListView1)
+        Dim root As myTreeNode = Tool.myTreeView1.RootNode
+        Assert.Equal(Environment.GetEnvironmentVariable("ADSTUB_DOMAIN"), root.Text, ignoreCase:=True)
+        Assert.Contains(root.Nodes.Cast(Of TreeNode)(), Function(n) n.Text = "Company")
+        Assert.Contains(Tool.myListView1.Items.Cast(Of myListViewItem)(), Function(i) i.AdsPath.Contains("OU=Company," & DirectoryTests.Base))
     End Sub
 
     <Fact>
@@ -66,12 +81,17 @@ Public Class WindowTests
         Done(f)
     End Sub
 
+    ''' <summary>A column checked in the column window is saved to this computer's registry (Save > Selection to registry).</summary>
     <Fact>
-    Public Sub J04_AddColumnsOpensColumnPicker()
+    Public Sub J04_SelectionIsSavedToTheRegistry()
         Dim f = Open(PrimaryStrings.Text195)
-        Assert.True(f.FormType.TypeIsColumnsAndAddColumns)
-        Assert.NotNull(f.FormColumns)
+        Dim col As myTreeNode = f.myTreeView1.RootNode.Nodes.Cast(Of myTreeNode)().First(Function(n) n.PropData.IsRootNode).Nodes.Cast(Of myTreeNode)().First(Function(n) Not n.Checked)
+        col.Checked = True
+        Call New MenuRedirect(f).TextFunctions(MenuText.strFrMenuSelectionToRegistryforApplicationStartup)
         Done(f)
+        Dim saved As String = Reg.GetSubkeyValue(Helpers.MustHaveHelper.Computer, UiControls.RegistryRoot, ControlNames.RegistryKeyPath, ControlNames.ColumnsValueName, False)
+        Microsoft.Win32.Registry.CurrentUser.OpenSubKey(ControlNames.RegistryKeyPath, True)?.DeleteValue(ControlNames.ColumnsValueName, False)
+        Assert.Contains(col.PropData.PropName, saved)
     End Sub
 
     <Fact>
