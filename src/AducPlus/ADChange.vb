@@ -387,6 +387,7 @@ Partial Public Class ADChange
             ' Without this, the first row handler's DoCloseConn would close the shared entry, and
             ' later rows would write through a closed connection.
             myInfo.IsKeepConnOpen = True
+            myInfo.Conn = ConnectEntry(myInfo.AdsPath)
 
             ' The name row goes first because renaming changes the object's path; the other rows
             ' then write through the renamed entry.
@@ -608,6 +609,7 @@ Partial Public Class ADChange
             If CheckIsNotSameDomain(myInfo.Name, myInfo.AdsPath) Then Exit Function
             If CheckNotSupported(myInfo, sPropData, strNewValue) Then Exit Function
             myInfo.AskingForm = sForm
+            myInfo.Conn = ConnectEntry(myInfo.AdsPath)
             myInfo.AdjustData = GetAdjust(myInfo, sPropData, strNewValue)
             ' DoChange works on a copy, so its result must be assigned back.
             myInfo = DoChange(myInfo)
@@ -627,6 +629,8 @@ Partial Public Class ADChange
         Try
             If CheckIsNotSameDomain(myInfo.Name, myInfo.AdsPath) Then Exit Function
             If CheckNotSupported(myInfo, sPropData, strNewValue) Then Exit Function
+            ' ChangeGrid keeps one entry open for all rows, so a rename is followed by the rest.
+            If Not myInfo.IsKeepConnOpen Then myInfo.Conn = ConnectEntry(myInfo.AdsPath)
             myInfo.AdjustData = GetAdjust(myInfo, sPropData, strNewValue)
             myInfo = DoChange(myInfo)
             If myInfo.AdjustData.IsAdd Then Return True
@@ -658,8 +662,8 @@ Partial Public Class ADChange
 
 
     ''' <summary>
-    ''' Sets the password only for Message02 objects, using myInfo.Conn as it is, so Conn must
-    ''' already be open. Returns False on restriction, wrong category, rejected length or error.
+    ''' Sets the password only for Message02 objects, on its own connection. Returns False on
+    ''' restriction, wrong category, rejected length or error.
     ''' </summary>
     Public Function SetPassword(ByVal strNewValue As String) As Boolean
 
@@ -671,6 +675,7 @@ Partial Public Class ADChange
 
             ' The password method is invoked over a secure bind, so the authentication type is
             ' switched before Invoke.
+            myInfo.Conn = ConnectEntry(myInfo.AdsPath)
             myInfo.Conn.AuthenticationType = AuthenticationTypes.Secure
             myInfo.Conn.Invoke(New AddProp(LocalizedStrings.strFrPassword).PropName, strNewValue)
             myInfo.Conn.CommitChanges()

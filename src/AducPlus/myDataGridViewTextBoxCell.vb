@@ -27,5 +27,12 @@ Public Class myDataGridViewTextBoxCell
         Me.Value = strValue
         Me.PropData = New AddProp(sPropData)
     End Sub
+    ''' <summary>
+    ''' Writing the value the cell already holds raises no CellValueChanged, as on Windows.
+    ''' </summary>
+    Protected Overrides Function SetValue(ByVal rowIndex As Integer, ByVal value As Object) As Boolean
+        If Object.Equals(GetValue(rowIndex), value) Then Return True
+        Return MyBase.SetValue(rowIndex, value)
+    End Function
 End Class
 End Namespace

@@ -228,7 +228,7 @@ Partial Module MessageStrings
     Friend Const MessageText226 As String = "FullName"
     Friend Const MessageText227 As String = "PasswordRequired"
     Friend Const MessageText228 As String = "IsAccountLocked"
-    Friend Const MessageText229 As String = "Password"
+    Friend Const MessageText229 As String = "SetPassword"
     Friend Const MessageText230 As String = "ReEnterPassword"
     Friend Const MessageText231 As String = "CurrentUser"
     Friend Const MessageText232 As String = "WorkingSetSize"

@@ -6,7 +6,12 @@ Partial Module ObjectStateFlags
     Friend Const EventSource As String = "ADManage"
     Friend gstrfrnwnm1 As String = String.Empty
     Friend gstrfrnwnm2 As String = String.Empty
-    Friend imgGlControl As Image = Nothing
+    ''' <summary>The new name typed in the list's label edit, which the rename window opens with.</summary>
+    Friend ReadOnly Property imgGlControl As String
+        Get
+            Return gstrfrnwnm2
+        End Get
+    End Property
     Friend Const Indent As String = "    "
     Friend Const InputToolKey As String = "InputTool"
     Friend Const intStringDelimiter As String = "String Delimiter"

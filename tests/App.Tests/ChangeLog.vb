@@ -18,7 +18,7 @@ Public Class ChangeLogTests
         End Get
     End Property
 
-    Private Shared Function Entries() As List(Of EventLogEntry)
+    Friend Shared Function Entries() As List(Of EventLogEntry)
         Return EventViewer.AddEntriesToArray(New myListViewItem(EventComputer)).Cast(Of EventLogEntry)().ToList()
     End Function
 

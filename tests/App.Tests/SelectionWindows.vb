@@ -12,7 +12,7 @@ Public Class SelectionWindowTests
     Private Const UserRdns As String = "CN=John Doe,OU=Staff,OU=Company"
     Private Const GroupRdns As String = "CN=Sales,OU=Groups,OU=Company"
 
-    Private Shared Function OpenOn(ByVal sKey As String, ByVal sRdns As String) As FormSecond
+    Friend Shared Function OpenOn(ByVal sKey As String, ByVal sRdns As String) As FormSecond
         ListCaches.Cache3.Clear()
         ListCaches.Cache3.Add(New ADEntry(DirectoryTests.PathOf(sRdns)).RetItem())
         Try
@@ -26,7 +26,7 @@ Public Class SelectionWindowTests
         End Try
     End Function
 
-    Private Shared Sub Done(ByVal f As FormSecond)
+    Friend Shared Sub Done(ByVal f As FormSecond)
         f.Close()
         f.Dispose()
         WindowTests.Tool.Enabled = True
@@ -55,62 +55,6 @@ Public Class SelectionWindowTests
         Dim f = OpenOn(PrimaryStrings.Text196, "OU=Staff,OU=Company")
         Assert.True(f.FormType.TypeIsNewWindowAndFromItems)
         Assert.NotNull(f.FormNewWindow)
-        Done(f)
-    End Sub
-
-    <Fact>
-    Public Sub J07_DoubleClickOpensProperties()
-        Dim f = OpenOn(PrimaryStrings.Text082, UserRdns)
-        Assert.True(f.FormType.TypeIsPropertiesAdAndProps)
-        Assert.NotNull(f.FormPropertiesAD)
-        Done(f)
-    End Sub
-
-    <Fact>
-    Public Sub J09_RenameWindow()
-        Dim f = OpenOn(PrimaryStrings.Text083, UserRdns)
-        Assert.True(f.FormType.TypeIsPropertiesAdAndRename)
-        Assert.NotNull(f.FormPropertiesAD)
-        Done(f)
-    End Sub
-
-    <Fact>
-    Public Sub J10_DeleteWindow()
-        Dim f = OpenOn(PrimaryStrings.Text145, UserRdns)
-        Assert.True(f.FormType.TypeIsEnterAndDeleteObject)
-        Assert.NotNull(f.FormDelete)
-        Done(f)
-    End Sub
-
-    <Fact>
-    Public Sub J11_MoveWindow()
-        Dim f = OpenOn(PrimaryStrings.Text146, UserRdns)
-        Assert.True(f.FormType.TypeIsEnterAndAdMove)
-        Assert.NotNull(f.FormAdMoveTo)
-        Done(f)
-    End Sub
-
-    <Fact>
-    Public Sub J13_ResetPasswordWindow()
-        Dim f = OpenOn(PrimaryStrings.Text161, UserRdns)
-        Assert.True(f.FormType.TypeIsEnterAndPassword)
-        Assert.NotNull(f.FormConnect)
-        Done(f)
-    End Sub
-
-    <Fact>
-    Public Sub J14_SetAttributeWindow()
-        Dim f = OpenOn(PrimaryStrings.Text180, UserRdns)
-        Assert.True(f.FormType.TypeIsAttributeAndSet)
-        Assert.NotNull(f.FormEnter)
-        Done(f)
-    End Sub
-
-    <Fact>
-    Public Sub J15_ConvertGroupWindow()
-        Dim f = OpenOn(PrimaryStrings.Text128, GroupRdns)
-        Assert.True(f.FormType.TypeIsGroupConvertAndConvert)
-        Assert.NotNull(f.FormGroupConvert)
         Done(f)
     End Sub
 
@@ -202,9 +146,6 @@ Public Class SelectionWindowTests
         Done(f)
     End Sub
 
-    <Fact> Public Sub J08_CreateUserWindow()
-        Check(PrimaryStrings.Text076, "OU=Staff,OU=Company", Function(t) t.TypeIsPropertiesAdAndCreateUser AndAlso t.IsAdCreate, Function(f) f.FormPropertiesAD)
-    End Sub
     <Fact> Public Sub J16_DeletedObjectsList()
         Check(PrimaryStrings.Text085, "OU=Company", Function(t) t.TypeIsListAllAndDelObject, Function(f) f.FormListAll)
     End Sub
