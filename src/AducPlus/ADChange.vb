@@ -609,7 +609,6 @@ Partial Public Class ADChange
             If CheckIsNotSameDomain(myInfo.Name, myInfo.AdsPath) Then Exit Function
             If CheckNotSupported(myInfo, sPropData, strNewValue) Then Exit Function
             myInfo.AskingForm = sForm
-            myInfo.Conn = ConnectEntry(myInfo.AdsPath)
             myInfo.AdjustData = GetAdjust(myInfo, sPropData, strNewValue)
             ' DoChange works on a copy, so its result must be assigned back.
             myInfo = DoChange(myInfo)
