@@ -143,7 +143,7 @@ Module Settings
 End Module
 
 Module Threads
-    Public Const strMainThreadName As String = "Main"
+    Public ReadOnly Property strMainThreadName As String = Localization.Labels.StrBackgroundThread
 End Module
 
 Module Language

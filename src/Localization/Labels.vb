@@ -25,7 +25,7 @@ Partial Module Labels
     Friend Const LicenseSeparator As String = ","
     Friend Const ListSeparator As String = ","
     Friend Const LowerLetters As String = "abcdefghijklmnopqrstuvwxyz"
-    Friend Const MainThreadName As String = "Main"
+    Friend ReadOnly Property MainThreadName As String = N
     Friend Const MessageSeparator As String = "|"
     Friend Const NoneText As String = "<not set>"
     Friend Const NotInheritedText As String = "<not inherited>"
@@ -54,7 +54,7 @@ Partial Module Labels
     End Property
     Friend Const StrDomUser As String = "MenuHeading"
     Friend Const strFrNone As String = "<none>"
-    Friend Const strMainThreadName As String = "Main"
+    Friend ReadOnly Property strMainThreadName As String = N
     Friend Const strNewPing As String = "abcdefghijklmnopqrstuvwabcdefghi"
     Friend Const strNone As String = "<none>"
     Friend Const strR As String = ";"
