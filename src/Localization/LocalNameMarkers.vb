@@ -2,7 +2,7 @@ Namespace Localization
 Partial Module LocalNameMarkers
     Friend Const Administrators As String = "S-1-5-32-544"
     Friend Const AdminSidPrefix As String = "S-1-5-21-"
-    Friend Const AdminSidSuffix As String = "-500"
+    Friend Const AdminSidSuffix As String = "-512"
     Friend Const AnonymousLogon As String = "S-1-5-7"
     Friend Const AuthenticatedUsers As String = "S-1-5-11"
     Friend Const Batch As String = "S-1-5-3"
