@@ -221,6 +221,8 @@ Partial Public Class EventViewer
                 myMessaging.DoAddMessage()
             End If
 
+        Catch ex As System.NotSupportedException
+            ' The platform's log has no size to set.
         Catch ex As System.Exception
             Dim myAsk As New MessageAsker(Nothing)
             myAsk.AskMessageBox(InterfaceStrings.strFrInterfaceUnabletochangeEventViewerLogFilesizeonexMessage(strComputer, ex.Message), InterfaceStrings2.strFrInterfaceAnerrorhasoccurred)
@@ -249,6 +251,9 @@ Partial Public Class EventViewer
                 Return True
             End If
 
+        Catch ex As System.NotSupportedException
+            ' The platform's log has no size to set.
+            Return True
         Catch ex As System.Exception
             If sBoolMessage = True Then
                 Dim myAsk As New MessageAsker(Nothing)

@@ -17,10 +17,10 @@ Partial Module ProcessNames
     Friend Const MaxThreadCount As Integer = 200
     Friend Const ProcessName01 As String = "ADManageRemote"
     Friend Const ProcessName016 As String = sServer
-    Friend Const ProcessName017 As String = " " & sPort
-    Friend Const ProcessName018 As String = " " & sUser
-    Friend Const ProcessName019 As String = " " & sComputer
-    Friend Const ProcessName020 As String = " " & sAddress
+    Friend Const ProcessName017 As String = Separators.CmdSeperator & Separators.Separator028 & Separators.CmdSeperator & sPort
+    Friend Const ProcessName018 As String = Separators.CmdSeperator & Separators.Separator028 & Separators.CmdSeperator & sUser
+    Friend Const ProcessName019 As String = Separators.CmdSeperator & Separators.Separator028 & Separators.CmdSeperator & sComputer
+    Friend Const ProcessName020 As String = Separators.CmdSeperator & Separators.Separator028 & Separators.CmdSeperator & sAddress
     Friend Const ProcessName021 As String = " " & sNotify
     Friend Const ProcessName022 As String = ".lnk"
     Friend Const ProcessName023 As String = ".zip"
