@@ -45,6 +45,26 @@ Public Class RemoteControlTests
         Assert.NotEqual(line, read)
     End Sub
 
+    ''' <summary>An agent started with the program's own icon or service line enters that mode and reads it.</summary>
+    <Fact>
+    Public Sub J75_AgentEntersTheModeOfItsCommandLine()
+        Dim props As New SFRdpServiceProps()
+        Dim icon As MustHave = AgentStartedWith(props.IconCommandLine)
+        Assert.True(icon.IsIcon)
+        Assert.Equal(Helpers.MustHaveHelper.Computer.ToUpperInvariant(), icon.CommandItems.Server)
+        Dim service As MustHave = AgentStartedWith(props.ServiceCommandLine)
+        Assert.True(service.IsService)
+        Assert.False(service.IsIcon Or service.IsProcess)
+        Assert.Equal(props.Port3.PortNumber, service.CommandItems.PortNumber3)
+    End Sub
+
+    Private Shared Function AgentStartedWith(ByVal sLine As String) As MustHave
+        Dim agent As New MustHave()
+        GetType(MustHave).GetField("strArgs", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+            .SetValue(agent, New String() {GetType(MustHave).Assembly.Location, sLine})
+        Return agent
+    End Function
+
     <Fact>
     Public Sub SymmetricKeyOfWrongLengthFailsOnFirstUse()
         Dim bad As New Symmetric("short", Labels.Label025)
