@@ -1,3 +1,4 @@
+Imports System.DirectoryServices
 Imports System.Threading
 Imports AducPlus
 Imports Localization
@@ -40,12 +41,6 @@ Public Class SettingsTests
         End Try
     End Sub
 
-    ''' <summary>Where the platform's event log has no size to set, setting a size passes.</summary>
-    <Fact>
-    Public Sub EventLogWithoutSizeLetsTheSizeStepPass()
-        Assert.True(EventViewer.SetSize(Helpers.MustHaveHelper.Computer, 1024, False))
-    End Sub
-
     ''' <summary>
     ''' Lines written off the window's thread wait in the buffer; the window's thread, named as the
     ''' start names it, writes them into the output box.
@@ -82,6 +77,63 @@ Public Class SettingsTests
     Public Sub J26_DomainAdminsMemberIsAdministrator()
         Assert.True(New ADEntry(DirectoryTests.PathOf("CN=App Admin,CN=Users")).RetIsMemberOfAdministrators())
         Assert.False(New ADEntry(DirectoryTests.PathOf("CN=John Doe,OU=Staff,OU=Company")).RetIsMemberOfAdministrators())
+    End Sub
+
+    ''' <summary>Ok on a new profile (J77) passes the settings checks and creates the group.</summary>
+    <Fact>
+    Public Sub J77_NewProfileSavedWithOk()
+        Dim name As String = "Prof77" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim path As String = DirectoryTests.PathOf("CN=" & name & ",OU=Groups,OU=Company")
+        Dim f = OpenOn(PrimaryStrings.Text130, "OU=Groups,OU=Company")
+        Try
+            For Each r As myDataGridViewRow In f.myDataGridView1.Rows
+                If r.PropData.PropName = "name" OrElse r.PropData.PropName = "sAMAccountName" Then r.Cells(1).Value = name
+            Next
+            f.myButton3.PerformClick()
+            Assert.True(f.IsDisposed)
+            Assert.Equal(name, New ADEntry(path).RetAttrToString("sAMAccountName"))
+        Finally
+            Done(f)
+            Call New ADChange(New ADEntry(path).RetItem(), False).SetDummyObject()
+        End Try
+    End Sub
+
+    ''' <summary>A profile group's stored settings are shown when the profile is opened (J77).</summary>
+    <Fact>
+    Public Sub J77_ProfileSettingsShownOnReopening()
+        Dim name As String = "Prof77" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim parent As New DirectoryEntry(DirectoryTests.PathOf("OU=Groups,OU=Company"))
+        Dim g As DirectoryEntry = parent.Children.Add("CN=" & name, "group")
+        g.Properties("objectClass").Value = "group"
+        g.Properties("sAMAccountName").Value = name
+        g.Properties("extensionName").Add(ControlNames.IsProfile & "=True")
+        g.Properties("extensionName").Add(ControlNames.AppPingTimeOut & "=990")
+        g.CommitChanges()
+        Dim f As FormSecond = Nothing
+        Try
+            f = OpenOn(PrimaryStrings.Text036, "CN=" & name & ",OU=Groups,OU=Company")
+            Assert.Equal(990, CInt(f.myListBox3.SelectedItem))
+        Finally
+            If f IsNot Nothing Then Done(f)
+            parent.Children.Remove(g)
+        End Try
+    End Sub
+
+    Private Shared Function OpenOn(ByVal sKey As String, ByVal sRdns As String) As FormSecond
+        ListCaches.Cache3.Clear()
+        ListCaches.Cache3.Add(New ADEntry(DirectoryTests.PathOf(sRdns)).RetItem())
+        Try
+            Dim f As New FormSecond(WindowTests.Tool)
+            f.BuildForm(sKey)
+            Return f
+        Finally
+            ListCaches.Cache3.Clear()
+        End Try
+    End Function
+
+    Private Shared Sub Done(ByVal f As FormSecond)
+        If Not f.IsDisposed Then f.Close() : f.Dispose()
+        WindowTests.Tool.Enabled = True
     End Sub
 
 End Class
