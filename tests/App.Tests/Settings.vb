@@ -4,7 +4,7 @@ Imports AducPlus
 Imports Localization
 
 ''' <summary>
-''' The program's own settings (J76) and the checks they pass through on Ok, the output box of the
+''' The program's own settings (J76) and profiles (J77) saved with Ok, the output box of the
 ''' tool window, and the administrator test that gates SID-history work (J26).
 ''' </summary>
 Public Class SettingsTests
