@@ -1,0 +1,139 @@
+Imports System.DirectoryServices
+Imports System.Threading
+Imports AducPlus
+Imports Localization
+
+''' <summary>
+''' The program's own settings (J76) and profiles (J77) saved with Ok, the output box of the
+''' tool window, and the administrator test that gates SID-history work (J26).
+''' </summary>
+Public Class SettingsTests
+    Inherits ProgramTest
+
+    Private Shared Function OpenSettings() As FormSecond
+        Dim f As New FormSecond(WindowTests.Tool)
+        f.BuildForm(PrimaryStrings.Text166)
+        Return f
+    End Function
+
+    ''' <summary>
+    ''' Ok stores a changed ping timeout for the session (the delimiters and the event-log size pass
+    ''' their checks on the way), and the window opened again shows it.
+    ''' </summary>
+    <Fact>
+    Public Sub J76_SettingSavedWithOkIsShownOnReopening()
+        Dim before As Integer = Helpers.AppHelper.SettingPingTimeOut
+        Dim f = OpenSettings()
+        Try
+            Assert.Equal(before, CInt(f.myListBox3.SelectedItem))
+            Dim other As Integer = f.myListBox3.Items.Cast(Of Integer)().First(Function(i) i <> before)
+            f.myListBox3.SelectedItem = other
+            f.myButton3.PerformClick()
+            Assert.True(f.IsDisposed)
+            Assert.Equal(other, Helpers.AppHelper.SettingPingTimeOut)
+
+            f = OpenSettings()
+            Assert.Equal(other, CInt(f.myListBox3.SelectedItem))
+        Finally
+            Helpers.AppHelper.AppProps.DoSetProp(ControlNames.AppPingTimeOut, before.ToString())
+            If Not f.IsDisposed Then f.Close() : f.Dispose()
+            WindowTests.Tool.Enabled = True
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Lines written off the window's thread wait in the buffer; the window's thread, named as the
+    ''' start names it, writes them into the output box.
+    ''' </summary>
+    <Fact>
+    Public Sub J01_BufferedLinesReachTheOutputBoxOnTheWindowsThread()
+        Dim line As String = "output line " & Guid.NewGuid().ToString("N")
+        ListCaches.Cache9.Clear()
+        Dim worker As New Thread(Sub() Call New WriteOutput().WriteToOutputBox(line))
+        worker.Start() : worker.Join()
+        Assert.Contains(line, ListCaches.Cache9.Cast(Of Object)().Select(Function(o) o.ToString()))
+
+        Dim box As myOutPutBox = Nothing
+        Dim ui As New Thread(Sub()
+                                 Thread.CurrentThread.Name = Software.Threads.strMainThreadName
+                                 box = New myOutPutBox(True)
+                                 Try
+                                     Call New WriteOutput().WriteArrayToBox()
+                                 Finally
+                                     ListCaches.Cache8.Remove(box)
+                                 End Try
+                             End Sub)
+        ui.SetApartmentState(ApartmentState.STA)
+        ui.Start() : ui.Join()
+        Assert.Contains(box.Items.Cast(Of myOutputBoxItem)(), Function(i) i.Message.Contains(line))
+        Assert.Empty(ListCaches.Cache9)
+    End Sub
+
+    ''' <summary>
+    ''' A member of Domain Admins passes the administrator test that SID-history work asks of the
+    ''' logged-on user (J26); a user outside it does not.
+    ''' </summary>
+    <Fact>
+    Public Sub J26_DomainAdminsMemberIsAdministrator()
+        Assert.True(New ADEntry(DirectoryTests.PathOf("CN=App Admin,CN=Users")).RetIsMemberOfAdministrators())
+        Assert.False(New ADEntry(DirectoryTests.PathOf("CN=John Doe,OU=Staff,OU=Company")).RetIsMemberOfAdministrators())
+    End Sub
+
+    ''' <summary>Ok on a new profile (J77) passes the settings checks and creates the group.</summary>
+    <Fact>
+    Public Sub J77_NewProfileSavedWithOk()
+        Dim name As String = "Prof77" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim path As String = DirectoryTests.PathOf("CN=" & name & ",OU=Groups,OU=Company")
+        Dim f = OpenOn(PrimaryStrings.Text130, "OU=Groups,OU=Company")
+        Try
+            For Each r As myDataGridViewRow In f.myDataGridView1.Rows
+                If r.PropData.PropName = "name" OrElse r.PropData.PropName = "sAMAccountName" Then r.Cells(1).Value = name
+            Next
+            f.myButton3.PerformClick()
+            Assert.True(f.IsDisposed)
+            Assert.Equal(name, New ADEntry(path).RetAttrToString("sAMAccountName"))
+        Finally
+            Done(f)
+            Call New ADChange(New ADEntry(path).RetItem(), False).SetDummyObject()
+        End Try
+    End Sub
+
+    ''' <summary>A profile group's stored settings are shown when the profile is opened (J77).</summary>
+    <Fact>
+    Public Sub J77_ProfileSettingsShownOnReopening()
+        Dim name As String = "Prof77" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim parent As New DirectoryEntry(DirectoryTests.PathOf("OU=Groups,OU=Company"))
+        Dim g As DirectoryEntry = parent.Children.Add("CN=" & name, "group")
+        g.Properties("objectClass").Value = "group"
+        g.Properties("sAMAccountName").Value = name
+        g.Properties("extensionName").Add(ControlNames.IsProfile & "=True")
+        g.Properties("extensionName").Add(ControlNames.AppPingTimeOut & "=990")
+        g.CommitChanges()
+        Dim f As FormSecond = Nothing
+        Try
+            f = OpenOn(PrimaryStrings.Text036, "CN=" & name & ",OU=Groups,OU=Company")
+            Assert.Equal(990, CInt(f.myListBox3.SelectedItem))
+        Finally
+            If f IsNot Nothing Then Done(f)
+            parent.Children.Remove(g)
+        End Try
+    End Sub
+
+    Private Shared Function OpenOn(ByVal sKey As String, ByVal sRdns As String) As FormSecond
+        ListCaches.Cache3.Clear()
+        ListCaches.Cache3.Add(New ADEntry(DirectoryTests.PathOf(sRdns)).RetItem())
+        Try
+            Dim f As New FormSecond(WindowTests.Tool)
+            f.BuildForm(sKey)
+            Return f
+        Finally
+            ListCaches.Cache3.Clear()
+        End Try
+    End Function
+
+    Private Shared Sub Done(ByVal f As FormSecond)
+        If Not f.IsDisposed Then f.Close() : f.Dispose()
+        WindowTests.Tool.Enabled = True
+    End Sub
+
+End Class
