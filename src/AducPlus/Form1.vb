@@ -70,6 +70,7 @@ Public Class Form1
         Me.Button4.Visible = False
         Me.ImageList1.ColorDepth = ColorDepth.Depth32Bit
         Me.ImageList1.ImageSize = New Size(16, 16)
+        Me.AddBlankImages()
         Me.ClientSize = New Size(484, 238)
         Me.Controls.AddRange(New Control() {Me.Label3, Me.Label4, Me.ProgressBar1, Me.RichTextBox1, Me.Button1, Me.Button4})
         Me.FormBorderStyle = FormBorderStyle.FixedSingle
@@ -99,6 +100,45 @@ Public Class Form1
             Dim service As New FormRDPservice(Me)
             service.Start()
         End If
+    End Sub
+
+    ''' <summary>
+    ''' A blank image under each key the lists, trees and drawings ask the image list for: every
+    ''' object kind, the disabled accounts, the profile users and groups, the event types, the
+    ''' folder, rights, help and output-box keys; each also with the two prefixes a printed page
+    ''' puts in front.
+    ''' </summary>
+    Private Sub AddBlankImages()
+        Dim keys As New List(Of String)
+        For Each kind As String In New String() {Localization.StringTableTwo.Message02, Localization.StringTableTwo.Message03, Localization.StringTableTwo.Message04, Localization.StringTableTwo.Message05, Localization.StringTableTwo.Message06, Localization.StringTableTwo.Message07, Localization.StringTableTwo.Message08, Localization.StringTableTwo.Message09, Localization.StringTableTwo.Message10,
+                Localization.StringTableTwo.Message11, Localization.StringTableTwo.Message12, Localization.StringTableTwo.Message13, Localization.StringTableTwo.Message14, Localization.StringTableTwo.Message15, Localization.StringTableTwo.Message16, Localization.StringTableTwo.Message17, Localization.StringTableTwo.Message18, Localization.StringTableTwo.Message19, Localization.StringTableTwo.Message20,
+                Localization.StringTableTwo.Message21, Localization.StringTableTwo.Message22, Localization.StringTableTwo.Message23, Localization.StringTableTwo.Message24, Localization.StringTableTwo.Message25, Localization.StringTableTwo.Message26, Localization.StringTableTwo.Message27, Localization.StringTableTwo.Message28, Localization.StringTableTwo.Message29, Localization.StringTableTwo.Message30,
+                Localization.StringTableTwo.Message31, Localization.StringTableTwo.Message32, Localization.StringTableTwo.Message33, Localization.StringTableTwo.Message34, Localization.StringTableTwo.Message35, Localization.StringTableTwo.Message36, Localization.StringTableTwo.Message38, Localization.StringTableTwo.Message39, Localization.StringTableTwo.Message40,
+                Localization.StringTableTwo.Message41, Localization.StringTableTwo.Message42, Localization.StringTableTwo.Message43, Localization.StringTableTwo.Message44, Localization.StringTableTwo.Message45, Localization.StringTableTwo.Message46, Localization.StringTableTwo.Message47, Localization.StringTableTwo.Message48, Localization.StringTableTwo.Message49, Localization.StringTableTwo.Message50,
+                Localization.StringTableTwo.Message51, Localization.StringTableTwo.Message52, Localization.StringTableTwo.Message53, Localization.StringTableTwo.Message54, Localization.StringTableTwo.Message55, Localization.StringTableTwo.Message56, Localization.StringTableTwo.Message57, Localization.StringTableTwo.Message58, Localization.StringTableTwo.Message59, Localization.StringTableTwo.Message60,
+                Localization.StringTableTwo.Message61, Localization.StringTableTwo.Message62, Localization.StringTableTwo.Message63, Localization.StringTableTwo.Message64, Localization.StringTableTwo.Message65, Localization.StringTableTwo.Message66, Localization.StringTableTwo.Message67, Localization.StringTableTwo.Message68, Localization.StringTableTwo.Message69, Localization.StringTableTwo.Message70,
+                Localization.StringTableTwo.Message71, Localization.StringTableTwo.Message72, Localization.StringTableTwo.Message73, Localization.StringTableTwo.Message74, Localization.StringTableTwo.Message75, Localization.StringTableTwo.Message77, Localization.StringTableTwo.Message78, Localization.StringTableTwo.Message79, Localization.StringTableTwo.Message81}
+            keys.Add(kind & Localization.SecondaryStrings.Text001)
+        Next
+        For Each account As String In New String() {Localization.StringTableTwo.Message02, Localization.StringTableTwo.Message04, Localization.StringTableTwo.Message63}
+            keys.Add(Localization.StringResources2.Value001 & account & Localization.SecondaryStrings.Text001)
+        Next
+        For Each profile As String In New String() {Localization.StringTableTwo.Message02 & Localization.SecondaryStrings.Text001, Localization.StringResources2.Value001 & Localization.StringTableTwo.Message02 & Localization.SecondaryStrings.Text001, Localization.StringTableTwo.Message03 & Localization.SecondaryStrings.Text001, Localization.SecondaryStrings.Text011}
+            keys.Add(Localization.SecondaryStrings.Text004 & profile)
+        Next
+        For Each entryType As String In [Enum].GetNames(GetType(EventLogEntryType))
+            keys.Add(entryType & Localization.StringTableTwo.Message35 & Localization.SecondaryStrings.Text001)
+        Next
+        keys.AddRange(New String() {Localization.SecondaryStrings.Text005, Localization.SecondaryStrings.Text006, Localization.SecondaryStrings.Text007, Localization.SecondaryStrings.Text011, Localization.SecondaryStrings.Text012, Localization.SecondaryStrings.Text013, Localization.SecondaryStrings.Text014, Localization.SecondaryStrings.Text015, Localization.SecondaryStrings.Text016,
+            Localization.SecondaryStrings.Text017, Localization.SecondaryStrings.Text018, Localization.SecondaryStrings.Text019, Localization.SecondaryStrings.Text020, Localization.SecondaryStrings.Text021, Localization.SecondaryStrings.Text022, Localization.SecondaryStrings.Text023, Localization.SecondaryStrings.Text024, Localization.SecondaryStrings.Text025,
+            Localization.SecondaryStrings.Text026, Localization.SecondaryStrings.Text027, Localization.SecondaryStrings.Text028, Localization.SecondaryStrings.Text029, Localization.SecondaryStrings.Text030, Localization.SecondaryStrings.Text031,
+            AppStrings.LinkStrings.Link1, AppStrings.LinkStrings.Link2, AppStrings.LinkStrings.Link3, Localization.ConfigTexts.ConfigTextTwelve.ToLower(System.Globalization.CultureInfo.CurrentCulture)})
+        Dim blank As New Bitmap(16, 16)
+        For Each key As String In keys
+            For Each prefix As String In New String() {String.Empty, Localization.SecondaryStrings.Text002, Localization.SecondaryStrings.Text003}
+                If Not Me.ImageList1.Images.ContainsKey(prefix & key) Then Me.ImageList1.Images.Add(prefix & key, blank)
+            Next
+        Next
     End Sub
 
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click

@@ -461,6 +461,9 @@ Namespace AducPlus
 
             myButton4.ControlBuilder.SetControl(New Point(290, 112), New Size(74, 23), AnchorLayouts.AnchorBottomRight, InterfaceStrings2.strFrInterfaceCancel)
 
+            ' The log is cleared or deleted only while this box is ticked.
+            myCheckBox1.ControlBuilder.SetControl(New Point(12, 115), New Size(190, 20), AnchorLayouts.AnchorBottomLeft, Text)
+
             ' --- Add control to the groupbox
             myGroupBox1.Controls.Add(myButton1)
             myGroupBox1.Controls.Add(myTextbox1)
@@ -475,6 +478,7 @@ Namespace AducPlus
             Controls.Add(myGroupBox1)
             Controls.Add(myButton3)
             Controls.Add(myButton4)
+            Controls.Add(myCheckBox1)
             PerformLayout()
 
         End Sub

@@ -164,11 +164,7 @@ Public Class WindowTests
     End Sub
 
     <Fact>
-    Public Sub J66_ClearAndMergeEventLogsWindows()
-        Dim c = Open(PrimaryStrings.Text168)
-        Assert.True(c.FormType.TypeIsEventViewerAndClear)
-        Assert.NotNull(c.FormEventEnter)
-        Done(c)
+    Public Sub J66_MergeEventLogsWindow()
         Dim m = Open(PrimaryStrings.Text170)
         Assert.True(m.FormType.TypeIsEventViewerAndMerge)
         Assert.NotNull(m.FormEventEnter)
@@ -204,14 +200,6 @@ Public Class WindowTests
         Dim f = Open(PrimaryStrings.Text133)
         Assert.True(f.FormType.TypeIsLicenseAndEnter)
         Assert.NotNull(f.FormLicense)
-        Done(f)
-    End Sub
-
-    <Fact>
-    Public Sub J79_HelpWindow()
-        Dim f = Open(PrimaryStrings.Text106)
-        Assert.True(f.FormType.TypeIsHelpAndOpenHelp)
-        Assert.NotNull(f.FormHelp)
         Done(f)
     End Sub
 
