@@ -105,8 +105,8 @@ Public Class Form1
     ''' <summary>
     ''' A blank image under each key the lists, trees and drawings ask the image list for: every
     ''' object kind, the disabled accounts, the profile users and groups, the event types, the
-    ''' folder, rights, help and output-box keys; each also with the two prefixes a printed page
-    ''' puts in front.
+    ''' folder, rights, help and output-box keys; each also with the two prefixes that gray a list's
+    ''' items while a window it opened is shown.
     ''' </summary>
     Private Sub AddBlankImages()
         Dim keys As New List(Of String)
