@@ -6,7 +6,8 @@ Imports Localization
 
 ''' <summary>
 ''' Windows opened from the tool window and used as a user does: the event log cleared from its
-''' window (J66), help topics (J79) and a group's members drawn (J24).
+''' window (J66), help topics (J79) and a group's members drawn (J24) and the home-folder list of a
+''' container (J39).
 ''' </summary>
 Public Class Windows2Tests
     Inherits ProgramTest
@@ -89,6 +90,40 @@ Public Class Windows2Tests
             ListCaches.Cache3.Clear()
             If grp IsNot Nothing Then users.Children.Remove(grp)
             If member IsNot Nothing Then users.Children.Remove(member)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' From a container's right-click menu the home-folder list lists the users in it; the run
+    ''' adds its rows from a worker thread.
+    ''' </summary>
+    <Fact>
+    Public Sub J39_HomeFolderListListsTheUsersOfAContainer()
+        Dim tag As String = "j39" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim ou As DirectoryEntry = Nothing
+        Try
+            ou = New DirectoryEntry("LDAP://" & DirectoryTests.Base).Children.Add("OU=" & tag, "organizationalUnit")
+            ou.Properties("objectClass").Value = "organizationalUnit"
+            ou.CommitChanges()
+            Dim user As DirectoryEntry = ou.Children.Add("CN=" & tag & "u", "user")
+            user.Properties("objectClass").Value = "user"
+            user.Properties("sAMAccountName").Value = tag & "u"
+            user.CommitChanges()
+
+            ListCaches.Cache3.Clear()
+            ListCaches.Cache3.Add(New ADEntry(DirectoryTests.PathOf("OU=" & tag)).RetItem())
+            Dim f As New FormSecond(WindowTests.Tool)
+            f.BuildForm(PrimaryStrings.Text338)
+            f.myButton1.PerformClick()
+            Dim until As Date = Now.AddSeconds(20)
+            While f.myListView1.Items.Count = 0 AndAlso Now < until
+                Application.DoEvents()
+            End While
+            Assert.Equal(tag & "u", Assert.Single(f.myListView1.Items.Cast(Of myListViewItem)()).Text)
+            Done(f)
+        Finally
+            ListCaches.Cache3.Clear()
+            If ou IsNot Nothing Then ou.DeleteTree()
         End Try
     End Sub
 
