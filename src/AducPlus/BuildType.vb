@@ -700,10 +700,10 @@ Public Class BuildType
             Case AppGlobals.PrimaryStrings.Text334 : Return Kind.RemoteDesktopConfirmDownload
             Case AppGlobals.PrimaryStrings.Text336 : Return Kind.SearchAdAndShareUsers
             Case AppGlobals.PrimaryStrings.Text337 : Return Kind.AskAndDeleteShare
-            Case AppGlobals.PrimaryStrings.Text338 : Return Kind.FileSystemAndSharingListHomeProps
-            Case AppGlobals.PrimaryStrings.Text339 : Return Kind.FileSystemAndSharingListProfileProps
-            Case AppGlobals.PrimaryStrings.Text340 : Return Kind.FileSystemAndSharingListHomePropsMenu
-            Case AppGlobals.PrimaryStrings.Text341 : Return Kind.FileSystemAndSharingListProfilePropsMenu
+            Case AppGlobals.PrimaryStrings.Text338 : Return Kind.FileSystemAndSharingListHomePropsMenu
+            Case AppGlobals.PrimaryStrings.Text339 : Return Kind.FileSystemAndSharingListProfilePropsMenu
+            Case AppGlobals.PrimaryStrings.Text340 : Return Kind.FileSystemAndSharingListHomeProps
+            Case AppGlobals.PrimaryStrings.Text341 : Return Kind.FileSystemAndSharingListProfileProps
             Case AppGlobals.PrimaryStrings.Text342 : Return Kind.FileSystemAndSharingShareDir
             Case AppGlobals.PrimaryStrings.Text343 : Return Kind.FileSystemAndSharingShareDirHome
             Case AppGlobals.PrimaryStrings.Text344 : Return Kind.FileSystemAndSharingShareDirProfile

@@ -392,8 +392,8 @@ Public Class MenuDropItem
     End Sub
 
     ''' <summary>
-    ''' Users with a home directory or profile path, as in the Functions menu; containers list the
-    ''' shares of the users below them.
+    ''' Users with a home directory or profile path, as in the Functions menu, and the list of the
+    ''' selected users' folders; containers list the folders of the users below them.
     ''' </summary>
     Private Sub CMSharing()
         Dim SubMenu As New ToolStripMenuItem(MenuText.strFrMenuSharing)
@@ -404,9 +404,11 @@ Public Class MenuDropItem
             If Not Helpers.AppHelper.SettingDisableProfileShareProps AndAlso lItem.IsProfilePath Then
                 AddItem(SubMenu, If(IsMultiple, MenuText.strFrMenuChangeProfileShare, MenuText.strFrMenuProfileShareProps))
             End If
-        ElseIf lItem.IsContainerObject Then
             If Not Helpers.AppHelper.SettingDisableListHomeDirectoryProps Then AddItem(SubMenu, MenuText.strFrMenuListHomeDirectoryPropsSpace)
             If Not Helpers.AppHelper.SettingDisableListProfileProps Then AddItem(SubMenu, MenuText.strFrMenuListProfilePropsSpace)
+        ElseIf lItem.IsContainerObject Then
+            If Not Helpers.AppHelper.SettingDisableListHomeDirectoryProps Then AddItem(SubMenu, MenuText.strFrMenuListHomeDirectoryProps)
+            If Not Helpers.AppHelper.SettingDisableListProfileProps Then AddItem(SubMenu, MenuText.strFrMenuListProfileProps)
         End If
         If SubMenu.DropDownItems.Count > 0 Then AddCMSub(SubMenu)
     End Sub

@@ -188,9 +188,6 @@ Public Class SelectionWindowTests
     <Fact> Public Sub J38_ListServers()
         Check(PrimaryStrings.Text140, "OU=Company", Function(t) t.TypeIsListAllAndList, Function(f) f.FormListAll)
     End Sub
-    <Fact> Public Sub J39_HomeDirectoryProps()
-        Check(PrimaryStrings.Text338, "OU=Staff,OU=Company", Function(t) t.TypeIsFileSystemAndSharingListHomeProps, Function(f) f.FormListAdFolderProps)
-    End Sub
     <Fact> Public Sub J44_ShareFolderWindow()
         Check(PrimaryStrings.Text343, UserRdns, Function(t) t.IsShare, Function(f) f.FormShareFolder)
     End Sub

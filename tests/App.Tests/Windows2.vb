@@ -94,8 +94,8 @@ Public Class Windows2Tests
     End Sub
 
     ''' <summary>
-    ''' From a container's right-click menu the home-folder list lists the users in it; the run
-    ''' adds its rows from a worker thread.
+    ''' The home-folder list of a container, as the toolbar, the menu bar and the container's
+    ''' right-click menu open it, lists the users in it; the run adds its rows from a worker thread.
     ''' </summary>
     <Fact>
     Public Sub J39_HomeFolderListListsTheUsersOfAContainer()
@@ -113,7 +113,7 @@ Public Class Windows2Tests
             ListCaches.Cache3.Clear()
             ListCaches.Cache3.Add(New ADEntry(DirectoryTests.PathOf("OU=" & tag)).RetItem())
             Dim f As New FormSecond(WindowTests.Tool)
-            f.BuildForm(PrimaryStrings.Text338)
+            f.BuildForm(PrimaryStrings.Text340)
             f.myButton1.PerformClick()
             Dim until As Date = Now.AddSeconds(20)
             While f.myListView1.Items.Count = 0 AndAlso Now < until
