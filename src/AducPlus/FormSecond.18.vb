@@ -25,27 +25,27 @@ Partial Public Class FormSecond
 
         myGroupBox1.FScs.SetControl(New Point(0, 26), New Size(725, 97), AnchorLayouts.AnchorTopLeftRight)
 
-        myLabel2.ControlBuilder.SetControl(New Point(20, 28), New Size(49, 13), AnchorStyles.Left, InterfaceStrings2.strFrInterfaceForeach)
-        myLabel3.ControlBuilder.SetControl(New Point(250, 28), New Size(56, 13), AnchorStyles.Left, InterfaceStrings2.strFrInterfacecontaining)
+        myLabel2.ControlBuilder.SetControl(New Point(20, 28), New Size(49, 13), AnchorLayouts.AnchorTopLeft, InterfaceStrings2.strFrInterfaceForeach)
+        myLabel3.ControlBuilder.SetControl(New Point(250, 28), New Size(56, 13), AnchorLayouts.AnchorTopLeft, InterfaceStrings2.strFrInterfacecontaining)
 
-        myLabel4.ControlBuilder.SetControl(New Point(20, 61), New Size(42, 13), AnchorStyles.Left, InterfaceStrings2.strFrInterfaceReplace)
-        myLabel5.ControlBuilder.SetControl(New Point(250, 61), New Size(26, 13), AnchorStyles.Left, InterfaceStrings2.strFrInterfacewith)
+        myLabel4.ControlBuilder.SetControl(New Point(20, 61), New Size(42, 13), AnchorLayouts.AnchorTopLeft, InterfaceStrings2.strFrInterfaceReplace)
+        myLabel5.ControlBuilder.SetControl(New Point(250, 61), New Size(26, 13), AnchorLayouts.AnchorTopLeft, InterfaceStrings2.strFrInterfacewith)
 
         ' The textbox, the date picker and myComboBox3 share one spot at (320, 26), and only one
         ' is meant to be visible at a time. The picker and combo are hidden further down, so the
         ' textbox shows first.
-        myTextbox1.Builder.SetControl(New Point(320, 26), New Size(156, 20), AnchorStyles.Left)
-        myDateTimePicker1.FScs.SetControl(New Point(320, 26), New Size(156, 20), AnchorStyles.Left)
-        myComboBox3.ControlBuilder.SetControl(New Point(320, 26), New Size(156, 20), AnchorStyles.Left)
+        myTextbox1.Builder.SetControl(New Point(320, 26), New Size(156, 20), AnchorLayouts.AnchorTopLeft)
+        myDateTimePicker1.FScs.SetControl(New Point(320, 26), New Size(156, 20), AnchorLayouts.AnchorTopLeft)
+        myComboBox3.ControlBuilder.SetControl(New Point(320, 26), New Size(156, 20), AnchorLayouts.AnchorTopLeft)
 
         ' Second row with the same overlap rule as the first, at (320, 57).
-        myTextbox2.Builder.SetControl(New Point(320, 57), New Size(156, 20), AnchorStyles.Left)
-        myDateTimePicker2.FScs.SetControl(New Point(320, 57), New Size(156, 20), AnchorStyles.Left)
-        myComboBox4.ControlBuilder.SetControl(New Point(320, 57), New Size(156, 20), AnchorStyles.Left)
-        myCheckBox1.ControlBuilder.SetControl(New Point(530, 59), New Size(170, 20), AnchorStyles.Left, InterfaceStrings2.strFrInterfacereplaceinstringonly)
+        myTextbox2.Builder.SetControl(New Point(320, 57), New Size(156, 20), AnchorLayouts.AnchorTopLeft)
+        myDateTimePicker2.FScs.SetControl(New Point(320, 57), New Size(156, 20), AnchorLayouts.AnchorTopLeft)
+        myComboBox4.ControlBuilder.SetControl(New Point(320, 57), New Size(156, 20), AnchorLayouts.AnchorTopLeft)
+        myCheckBox1.ControlBuilder.SetControl(New Point(530, 59), New Size(170, 20), AnchorLayouts.AnchorTopLeft, InterfaceStrings2.strFrInterfacereplaceinstringonly)
 
-        myComboBox1.ControlBuilder.SetControl(New Point(84, 27), New Size(156, 21), AnchorStyles.Left)
-        myComboBox2.ControlBuilder.SetControl(New Point(84, 58), New Size(156, 21), AnchorStyles.Left)
+        myComboBox1.ControlBuilder.SetControl(New Point(84, 27), New Size(156, 21), AnchorLayouts.AnchorTopLeft)
+        myComboBox2.ControlBuilder.SetControl(New Point(84, 58), New Size(156, 21), AnchorLayouts.AnchorTopLeft)
 
         myLabel1.ControlBuilder.SetControl(New Point(12, 8), New Size(52, 13), AnchorStyles.Left, InterfaceStrings2.strFrInterfaceOutputwillNOTbeimplementedrightaway)
 

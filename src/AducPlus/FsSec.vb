@@ -528,6 +528,7 @@ Public Class FsSec
 
     Public Property OwnerItem() As myListViewItem
         Get
+            If _OwnerCurOwnerItem Is Nothing Then GetOwnerItem()
             Return _OwnerCurOwnerItem
         End Get
         Set(ByVal value As myListViewItem)

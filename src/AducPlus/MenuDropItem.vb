@@ -198,7 +198,48 @@ Public Class MenuDropItem
         Else
             AddCMStr(strExclude)
         End If
+        CMScanDepths()
+        CMAclFolder()
+        If lItem.IsObjCatUnknown Or lItem.IsUnknown Then
+            CMSeparator()
+            AddCMStr(MenuText.strFrMenuCheckExistence)
+        End If
     End Sub
+
+    ''' <summary>
+    ''' A container of the rights tree, or a folder of the file-system tree, is scanned from the
+    ''' node down to the depth chosen; owners and rights owners are not scanned.
+    ''' </summary>
+    Private Sub CMScanDepths()
+        If lItem.IsOwner Or lItem.IsRightsOwner Then Exit Sub
+        If Not (ParentForm.FormType.TypeIsGetAdAclsAndAclActiveDirectory Or IsScannedFolder) Then Exit Sub
+        CMSeparator()
+        AddCMStr(MenuText.strFrMenuOnlythisfolder)
+        AddCMStr(MenuText.strFrMenuOneleveldeep)
+        AddCMStr(MenuText.strFrMenuTwolevelsdeep)
+        AddCMStr(MenuText.strFrMenuThreelevelsdeep)
+        AddCMStr(MenuText.strFrMenuFourlevelsdeep)
+        AddCMStr(MenuText.strFrMenuFivelevelsdeep)
+    End Sub
+
+    ''' <summary>
+    ''' A folder of the file-system tree holds the scan for obsolete home and profile folders
+    ''' below it and its own NTFS permissions.
+    ''' </summary>
+    Private Sub CMAclFolder()
+        If Not IsScannedFolder Then Exit Sub
+        CMSeparator()
+        If Not Helpers.AppHelper.SettingDisableScanforObsoleteHomeDirectories Then AddCMStr(MenuText.strFrMenuForObsoleteHomeDirectories)
+        If Not Helpers.AppHelper.SettingDisableScanforObsoleteProfileDirectories Then AddCMStr(MenuText.strFrMenuForObsoleteProfileDirectories)
+        CMSeparator()
+        If Not Helpers.AppHelper.SettingDisableViewSecurity Then AddCMStr(MenuText.strFrMenuDirProperties)
+    End Sub
+
+    Private ReadOnly Property IsScannedFolder() As Boolean
+        Get
+            Return ParentForm.FormType.TypeIsGetFsAclsAndAclFileSystem AndAlso lItem.DirInfo IsNot Nothing
+        End Get
+    End Property
 
     Private Sub CMService()
         AddCMStr(MenuStrings.strFrMenuServiceStateStart)
@@ -330,6 +371,7 @@ Public Class MenuDropItem
         If Not Helpers.AppHelper.SettingDisableCreateDynDisList Then AddItem(SubMenu, MenuText.strFrMenuDynamicDistributionList)
         If Not Helpers.AppHelper.SettingDisableCreateOU Then AddItem(SubMenu, MenuText.strFrMenuOrganizationalUnit)
         If SubMenu.DropDownItems.Count > 0 Then AddCMSub(SubMenu)
+        If Not Helpers.AppHelper.SettingDisableFindAndReplace Then AddCMStr(MenuText.strFrMenuFindandReplace)
     End Sub
 
     ''' <summary>

@@ -569,6 +569,7 @@ Public Class ADSec
     End Property
     Public Property OwnerItem() As myListViewItem
         Get
+            If adOwnerItem Is Nothing Then adOwnerItem = GetLitem.DoGet(myInfo.Sec.GetOwner(myInfo.TargetType).Value)
             Return adOwnerItem
         End Get
         Set(ByVal value As myListViewItem)

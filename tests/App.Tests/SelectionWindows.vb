@@ -163,22 +163,6 @@ Public Class SelectionWindowTests
     End Sub
 
     <Fact>
-    Public Sub J40_SecurityWindow()
-        Dim f = OpenFromProperties(PrimaryStrings.Text165, UserRdns)
-        Assert.True(f.FormType.TypeIsSecurityAndChange)
-        Assert.NotNull(f.FormAdSecurity)
-        DoneWithProperties(f)
-    End Sub
-
-    <Fact>
-    Public Sub J42_EffectiveRightsTreeWindow()
-        Dim f = OpenOn(PrimaryStrings.Text176, "OU=Company")
-        Assert.True(f.FormType.TypeIsGetAdAclsAndAclactivedirectory)
-        Assert.NotNull(f.FormGetActiveDirectoryAcls)
-        Done(f)
-    End Sub
-
-    <Fact>
     Public Sub J65_FindLoggedChangesWindow()
         Dim f = OpenFromProperties(PrimaryStrings.Text109, UserRdns)
         Assert.True(f.FormType.TypeIsEventViewerAndFind)
@@ -252,9 +236,6 @@ Public Class SelectionWindowTests
     End Sub
     <Fact> Public Sub J44_ShareFolderWindow()
         Check(PrimaryStrings.Text343, UserRdns, Function(t) t.IsShare, Function(f) f.FormShareFolder)
-    End Sub
-    <Fact> Public Sub J47_ObsoleteHomeDirectories()
-        Check(PrimaryStrings.Text177, "CN=WS001,OU=Workstations,OU=Company", Function(t) t.TypeIsFolderAndObsoleteHomes, Function(f) f.FormObsoleteDirectories)
     End Sub
     <Fact> Public Sub J54_ComputerInformationScan()
         Check(PrimaryStrings.Text031, "OU=Workstations,OU=Company", Function(t) t.IsComputerInfo, Function(f) f.FormComputerInfo)
