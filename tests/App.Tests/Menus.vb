@@ -207,7 +207,8 @@ Public Class MenuTests
 
     ''' <summary>
     ''' Find and replace on an OU from its right-click menu: both value boxes lie in view, and Check
-    ''' output first lists every object below that holds the value, each with the value it gets.
+    ''' output first lists every object below that holds the value, each with the value it gets;
+    ''' Implement writes it.
     ''' </summary>
     <Fact>
     Public Sub J30_FindAndReplaceListsEveryObjectBelowWithItsNewValue()
@@ -233,6 +234,8 @@ Public Class MenuTests
                 Dim rows = f.myDataGridView1.Rows.Cast(Of DataGridViewRow)().ToList()
                 Assert.Equal({name & "1", name & "2"}, rows.Select(Function(r) r.Cells(0).Value.ToString()).OrderBy(Function(t) t))
                 Assert.All(rows, Sub(r) Assert.Equal("new " & name, r.Cells(4).Value))
+                f.myButton2.PerformClick()
+                Until(Function() ou.Children.Cast(Of DirectoryEntry)().All(Function(c) New DirectoryEntry(c.Path).Properties("description").Value?.ToString() = "new " & name))
             Finally
                 Close(f)
             End Try
