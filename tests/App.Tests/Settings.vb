@@ -1,4 +1,3 @@
-Imports System.DirectoryServices
 Imports System.Threading
 Imports AducPlus
 Imports Localization
@@ -79,43 +78,30 @@ Public Class SettingsTests
         Assert.False(New ADEntry(DirectoryTests.PathOf("CN=John Doe,OU=Staff,OU=Company")).RetIsMemberOfAdministrators())
     End Sub
 
-    ''' <summary>Ok on a new profile (J77) passes the settings checks and creates the group.</summary>
+    ''' <summary>
+    ''' Ok on a new profile (J77) passes the settings checks, creates the group and writes its
+    ''' settings there: the profile opened again shows the chosen ping timeout.
+    ''' </summary>
     <Fact>
-    Public Sub J77_NewProfileSavedWithOk()
+    Public Sub J77_NewProfileSavedWithOkIsShownOnReopening()
         Dim name As String = "Prof77" & Guid.NewGuid().ToString("N").Substring(0, 8)
-        Dim path As String = DirectoryTests.PathOf("CN=" & name & ",OU=Groups,OU=Company")
+        Dim rdns As String = "CN=" & name & ",OU=Groups,OU=Company"
         Dim f = OpenOn(PrimaryStrings.Text130, "OU=Groups,OU=Company")
         Try
             For Each r As myDataGridViewRow In f.myDataGridView1.Rows
                 If r.PropData.PropName = "name" OrElse r.PropData.PropName = "sAMAccountName" Then r.Cells(1).Value = name
             Next
+            Dim other As Integer = f.myListBox3.Items.Cast(Of Integer)().First(Function(i) i <> CInt(f.myListBox3.SelectedItem))
+            f.myListBox3.SelectedItem = other
             f.myButton3.PerformClick()
             Assert.True(f.IsDisposed)
-            Assert.Equal(name, New ADEntry(path).RetAttrToString("sAMAccountName"))
+            Assert.Equal(name, New ADEntry(DirectoryTests.PathOf(rdns)).RetAttrToString("sAMAccountName"))
+
+            f = OpenOn(PrimaryStrings.Text036, rdns)
+            Assert.Equal(other, CInt(f.myListBox3.SelectedItem))
         Finally
             Done(f)
-            Call New ADChange(New ADEntry(path).RetItem(), False).SetDummyObject()
-        End Try
-    End Sub
-
-    ''' <summary>A profile group's stored settings are shown when the profile is opened (J77).</summary>
-    <Fact>
-    Public Sub J77_ProfileSettingsShownOnReopening()
-        Dim name As String = "Prof77" & Guid.NewGuid().ToString("N").Substring(0, 8)
-        Dim parent As New DirectoryEntry(DirectoryTests.PathOf("OU=Groups,OU=Company"))
-        Dim g As DirectoryEntry = parent.Children.Add("CN=" & name, "group")
-        g.Properties("objectClass").Value = "group"
-        g.Properties("sAMAccountName").Value = name
-        g.Properties("extensionName").Add(ControlNames.IsProfile & "=True")
-        g.Properties("extensionName").Add(ControlNames.AppPingTimeOut & "=990")
-        g.CommitChanges()
-        Dim f As FormSecond = Nothing
-        Try
-            f = OpenOn(PrimaryStrings.Text036, "CN=" & name & ",OU=Groups,OU=Company")
-            Assert.Equal(990, CInt(f.myListBox3.SelectedItem))
-        Finally
-            If f IsNot Nothing Then Done(f)
-            parent.Children.Remove(g)
+            Call New ADChange(New ADEntry(DirectoryTests.PathOf(rdns)).RetItem(), False).SetDummyObject()
         End Try
     End Sub
 
