@@ -107,6 +107,7 @@ Namespace AducPlus
 
         Private Sub AddPrimaryGroupToList()
             If ArrDisNames.Count = 0 Then Exit Sub
+            If ArrDisNames.Count < Helpers.AppHelper.SettingGroupSize Then Exit Sub
 
             If Helpers.AppHelper.SettingMembersAsDummy Then Exit Sub
 

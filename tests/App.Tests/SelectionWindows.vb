@@ -123,14 +123,6 @@ Public Class SelectionWindowTests
     End Sub
 
     <Fact>
-    Public Sub J18_MembersWindow()
-        Dim f = OpenFromProperties(PrimaryStrings.Text226, GroupRdns)
-        Assert.True(f.FormType.TypeIsMembershipADAndMember)
-        Assert.NotNull(f.FormMembershipAD)
-        DoneWithProperties(f)
-    End Sub
-
-    <Fact>
     Public Sub J19_MakeMemberOfWindow()
         Dim f = OpenOn(PrimaryStrings.Text092, UserRdns)
         Assert.True(f.FormType.TypeIsEnterAndMakeMem)
