@@ -156,7 +156,8 @@ Public Class FormComputerShut
     End Sub
 
     Private Sub StopButton()
-        ' Only cIsRunning and the controls change; the timer keeps running.
+        ' Only cIsRunning and the controls change; the timer keeps running while there are
+        ' computers that answered to recheck.
         SetFormStop()
     End Sub
 
@@ -217,6 +218,8 @@ Public Class FormComputerShut
     Private Sub SetFormStop()
 
         cIsRunning = False
+        ' The rechecks after a run walk cFound; with no computer in it there is nothing to tick for.
+        If cFound.Count = 0 Then StopTimer()
 
         cFSForm.myProgressBar1.Value = 0
         cFSForm.myProgressBar1.Visible = False

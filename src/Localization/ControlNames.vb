@@ -334,7 +334,7 @@ Partial Module ControlNames
     Friend Const strSearchDelim As String = ","
     Friend Const StTimeOut As Integer = 1000
     Friend Const ThreadFireTime As Integer = 100
-    Friend Const ThreadMax As Integer = 10
+    Friend Const ThreadMax As Integer = 50
     Friend Const Uncfolder As String = ""
 End Module
 
