@@ -258,7 +258,7 @@ Partial Module ControlNames
     Friend Const regKeyDomain As String = "Domain"
     Friend Const regKeyEventEntry As String = "EventViewer"
     Friend Const regKeyLanguage As String = "Language"
-    Friend Const regKeyListColumns As String = "ListColumns"
+    Friend Const regKeyListColumns As String = RegistryKeyPath
     Friend Const regKeyListSizeLimits As String = "ListSizeLimits"
     Friend Const regKeyPing As String = "Ping"
     Friend Const regKeyPorts As String = "Ports"
