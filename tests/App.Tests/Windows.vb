@@ -135,12 +135,19 @@ Public Class WindowTests
         Done(f)
     End Sub
 
+    ''' <summary>
+    ''' This machine's computer, entered by name for its services: it passes the computer checks
+    ''' (a computer, enabled, with an operating system, answering a ping) and the job stops only
+    ''' where it connects to the computer's WMI, which Mono does not provide.
+    ''' </summary>
     <Fact>
-    Public Sub J50_ServicesAsksTheComputer()
+    Public Sub J50_ServicesOfThisComputerReachItsWmi()
         Dim f = Open(PrimaryStrings.Text184)
-        Assert.True(f.FormType.TypeIsEnterAndWin32_Service)
-        Assert.NotNull(f.FormConnect)
+        f.myTextbox1.Text = Helpers.MustHaveHelper.Computer
+        ListCaches.Cache9.Clear()
+        f.myButton1.PerformClick()
         Done(f)
+        Assert.Equal({InterfaceStrings.strFrInterfaceUnabletoconnecttoWMI}, ListCaches.Cache9.Cast(Of Object)().Select(Function(m) m.ToString()))
     End Sub
 
     <Fact>
@@ -184,15 +191,20 @@ Public Class WindowTests
     End Sub
 
     <Fact>
-    Public Sub J66_ClearAndMergeEventLogsWindows()
+    Public Sub J66_ClearWindowAndMergeOfThisComputerReachesItsWmi()
         Dim c = Open(PrimaryStrings.Text168)
         Assert.True(c.FormType.TypeIsEventViewerAndClear)
         Assert.NotNull(c.FormEventEnter)
         Done(c)
+        ' Merging this machine's log into WS001's: both computers pass the checks, and the merge
+        ' stops where it connects to the source computer's WMI.
         Dim m = Open(PrimaryStrings.Text170)
-        Assert.True(m.FormType.TypeIsEventViewerAndMerge)
-        Assert.NotNull(m.FormEventEnter)
+        m.myTextbox1.Text = Helpers.MustHaveHelper.Computer
+        m.myTextbox2.Text = "WS001"
+        ListCaches.Cache9.Clear()
+        m.myButton3.PerformClick()
         Done(m)
+        Assert.Equal({InterfaceStrings.strFrInterfaceUnabletoconnecttoWMI}, ListCaches.Cache9.Cast(Of Object)().Select(Function(x) x.ToString()))
     End Sub
 
     <Fact>
