@@ -350,8 +350,8 @@ Public Class MenuDropItem
     End Sub
 
     ''' <summary>
-    ''' Containers open in a window of their own and hold the New menu, the one entry left
-    ''' visible when the menu is built for the list pane.
+    ''' Containers open in a window of their own, list the deleted objects below them and hold
+    ''' the New menu, the one entry left visible when the menu is built for the list pane.
     ''' </summary>
     Private Sub CMContainer()
         If Not (lItem.IsContainerObject Or lItem.IsDomainDns) Then Exit Sub
@@ -361,6 +361,7 @@ Public Class MenuDropItem
         Else
             AddCMStr(MenuText.strFrMenuOpeninnewWindow)
         End If
+        If Not Helpers.AppHelper.SettingDisableRetrieveDeletedObject Then AddCMStr(MenuText.strFrMenuDeletedObject)
         If Helpers.AppHelper.SettingDisableChangeAD Then Exit Sub
 
         Dim SubMenu As New ToolStripMenuItem(MenuText.strFrMenuNew)

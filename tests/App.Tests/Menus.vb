@@ -11,7 +11,7 @@ Public Class MenuTests
     Inherits ProgramTest
 
     ''' <summary>Builds the right-click menu of sItem in sForm and clicks its entry sText.</summary>
-    Private Shared Sub ClickItemMenu(ByVal sForm As FormSecond, ByVal sItem As myListViewItem, ByVal sText As String)
+    Friend Shared Sub ClickItemMenu(ByVal sForm As FormSecond, ByVal sItem As myListViewItem, ByVal sText As String)
         ListCaches.Cache3.Clear()
         ListCaches.Cache3.Add(sItem)
         sForm.myConMenuStrip.Items.Clear()
@@ -22,7 +22,7 @@ Public Class MenuTests
     End Sub
 
     ''' <summary>The window of the kind sKind that the last action opened.</summary>
-    Private Shared Function Opened(ByVal sKind As Func(Of BuildType, Boolean)) As FormSecond
+    Friend Shared Function Opened(ByVal sKind As Func(Of BuildType, Boolean)) As FormSecond
         Return Application.OpenForms.OfType(Of FormSecond)().Last(Function(f) sKind(f.FormType))
     End Function
 
