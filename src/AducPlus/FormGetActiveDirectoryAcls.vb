@@ -223,8 +223,8 @@ Public Class FormGetActiveDirectoryAcls
     ''' </summary>
     Public Sub InstantiateRightsOwnerArray(sTreeNode As myTreeNode)
         Try
+            If sTreeNode.IsChecked Then sTreeNode.ArrRightsOwners = New ArrayList
             For Each dNode As myTreeNode In sTreeNode.Nodes
-                If dNode.IsChecked Then dNode.ArrRightsOwners = New ArrayList
                 InstantiateRightsOwnerArray(dNode)
             Next
         Catch ex As Exception
@@ -254,9 +254,9 @@ Public Class FormGetActiveDirectoryAcls
 
     Public Sub LoadXmlToComboArray(sTreeNode As myTreeNode)
         Try
+            AddOwnerToComboArray(sTreeNode)
+            AddRightsOwnersToComboArray(sTreeNode)
             For Each dNode As myTreeNode In sTreeNode.Nodes
-                AddOwnerToComboArray(dNode)
-                AddRightsOwnersToComboArray(dNode)
                 LoadXmlToComboArray(dNode)
             Next
         Catch ex As Exception

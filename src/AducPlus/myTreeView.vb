@@ -64,7 +64,7 @@ Public Class myTreeView : Inherits TreeView
 		Try
 			ClonedTree.BeginUpdate()
 
-			Dim RootNodeClone2 As myTreeNode = RootNode.Clone()
+			Dim RootNodeClone2 As myTreeNode = RootNode.CloneGetAcl
 			CloneGetAclNode(RootNode, RootNodeClone2)
 			If (RootNode.IsExpanded) Then RootNodeClone2.Expand()
 			ClonedTree.Nodes.Add(RootNodeClone2)

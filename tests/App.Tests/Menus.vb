@@ -123,6 +123,46 @@ Public Class MenuTests
     End Sub
 
     ''' <summary>
+    ''' The scanned rights tree saved with Save > To XML and opened again with Load > Load Active
+    ''' Directory rights from XML file holds the root container's owner and rights owners, and its
+    ''' filter list offers the accounts the scan offered.
+    ''' </summary>
+    <Fact>
+    Public Sub J42_SavedRightsTreeLoadsWithTheRootsOwners()
+        Dim name As String = "axm" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim top As DirectoryEntry = MakeOus(name, 0)
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "apptests-" & name & ".xml")
+        Try
+            Dim f = RightsTreeOf("OU=" & name & "0,OU=Company")
+            Dim owner As String, rights As String(), offered As String()
+            Try
+                ScanRoot(f, MenuText.strFrMenuOnlythisfolder)
+                owner = f.myTreeView1.RootNode.OwnerAsNode.Text
+                rights = f.myTreeView1.RootNode.ArrRightsOwners.Cast(Of myTreeNode)().Select(Function(n) n.Text).ToArray()
+                Assert.NotEmpty(rights)
+                offered = f.myComboBox1.Items.Cast(Of AddRightsOwners)().Select(Function(o) o.Name).ToArray()
+                Dialogs.Answering(Sub(d) Dialogs.PickFile(d, file), Sub() Call New MenuRedirect(f).TextFunctions(MenuText.strFrMenuToXML))
+            Finally
+                Close(f)
+            End Try
+            Dialogs.Answering(Sub(d) Dialogs.PickFile(d, file), Sub() Call New MenuRedirect(WindowTests.Tool).TextFunctions(MenuText.strFrMenuLoadActiveDirectoryRightsfromXMLfile))
+            Dim loaded = Opened(Function(t) t.TypeIsLoadGetAdAclsAndLoadAclactivedirectory)
+            Try
+                Dim root = loaded.myTreeView1.RootNode
+                Assert.Equal(DirectoryTests.PathOf("OU=" & name & "0,OU=Company"), root.AdsPath, ignoreCase:=True)
+                Assert.Equal(owner, root.OwnerAsNode.Text)
+                Assert.Equal(rights, root.ArrRightsOwners.Cast(Of myTreeNode)().Select(Function(n) n.Text))
+                Assert.Equal(offered, loaded.myComboBox1.Items.Cast(Of AddRightsOwners)().Select(Function(o) o.Name))
+            Finally
+                Close(loaded)
+            End Try
+        Finally
+            top.DeleteTree()
+            If IO.File.Exists(file) Then IO.File.Delete(file)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' A rule left by an account that no longer exists shows as its bare SID in the rights tree;
     ''' that node's right-click menu checks its existence, which finds it nowhere.
     ''' </summary>
