@@ -1,9 +1,9 @@
 Namespace AducPlus
 Partial Module myButtonNames
-    Friend Const ButtonDeleteShare As String = "myButton3"
-    Friend Const ButtonPermissionsHome As String = "myButton1"
-    Friend Const ButtonPermissionsProfile As String = "myButton4"
-    Friend Const ButtonPermissionsShare As String = "myButton2"
+    Friend Const ButtonDeleteShare As String = Localization.LabelStrings.LabelText037
+    Friend Const ButtonPermissionsHome As String = Localization.LabelStrings.LabelText036
+    Friend Const ButtonPermissionsProfile As String = "ButtonPermissionsProfile"
+    Friend Const ButtonPermissionsShare As String = Localization.LabelStrings.LabelText038
 End Module
 
 End Namespace
