@@ -41,7 +41,7 @@ Partial Module StringResources2
     Friend Const Value041 As String = "\/"
     Friend Const Value042 As String = "#COMMA#"
     Friend Const Value043 As String = "#EQUALS#"
-    Friend Const Value044 As String = ""
+    Friend Const Value044 As String = "#DELIM#"
     Friend Const Value045 As String = " passwords remembered"
     Friend Const Value046 As String = " characters"
     Friend Const Value047 As String = " attempts"

@@ -38,12 +38,12 @@ Public Class DirectoryTests
         Assert.Contains("organizationalUnit", classes.Cast(Of Object)().Select(Function(o) o.ToString()))
     End Sub
 
-    Private Shared Function ItemOf(ByVal sRdns As String) As myListViewItem
+    Friend Shared Function ItemOf(ByVal sRdns As String) As myListViewItem
         Return New ADEntry(PathOf(sRdns)).RetItem()
     End Function
 
     ''' <summary>Runs the item menu entry sMenu on the one selected item, as the right-click menu does.</summary>
-    Private Shared Sub ItemMenu(ByVal sMenu As String, ByVal sItem As myListViewItem)
+    Friend Shared Sub ItemMenu(ByVal sMenu As String, ByVal sItem As myListViewItem)
         ListCaches.Cache3.Clear()
         ListCaches.Cache3.Add(sItem)
         Try
