@@ -225,7 +225,7 @@ Partial Module ControlNames
     Friend Const Prlfrsx As String = "DisableLoadFileSystemRightsfromXMLfile"
     Friend Const prllpr As String = "DisableListAllDynamicDistributionLists"
     Friend Const prluohd As String = "DisableListHomeDirectoryProps"
-    Friend Const ProcessesRefreshTime As Integer = 5
+    Friend Const ProcessesRefreshTime As Integer = 5000
     Friend Const ProfileFilterName As String = "IsProfile"
     Friend Const Prpra As String = "DisablePrint"
     Friend Const prrahp As String = "DisableListProfileProps"

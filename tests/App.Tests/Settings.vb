@@ -17,7 +17,8 @@ Public Class SettingsTests
 
     ''' <summary>
     ''' Ok stores a changed ping timeout for the session (the delimiters and the event-log size pass
-    ''' their checks on the way), and the window opened again shows it.
+    ''' their checks on the way) without an error, keeps the refresh rate the window shows, and the
+    ''' window opened again shows both.
     ''' </summary>
     <Fact>
     Public Sub J76_SettingSavedWithOkIsShownOnReopening()
@@ -25,14 +26,18 @@ Public Class SettingsTests
         Dim f = OpenSettings()
         Try
             Assert.Equal(before, CInt(f.myListBox3.SelectedItem))
+            Dim rate As Integer = Helpers.AppHelper.SettingProcessesRefresh
+            Assert.Equal(rate, CInt(f.myListBox4.SelectedItem))
             Dim other As Integer = f.myListBox3.Items.Cast(Of Integer)().First(Function(i) i <> before)
             f.myListBox3.SelectedItem = other
-            f.myButton3.PerformClick()
+            Assert.Empty(ReportedErrors.During(AddressOf f.myButton3.PerformClick))
             Assert.True(f.IsDisposed)
             Assert.Equal(other, Helpers.AppHelper.SettingPingTimeOut)
+            Assert.Equal(rate, Helpers.AppHelper.SettingProcessesRefresh)
 
             f = OpenSettings()
             Assert.Equal(other, CInt(f.myListBox3.SelectedItem))
+            Assert.Equal(rate, CInt(f.myListBox4.SelectedItem))
         Finally
             Helpers.AppHelper.AppProps.DoSetProp(ControlNames.AppPingTimeOut, before.ToString())
             If Not f.IsDisposed Then f.Close() : f.Dispose()
@@ -79,8 +84,9 @@ Public Class SettingsTests
     End Sub
 
     ''' <summary>
-    ''' Ok on a new profile (J77) passes the settings checks, creates the group and writes its
-    ''' settings there: the profile opened again shows the chosen ping timeout.
+    ''' Ok on a new profile (J77) passes the settings checks without an error, creates the group and
+    ''' writes its settings there: the profile opened again shows the chosen ping timeout and the
+    ''' refresh rate it had.
     ''' </summary>
     <Fact>
     Public Sub J77_NewProfileSavedWithOkIsShownOnReopening()
@@ -93,12 +99,14 @@ Public Class SettingsTests
             Next
             Dim other As Integer = f.myListBox3.Items.Cast(Of Integer)().First(Function(i) i <> CInt(f.myListBox3.SelectedItem))
             f.myListBox3.SelectedItem = other
-            f.myButton3.PerformClick()
+            Dim rate As Integer = CInt(f.myListBox4.SelectedItem)
+            Assert.DoesNotContain(ReportedErrors.During(AddressOf f.myButton3.PerformClick), Function(e) e.Contains(GetType(FormSettings).FullName))
             Assert.True(f.IsDisposed)
             Assert.Equal(name, New ADEntry(DirectoryTests.PathOf(rdns)).RetAttrToString("sAMAccountName"))
 
             f = OpenOn(PrimaryStrings.Text036, rdns)
             Assert.Equal(other, CInt(f.myListBox3.SelectedItem))
+            Assert.Equal(rate, CInt(f.myListBox4.SelectedItem))
         Finally
             Done(f)
             Call New ADChange(New ADEntry(DirectoryTests.PathOf(rdns)).RetItem(), False).SetDummyObject()
