@@ -25,7 +25,7 @@ Partial Module Labels
     Friend Const LicenseSeparator As String = ","
     Friend Const ListSeparator As String = ","
     Friend Const LowerLetters As String = "abcdefghijklmnopqrstuvwxyz"
-    Friend ReadOnly Property MainThreadName As String = N
+    Friend ReadOnly Property MainThreadName As String = thrnameexclude
     Friend Const MessageSeparator As String = "|"
     Friend Const NoneText As String = "<not set>"
     Friend Const NotInheritedText As String = "<not inherited>"
@@ -49,12 +49,12 @@ Partial Module Labels
     Friend Const strAoExternal As String = "External"
     Friend ReadOnly Property StrBackgroundThread As String
         Get
-            Return N
+            Return thrnameexclude
         End Get
     End Property
     Friend Const StrDomUser As String = "MenuHeading"
     Friend Const strFrNone As String = "<none>"
-    Friend ReadOnly Property strMainThreadName As String = N
+    Friend ReadOnly Property strMainThreadName As String = thrnameexclude
     Friend Const strNewPing As String = "abcdefghijklmnopqrstuvwabcdefghi"
     Friend Const strNone As String = "<none>"
     Friend Const strR As String = ";"
