@@ -159,16 +159,35 @@ Public Class ChangeTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Two objects deleted on the window's thread (named as the start names it): the window's
+    ''' worker deletes both, the window closes when both have reported, and the lines the worker
+    ''' wrote reach the tool window's output box.
+    ''' </summary>
     <Fact>
     Public Sub J10_DeleteWindowDeletesTheObject()
-        Dim u As String = Make("chgj10")
+        Dim u As String() = {Make("chgj10"), Make("chgj10")}
+        Dim box As myOutPutBox = WindowTests.Tool.Controls.OfType(Of myOutPutBox)().First()
+        Dim f As FormSecond = Nothing
         Try
-            Dim f = SelectionWindowTests.OpenOn(PrimaryStrings.Text145, u)
-            f.FormDelete.Buttons(f.myButton1)
-            Assert.True(WaitFor(Function() Not Exists(u)))
-            SelectionWindowTests.Done(f)
+            Dim items As myListViewItem() = u.Select(AddressOf ItemOf).ToArray()
+            Dim ui As New Threading.Thread(Sub()
+                                               ListCaches.Cache3.AddRange(items)
+                                               f = New FormSecond(WindowTests.Tool)
+                                               f.BuildForm(PrimaryStrings.Text145)
+                                               ListCaches.Cache3.Clear()
+                                               f.FormDelete.Buttons(f.myButton1)
+                                               WaitFor(Function() f.IsDisposed)
+                                           End Sub) With {.Name = Software.Threads.strMainThreadName}
+            ui.SetApartmentState(Threading.ApartmentState.STA)
+            ui.Start() : ui.Join()
+            Assert.True(f.IsDisposed)
+            Assert.False(Exists(u(0)) OrElse Exists(u(1)))
+            Dim lines = box.Items.Cast(Of myOutputBoxItem)().Select(Function(i) i.Message).ToList()
+            Assert.All(items, Sub(i) Assert.Contains(lines, Function(l) l.Contains(i.Text)))
         Finally
             Remove(u)
+            WindowTests.Tool.Enabled = True
         End Try
     End Sub
 

@@ -41,27 +41,21 @@ Public Class SettingsTests
     End Sub
 
     ''' <summary>
-    ''' Lines written off the window's thread wait in the buffer; the window's thread, named as the
-    ''' start names it, writes them into the output box.
+    ''' A line written on a worker thread, named as AllThreads names its workers, waits in the
+    ''' buffer and stays out of the tool window's output box; the window's thread, named as the
+    ''' start names it, writes it into the box.
     ''' </summary>
     <Fact>
     Public Sub J01_BufferedLinesReachTheOutputBoxOnTheWindowsThread()
         Dim line As String = "output line " & Guid.NewGuid().ToString("N")
         ListCaches.Cache9.Clear()
-        Dim worker As New Thread(Sub() Call New WriteOutput().WriteToOutputBox(line))
+        Dim box As myOutPutBox = WindowTests.Tool.Controls.OfType(Of myOutPutBox)().First()
+        Dim worker As New Thread(Sub() Call New WriteOutput().WriteToOutputBox(line)) With {.Name = Labels.N}
         worker.Start() : worker.Join()
         Assert.Contains(line, ListCaches.Cache9.Cast(Of Object)().Select(Function(o) o.ToString()))
+        Assert.DoesNotContain(box.Items.Cast(Of myOutputBoxItem)(), Function(i) i.Message.Contains(line))
 
-        Dim box As myOutPutBox = Nothing
-        Dim ui As New Thread(Sub()
-                                 Thread.CurrentThread.Name = Software.Threads.strMainThreadName
-                                 box = New myOutPutBox(True)
-                                 Try
-                                     Call New WriteOutput().WriteArrayToBox()
-                                 Finally
-                                     ListCaches.Cache8.Remove(box)
-                                 End Try
-                             End Sub)
+        Dim ui As New Thread(Sub() Call New WriteOutput().WriteArrayToBox()) With {.Name = Software.Threads.strMainThreadName}
         ui.SetApartmentState(ApartmentState.STA)
         ui.Start() : ui.Join()
         Assert.Contains(box.Items.Cast(Of myOutputBoxItem)(), Function(i) i.Message.Contains(line))
