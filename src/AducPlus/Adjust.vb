@@ -15,9 +15,9 @@ Public Class Adjust
 
     Public Sub CheckOnThread(ByVal strThreadName As String)
         Try
-            ' Only the thread with this label runs the corrections; any other name returns without
-            ' doing anything.
-            If strThreadName <> Localization.Labels.n Then
+            ' Only the window's thread runs the corrections, which change its controls; any other
+            ' name returns without doing anything.
+            If strThreadName <> Localization.Labels.StrBackgroundThread Then
                 Return
             End If
             If sourceArray.Count = 0 Then

@@ -162,15 +162,18 @@ Public Class ChangeTests
     ''' <summary>
     ''' Two objects deleted on the window's thread (named as the start names it): the window's
     ''' worker deletes both, the window closes when both have reported, and the lines the worker
-    ''' wrote reach the tool window's output box.
+    ''' wrote reach the tool window's output box, and both leave the tool window's list.
     ''' </summary>
     <Fact>
     Public Sub J10_DeleteWindowDeletesTheObject()
         Dim u As String() = {Make("chgj10"), Make("chgj10")}
         Dim box As myOutPutBox = WindowTests.Tool.Controls.OfType(Of myOutPutBox)().First()
+        Dim list As myListView = WindowTests.Tool.myListView1
         Dim f As FormSecond = Nothing
         Try
-            Dim items As myListViewItem() = u.Select(AddressOf ItemOf).ToArray()
+            Call New ADChildren(DirectoryTests.PathOf(Staff)).LviewChildren(list, Nothing)
+            Dim items As myListViewItem() = list.Items.Cast(Of myListViewItem)().Where(Function(i) u.Any(Function(r) i.AdsPath.EndsWith(r & "," & DirectoryTests.Base, StringComparison.OrdinalIgnoreCase))).ToArray()
+            Assert.Equal(2, items.Length)
             Dim ui As New Threading.Thread(Sub()
                                                ListCaches.Cache3.AddRange(items)
                                                f = New FormSecond(WindowTests.Tool)
@@ -185,6 +188,7 @@ Public Class ChangeTests
             Assert.False(Exists(u(0)) OrElse Exists(u(1)))
             Dim lines = box.Items.Cast(Of myOutputBoxItem)().Select(Function(i) i.Message).ToList()
             Assert.All(items, Sub(i) Assert.Contains(lines, Function(l) l.Contains(i.Text)))
+            Assert.DoesNotContain(list.Items.Cast(Of myListViewItem)(), Function(i) items.Any(Function(x) x.AdsPath = i.AdsPath))
         Finally
             Remove(u)
             WindowTests.Tool.Enabled = True
