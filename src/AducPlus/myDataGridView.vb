@@ -661,7 +661,7 @@ Public Class myDataGridView
             If CFormType.IsAdSecurity = False And _
                 CFormType.IsFsSecurity = False And _
                 CFormType.IsSharePermissions = False Then Exit Sub
-            Dim aCellStyle As New DataGridViewCellStyle
+            Dim aCellStyle As New DataGridViewCellStyle(Me.DefaultCellStyle) With {.Font = Me.Font}
 
             ' Selection colours equal the normal colours, so security grids show no selection
             ' highlight.
