@@ -1304,7 +1304,7 @@ Partial Public Class FormAdSecurity
             sForm.myDataGridView1.SuspendLayout()
             sForm.myDataGridView1.Rows.Clear()
             For lInt_index As Integer = 0 To Arrs.ArrADGenericRights().Count - 1
-                sForm.myDataGridView1.Rows.Add(GenericRow(Arrs.ArrADGenericRights()(lInt_index)))
+                sForm.myDataGridView1.Rows.Add(GenericRow(CType(Arrs.ArrADGenericRights()(lInt_index), AddRight)))
             Next
         Catch ex As Exception
             Dim myError As New ErrControl(ex)
