@@ -206,6 +206,50 @@ Public Class MenuTests
     End Sub
 
     ''' <summary>
+    ''' In the security window of an OU a user is added from the search's Add menu, a rule is added
+    ''' to it allowing List contents, and Apply writes that rule into the OU's security descriptor.
+    ''' </summary>
+    <Fact>
+    Public Sub J40_AddedRuleIsWrittenToTheObject()
+        Dim name As String = "rul" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim top As DirectoryEntry = MakeOus(name, 0)
+        Dim user As DirectoryEntry = top.Children.Add("CN=" & name & "u", "user")
+        user.Properties("objectClass").Value = "user"
+        user.Properties("sAMAccountName").Value = name & "u"
+        user.CommitChanges()
+        Try
+            ClickItemMenu(WindowTests.Tool, ItemOf("OU=" & name & "0,OU=Company"), MenuText.strFrMenuChangeSecurity)
+            Dim f = Opened(Function(t) t.IsSecurity)
+            Try
+                f.myButton4.PerformClick()
+                Dim s = Opened(Function(t) t.TypeIsSearchAdAndSecurityAddObject)
+                s.myRichTextBox6.Text = name & "u"
+                s.myButton1.PerformClick()
+                Dim found As myListViewItem = Assert.Single(s.myListView1.Items.Cast(Of myListViewItem)())
+                found.Selected = True
+                ClickItemMenu(s, found, MenuText.strFrMenuAdd)
+                For Each i As myListViewItem In f.myListView1.Items
+                    i.Selected = (i.Text = name & "u")
+                Next
+
+                f.myButton6.PerformClick()
+                Dim r = Opened(Function(t) t.TypeIsSecurityAndAddRight)
+                r.myDataGridView1.Refresh()
+                r.myDataGridView1.Rows.Cast(Of myDataGridViewRow)().Single(Function(w) w.Right.ActiveDirectoryRights = ActiveDirectoryRights.ListChildren).Cells(1).Value = True
+                r.myButton1.PerformClick()
+                f.myButton3.PerformClick()
+            Finally
+                Close(f)
+            End Try
+            Dim sid As New Security.Principal.SecurityIdentifier(DirectCast(New DirectoryEntry(user.Path).Properties("objectSid").Value, Byte()), 0)
+            Dim rules = New DirectoryEntry(top.Path).ObjectSecurity.GetAccessRules(True, False, GetType(Security.Principal.SecurityIdentifier)).Cast(Of ActiveDirectoryAccessRule)()
+            Assert.Contains(rules, Function(a) a.IdentityReference.Equals(sid) AndAlso a.AccessControlType = Security.AccessControl.AccessControlType.Allow AndAlso a.ActiveDirectoryRights = ActiveDirectoryRights.ListChildren)
+        Finally
+            top.DeleteTree()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Find and replace on an OU from its right-click menu: both value boxes lie in view, and Check
     ''' output first lists every object below that holds the value, each with the value it gets;
     ''' Implement writes it.
