@@ -10,18 +10,10 @@ Imports Localization
 Public Class DeletedObjectsMenuTests
     Inherits ProgramTest
 
-    Private Shared Function MakeOu() As DirectoryEntry
-        Dim name As String = "del" & Guid.NewGuid().ToString("N").Substring(0, 8)
-        Dim ou As DirectoryEntry = New DirectoryEntry(DirectoryTests.PathOf("OU=Company")).Children.Add("OU=" & name, "organizationalUnit")
-        ou.Properties("objectClass").Value = "organizationalUnit"
-        ou.CommitChanges()
-        Return ou
-    End Function
-
     ''' <summary>The entry opens the list of deleted objects below the container it was chosen on.</summary>
     <Fact>
     Public Sub J16_ContainerMenuOpensTheDeletedObjectsList()
-        Dim ou As DirectoryEntry = MakeOu()
+        Dim ou As DirectoryEntry = MenuTests.MakeOus("del" & Guid.NewGuid().ToString("N").Substring(0, 8), 0)
         Try
             Dim item As myListViewItem = New ADEntry(ou.Path).RetItem()
             MenuTests.ClickItemMenu(WindowTests.Tool, item, MenuText.strFrMenuDeletedObject)
@@ -30,9 +22,7 @@ Public Class DeletedObjectsMenuTests
                 Assert.NotNull(f.FormListAll)
                 Assert.Equal(item.AdsPath, f.InheritedItem.AdsPath, ignoreCase:=True)
             Finally
-                f.Close()
-                f.Dispose()
-                WindowTests.Tool.Enabled = True
+                MenuTests.Close(f)
             End Try
         Finally
             ListCaches.Cache3.Clear()
@@ -43,7 +33,7 @@ Public Class DeletedObjectsMenuTests
     ''' <summary>The prohibition on retrieving deleted objects leaves the entry out.</summary>
     <Fact>
     Public Sub J16_ProhibitionRemovesTheDeletedObjectsEntry()
-        Dim ou As DirectoryEntry = MakeOu()
+        Dim ou As DirectoryEntry = MenuTests.MakeOus("del" & Guid.NewGuid().ToString("N").Substring(0, 8), 0)
         Dim before As String = Helpers.AppHelper.AppProps.DoGetProp(ControlNames.DisableRetrieveDeletedObject)
         Helpers.AppHelper.AppProps.DoSetProp(ControlNames.DisableRetrieveDeletedObject, True.ToString())
         Try

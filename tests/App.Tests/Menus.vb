@@ -36,7 +36,7 @@ Public Class MenuTests
         Assert.True(sDone())
     End Sub
 
-    Private Shared Sub Close(ByVal f As FormSecond)
+    Friend Shared Sub Close(ByVal f As FormSecond)
         f.Close()
         f.Dispose()
         WindowTests.Tool.Enabled = True
@@ -54,7 +54,7 @@ Public Class MenuTests
     End Function
 
     ''' <summary>An OU of its own under Company, with sDepth OUs nested below it.</summary>
-    Private Shared Function MakeOus(ByVal sName As String, ByVal sDepth As Integer) As DirectoryEntry
+    Friend Shared Function MakeOus(ByVal sName As String, ByVal sDepth As Integer) As DirectoryEntry
         Dim top As DirectoryEntry = Nothing
         Dim parent As New DirectoryEntry(DirectoryTests.PathOf("OU=Company"))
         For n As Integer = 0 To sDepth
