@@ -77,7 +77,7 @@ Public Class ChangeTests
             f.myDataGridView1.CurrentCell = row.Cells(1)
             row.Cells(1).Value = "Tester"
             f.FormPropertiesAD.DoPropertiesApply()
-            SelectionWindowTests.Done(f)
+            Done(f)
             Assert.Equal("Tester", Attr(u, "sn"))
             Assert.StartsWith("Tester", Attr(u, "displayName"))
         Finally
@@ -100,7 +100,7 @@ Public Class ChangeTests
             g.SetValue(LocalizedStrings.strFrPassword, Pwd)
             g.SetValue(LocalizedStrings.strFrReEnterPassword, Pwd)
             f.FormPropertiesAD.DoPropertiesOk()
-            SelectionWindowTests.Done(f)
+            Done(f)
             Assert.True(Exists(u))
             Entry(u).Properties("userAccountControl").Value = "512"
             Entry(u).CommitChanges()
@@ -139,7 +139,7 @@ Public Class ChangeTests
             Dim f = Application.OpenForms.OfType(Of FormSecond)().Last(Function(w) w.FormType.TypeIsPropertiesAdAndRename)
             Assert.Equal(newName, CStr(f.myDataGridView1.Rows(0).Cells(1).Value))
             f.FormPropertiesAD.DoPropertiesOk()
-            SelectionWindowTests.Done(f)
+            Done(f)
             Assert.EndsWith(newName, CStr(BySam(sam).Properties("cn").Value))
         Finally
             ListCaches.Cache3.Clear()
@@ -206,7 +206,7 @@ Public Class ChangeTests
             f.FormAdMoveTo.Buttons(f.myButton1)
             Assert.True(WaitFor(Function() Exists(moved)))
             Assert.False(Exists(u))
-            SelectionWindowTests.Done(f)
+            Done(f)
         Finally
             Remove(u, moved)
         End Try
@@ -241,7 +241,7 @@ Public Class ChangeTests
             f.myComboBox1.SelectedItem = f.myComboBox1.Items.Cast(Of AddProp)().First(Function(p) p.Identifier = LocalizedStrings.strFrDescription)
             f.myTextbox2.Text = "set on many"
             f.FormEnter.DoEnter()
-            SelectionWindowTests.Done(f)
+            Done(f)
             Assert.Equal("set on many", Attr(u, "description"))
             Assert.Contains(ChangeLogTests.Entries(), Function(x) x.Message.Contains(Attr(u, "cn")))
         Finally
@@ -263,7 +263,7 @@ Public Class ChangeTests
             f.myTextbox1.Text = name & "o"
             f.myTextbox2.Text = name & "n"
             f.FormGroupConvert.DoGroupConvert()
-            SelectionWindowTests.Done(f)
+            Done(f)
             Assert.Equal("-2147483646", Attr(newGrp, "groupType"))
             Assert.Equal("-2147483644", CStr(BySam(name & "o").Properties("groupType").Value))
         Finally

@@ -34,12 +34,6 @@ Public Class ComputerRunTests
         Loop
     End Sub
 
-    Private Shared Sub Done(ByVal f As FormSecond)
-        f.Close()
-        f.Dispose()
-        WindowTests.Tool.Enabled = True
-    End Sub
-
     <Fact>
     Public Sub J55_PingGivesARowForEachComputer()
         Dim f = Run(PrimaryStrings.Text032)

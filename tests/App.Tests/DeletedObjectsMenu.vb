@@ -22,7 +22,7 @@ Public Class DeletedObjectsMenuTests
                 Assert.NotNull(f.FormListAll)
                 Assert.Equal(item.AdsPath, f.InheritedItem.AdsPath, ignoreCase:=True)
             Finally
-                MenuTests.Close(f)
+                Done(f)
             End Try
         Finally
             ListCaches.Cache3.Clear()

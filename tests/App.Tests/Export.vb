@@ -27,12 +27,6 @@ Public Class ExportTests
         Return f
     End Function
 
-    Private Shared Sub Done(ByVal f As FormSecond)
-        f.Close()
-        f.Dispose()
-        WindowTests.Tool.Enabled = True
-    End Sub
-
     ''' <summary>Header line of the columns, then one line per item, fields split by the save delimiter.</summary>
     <Fact>
     Public Sub J83_ListViewIsSavedToTxt()

@@ -36,12 +36,6 @@ Public Class MenuTests
         Assert.True(sDone())
     End Sub
 
-    Friend Shared Sub Close(ByVal f As FormSecond)
-        f.Close()
-        f.Dispose()
-        WindowTests.Tool.Enabled = True
-    End Sub
-
     ''' <summary>Right-clicks the node sNode of sForm's tree and clicks its entry sText.</summary>
     Private Shared Sub ClickNodeMenu(ByVal sForm As FormSecond, ByVal sNode As myTreeNode, ByVal sText As String)
         sForm.myTreeView1.SelectedNode = sNode
@@ -115,7 +109,7 @@ Public Class MenuTests
                 Assert.NotNull(two)
                 Assert.Contains(two.Nodes.Cast(Of myTreeNode)(), Function(n) n.IsRightsOwner)
             Finally
-                Close(f)
+                Done(f)
             End Try
         Finally
             top.DeleteTree()
@@ -143,7 +137,7 @@ Public Class MenuTests
                 offered = f.myComboBox1.Items.Cast(Of AddRightsOwners)().Select(Function(o) o.Name).ToArray()
                 Dialogs.Answering(Sub(d) Dialogs.PickFile(d, file), Sub() Call New MenuRedirect(f).TextFunctions(MenuText.strFrMenuToXML))
             Finally
-                Close(f)
+                Done(f)
             End Try
             Dialogs.Answering(Sub(d) Dialogs.PickFile(d, file), Sub() Call New MenuRedirect(WindowTests.Tool).TextFunctions(MenuText.strFrMenuLoadActiveDirectoryRightsfromXMLfile))
             Dim loaded = Opened(Function(t) t.TypeIsLoadGetAdAclsAndLoadAclactivedirectory)
@@ -154,7 +148,7 @@ Public Class MenuTests
                 Assert.Equal(rights, root.ArrRightsOwners.Cast(Of myTreeNode)().Select(Function(n) n.Text))
                 Assert.Equal(offered, loaded.myComboBox1.Items.Cast(Of AddRightsOwners)().Select(Function(o) o.Name))
             Finally
-                Close(loaded)
+                Done(loaded)
             End Try
         Finally
             top.DeleteTree()
@@ -187,7 +181,7 @@ Public Class MenuTests
                                 Function(m) m = InterfaceStrings.strFrInterfaceTheobjectwasnotfoundasanActiveorDeletedobjectinanyoftheknowndomains(domains) _
                                     OrElse m = InterfaceStrings.strFrInterfaceTheobjectwasnotfoundasanActiveObjectinanyoftheknowndomains(domains))
             Finally
-                Close(f)
+                Done(f)
             End Try
         Finally
             top.DeleteTree()
@@ -217,7 +211,7 @@ Public Class MenuTests
                 Until(Function() f.myButton1.Text = InterfaceStrings2.strFrInterfaceRun)
                 Assert.Equal({"nouser1", "nouser2"}, f.myListView1.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).OrderBy(Function(t) t))
             Finally
-                Close(f)
+                Done(f)
                 fs.Dispose()
             End Try
         Finally
@@ -238,7 +232,7 @@ Public Class MenuTests
                 Assert.Equal("Domain Admins", f.myTextbox1.Text)
                 Assert.Contains("Domain Admins", f.myListView1.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
             Finally
-                Close(f)
+                Done(f)
             End Try
         Finally
             top.DeleteTree()
@@ -279,7 +273,7 @@ Public Class MenuTests
                 r.myButton1.PerformClick()
                 f.myButton3.PerformClick()
             Finally
-                Close(f)
+                Done(f)
             End Try
             Dim sid As New Security.Principal.SecurityIdentifier(DirectCast(New DirectoryEntry(user.Path).Properties("objectSid").Value, Byte()), 0)
             Dim rules = New DirectoryEntry(top.Path).ObjectSecurity.GetAccessRules(True, False, GetType(Security.Principal.SecurityIdentifier)).Cast(Of ActiveDirectoryAccessRule)()
@@ -321,7 +315,7 @@ Public Class MenuTests
                 f.myButton2.PerformClick()
                 Until(Function() ou.Children.Cast(Of DirectoryEntry)().All(Function(c) New DirectoryEntry(c.Path).Properties("description").Value?.ToString() = "new " & name))
             Finally
-                Close(f)
+                Done(f)
             End Try
         Finally
             ou.DeleteTree()

@@ -62,4 +62,11 @@ Friend Module Dialogs
         f.DialogResult = DialogResult.Cancel
     End Sub
 
+    ''' <summary>Closes a window the test opened and gives the tool window its input back.</summary>
+    Friend Sub Done(ByVal f As AducPlus.FormSecond)
+        f.Close()
+        f.Dispose()
+        WindowTests.Tool.Enabled = True
+    End Sub
+
 End Module

@@ -26,12 +26,6 @@ Public Class SelectionWindowTests
         End Try
     End Function
 
-    Friend Shared Sub Done(ByVal f As FormSecond)
-        f.Close()
-        f.Dispose()
-        WindowTests.Tool.Enabled = True
-    End Sub
-
     ''' <summary>
     ''' Opens sKey from the properties window of sRdns, as its grid buttons and Functions menu do;
     ''' DoneWithProperties closes both.

@@ -54,12 +54,6 @@ Public Class WindowTests
         Return f
     End Function
 
-    Private Shared Sub Done(ByVal f As FormSecond)
-        f.Close()
-        f.Dispose()
-        Tool.Enabled = True
-    End Sub
-
     ''' <summary>
     ''' The tool window is built as the start builds it: its root is the domain, and its tree and
     ''' list hold the domain's containers.

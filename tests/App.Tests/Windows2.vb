@@ -12,12 +12,6 @@ Imports Localization
 Public Class Windows2Tests
     Inherits ProgramTest
 
-    Private Shared Sub Done(ByVal f As FormSecond)
-        f.Close()
-        f.Dispose()
-        WindowTests.Tool.Enabled = True
-    End Sub
-
     ''' <summary>
     ''' The clear window goes on to clear the named computer's log only while its box is ticked:
     ''' unticked it just closes. Ticked, it first checks the computer (ping and WMI), which this
