@@ -86,7 +86,7 @@ Public Class SettingsTests
     Public Sub J77_NewProfileSavedWithOkIsShownOnReopening()
         Dim name As String = "Prof77" & Guid.NewGuid().ToString("N").Substring(0, 8)
         Dim rdns As String = "CN=" & name & ",OU=Groups,OU=Company"
-        Dim f = OpenOn(PrimaryStrings.Text130, "OU=Groups,OU=Company")
+        Dim f = SelectionWindowTests.OpenOn(PrimaryStrings.Text130, "OU=Groups,OU=Company")
         Try
             For Each r As myDataGridViewRow In f.myDataGridView1.Rows
                 If r.PropData.PropName = "name" OrElse r.PropData.PropName = "sAMAccountName" Then r.Cells(1).Value = name
@@ -98,7 +98,7 @@ Public Class SettingsTests
             Assert.True(f.IsDisposed)
             Assert.Equal(name, New ADEntry(DirectoryTests.PathOf(rdns)).RetAttrToString("sAMAccountName"))
 
-            f = OpenOn(PrimaryStrings.Text036, rdns)
+            f = SelectionWindowTests.OpenOn(PrimaryStrings.Text036, rdns)
             Assert.Equal(other, CInt(f.myListBox3.SelectedItem))
             Assert.Equal(rate, CInt(f.myListBox4.SelectedItem))
         Finally
@@ -106,18 +106,6 @@ Public Class SettingsTests
             Call New ADChange(New ADEntry(DirectoryTests.PathOf(rdns)).RetItem(), False).SetDummyObject()
         End Try
     End Sub
-
-    Private Shared Function OpenOn(ByVal sKey As String, ByVal sRdns As String) As FormSecond
-        ListCaches.Cache3.Clear()
-        ListCaches.Cache3.Add(New ADEntry(DirectoryTests.PathOf(sRdns)).RetItem())
-        Try
-            Dim f As New FormSecond(WindowTests.Tool)
-            f.BuildForm(sKey)
-            Return f
-        Finally
-            ListCaches.Cache3.Clear()
-        End Try
-    End Function
 
     Private Shared Sub Done(ByVal f As FormSecond)
         If Not f.IsDisposed Then f.Close() : f.Dispose()
