@@ -184,6 +184,10 @@ Public Class FormShareFolder
 
                 DoDeleteButton()
 
+            Case myButtonNames.ButtonShareSubfolders
+
+                DoShareSubfoldersButton()
+
         End Select
 
     End Sub
@@ -210,6 +214,13 @@ Public Class FormShareFolder
 
         Dim a As New FormSecond(Form)
         a.BuildForm(myPermConType.PermissionsShare)
+
+    End Sub
+
+    Private Sub DoShareSubfoldersButton()
+
+        Dim a As New FormSecond(Form)
+        a.BuildForm(Localization.PrimaryStrings.Text348)
 
     End Sub
 
