@@ -1132,7 +1132,7 @@ Namespace AducPlus
 				' The grid is rebuilt from scratch, one row per file-system generic right.
 				sForm.myDataGridView1.Rows.Clear()
 				For i As Integer = 0 To Arrs.ArrFSGenericRights.Count - 1
-					sForm.myDataGridView1.Rows.Add(SecShared.GenericRow(Arrs.ArrFSGenericRights(i)))
+					sForm.myDataGridView1.Rows.Add(SecShared.GenericRow(CType(Arrs.ArrFSGenericRights(i), AddRight)))
 				Next
 			Catch ex As Exception
 				Dim myErrorHandler = New ErrControl(ex)
