@@ -966,9 +966,12 @@ ByVal IsManagerUpdateC As Boolean, ByVal IsMessage As Boolean, ByVal CompDomain 
 
     ''' <summary>
     ''' Returns True, after writing a message, when no domain is found for the name; otherwise
-    ''' returns False.
+    ''' returns False. An empty name, the manager being removed, counts as contacted.
     ''' </summary>
     Private Shared Function ExitOnDomainNotContacted(ByVal strDisName As String) As Boolean
+        If strDisName = String.Empty Then
+            Exit Function
+        End If
         If New ADDomain().GetDomainFromPath(strDisName) IsNot Nothing Then
         Else
             Dim OutPutBox As New WriteOutput

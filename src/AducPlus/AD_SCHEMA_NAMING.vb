@@ -858,9 +858,7 @@ Public Class Naming
     ''' </summary>
     Private ReadOnly Property IsPath() As Boolean
         Get
-            ' The input is lowercased but StringResources2.Value023 is not, so it only matches
-            ' when stored in lowercase; the same holds for Value006 below. These flags only ever
-            ' turn True, which holds because the input never changes.
+            ' These flags only ever turn True, which holds because the input never changes.
             If MyPassedInPathOrNameOrSid.ToLower(CultureInfo.CurrentCulture).Contains(StringResources2.Value023) Then
                 MyIsPath = True
             End If

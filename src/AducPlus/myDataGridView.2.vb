@@ -35,6 +35,11 @@ Inherits DataGridViewCheckBoxCell
   IsGray = sBoolGray
   OffSet = sOffSet
  End Sub
+ ''' <summary>A value equal to the one held raises no CellValueChanged, as on Windows.</summary>
+ Protected Overrides Function SetValue(ByVal rowIndex As Integer, ByVal value As Object) As Boolean
+  If Object.Equals(GetValue(rowIndex), value) Then Return True
+  Return MyBase.SetValue(rowIndex, value)
+ End Function
  Protected Overrides Sub Paint(ByVal sGraphics As Graphics, ByVal sClipBounds As Rectangle, ByVal sCellBounds As Rectangle, ByVal sRowIndex As Integer, ByVal sElementState As DataGridViewElementStates, ByVal sValue As Object, ByVal formattedValue As Object, ByVal sErrorText As String, ByVal sCellStyle As DataGridViewCellStyle, ByVal sAdvancedBorderStyle As DataGridViewAdvancedBorderStyle, ByVal sPaintParts As DataGridViewPaintParts)
   ' The base check box is painted first, so the grey box drawn below covers it.
   MyBase.Paint(sGraphics, sClipBounds, sCellBounds, sRowIndex, sElementState, sValue, formattedValue, sErrorText, sCellStyle, sAdvancedBorderStyle, sPaintParts)

@@ -20,7 +20,7 @@ Partial Module StringResources2
     Friend Const Value019 As String = "OU="
     Friend Const Value020 As String = "ou="
     Friend Const Value021 As String = "LDAP://DC="
-    Friend Const Value023 As String = ",DC="
+    Friend Const Value023 As String = ",dc="
     Friend Const Value024 As String = "/DC="
     Friend Const Value025 As String = "> "
     Friend Const Value026 As String = ", "
