@@ -15,7 +15,7 @@ Partial Module ApplyToNames
     Friend Const strFrComboFolder As String = "This folder only"
     Friend Const strPrincipal As String = "Principal"
     Friend Const strRights As String = "Rights"
-    Friend Const ThisObjectAndChildObjects As String = "This object and child objects"
+    Friend Const ThisObjectAndChildObjects As String = ThisObjectAndDescendants
     Friend Const ThisObjectAndDescendants As String = "This object and all descendant objects"
     Friend Const ThisObjectOnly As String = "This object only"
 End Module
