@@ -18,7 +18,11 @@ Partial Module RollbackFlags
     Friend HasNoClueIfLoading As Boolean = False
     Friend IsAutoCopy As Boolean = False
     Friend IsNoLastLogon As Boolean = False
-    Friend isPreventDoubleForVMC As Boolean = False
+    Friend ReadOnly Property isPreventDoubleForVMC As Boolean
+        Get
+            Return HasNoClueIfLoading
+        End Get
+    End Property
     Friend NoEventLog As Boolean = False
 End Module
 
