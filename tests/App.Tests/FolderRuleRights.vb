@@ -20,10 +20,7 @@ Public Class FolderRuleRightsTests
     Public Sub J41_RuleWindowListsEveryFileSystemRightByName()
         Dim name As String = "fsr" & Guid.NewGuid().ToString("N").Substring(0, 8)
         Dim top As DirectoryEntry = MenuTests.MakeOus(name, 0)
-        Dim user As DirectoryEntry = top.Children.Add("CN=" & name & "u", "user")
-        user.Properties("objectClass").Value = "user"
-        user.Properties("sAMAccountName").Value = name & "u"
-        user.CommitChanges()
+        MenuTests.MakeUser(top, name & "u")
         Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "apptests-" & name)
         IO.Directory.CreateDirectory(dir)
         Dim fs As New FormSecond(WindowTests.Tool) With {.FormType = New BuildType(PrimaryStrings.Text095)}
@@ -35,16 +32,7 @@ Public Class FolderRuleRightsTests
             Dim f = MenuTests.Opened(Function(t) t.TypeIsFsSecAndChange)
             Try
                 f.FormFsSecurity.DoButton(f.myButton4)
-                Dim s = MenuTests.Opened(Function(t) t.TypeIsSearchAdAndSecurityAddObject)
-                s.myRichTextBox6.Text = name & "u"
-                s.myButton1.PerformClick()
-                Dim found As myListViewItem = Assert.Single(s.myListView1.Items.Cast(Of myListViewItem)())
-                found.Selected = True
-                MenuTests.ClickItemMenu(s, found, MenuText.strFrMenuAdd)
-                Done(s)
-                For Each i As myListViewItem In f.myListView1.Items
-                    i.Selected = (i.Text = name & "u")
-                Next
+                MenuTests.AddFromSearch(f, name & "u")
 
                 f.FormFsSecurity.DoButton(f.myButton6)
                 Dim r = MenuTests.Opened(Function(t) t.TypeIsFsSecAndAddRight)

@@ -61,6 +61,32 @@ Public Class MenuTests
         Return top
     End Function
 
+    ''' <summary>A user in sParent whose name is also its account name.</summary>
+    Friend Shared Function MakeUser(ByVal sParent As DirectoryEntry, ByVal sName As String) As DirectoryEntry
+        Dim user As DirectoryEntry = sParent.Children.Add("CN=" & sName, "user")
+        user.Properties("objectClass").Value = "user"
+        user.Properties("sAMAccountName").Value = sName
+        user.CommitChanges()
+        Return user
+    End Function
+
+    ''' <summary>
+    ''' The search window that the security window f's Add button opened finds sAccount, adds it
+    ''' from its Add menu and is closed; sAccount is then selected in f's list.
+    ''' </summary>
+    Friend Shared Sub AddFromSearch(ByVal f As FormSecond, ByVal sAccount As String)
+        Dim s = Opened(Function(t) t.TypeIsSearchAdAndSecurityAddObject)
+        s.myRichTextBox6.Text = sAccount
+        s.myButton1.PerformClick()
+        Dim found As myListViewItem = Assert.Single(s.myListView1.Items.Cast(Of myListViewItem)())
+        found.Selected = True
+        ClickItemMenu(s, found, MenuText.strFrMenuAdd)
+        Done(s)
+        For Each i As myListViewItem In f.myListView1.Items
+            i.Selected = (i.Text = sAccount)
+        Next
+    End Sub
+
     ''' <summary>The rights tree of sRdns, opened as Security > Get effective rights opens it for the selection.</summary>
     Private Shared Function RightsTreeOf(ByVal sRdns As String) As FormSecond
         ListCaches.Cache3.Clear()
@@ -247,24 +273,13 @@ Public Class MenuTests
     Public Sub J40_AddedRuleIsWrittenToTheObject()
         Dim name As String = "rul" & Guid.NewGuid().ToString("N").Substring(0, 8)
         Dim top As DirectoryEntry = MakeOus(name, 0)
-        Dim user As DirectoryEntry = top.Children.Add("CN=" & name & "u", "user")
-        user.Properties("objectClass").Value = "user"
-        user.Properties("sAMAccountName").Value = name & "u"
-        user.CommitChanges()
+        Dim user As DirectoryEntry = MakeUser(top, name & "u")
         Try
             ClickItemMenu(WindowTests.Tool, ItemOf("OU=" & name & "0,OU=Company"), MenuText.strFrMenuChangeSecurity)
             Dim f = Opened(Function(t) t.IsSecurity)
             Try
                 f.myButton4.PerformClick()
-                Dim s = Opened(Function(t) t.TypeIsSearchAdAndSecurityAddObject)
-                s.myRichTextBox6.Text = name & "u"
-                s.myButton1.PerformClick()
-                Dim found As myListViewItem = Assert.Single(s.myListView1.Items.Cast(Of myListViewItem)())
-                found.Selected = True
-                ClickItemMenu(s, found, MenuText.strFrMenuAdd)
-                For Each i As myListViewItem In f.myListView1.Items
-                    i.Selected = (i.Text = name & "u")
-                Next
+                AddFromSearch(f, name & "u")
 
                 f.myButton6.PerformClick()
                 Dim r = Opened(Function(t) t.TypeIsSecurityAndAddRight)

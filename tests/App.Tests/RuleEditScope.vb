@@ -17,9 +17,7 @@ Public Class RuleEditScopeTests
         Dim name As String = "ape" & Guid.NewGuid().ToString("N").Substring(0, 8)
         Dim top As DirectoryEntry = MenuTests.MakeOus(name, 0)
         Try
-            Dim user As DirectoryEntry = top.Children.Add("CN=" & name & "u", "user")
-            user.Properties("sAMAccountName").Value = name & "u"
-            user.CommitChanges()
+            Dim user As DirectoryEntry = MenuTests.MakeUser(top, name & "u")
             Dim sid As New Security.Principal.SecurityIdentifier(DirectCast(New DirectoryEntry(user.Path).Properties("objectSid").Value, Byte()), 0)
             Dim ou As New DirectoryEntry(top.Path)
             ou.ObjectSecurity.AddAccessRule(New ActiveDirectoryAccessRule(sid, ActiveDirectoryRights.ListChildren, Security.AccessControl.AccessControlType.Allow, ActiveDirectorySecurityInheritance.All))

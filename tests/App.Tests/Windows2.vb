@@ -99,10 +99,7 @@ Public Class Windows2Tests
             ou = New DirectoryEntry("LDAP://" & DirectoryTests.Base).Children.Add("OU=" & tag, "organizationalUnit")
             ou.Properties("objectClass").Value = "organizationalUnit"
             ou.CommitChanges()
-            Dim user As DirectoryEntry = ou.Children.Add("CN=" & tag & "u", "user")
-            user.Properties("objectClass").Value = "user"
-            user.Properties("sAMAccountName").Value = tag & "u"
-            user.CommitChanges()
+            MenuTests.MakeUser(ou, tag & "u")
 
             ListCaches.Cache3.Clear()
             ListCaches.Cache3.Add(New ADEntry(DirectoryTests.PathOf("OU=" & tag)).RetItem())
