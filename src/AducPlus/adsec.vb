@@ -100,6 +100,8 @@ Public Class ADSec
     ''' </summary>
     Public Function DoAllFromForm(ByVal sIsinheritanceCopy As Boolean, ByVal sIsinheritanceRemove As Boolean, ByVal sIsInheritanceRestore As Boolean, ByVal strOwner As String) As Boolean
         If ChkRestricted() Then Return Nothing
+        arrAdAddItems = Nothing
+        arrAdRemoveItems = Nothing
         ChangeOwner(strOwner)
         RemoveWithPreserve(sIsinheritanceCopy)
         RemoveInheritance(sIsinheritanceRemove, False)
