@@ -143,11 +143,11 @@ Public Class FormGroupConvert
    'Set group type of new group
    Me.SetGroupTypeNewItemAD()
 
-   'Set groups to new group
-   Me.AddMembersToNewItemAD()
-
    'And remove members from old group
    Me.RemoveGroupMemberships()
+
+   'Set groups to new group
+   Me.AddMembersToNewItemAD()
 
    'Change old group to domain local
    If Me.ChangeOldGroupToDomainLocal Then Exit Sub
@@ -282,8 +282,8 @@ Public Class FormGroupConvert
 
  'And remove members from old group
  Private Sub RemoveGroupMemberships()
-  ' Members and memberOf were read into strings at GetStuffFromInheritedItem, so they must be
-  ' copied before this clears them on the old group.
+  ' Members and memberOf were read into strings at GetStuffFromInheritedItem, so this clears them
+  ' on the old group before AddMembersToNewItemAD copies them and adds the new group as a member.
   Dim objADMemOld As New ADMembership(MyOldItem, True)
   objADMemOld.ChangeValue(LocalizedStrings.strFrAdMembers, String.Empty, False)
   Dim objADMemOf As New ADMembership(MyOldItem, True)

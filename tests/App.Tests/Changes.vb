@@ -251,14 +251,20 @@ Public Class ChangeTests
 
     ''' <summary>
     ''' Converting a global group makes a new global group under the new name and turns the old one
-    ''' into a domain local group under its new account name.
+    ''' into a domain local group under its new account name; the new group gets the old group's
+    ''' member and becomes the old group's member.
     ''' </summary>
     <Fact>
     Public Sub J15_ConvertGroup()
         Dim grp As String = Make("chgj15", "group")
+        Dim usr As String = Make("chgj15u")
         Dim name As String = Attr(grp, "cn")
         Dim newGrp As String = "CN=" & name & "n," & Staff
+        Dim members = Function(e As DirectoryEntry) e.Properties("member").Cast(Of Object)().Select(Function(m) m.ToString().ToUpperInvariant())
         Try
+            Dim g = Entry(grp)
+            g.Properties("member").Add(usr & "," & DirectoryTests.Base)
+            g.CommitChanges()
             Dim f = SelectionWindowTests.OpenOn(PrimaryStrings.Text128, grp)
             f.myTextbox1.Text = name & "o"
             f.myTextbox2.Text = name & "n"
@@ -266,8 +272,10 @@ Public Class ChangeTests
             Done(f)
             Assert.Equal("-2147483646", Attr(newGrp, "groupType"))
             Assert.Equal("-2147483644", CStr(BySam(name & "o").Properties("groupType").Value))
+            Assert.Contains((usr & "," & DirectoryTests.Base).ToUpperInvariant(), members(Entry(newGrp)))
+            Assert.Contains((newGrp & "," & DirectoryTests.Base).ToUpperInvariant(), members(BySam(name & "o")))
         Finally
-            Remove(grp, newGrp)
+            Remove(grp, newGrp, usr)
             BySam(name & "o")?.DeleteTree()
         End Try
     End Sub
