@@ -271,13 +271,32 @@ Public Class MenuTests
     ''' </summary>
     <Fact>
     Public Sub J40_AddedRuleIsWrittenToTheObject()
-        Dim name As String = "rul" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        AddListContentsRuleAndApply("rul", False)
+    End Sub
+
+    ''' <summary>
+    ''' The same after an Apply with nothing pending: each Apply works out the rules to add and
+    ''' remove afresh, so the later Apply still writes the rule.
+    ''' </summary>
+    <Fact>
+    Public Sub J40_RuleAddedAfterAnEmptyApplyIsWritten()
+        AddListContentsRuleAndApply("emp", True)
+    End Sub
+
+    ''' <summary>
+    ''' Opens the security window of a new OU, presses Apply first when sEmptyApplyFirst is True,
+    ''' adds a List contents Allow rule for a new user and presses Apply; asserts the rule is in the
+    ''' OU's security descriptor.
+    ''' </summary>
+    Private Shared Sub AddListContentsRuleAndApply(ByVal sPrefix As String, ByVal sEmptyApplyFirst As Boolean)
+        Dim name As String = sPrefix & Guid.NewGuid().ToString("N").Substring(0, 8)
         Dim top As DirectoryEntry = MakeOus(name, 0)
         Dim user As DirectoryEntry = MakeUser(top, name & "u")
         Try
             ClickItemMenu(WindowTests.Tool, ItemOf("OU=" & name & "0,OU=Company"), MenuText.strFrMenuChangeSecurity)
             Dim f = Opened(Function(t) t.IsSecurity)
             Try
+                If sEmptyApplyFirst Then f.myButton3.PerformClick()
                 f.myButton4.PerformClick()
                 AddFromSearch(f, name & "u")
 
