@@ -2243,6 +2243,8 @@ Partial Public Class FormAdSecurity
     ''' </summary>
     Public Sub LoadCopy(sForm As FormSecond)
         myCopy = New Copy(myInfo, sForm)
+        sForm.FormPickLdapPath = New FormPickLdapPath(sForm)
+        sForm.FormPickLdapPath.LoadTreeAndList(sForm)
         sForm.Show()
     End Sub
 
