@@ -318,6 +318,53 @@ Public Class MenuTests
     End Sub
 
     ''' <summary>
+    ''' In the security window of an OU whose rules give a user List contents, that user is copied
+    ''' to another object: the copy window opens on the domain's root with the root's children in
+    ''' its list; a second OU picked there with a click and Apply get the user's rule.
+    ''' </summary>
+    <Fact>
+    Public Sub J40_CopyToAnotherWritesThePrincipalsRulesOnThePickedObject()
+        Dim name As String = "cpy" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim top As DirectoryEntry = MakeOus(name, 0)
+        Dim target As DirectoryEntry = New DirectoryEntry("LDAP://" & DirectoryTests.Base).Children.Add("OU=" & name & "t", "organizationalUnit")
+        target.Properties("objectClass").Value = "organizationalUnit"
+        target.CommitChanges()
+        Try
+            Dim user As DirectoryEntry = MakeUser(top, name & "u")
+            Dim sid As New Security.Principal.SecurityIdentifier(DirectCast(New DirectoryEntry(user.Path).Properties("objectSid").Value, Byte()), 0)
+            Dim ou As New DirectoryEntry(top.Path)
+            ou.ObjectSecurity.AddAccessRule(New ActiveDirectoryAccessRule(sid, ActiveDirectoryRights.ListChildren, Security.AccessControl.AccessControlType.Allow))
+            ou.CommitChanges()
+            ClickItemMenu(WindowTests.Tool, ItemOf("OU=" & name & "0,OU=Company"), MenuText.strFrMenuChangeSecurity)
+            Dim f = Opened(Function(t) t.IsSecurity)
+            Try
+                For Each i As myListViewItem In f.myListView1.Items
+                    i.Selected = (i.Text = name & "u")
+                Next
+                f.myButton14.PerformClick()
+                Dim c = Opened(Function(t) t.TypeIsSecurityAndCopyObjectToObject)
+                Try
+                    Assert.Equal("LDAP://" & DirectoryTests.Base, c.myTreeView1.RootNode.AdsPath, ignoreCase:=True)
+                    Dim picked As myListViewItem = c.myListView1.Items.Cast(Of myListViewItem)().Single(Function(i) i.Text = name & "t")
+                    picked.Selected = True
+                    GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+                        .Invoke(c.myListView1, New Object() {New MouseEventArgs(MouseButtons.Left, 1, picked.Bounds.X + 2, picked.Bounds.Y + 2, 0)})
+                    c.myButton3.PerformClick()
+                Finally
+                    Done(c)
+                End Try
+            Finally
+                Done(f)
+            End Try
+            Dim rules = New DirectoryEntry(target.Path).ObjectSecurity.GetAccessRules(True, False, GetType(Security.Principal.SecurityIdentifier)).Cast(Of ActiveDirectoryAccessRule)()
+            Assert.Contains(rules, Function(a) a.IdentityReference.Equals(sid) AndAlso a.AccessControlType = Security.AccessControl.AccessControlType.Allow AndAlso a.ActiveDirectoryRights = ActiveDirectoryRights.ListChildren)
+        Finally
+            top.DeleteTree()
+            target.DeleteTree()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Find and replace on an OU from its right-click menu: both value boxes lie in view, and Check
     ''' output first lists every object below that holds the value, each with the value it gets;
     ''' Implement writes it.
