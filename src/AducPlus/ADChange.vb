@@ -176,7 +176,7 @@ Partial Public Class ADChange
     ''' <summary>
     ''' Replaces the whole proxy-address attribute of the object with sArr. Returns False when the
     ''' profile restriction applies or an error occurs. sInfo is a copy, so the connection opened
-    ''' here replaces only the copy's Conn; it is closed in Finally unless IsKeepConnOpen is set.
+    ''' here replaces only the copy's Conn; it is closed in Finally.
     ''' </summary>
     Public Shared Function ChangeProxyAddresses(ByVal sInfo As Info _
                                                 , ByVal sArr As ArrayList) _
@@ -198,6 +198,7 @@ Partial Public Class ADChange
             End If
 
             sInfo.Conn = ConnectEntry(sInfo.AdsPath)
+            sInfo.IsKeepConnOpen = False
             sInfo.AdjustData = GetAdjust(sInfo _
                                           , New AddProp(LocalizedStrings.strFrEmailAddresses) _
                                           , strNewValue)
@@ -2183,7 +2184,7 @@ Partial Public Class ADChange
                             Dim recordAlreadyExists As Boolean = False
                             Dim strRecordAlreadyExists As String
                             For Each strRecordAlreadyExists In tArr
-                                If strRecordAlreadyExists.Contains(StringResources2.Value034) Then
+                                If strRecordAlreadyExists.Contains(StringResources2.Value035) Then
                                     Dim wrtBox As New WriteOutput()
                                     wrtBox.WriteToOutputBox(InterfaceStrings.strFrInterfacePrimaryX400Addresscouldnotbeadded(tArrAddresses(k).ToString, i.Name, strRecordAlreadyExists))
                                     recordAlreadyExists = True
@@ -2802,8 +2803,13 @@ Partial Public Class ADChange
                                         , Nothing _
                                         , UiControls.AuthType)
 
-            tConTarget.Children.Remove(i.Conn)
-            tConTarget.CommitChanges()
+            Try
+                tConTarget.Children.Remove(i.Conn)
+                tConTarget.CommitChanges()
+            Finally
+                tConTarget.Close()
+                tConTarget.Dispose()
+            End Try
 
             Dim tFinish As New Finish
             tFinish.EmulateHandling()
@@ -2827,12 +2833,11 @@ Partial Public Class ADChange
                 tMess.DoAddMessage()
             End If
 
-            i.FSactdirEntry.DoCloseConn()
-
         Catch ex As Exception
             Dim tErr As New ErrControl(ex)
             tErr.FormErCon()
         Finally
+            If i.FSactdirEntry IsNot Nothing Then i.FSactdirEntry.DoCloseConn()
             ' The default cache is cleared even when the delete was refused or failed.
             ListCaches.DefaultCache.Clear()
         End Try

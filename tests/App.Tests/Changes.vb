@@ -249,6 +249,19 @@ Public Class ChangeTests
         End Try
     End Sub
 
+    ''' <summary>Setting a group's members to a bare account name makes that account a member.</summary>
+    <Fact>
+    Public Sub J14_SetMembersByAccountName()
+        Dim grp As String = Make("chgj14g", "group")
+        Dim usr As String = Make("chgj14m")
+        Try
+            Assert.True(New ADChange(ItemOf(grp), False).Change(New AddProp(LocalizedStrings.strFrAdMembers), Attr(usr, "sAMAccountName")))
+            Assert.Contains(usr & "," & DirectoryTests.Base, Entry(grp).Properties("member").Cast(Of Object)().Select(Function(m) CStr(m)), StringComparer.OrdinalIgnoreCase)
+        Finally
+            Remove(grp, usr)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' Converting a global group makes a new global group under the new name and turns the old one
     ''' into a domain local group under its new account name; the new group gets the old group's
