@@ -123,6 +123,7 @@ Namespace AducPlus
 				For Each sChild In CurrentInfo.Conn.Children
 					Dim ssDtGrd As New ADDataGrid(sChild, sDataGrid)
 					ssDtGrd.AddRow()
+					sChild.Dispose()
 				Next
 			Catch ex As Exception
 				Dim New_Err As New ErrControl(ex)
