@@ -87,11 +87,11 @@ Public Class ADCreate
     Public Function CreateFromGrid() As Boolean
 
         ' Exit Function returns the Boolean default, so every early exit reports False.
-        If IsRestricted() Then Exit Function
-        If PassesUserExits(sw) = False Then Exit Function
+        If IsRestricted() Then DisposeEntries(sw) : Exit Function
+        If PassesUserExits(sw) = False Then DisposeEntries(sw) : Exit Function
         ' The password is read from the grid here because RemovePasswordRows drops those rows
         ' further down.
-        If FailsToCreate(sw.dGridView.GetValue(LocalizedStrings.strFrPassword)) Then Exit Function
+        If FailsToCreate(sw.dGridView.GetValue(LocalizedStrings.strFrPassword)) Then DisposeEntries(sw) : Exit Function
         'as properties
         SetGridIdentity(sw)
         SetComputerPrimaryGroup(sw, sw.dGridView)
@@ -122,10 +122,10 @@ Public Class ADCreate
     End Function
     Public Function CreateFromItem() As Boolean
 
-        If IsRestricted() Then Exit Function
-        If PassesUserExits(sw) = False Then Exit Function
+        If IsRestricted() Then DisposeEntries(sw) : Exit Function
+        If PassesUserExits(sw) = False Then DisposeEntries(sw) : Exit Function
         ' The password must be read before RemovePasswordSubItem deletes that sub-item.
-        If FailsToCreate(sw.lItem.GetValue(LocalizedStrings.strFrPassword)) Then Exit Function
+        If FailsToCreate(sw.lItem.GetValue(LocalizedStrings.strFrPassword)) Then DisposeEntries(sw) : Exit Function
         'as properties
         RemovePasswordSubItem(sw.lItem)
         SetItemIdentity(sw)
@@ -313,7 +313,7 @@ Public Class ADCreate
     ''' </summary>
     Private Function SetPassword(ByVal b As String) As Boolean
 
-        Dim childEntry As DirectoryEntry
+        Dim childEntry As DirectoryEntry = Nothing
         Dim ex As Exception
 
         Try
@@ -334,6 +334,10 @@ Public Class ADCreate
             ResetDummyObject()
             RemoveFailedChild()
             Exits.PasswordRequirementsFailure(sw.IsToOutputBox)
+
+        Finally
+
+            If childEntry IsNot Nothing Then childEntry.Dispose()
 
         End Try
 
