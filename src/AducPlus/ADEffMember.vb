@@ -77,7 +77,7 @@ Public Class ADEffMember
             ' Replace with start 1 and count 1 removes only the leading delimiter, so ";a;b"
             ' becomes "a;b". An empty list stays empty.
             strEMOString = Replace(strEMOString, Helpers.Delimiters.SettingInstringDelimiter, String.Empty, 1, 1)
-            Return strEMOString
+            Return If(strEMOString, String.Empty)
         End Get
     End Property
     ReadOnly Property EffectiveMembersAsItems(ByVal sIsIncludeForeignDomains As Boolean) As ArrayList
