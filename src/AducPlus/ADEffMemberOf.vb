@@ -109,7 +109,7 @@ Public Class ADEffMemberOf
                 End If
             Next
             ' For example, with ";", the string ";A;B" becomes "A;B".
-            strEMOAsDomSada = Replace(strEMOAsDomSada, strDelimiter, String.Empty, 1, 1)
+            If strEMOAsDomSada.Length > 0 Then strEMOAsDomSada = Replace(strEMOAsDomSada, strDelimiter, String.Empty, 1, 1)
             Return strEMOAsDomSada
         End Get
     End Property
