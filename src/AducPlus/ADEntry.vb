@@ -710,7 +710,7 @@ Public Class ADEntry
     End Sub
 
     Private Function RetPropObject() As String
-        Dim strData As Object = Nothing
+        Dim strData As Object = String.Empty
         Try
 
             Dim strInput As String = Attr
