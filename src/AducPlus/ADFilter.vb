@@ -32,10 +32,17 @@ Public Class ADFilter
             End If
 
             For Each srX As SearchResult In Me.colRes
-                Dim className As String = srX.GetDirectoryEntry.SchemaClassName.ToLower(CultureInfo.CurrentCulture)
+                Dim className As String
+                Using srEntry As DirectoryEntry = srX.GetDirectoryEntry
+                    className = srEntry.SchemaClassName.ToLower(CultureInfo.CurrentCulture)
+                End Using
                 If className = Localization.StringTableTwo.Message05 Or className = Localization.StringTableTwo.Message06 Or className = Localization.StringTableTwo.Message08 Then
-                    res += Localization.Helpers.Delimiters.SettingInstringDelimiter & New ADDomain().GetDomainFromPath(srX.Path).DomainName & Localization.Separators.DomainSeparator & _
-                        New ADEntry(srX.Path).RetAttrToString(Localization.LocalizedStrings.strFrAdName)
+                    If New ADDomain().GetDomainFromPath(srX.Path) Is Nothing Then
+                        Call New WriteOutput().WriteToOutputBox(Localization.InterfaceStrings.strFrInterfaceDomainOfcouldnotbecontacted(srX.Path))
+                    Else
+                        res += Localization.Helpers.Delimiters.SettingInstringDelimiter & New ADDomain().GetDomainFromPath(srX.Path).DomainName & Localization.Separators.DomainSeparator & _
+                            New ADEntry(srX.Path).RetAttrToString(Localization.LocalizedStrings.strFrAdName)
+                    End If
                 Else
                     ' A null domain means its controller did not answer; the entry is reported and
                     ' left out of the result.
@@ -55,7 +62,7 @@ Public Class ADFilter
             ' failure.
             Call New ErrControl(ex).FormErCon()
         Finally
-            ' Cleanup disposes the entry and searcher, so each instance supports a single Find
+            ' Cleanup disposes the results, entry and searcher, so each instance supports a single Find
             ' call.
             Call Me.CleanUp()
         End Try
@@ -85,6 +92,7 @@ Public Class ADFilter
 
     Private Sub CleanUp()
         Try
+            If Not colRes Is Nothing Then colRes.Dispose()
             If Not dirEntry Is Nothing Then dirEntry.Close()
             If Not dirEntry Is Nothing Then dirEntry.Dispose()
             If Not dirSearcher Is Nothing Then dirSearcher.Dispose()
