@@ -557,6 +557,9 @@ finish:
         Try
             'here we get back the searchresult
             objInfo.Result = Ret_ads_object(searcher:=objInfo.Searcher)
+            If objInfo.Result Is Nothing Then
+                Return False
+            End If
             Dim objEntry As New ADEntry(objInfo.Result, _
                                         Ret_obcat(sresult:=objInfo.Result, sTombstone:=objInfo.Searcher.Tombstone))
             Return objEntry.RetIsMemberOfAdministrators()
@@ -848,12 +851,10 @@ finish:
         Try
             'here we get back the searchresult
             objInfo.Result = Ret_ads_object(searcher:=objInfo.Searcher)
-            'only groups don't have to have members
-            If objInfo.Result Is Nothing AndAlso _
-                strIdentifier <> LocalizedStrings.strFrAdMembers Then
-                ' For the members identifier a missing object does not stop here. The empty-list
-                ' check below shows the message instead, so a group without members is reported as
-                ' not found.
+            'no object was found
+            If objInfo.Result Is Nothing Then
+                ' A missing object stops here for every identifier. For the members identifier
+                ' the empty-list check below also reports a group without members as not found.
                 Msg_No_Objcat_Objclass_Found(Info:=objInfo)
                 GoTo finish
             End If
@@ -1319,7 +1320,9 @@ cleanup:
                     Exit Try
                 End If
             End If
-            strObCat = sresult.GetDirectoryEntry.SchemaClassName.ToLower(Globalization.CultureInfo.CurrentCulture)
+            Using dirEntry As DirectoryEntry = sresult.GetDirectoryEntry
+                strObCat = dirEntry.SchemaClassName.ToLower(Globalization.CultureInfo.CurrentCulture)
+            End Using
         Catch ex As Exception
             Dim errex As New ErrControl(ex)
             errex.FormErCon()
@@ -1386,6 +1389,9 @@ cleanup:
     Private Shared Sub Close_conn_searcher(ByVal Info As ADFind.Info)
         'finally we dispose our connection and our searcher
         Try
+            If Info.Results IsNot Nothing Then
+                Info.Results.Dispose()
+            End If
             If Info.Conn IsNot Nothing Then
                 Info.Conn.Close()
             End If
