@@ -110,11 +110,12 @@ Public Class ADMailboxSize
             If objExchange Is Nothing Then
                 '   search for the exchange server
                 Dim myExchange As AddExchange
-                ' The first server in list order whose name appears anywhere in the home server
-                ' value wins. The match is a case-insensitive substring test, not an equality
-                ' test.
+                ' The first server in list order whose name equals the home server value, or its
+                ' last "=name" part, wins. The match is case-insensitive.
                 For Each myExchange In Domain.arrMailServers
-                    If ExchangeServer.ToLower(System.Globalization.CultureInfo.CurrentCulture).Contains(myExchange.ServerName.ToLower(System.Globalization.CultureInfo.CurrentCulture)) Then
+                    Dim strHome As String = ExchangeServer.ToLower(System.Globalization.CultureInfo.CurrentCulture)
+                    Dim strName As String = myExchange.ServerName.ToLower(System.Globalization.CultureInfo.CurrentCulture)
+                    If strHome = strName OrElse strHome.EndsWith("=" & strName, StringComparison.Ordinal) Then
                         objExchange = myExchange
                         Exit For
                     End If
