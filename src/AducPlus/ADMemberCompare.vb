@@ -104,12 +104,14 @@ Public Class ADMemberCompare
 	''' </summary>
 	Private Sub DoMemberOfCompare(ByVal a As String, ByVal c As String)
 
+		_isSame = False
+
 		Dim b() As String = Split(a, Helpers.Delimiters.SettingInstringDelimiter)
 
 		Dim i As Integer
 		For i = 0 To b.Length - 1
 			If c.ToLower(CultureInfo.CurrentCulture).Contains(b(i).ToLower(CultureInfo.CurrentCulture)) = False Then
-				' Any one missing piece ends the check and leaves _isSame as it was.
+				' Any one missing piece ends the check and leaves _isSame False.
 				Exit Sub
 			End If
 		Next
