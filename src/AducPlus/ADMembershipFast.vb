@@ -90,6 +90,8 @@ Public Class ADMembershipFast
             ' to add. ModifieMembershipComplete then runs again with the same Identifier.
             ArrToAdd = ArrItemsRemoved
             ArrToRemove = ArrItemsAdded
+            ArrObjectsToAdd.Clear()
+            ArrObjectsToRemove.Clear()
             ModifieMembershipComplete()
         Catch ex As Exception
             Dim err As New ErrControl(ex) : err.FormErCon()
@@ -213,6 +215,7 @@ Public Class ADMembershipFast
                 Exit Function
             End If
             AddAdjustToList(GroupItem, LocalizedStrings.strFrAdMembers)
+            CloseEntry(GroupEntry)
         Next
         Return True
     End Function
@@ -332,6 +335,7 @@ Public Class ADMembershipFast
                 Exit Function
             End If
             AddAdjustToList(GroupItem, LocalizedStrings.strFrAdMembers)
+            CloseEntry(GroupEntry)
         Next
         Return True
     End Function
@@ -485,13 +489,14 @@ Public Class ADMembershipFast
     'Error Item
     Default Public Property ErrorItemAdded(sIsAdded As Boolean) As myListViewItem
         Get
-            ' Only reading with an argument sets IsAdded and IsRemoved. The setter stores the item
-            ' only.
+            ' Reading or writing with an argument sets IsAdded and IsRemoved.
             IsAdded = sIsAdded
             IsRemoved = Not sIsAdded
             Return Errors
         End Get
         Set(Value As myListViewItem)
+            IsAdded = sIsAdded
+            IsRemoved = Not sIsAdded
             Errors = Value
         End Set
     End Property
