@@ -126,16 +126,18 @@ Public Class ADSidHistory
         If (str = String.Empty) Then Return str
 
         Dim Value As String
+        Dim parts() As String = Split(str, Helpers.AppHelper.SettingInstringDelimiter)
 
-        For Each value In Split(str, Helpers.AppHelper.SettingInstringDelimiter)
+        For i As Integer = 0 To parts.Length - 1
+            value = parts(i)
             If (value = String.Empty) Then Continue For
             If (CheckForSID(value)) Then Continue For
 
-            str = str.Replace(value, AddDomain(value))
+            parts(i) = AddDomain(value)
 
         Next
 
-        Return str
+        Return Join(parts, Helpers.AppHelper.SettingInstringDelimiter)
 
     End Function
 
@@ -201,16 +203,18 @@ Public Class ADSidHistory
         If (str = String.Empty) Then Return str
 
         Dim value As String
+        Dim parts() As String = Split(str, Helpers.AppHelper.SettingInstringDelimiter)
 
-        For Each value In Split(str, Helpers.AppHelper.SettingInstringDelimiter)
+        For i As Integer = 0 To parts.Length - 1
+            value = parts(i)
             If (value = String.Empty) Then Continue For
             If (CheckForSID(value)) Then Continue For
 
-            str = ReplaceOne(value, str)
+            parts(i) = ReplaceOne(value, value)
 
         Next
 
-        Return str
+        Return Join(parts, Helpers.AppHelper.SettingInstringDelimiter)
     End Function
 
     Private Function ReplaceOne(ByVal value As String, ByVal str As String) As String
