@@ -66,6 +66,11 @@ Public Class SaveDrawboxToBitmap
             MsgAdd.DoAddMessage()
         Catch ex As Exception
             DrawBoxSold.OutPutMessage(ex)
+        Finally
+            If Bm2 IsNot Nothing Then
+                Bm2.Dispose()
+                Bm2 = Nothing
+            End If
         End Try
     End Sub
 
