@@ -294,6 +294,7 @@ Namespace AducPlus
 
         Private Sub StartSortingDomains()
             Dim newThread As New Threading.Thread(AddressOf SortDomainsInvoke)
+            newThread.IsBackground = True
             newThread.Start()
         End Sub
 
