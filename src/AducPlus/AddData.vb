@@ -698,9 +698,12 @@ Public Class AddData
 	''' <remarks></remarks>
 	Public Property BasePriority() As String
 		Get
-			' Uses the same bands as SetLowBrOnValue. There is no Try here, so a non-numeric
-			' Priority throws to the caller. A value of 25 or more returns the text from the
-			' previous read, or Nothing.
+			' Uses the same bands as SetLowBrOnValue. There is no Try here, so a non-numeric,
+			' non-empty Priority throws to the caller. An empty Priority or a value of 25 or more
+			' returns the text from the previous read, or Nothing.
+			If String.IsNullOrEmpty(Priority) Then
+				Return myBasePriority
+			End If
 			If CInt(Priority) = 0 Then
 				myBasePriority = MenuStrings.strFrMenuProcessbasePriorityNA
 			ElseIf CInt(Priority) < 5 Then
