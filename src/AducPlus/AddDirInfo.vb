@@ -24,9 +24,12 @@ Public Class AddDirInfo
 #Region "Assign rights and owner"
 	Private Sub AssignProfile()
 		Dim sFsSec As New FsSec(Nothing, Dirinfo)
-		' Every entry is checked, and a later match replaces an earlier one. The owner is the last
-		' entry that matches.
+		' A user entry named like the folder is taken as owner and ends the search. Otherwise a
+		' later match replaces an earlier one, so the owner is the last entry that matches.
 		For Each sLvi As myListViewItem In sFsSec.arrProfileItems
+			If IsUserLvi(sLvi) Then
+				Exit For
+			End If
 			CheckProfileItem(sLvi)
 		Next
 	End Sub
