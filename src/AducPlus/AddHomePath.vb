@@ -86,7 +86,8 @@ Namespace AducPlus
      Private Sub SetPath()
          If Not FullPath.StartsWith(StringResources2.Value051) Then Exit Sub
          Dim ArrSplitFullPath() As String = Split(FullPath, Separators.iyw)
-         m_Path = FullPath.Replace(Separators.iyw & ArrSplitFullPath(ArrSplitFullPath.Length - 1), String.Empty)
+         Dim LastPart As String = Separators.iyw & ArrSplitFullPath(ArrSplitFullPath.Length - 1)
+         If FullPath.EndsWith(LastPart, StringComparison.Ordinal) Then m_Path = FullPath.Substring(0, FullPath.Length - LastPart.Length) Else m_Path = FullPath
      End Sub
 
      Private Sub SetComputer()
