@@ -304,6 +304,7 @@ Public Class AdjustAd
     End Sub
     Private Sub TheGoThoughdataGridViewItems4(ByVal mygridview As myDataGridView, ByVal item2 As AddAdjust)
         If item2.IsDone Then Exit Sub
+        If item2.PropData Is Nothing Then Exit Sub
         If item2.AdsPath.ToLower(CultureInfo.CurrentCulture) <> mygridview.AdsPath.ToLower(CultureInfo.CurrentCulture) Then Exit Sub
 
         If Not (item2.PropData.Identifier = LocalizedStrings.strFrExchangeHomeServer Or item2.PropData.Identifier = LocalizedStrings.strFrLegacyExchangeDistinguishedname) Then Exit Sub
@@ -488,8 +489,8 @@ Public Class AdjustAd
     ' Moved  adjust
     Private Sub MovedMatch(ByVal node As myTreeNode, ByVal adjust As AddAdjust)
         If Not adjust.IsMoved Then Exit Sub
-        node.AdsPath = adjust.AdsPath
-        node.CachedAdsPath = adjust.AdsPath
+        node.AdsPath = adjust.NewAdsPath
+        node.CachedAdsPath = adjust.NewAdsPath
     End Sub
     Private Sub IsRestoredAdjust(ByVal node As myTreeNode, ByVal adjust As AddAdjust)
         If Not adjust.IsReStored Then Exit Sub
@@ -518,8 +519,8 @@ Public Class AdjustAd
         If node.Text.Contains(node.AddDomain.DomainName & Separators.DomainSeparator) Then newtext = node.AddDomain.DomainName & Separators.DomainSeparator
         node.Text = newtext & adjust.NewValue
         node.CachedValue = newtext & adjust.NewValue
-        node.AdsPath = adjust.AdsPath
-        node.CachedAdsPath = adjust.AdsPath
+        node.AdsPath = adjust.NewAdsPath
+        node.CachedAdsPath = adjust.NewAdsPath
     End Sub
     Private Sub GoThroughGroupNodes(ByVal mytreeview As myTreeView)
         If mytreeview.Form.FormType.TypeIsGetFsAclsAndAclFileSystem Then Exit Sub
@@ -600,8 +601,8 @@ Public Class AdjustAd
         If node.Text.Contains(node.AddDomain.DomainName & Separators.DomainSeparator) Then newtext = node.AddDomain.DomainName & Separators.DomainSeparator
         node.Text = newtext & adjust.NewValue
         node.CachedValue = newtext & adjust.NewValue
-        node.AdsPath = adjust.AdsPath
-        node.CachedAdsPath = adjust.AdsPath
+        node.AdsPath = adjust.NewAdsPath
+        node.CachedAdsPath = adjust.NewAdsPath
     End Sub
 
     Private Sub GoThroughGroupNodes4(ByVal node As myTreeNode)
