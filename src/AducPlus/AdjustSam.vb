@@ -60,11 +60,14 @@ Public Class AdjustSam
             End If
             MyListview.ListViewItemSorter = Nothing
             MyListview.BeginUpdate()
-            ' Existing items are edited first, then newly created accounts are added, all inside
-            ' one BeginUpdate/EndUpdate pair.
-            DoListviewItems(MyListview)
-            DoInheritedListviewItem(MyListview)
-            MyListview.EndUpdate()
+            Try
+                ' Existing items are edited first, then newly created accounts are added, all inside
+                ' one BeginUpdate/EndUpdate pair.
+                DoListviewItems(MyListview)
+                DoInheritedListviewItem(MyListview)
+            Finally
+                MyListview.EndUpdate()
+            End Try
         Catch Er As Exception
             Dim ErObj As New ErrControl(Er)
             ErObj.FormErCon()
