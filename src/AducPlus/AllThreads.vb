@@ -305,7 +305,7 @@ Public Class AllThreads
             ' With False the worker runs to its own end, but none of its updates reach the form
             ' any more.
             If sBoolAbort = False Then Exit Sub
-            If Me.tThread.IsAlive = False Then Exit Sub
+            If Me.tThread Is Nothing OrElse Me.tThread.IsAlive = False Then Exit Sub
 
             ' Abort raises ThreadAbortException inside the worker at whatever point it has
             ' reached.
