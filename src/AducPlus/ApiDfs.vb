@@ -88,6 +88,7 @@ Public Class ApiDfs
         For Idx As Integer = 1 To Me.DfsInfo3.NumberOfStorages
             Me.DfsStorageInfo = Marshal.PtrToStructure(Me.ptrStorages, GetType(WindowsApi.DFS_STORAGE_INFO))
             If Me.DfsStorageInfo.state = 2 Then Exit For
+            Me.ptrStorages = New IntPtr(Me.ptrStorages.ToInt64() + Marshal.SizeOf(GetType(WindowsApi.DFS_STORAGE_INFO)))
         Next
     End Sub
 
@@ -120,8 +121,12 @@ Public Class ApiDfs
     Private Sub FreeNetDfsGetInfoMemory()
         ' ptrInfo stays zero when the call produced no buffer.
         If Me.ptrInfo = IntPtr.Zero Then Exit Sub
-        Marshal.FreeCoTaskMem(Me.ptrInfo)
+        NetApiBufferFree(Me.ptrInfo)
     End Sub
+
+    <DllImport("netapi32.dll")> _
+    Private Shared Function NetApiBufferFree(ByVal Buffer As IntPtr) As Integer
+    End Function
 
 End Class
 End Namespace
