@@ -32,6 +32,11 @@ Public Class ApiProcess
             retval = WindowsApi.CreateProcessAsUser(usrToken, sVAppName, strCommandLine, IntPtr.Zero, IntPtr.Zero, False, 0, IntPtr.Zero, _
                                                     Nothing, si, pi)
 
+            If retval Then
+                WindowsApi.CloseHandle(pi.hThread)
+                WindowsApi.CloseHandle(pi.hProcess)
+            End If
+
         Catch eEx As Exception
             Dim OErr As New ErrControl(eEx)
             OErr.FormErCon()
