@@ -765,9 +765,8 @@ Public Class ApiShare
             ' Met pad 
             If myAdsPath IsNot Nothing Then
 
-                ' Reading ShareProps here loads it through WMI when the constructor did not supply
-                ' it.
-                ShareProps.AdsPaths.Add(myAdsPath)
+                ' The path is stored on the entry that is added to the list.
+                SharePropsToAdd.AdsPaths.Add(myAdsPath)
 
             End If
 
@@ -789,7 +788,7 @@ Public Class ApiShare
             ' Met pad 
             If myAdsPath IsNot Nothing Then
 
-                ShareProps.AdsPaths.Add(myAdsPath)
+                SharePropsToAdd.AdsPaths.Add(myAdsPath)
 
             End If
 
@@ -901,7 +900,8 @@ Public Class ApiShare
         If myNewAcl <> IntPtr.Zero Then
 
             ' Free ACL structure
-            WindowsApi.CloseHandle(myNewAcl)
+            System.Runtime.InteropServices.Marshal.FreeHGlobal(myNewAcl)
+            myNewAcl = IntPtr.Zero
 
         End If
 
@@ -1067,7 +1067,9 @@ Public Class ApiShare
         Dim myExplicitAccess As WindowsApi.EXPLICIT_ACCESS = New ExplicitRule(myAccessEntry).DescendOnPermission()
 
         ' Bestaande ACL policy nemen; toevoegen nieuwe policy
-        Dim myStatus As UInteger = WindowsApi.SetEntriesInAclB(iTrusteCount, myExplicitAccess, myNewAcl, myNewAcl)
+        Dim myPrevAcl As IntPtr = myNewAcl
+        Dim myStatus As UInteger = WindowsApi.SetEntriesInAclB(iTrusteCount, myExplicitAccess, myPrevAcl, myNewAcl)
+        If myStatus = 0 AndAlso myPrevAcl <> IntPtr.Zero AndAlso myPrevAcl <> myNewAcl Then System.Runtime.InteropServices.Marshal.FreeHGlobal(myPrevAcl)
 
 
         ' Error returned
@@ -1095,7 +1097,9 @@ Public Class ApiShare
         Dim myExplicitAccess As WindowsApi.EXPLICIT_ACCESS = New ExplicitRule(myAccessEntry).DescendOnPermission()
 
         ' Bestaande ACL policy nemen; toevoegen nieuwe policy
-        ntStatus = WindowsApi.SetEntriesInAclA(iTrusteCount, myExplicitAccess, myNewAcl, myNewAcl)
+        Dim myPrevAcl As IntPtr = myNewAcl
+        ntStatus = WindowsApi.SetEntriesInAclA(iTrusteCount, myExplicitAccess, myPrevAcl, myNewAcl)
+        If ntStatus = 0 AndAlso myPrevAcl <> IntPtr.Zero AndAlso myPrevAcl <> myNewAcl Then System.Runtime.InteropServices.Marshal.FreeHGlobal(myPrevAcl)
 
 
         If ntStatus = 1332 Or ntStatus <> 0 Then
@@ -1128,11 +1132,24 @@ Public Class ApiShare
     End Function
 
 
+    Private Function MakeEmptyAcl() As IntPtr
+
+        ' An ACL without entries is only its 8-byte header: revision 2, size 8, no entries.
+        Dim myEmptyAcl As IntPtr = System.Runtime.InteropServices.Marshal.AllocHGlobal(8)
+        System.Runtime.InteropServices.Marshal.WriteInt64(myEmptyAcl, 0L)
+        System.Runtime.InteropServices.Marshal.WriteByte(myEmptyAcl, 0, CByte(2))
+        System.Runtime.InteropServices.Marshal.WriteInt16(myEmptyAcl, 2, 8S)
+        Return myEmptyAcl
+
+    End Function
+
+
     Private Function IsSecurityDescriptorDaclFailed() As Boolean
 
 
-        ' The DACL is marked present with myNewAcl, which is still IntPtr.Zero when no entry was
-        ' merged.
+        ' The DACL is marked present with myNewAcl. When no entry was merged, an empty ACL is
+        ' used, so no access is granted.
+        If myNewAcl = IntPtr.Zero Then myNewAcl = MakeEmptyAcl()
         If WindowsApi.SetSecurityDescriptorDacl(mySecurityDescriptor, True, myNewAcl, False) = 0 Then
 
             ' Failed to add
