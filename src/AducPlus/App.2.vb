@@ -325,8 +325,8 @@ Public Class AppComputerProps
     Public ReadOnly Property DomainNamePlusSamAccountName As String
         Get
             If StrDomainNamePlusSamAccountName Is Nothing Then
-                ' Built from the user domain name and the computer entry's SamAccountName.
-                StrDomainNamePlusSamAccountName = String.Concat(Helpers.MustHaveHelper.UserDomainName, Separators.strDomUser, Litem.SamAccountName)
+                ' Built from the computer domain name and the computer entry's SamAccountName.
+                StrDomainNamePlusSamAccountName = String.Concat(Helpers.MustHaveHelper.ComputerDomainName, Separators.strDomUser, Litem.SamAccountName)
 
             End If
             Return StrDomainNamePlusSamAccountName
@@ -426,6 +426,7 @@ Public Class AppDropDomains
 
     Private bAddEmpty As Boolean
     Private ArrDropDomainList As ArrayList
+    Private bDropListIsFinal As Boolean
 
     ''' <summary>
     ''' Passing True puts an empty AddDomain first, for example as a blank choice in a drop-down.
@@ -442,7 +443,9 @@ Public Class AppDropDomains
         ' The list is reused only once the domain threads have finished. Before that it is rebuilt
         ' on every call, so callers see domains as they arrive. After the first build following
         ' completion, later calls return the same list whatever sIsAddEmpty they pass.
-        If Helpers.MustHaveHelper.DomainThreadsAreFinished AndAlso ArrDropDomainList IsNot Nothing Then Exit Sub
+        Dim bFinished As Boolean = Helpers.MustHaveHelper.DomainThreadsAreFinished
+        If bFinished AndAlso bDropListIsFinal AndAlso ArrDropDomainList IsNot Nothing Then Exit Sub
+        bDropListIsFinal = bFinished
 
         bAddEmpty = a
         ArrDropDomainList = New ArrayList
@@ -492,6 +495,7 @@ Public Class AppArrDomainsPlus
 
     Private bAddEmpty As Boolean
     Private ArrDomainList As ArrayList
+    Private bListIsFinal As Boolean
 
     ''' <summary>
     ''' Same caching rules as AppDropDomains, but no restriction filter is applied: every known
@@ -506,7 +510,9 @@ Public Class AppArrDomainsPlus
     End Property
 
     Private Sub Exec(ByVal a As Boolean)
-        If Helpers.MustHaveHelper.DomainThreadsAreFinished AndAlso ArrDomainList IsNot Nothing Then Exit Sub
+        Dim bFinished As Boolean = Helpers.MustHaveHelper.DomainThreadsAreFinished
+        If bFinished AndAlso bListIsFinal AndAlso ArrDomainList IsNot Nothing Then Exit Sub
+        bListIsFinal = bFinished
 
         bAddEmpty = a
         ArrDomainList = New ArrayList
