@@ -22,14 +22,15 @@ Public Class AppIsRestricted
 
     ''' <summary>Check if app is restricted</summary>
     Private Sub DetermineIfIsRestricted()
-        ' If a check throws, the later checks are skipped and the flag keeps whatever the earlier
-        ' checks set. The error is shown to the user instead of being passed to the caller.
+        ' If a check throws, the later checks are skipped and the app is treated as restricted.
+        ' The error is shown to the user instead of being passed to the caller.
         Try
             CheckIfIsRestrictedByDomain()
             CheckIfIsRestrictedByPath()
             CheckIfIsRestrictedByDisableChangeAd()
 
         Catch ex As Exception
+            blnGetIsRestricted = True
             Dim myError As New ErrControl(ex)
             myError.FormErCon()
         End Try
