@@ -98,9 +98,9 @@ Namespace AducPlus
             ' the first separator is used. With separator S, the entry "aSbSc" sets property "a"
             ' to "b".
             Dim idOfCurrentProfile() As String = Split(profId, Labels.PropSeparator, -1, CompareMethod.Binary)
-            ' Names are matched without regard to case, using the current culture. If a matching
-            ' entry has no separator, it has no element 1 and the read throws.
-            If idOfCurrentProfile(0).ToLower(CultureInfo.CurrentCulture) = adProp.PropName.ToLower(CultureInfo.CurrentCulture) Then
+            ' Names are matched without regard to case, using the current culture. An entry with
+            ' no separator has no element 1 and is skipped.
+            If idOfCurrentProfile.Length > 1 AndAlso idOfCurrentProfile(0).ToLower(CultureInfo.CurrentCulture) = adProp.PropName.ToLower(CultureInfo.CurrentCulture) Then
                 Me.apropsProfile.DoSetProp(adProp, idOfCurrentProfile(1))
             End If
         End Sub
