@@ -448,7 +448,7 @@ Partial Public Class Arrs
         LstObject.Add(New AddProp(MessageStrings.MessageText291, WmiLabels.strFrWriteTransferCount, TypeCode.UInt64))
         LstObject.Add(New AddProp(MessageStrings.MessageText292, WmiLabels.strFrCPU, TypeCode.Int64))
         LstObject.Add(New AddProp(MessageStrings.MessageText293, WmiLabels.strFrBasePriority, TypeCode.String))
-        LstObject.Add(New AddProp(MessageStrings.MessageText294, LocalizedStrings.strFrSIDUserName, TypeCode.UInt64))
+        LstObject.Add(New AddProp(MessageStrings.MessageText294, LocalizedStrings.strFrSIDUserName, TypeCode.String))
         LstObject.Add(New AddProp(MessageStrings.MessageText295, WmiLabels.strFrUserName, TypeCode.String))
         LstObject.Add(New AddProp(MessageStrings.MessageText296, LocalizedStrings.strFrSIDType, TypeCode.String))
         LstObject.Add(New AddProp(MessageStrings.MessageText297, LocalizedStrings.strFrDeviceID, TypeCode.String))
