@@ -13,8 +13,8 @@ Partial Public Class Arrs
         ' Everyone passes AltStringResources.Value001 as both its second and third argument. The
         ' other four take their third argument from AccountNameStrings.
         arrToken.Add(New AddKnownSids(LocalNameMarkers.Everyone, AltStringResources.Value001, AltStringResources.Value001, StringTableTwo.Message03, True))
-        arrToken.Add(New AddKnownSids(LocalNameMarkers.Dialup, AltStringResources.Value021, AccountNameStrings.strFrAccountPopularNameNTAuthorityDialup, StringTableTwo.Message03, True))
-        arrToken.Add(New AddKnownSids(LocalNameMarkers.Network, AltStringResources.Value022, AccountNameStrings.strFrAccountPopularNameNTAuthorityNetwork, StringTableTwo.Message03, True))
+        arrToken.Add(New AddKnownSids(LocalNameMarkers.Dialup, AltStringResources.Value013, AccountNameStrings.strFrAccountPopularNameNTAuthorityDialup, StringTableTwo.Message03, True))
+        arrToken.Add(New AddKnownSids(LocalNameMarkers.Network, AltStringResources.Value014, AccountNameStrings.strFrAccountPopularNameNTAuthorityNetwork, StringTableTwo.Message03, True))
         arrToken.Add(New AddKnownSids(LocalNameMarkers.AuthenticatedUsers, AltStringResources.Value032, AccountNameStrings.strFrAccountPopularNameNTAuthorityAuthenticatedUsers, StringTableTwo.Message03, True))
         arrToken.Add(New AddKnownSids(LocalNameMarkers.TerminalServerUsers, AltStringResources.Value023, AccountNameStrings.strFrAccountPopularNameNTAuthorityTerminalServerUsers, StringTableTwo.Message03, True))
         Return arrToken
