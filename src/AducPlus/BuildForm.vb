@@ -1274,7 +1274,6 @@ Public Class BuildForm
         DisAbleMotherGrayButVisible()
         Form.FillAddMem()
 
-        DisAbleMotherGrayButVisible()
         Form.FormMembershipCopy = New FormMembershipCopy(Form)
         Form.Show()
         Form.Refresh()
@@ -2514,7 +2513,7 @@ Public Class BuildForm
 #End Region
 #Region "    Exchange    "
     Private Sub ExchangeAndOpen()
-        ' Any exception raised while filling is discarded and building continues. An item that is
+        ' Any exception raised while filling is passed to ErrControl and building continues. An item that is
         ' none of the four kinds gets no fill at all.
         Try
             If Form.InheritedItem.IsUser Then
@@ -2527,6 +2526,7 @@ Public Class BuildForm
                 Form.FillExchangeOpenDynamicList()
             End If
         Catch ex As Exception
+            Call New ErrControl(ex).FormErCon()
         End Try
     End Sub
     Private Sub ExchangeAndOpenCreate()
@@ -2544,6 +2544,7 @@ Public Class BuildForm
                 Form.FillExchangeCreateContact()
             End If
         Catch ex As Exception
+            Call New ErrControl(ex).FormErCon()
         End Try
     End Sub
 #End Region
