@@ -769,7 +769,7 @@ Public Class BulkItem
         Dim k As String = String.Empty
         ' Imports have no stored path to read. The path is read only when the create-folder column
         ' is present, since otherwise no folder is created.
-        If HasColumn(column) AndAlso Not mInfo.FormType.IsBulkImportFromFile Then
+        If HasColumn(column) AndAlso Not mInfo.FormType.IsBulkImportFromFile AndAlso mItem IsNot Nothing Then
             Dim pr As New ADEntry(mItem.AdsPath)
             k = pr.RetAttrToString(attribute)
         End If
@@ -803,6 +803,7 @@ Public Class BulkItem
     Private Function IsRestricted() As Boolean
         Const ce As Boolean = True
         ' A restricted entry is reported and processing stops before any test or change.
+        If mItem Is Nothing Then Return False
         Dim cls As New AppIsRestricted(mItem.AdsPath)
         If cls.GetIsRestricted Then
             WriteMessage(Localization.InterfaceStrings.strFrInterfaceOnrowcannotbeadjustedduetoaccessrestrictionswhichhavebeensetbyprofile(mRow.Index.ToString, Localization.LocalizedStrings.strFrAdName, _
