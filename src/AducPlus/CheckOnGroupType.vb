@@ -69,8 +69,7 @@ Public Class CheckOnGroupType
         End If
     End Function
     Private Function CheckOnDifferentDnsDomainUniversalGroupDoCancelAdding() As Boolean
-        If AddedItem.AddDomain.DnsDomain <> GroupItem.AddDomain.DnsDomain Then
-        ElseIf AddedItem.IsGroup = True Then
+        If AddedItem.IsGroup = True Then
             If GroupItem.IsGroup = True AndAlso AddedItem.IsDomainLocal = True AndAlso GroupItem.IsUniversal = True Then
                 ShowInformationMessage(Localization.InterfaceStrings.strFrInterfacecannotbeaddedasamembertoAdomainlocalgroupcannotbeaddedtoauniversalgroup(AddedItem.Text, GroupItem.Text))
                 Return True
