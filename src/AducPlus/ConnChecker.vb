@@ -466,12 +466,13 @@ Public Class ConnChecker
     Public ReadOnly Property IsDomainController() As Boolean
         Get
             ' The flag is set before the read, so the directory is queried only once whatever the
-            ' outcome. CBool accepts True/False or numeric text. Any other text throws
-            ' InvalidCastException, and later reads then return False.
+            ' outcome. Empty text gives False. CBool accepts True/False or numeric text. Any other
+            ' non-empty text throws InvalidCastException, and later reads then return False.
             If Me.isSetIsDomainController = False Then
                 Me.isSetIsDomainController = True
                 Dim ent As New ADEntry(Me.lItem.AdsPath)
-                Me.sIsDomainController = CBool(ent.RetAttrToString(LocalizedStrings.strFrIsCriticalSystemObject))
+                Dim sCritical As String = ent.RetAttrToString(LocalizedStrings.strFrIsCriticalSystemObject)
+                If sCritical <> String.Empty Then Me.sIsDomainController = CBool(sCritical)
             End If
             Return Me.sIsDomainController
         End Get
