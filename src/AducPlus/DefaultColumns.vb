@@ -39,6 +39,7 @@ Public Class DefaultColumns
     Sub DoBuildListView(ByVal sFormType As BuildType)
         Try
             _SFormType = sFormType
+            _DefaultColumnsAdded = False
             ' Clearing first stops a second call from piling new headers on top of the old ones.
             _DefaultListView.Columns.Clear()
             AddDelegatedAdministration()
@@ -794,6 +795,7 @@ Public Class DefaultColumns
             ' previous call.
             If Not ShowOwnerGrid(sFormType) Then Exit Sub
             _SFormType = sFormType
+            _DefaultColumnsAdded = False
             _DefaultDataGrid.Columns.Clear()
             AddGridViewIfExchange()
             AddPropertiesSchema()
