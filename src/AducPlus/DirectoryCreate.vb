@@ -34,8 +34,8 @@ Public Class DirectoryCreate
     ByVal sAddRight As AddRight, ByVal sIsCreateShare As Boolean, ByVal sShareName As String,
     ByVal sIsCopyData As Boolean, ByVal sIsShowUI As Boolean, ByVal sRow As myDataGridViewRow)
 
-        ' IsTestRun is never set back to False in this class, so later CreateDir calls on this
-        ' instance also only simulate.
+        ' IsTestRun is set back to False once the simulation ends, so later CreateDir calls on this
+        ' instance run for real.
         cez.IsTestRun = True
         cez.Row = sRow
         ' Row numbers in messages are 1-based, e.g. Index 0 is reported as row 1.
@@ -44,6 +44,7 @@ Public Class DirectoryCreate
         sNewHomeProfPath, sHomeDrive,
         sIsCreateDir, sIsOwner, sIsProhibit, sAddRight,
         sIsCreateShare, sShareName, cez.ManagedItem.AddDomain, sIsCopyData, sIsShowUI))
+        cez.IsTestRun = False
     End Sub
 
     Public Sub CreateDir(ByVal sIdentifier As String, ByVal sOldHomeProfPath As String,
@@ -153,7 +154,8 @@ Public Class DirectoryCreate
     ''' </summary>
     Private Shared Function CreateDir_Create(ByVal d As WorkingSet) As Boolean
         If Not Localization.Helpers.FilesHelper.DirCreate(d.DirData.NewDirPath, _
-        d.DirData.ComputerItem.Text, d.DirData.ComputerItem.AddDomain.DnsDomain, True) Then
+        If(d.DirData.ComputerItem Is Nothing, d.DirData.Computer, d.DirData.ComputerItem.Text),
+        If(d.DirData.ComputerItem Is Nothing, d.DirData.AddDomain.DnsDomain, d.DirData.ComputerItem.AddDomain.DnsDomain), True) Then
             CreateDir(d, d.DirData.Identifier, Localization.InterfaceStrings.strFrInterfaceDirectorycouldnotbecreated(d.DirData.NewDirPath))
             Return True
         End If
@@ -197,11 +199,11 @@ Public Class DirectoryCreate
     ''' </summary>
     Private Shared Sub CreateDir_DoRights(ByVal d As WorkingSet)
         Dim sFo As New FsSec(Nothing, New IO.DirectoryInfo(d.DirData.NewDirPath))
-        ' ContainerInherit with PropagationFlags.None grants the right on the folder and its
-        ' subfolders, but not on files.
+        ' ContainerInherit and ObjectInherit with PropagationFlags.None grant the right on the
+        ' folder, its subfolders and its files.
         sFo.AddAccessRule(New myFileSystemAccessRule((New SecurityIdentifier(d.ManagedItem.SID)),
             d.DirData.AddRight.FileSystemRights, AccessControlType.Allow,
-            InheritanceFlags.ContainerInherit, PropagationFlags.None, False))
+            InheritanceFlags.ContainerInherit Or InheritanceFlags.ObjectInherit, PropagationFlags.None, False))
     End Sub
 
     Private Shared Sub CreateDir_DoCopyData(ByVal d As WorkingSet)
