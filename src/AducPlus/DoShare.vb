@@ -110,7 +110,7 @@ Namespace AducPlus
         ''' </summary>
         Private Function React() As Boolean
             Dim myApiShare As New ApiShare(myComputerItem, myFolderName, myLocalPath, myShareName, True)
-            If myApiShare.CreateShare(Comment, myMaximumAllowed, mySharePermissions, myAdsPath) Then
+            If myApiShare.CreateShare(Comment, If(myAllowMaximum, -1, myMaximumAllowed), mySharePermissions, myAdsPath) Then
             Else
                 Return True
             End If
@@ -121,7 +121,7 @@ Namespace AducPlus
         ''' </summary>
         Private Function ReactChange() As Boolean
             Dim myApiShare As New ApiShare(myComputerItem, myFolderName, myLocalPath, myShareName, True)
-            If myApiShare.ChangeShare(Comment, myMaximumAllowed, mySharePermissions) Then
+            If myApiShare.ChangeShare(Comment, If(myAllowMaximum, -1, myMaximumAllowed), mySharePermissions) Then
             Else
                 Return True
             End If
