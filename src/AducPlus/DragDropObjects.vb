@@ -43,11 +43,12 @@ Public Class DragDropObjects
     Private Sub pProcessSelectedLiewitems()
         For Each clItem As myListViewItem In clzSelectedListView.SelectedItems
             pProcessPerItem(clItem)
+            If clDargEventArg.Effect <> Windows.Forms.DragDropEffects.Move Then Exit Sub
         Next
     End Sub
     ''' <summary>
-    ''' Effect is reset for each item. With several selected items, the value left at the end is the
-    ''' one decided for the last item.
+    ''' Effect is reset for each item. The caller stops at the first item that fails, so Move is left
+    ''' only when every selected item passes.
     ''' </summary>
     Private Sub pProcessPerItem(ByVal sSourceItem As myListViewItem)
         Try
@@ -76,6 +77,7 @@ Public Class DragDropObjects
     ''' </summary>
     Sub LviewToTview(ByVal sTargetTview As myTreeView)
         Try
+            clDargEventArg.Effect = Windows.Forms.DragDropEffects.None
             If Not pFillVar(sTargetTview) Then Exit Sub    'we have empty variables, than we exit..
             If pTviewAnySameItem() Then Exit Sub
             pProcessSelectedListviewitemsToTview()
@@ -88,6 +90,7 @@ Public Class DragDropObjects
     Private Sub pProcessSelectedListviewitemsToTview()
         For Each clItem As myListViewItem In clzSelectedListView.SelectedItems
             pProcessLviewperItemToTview(clItem)
+            If clDargEventArg.Effect <> Windows.Forms.DragDropEffects.Move Then Exit Sub
         Next
     End Sub
 
@@ -271,8 +274,8 @@ Public Class DragDropObjects
                 clDargEventArg.Effect = Windows.Forms.DragDropEffects.None
                 Exit Sub
             Else
-                ' check we are not attempting to drop a node into itself
-                If Not clzNode Is destinationNode Then
+                ' check we are not attempting to drop a node into itself or its own subtree
+                If Not clzNode Is destinationNode AndAlso Not pIsDescendantNode(destinationNode, clzNode) Then
                     tree.SelectedNode = destinationNode
                     clDargEventArg.Effect = Windows.Forms.DragDropEffects.Move
                 Else
@@ -317,7 +320,7 @@ Public Class DragDropObjects
                     ' The count is read before Remove, so a value of 1 means the old parent is
                     ' left with no children. After a move within the same branch the count is at
                     ' least 2, so this branch never runs then.
-                    If draggedNode.Parent.Nodes.Count = 1 AndAlso _
+                    If draggedNode.Parent IsNot Nothing AndAlso draggedNode.Parent.Nodes.Count = 1 AndAlso _
                       DirectCast(draggedNode.Parent, myTreeNode).ObjCategory = Localization.StringTableTwo.Message71 Then
                         ' The emptied parent of category Message71 gets the Text006 image.
                         draggedNode.Parent.ImageKey = Localization.SecondaryStrings.Text006
@@ -357,8 +360,8 @@ Public Class DragDropObjects
                 clDargEventArg.Effect = Windows.Forms.DragDropEffects.None
                 Exit Sub
             Else
-                ' check we are not attempting to drop a node into itself
-                If Not clzNode Is destinationNode Then
+                ' check we are not attempting to drop a node into itself or its own subtree
+                If Not clzNode Is destinationNode AndAlso Not pIsDescendantNode(destinationNode, clzNode) Then
                     tree.SelectedNode = destinationNode
                     clDargEventArg.Effect = Windows.Forms.DragDropEffects.Move
                 Else
@@ -538,6 +541,15 @@ Public Class DragDropObjects
         Return True
     End Function
 
+    Private Function pIsDescendantNode(ByVal sNode As System.Windows.Forms.TreeNode, ByVal sAncestor As System.Windows.Forms.TreeNode) As Boolean
+        Dim clParent As System.Windows.Forms.TreeNode = sNode.Parent
+        While clParent IsNot Nothing
+            If clParent Is sAncestor Then Return True
+            clParent = clParent.Parent
+        End While
+        Return False
+    End Function
+
     Private Function pDragEffectNoMove() As Boolean
         If Not clDargEventArg.Effect = DragDropEffects.Move Then
             Return True
@@ -682,7 +694,7 @@ Public Class DragDropObjects
     ''' </summary>
     Private Function pTviewNoOperationNode() As Boolean
         '   node dropped on its own parent or on itself
-        If CType(clzSourceNode.Parent, myTreeNode).AdsPath.ToLower(System.Globalization.CultureInfo.CurrentCulture) = clzDestinationNode.AdsPath.ToLower(System.Globalization.CultureInfo.CurrentCulture) OrElse _
+        If (clzSourceNode.Parent IsNot Nothing AndAlso CType(clzSourceNode.Parent, myTreeNode).AdsPath.ToLower(System.Globalization.CultureInfo.CurrentCulture) = clzDestinationNode.AdsPath.ToLower(System.Globalization.CultureInfo.CurrentCulture)) OrElse _
             clzDestinationNode.AdsPath.ToLower(System.Globalization.CultureInfo.CurrentCulture) = clzSourceNode.AdsPath.ToLower(System.Globalization.CultureInfo.CurrentCulture) Then
             Return True
         End If
