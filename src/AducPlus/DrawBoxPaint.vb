@@ -58,8 +58,10 @@ Public Class DrawBoxPaint
         ' the edge and is clipped.
         Dim aRect As New System.Drawing.Rectangle(Me.aDrawBox.Width - 23, Me.aDrawBox.Height - 23, Me.aDrawBox.Width, Me.aDrawBox.Height)
 
-        Me.aE.Graphics.DrawRectangle(New Pen(Color.LightGray), aRect)
-        Me.aE.Graphics.FillRectangle(New SolidBrush(Color.LightGray), aRect)
+        Using aPen As New Pen(Color.LightGray), aBrush As New SolidBrush(Color.LightGray)
+            Me.aE.Graphics.DrawRectangle(aPen, aRect)
+            Me.aE.Graphics.FillRectangle(aBrush, aRect)
+        End Using
     End Sub
 End Class
 End Namespace
