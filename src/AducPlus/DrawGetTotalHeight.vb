@@ -42,7 +42,7 @@ Public Class DrawGetTotalHeight
     End Sub
 
     Private Sub SetMinH(ByVal sItem As DrawAddMembership)
-        If sItem.LocLowY >= aIntMinH Then Exit Sub
+        If sItem.LocImageY >= aIntMinH Then Exit Sub
         aIntMinH = sItem.LocImageY
     End Sub
     Private Sub SetMaxH(ByVal sItem As DrawAddMembership)
