@@ -42,7 +42,7 @@ Public Class DrawGetTotalWidth
     End Sub
 
     Private Sub SetMinW(ByVal sItem As DrawAddMembership)
-        If sItem.LocLowX >= aIntMinW Then Exit Sub
+        If sItem.LocImageX >= aIntMinW Then Exit Sub
         aIntMinW = sItem.LocImageX
     End Sub
     Private Sub SetMaxW(ByVal sItem As DrawAddMembership)
