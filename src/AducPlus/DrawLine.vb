@@ -43,6 +43,7 @@ Public Class DrawLine
         IsSelected = sIsSelected
         ' Dropping the cached pen makes Pen build a new one with the new width and shade on the
         ' next paint.
+        If BoringPen IsNot Nothing Then BoringPen.Dispose()
         BoringPen = Nothing
     End Sub
 
