@@ -8,6 +8,7 @@ Namespace AducPlus
 Public Class ErrControl
     Private MyEx As Exception
     Private ErrString As String
+    <System.ThreadStatic()> Private Shared IsNested As Boolean
 
     Public Sub New(ByVal sEx As Exception)
         MyEx = sEx
@@ -18,7 +19,7 @@ Public Class ErrControl
 
     ''' <summary>
     ''' Does nothing once RollbackFlags.BoolIsLaunched is set. A failure during handling is handled
-    ''' the same way by a new ErrControl.
+    ''' once the same way by a new ErrControl; a failure inside that one is dropped.
     ''' </summary>
     Public Sub FormErCon()
         Try
@@ -30,8 +31,15 @@ Public Class ErrControl
             HandleProcess()
             HandleUi()
         Catch ex As Exception
-            Dim cs As New ErrControl(ex)
-            cs.FormErCon()
+            If Not IsNested Then
+                IsNested = True
+                Try
+                    Dim cs As New ErrControl(ex)
+                    cs.FormErCon()
+                Finally
+                    IsNested = False
+                End Try
+            End If
         End Try
     End Sub
 
