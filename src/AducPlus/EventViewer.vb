@@ -74,7 +74,7 @@ Partial Public Class EventViewer
                     Msg.WriteToOutputBox(InterfaceStrings.strFrInterfaceEventViewerissettocomputer(strComputer)) : Exit Sub
                 Else
                     ' Computer names are compared case-insensitively here and in DelLogFile.
-                    If strComputer.ToLower(System.Globalization.CultureInfo.CurrentCulture) = Helpers.AppHelper.AppComputer.Computer.ToLower(System.Globalization.CultureInfo.CurrentCulture) Then
+                    If String.Compare(strComputer, Helpers.AppHelper.AppComputer.Computer, True, System.Globalization.CultureInfo.CurrentCulture) = 0 Then
                         Dim Msg As New WriteOutput
                         Msg.WriteToOutputBox(InterfaceStrings.strFrInterfaceEventViewerissettodefaultcomputer(strComputer))
                         RollbackFlags.NoEventLog = True : Exit Sub
@@ -107,14 +107,15 @@ Partial Public Class EventViewer
 
     Public Shared Function WriteToEventLog(ByVal sEntry As String, ByVal sEventType As EventLogEntryType, ByVal sIntID As Integer) As Boolean
         Try
-            Dim Eventlog As New System.Diagnostics.EventLog
-            Eventlog.Source = ObjectStateFlags.EventSource
-            Eventlog.Log = Labels.EventLogName
-            ' Writes go to SettingEventComputer, the same computer DoAddEvent reads the new row
-            ' from.
-            Eventlog.MachineName = Helpers.AppHelper.SettingEventComputer
+            Using Eventlog As New System.Diagnostics.EventLog
+                Eventlog.Source = ObjectStateFlags.EventSource
+                Eventlog.Log = Labels.EventLogName
+                ' Writes go to SettingEventComputer, the same computer DoAddEvent reads the new row
+                ' from.
+                Eventlog.MachineName = Helpers.AppHelper.SettingEventComputer
 
-            Eventlog.WriteEntry(sEntry, sEventType, sIntID)
+                Eventlog.WriteEntry(sEntry, sEventType, sIntID)
+            End Using
 
             ' Open event lists are refreshed only after a successful write. A failed write
             ' therefore adds no row.
@@ -139,14 +140,15 @@ Partial Public Class EventViewer
 
     Public Shared Function WriteToEventLog(ByVal strComputer As String, ByVal sEntry As System.Diagnostics.EventLogEntry) As Boolean
         Try
-            Dim Eventlog As New System.Diagnostics.EventLog
-            Eventlog.Source = ObjectStateFlags.EventSource
-            Eventlog.Log = Labels.EventLogName
-            Eventlog.MachineName = strComputer
+            Using Eventlog As New System.Diagnostics.EventLog
+                Eventlog.Source = ObjectStateFlags.EventSource
+                Eventlog.Log = Labels.EventLogName
+                Eventlog.MachineName = strComputer
 
-            ' InstanceId is a Long. A value outside the Integer range makes CInt throw, and the
-            ' error handler reports it.
-            Eventlog.WriteEntry(sEntry.Message, sEntry.EntryType, CInt(sEntry.InstanceId))
+                ' InstanceId is a Long. A value outside the Integer range makes CInt throw, and the
+                ' error handler reports it.
+                Eventlog.WriteEntry(sEntry.Message, sEntry.EntryType, CInt(sEntry.InstanceId))
+            End Using
 
             Return True
         Catch ex As System.Exception
