@@ -178,10 +178,10 @@ Public Class Exits
                 If IsMessage Then Call New MessageAsker(Nothing).AskMessageBox(InterfaceStrings.strFrInterfacePrintercouldnotbecontacted(PrinterItem.PrinterData.PrinterPath), InterfaceStrings2.strFrInterfaceInformation)
                 Return True
             Catch er As Exception
-                ' After an exception is reported, the function falls out of the Try and returns
-                ' False. A failure during Connect therefore does not stop the caller. Using still
-                ' disposes PrintDocument on every path.
+                ' After an exception is reported, the function returns True, so a failure during
+                ' Connect stops the caller. Using still disposes PrintDocument on every path.
                 Call New ErrControl(er).FormErCon()
+                Return True
             End Try
         End Using
     End Function
@@ -311,9 +311,8 @@ Public Class Exits
     Public Shared Function ExitOnIsDomainAccount(ByVal strName As String, ByVal strComputer As String, ByVal IsToOutputbox As Boolean) As Boolean
         ' local group and account are defined as samAccountname objects so they will need to match in properties
         If strName.Contains(Separators.s5) Then
-            ' Any name that begins with strComputer passes here, and no separator is required
-            ' after it.
-            If strName.ToLower(CultureInfo.CurrentCulture).StartsWith(strComputer.ToLower(CultureInfo.CurrentCulture)) Then Exit Function
+            ' Any name that begins with strComputer followed by the separator passes here.
+            If strName.ToLower(CultureInfo.CurrentCulture).StartsWith(strComputer.ToLower(CultureInfo.CurrentCulture) + Separators.s5) Then Exit Function
             ' user/group from a domain cannot be added to a computer
             For Each Domain As AddDomain In Helpers.AppHelper.ArrDomains
                 ' Only prefixes naming a known domain produce the message. A prefix that matches
