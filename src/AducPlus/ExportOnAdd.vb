@@ -74,7 +74,7 @@ Public Class ExportOnAdd
         ' If the item is already on listview1, nothing is added and blItemAdded stays False.
         ' pItemNotExistsOnPath then also finds it present and exits.
         If clAskingForm.AskingForm.myListView1.ItemExistsOnPath(sItem) Then Exit Sub
-        If Exits.ExitOnIsNotExchange(sItem, False) Then Exit Sub
+        If Exits.ExitOnIsNotExchange(sItem, False) Then blItemAdded = True : Exit Sub
 
         ' The clone is added instead of the dragged item, so the selection list keeps its own
         ' item.
