@@ -25,7 +25,7 @@ Public Class Form1ProgressBar
         ' progress call does nothing, so the bar stays where it is.
         If IsRunning() Then Exit Sub
         ' The check runs before the increment, so a call made when the count equals the total
-        ' still advances it.
+        ' is skipped.
         If IsCountOverTotal() Then Exit Sub
         UpdateProgressBar()
         WriteMessage(strMessage)
@@ -92,11 +92,11 @@ Public Class Form1ProgressBar
         If (IsRun) Then Return True
     End Function
     ''' <summary>
-    ''' Controlla se l'utilizzo è maggiore dell'importo totale
+    ''' Controlla se l'utilizzo è maggiore o uguale all'importo totale
     ''' </summary>
-    ''' <returns>True if the usage is greater than the total amount.</returns>
+    ''' <returns>True if the usage has reached or exceeded the total amount.</returns>
     Private Function IsCountOverTotal() As Boolean
-        If intCount > intTotalMessages Then Return True
+        If intCount >= intTotalMessages Then Return True
     End Function
     Public Shared IsRun As Boolean
 End Class
