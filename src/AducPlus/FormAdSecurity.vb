@@ -245,7 +245,7 @@ Partial Public Class FormAdSecurity
                 Exit Sub
             End If
             For Each lItem As myListViewItem In myInfo.Form.myListView1.Items
-                If lItem.Text = sItem.Text Then
+                If sItem IsNot Nothing AndAlso lItem.Text = sItem.Text Then
                     lItem.Selected = True
                     Exit For
                 End If
@@ -368,7 +368,8 @@ Partial Public Class FormAdSecurity
             InheritanceCheckBox()
             Owner()
             myInfo.Form.Show()
-            SelectListviewItem(myInfo.Form.myListView1)
+            SelectItem(myInfo.SelectedItem)
+            If myInfo.Form.myListView1.SelectedItems.Count = 0 Then SelectListviewItem(myInfo.Form.myListView1)
             ResetMe()
         Catch ex As Exception
             Dim myError As New ErrControl(ex)
@@ -717,6 +718,7 @@ Partial Public Class FormAdSecurity
         CheckAgainstInheritance()
         FillListView1()
         SelectItem(myInfo.SelectedItem)
+        myInfo.Form.CurSet(False)
     End Sub
 
     Public Sub CheckAgainstInheritance()
@@ -1417,9 +1419,15 @@ Partial Public Class FormAdSecurity
 
     Public Sub GenericAll(sForm As FormSecond, strRightName As String, sIntColumn As Integer, sIntOther As Integer, sBoolCheck As Boolean)
         If strRightName <> HomeRightsSets.ixn Then Exit Sub
-        ' Runs on check and on uncheck alike: every row of the column is set, then ixo and ixp are
-        ' cleared in it.
-        SetAllChecked(sForm.myDataGridView1, sIntColumn)
+        ' Checking sets every row of the column and unchecking clears every row, then ixo and ixp
+        ' are cleared in it.
+        If sBoolCheck Then
+            SetAllChecked(sForm.myDataGridView1, sIntColumn)
+        Else
+            For Each lArr As AddRight In Arrs.ArrADGenericRights()
+                SetOneGenericUnChecked(sForm.myDataGridView1, lArr.RightName, sIntColumn)
+            Next
+        End If
         SetOneGenericUnChecked(sForm.myDataGridView1, HomeRightsSets.ixo, sIntColumn)
         SetOneGenericUnChecked(sForm.myDataGridView1, HomeRightsSets.ixp, sIntColumn)
     End Sub
