@@ -507,12 +507,12 @@ Public Class FormBulk
         End Try
     End Sub
     ''' <summary>
-    ''' ReadAllText without an encoding detects a byte order mark and otherwise reads UTF-8.
-    ''' LoadFile uses Encoding.Default instead.
+    ''' ReadAllText reads the file with Encoding.Default, the system ANSI code page, just as
+    ''' LoadFile does.
     ''' </summary>
     Private Sub DoReLoad()
         DoResetDatagrid()
-        LoadFileString(My.Computer.FileSystem.ReadAllText(myInfo.FilePath))
+        LoadFileString(My.Computer.FileSystem.ReadAllText(myInfo.FilePath, Encoding.Default))
     End Sub
     Public Sub RemoveRows(ByVal sCheckBox As myCheckBox)
         IsRemoveRow = sCheckBox.Checked
@@ -750,6 +750,7 @@ Public Class FormBulk
     ''' </summary>
     Private Sub DoTextBoxCellSuffix(ByVal sTextBoxCell As myDataGridViewTextBoxCell)
         If strDelimInString = Helpers.Delimiters.SettingInstringDelimiter Then Exit Sub
+        If sTextBoxCell.Value Is Nothing Then Exit Sub
         sTextBoxCell.Value = sTextBoxCell.Value.ToString.Replace(strDelimInString, Helpers.Delimiters.SettingInstringDelimiter)
     End Sub
     ''' <summary>
@@ -794,9 +795,9 @@ Public Class FormBulk
     Private Function GetSamAccountName(ByVal sDataGridViewRow As myDataGridViewRow) As String
         Dim strSam As String = String.Empty
         For Each sTextBoxCell As myDataGridViewTextBoxCell In sDataGridViewRow.Cells
-            If Not sTextBoxCell.PropData Is Nothing Then
-                If sTextBoxCell.PropData.Identifier = LocalizedStrings.strFrSamAccountName Then
-                    strSam = sTextBoxCell.Value.ToString
+            If Not CType(RootRow.Cells(sTextBoxCell.ColumnIndex), myDataGridViewComboBoxCell).Value Is Nothing Then
+                If New AddProp(CType(RootRow.Cells(sTextBoxCell.ColumnIndex), myDataGridViewComboBoxCell).Value.ToString).Identifier = LocalizedStrings.strFrSamAccountName Then
+                    strSam = Convert.ToString(sTextBoxCell.Value)
                 End If
             End If
         Next
@@ -805,9 +806,9 @@ Public Class FormBulk
     Private Function GetAdName(ByVal sDataGridViewRow As myDataGridViewRow) As String
         Dim strSam As String = String.Empty
         For Each sTextBoxCell As myDataGridViewTextBoxCell In sDataGridViewRow.Cells
-            If Not sTextBoxCell.PropData Is Nothing Then
-                If sTextBoxCell.PropData.Identifier = LocalizedStrings.strFrAdName Then
-                    strSam = sTextBoxCell.Value.ToString
+            If Not CType(RootRow.Cells(sTextBoxCell.ColumnIndex), myDataGridViewComboBoxCell).Value Is Nothing Then
+                If New AddProp(CType(RootRow.Cells(sTextBoxCell.ColumnIndex), myDataGridViewComboBoxCell).Value.ToString).Identifier = LocalizedStrings.strFrAdName Then
+                    strSam = Convert.ToString(sTextBoxCell.Value)
                 End If
             End If
         Next
