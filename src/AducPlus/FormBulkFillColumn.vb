@@ -295,9 +295,9 @@ Namespace AducPlus
 
             For Each ChDGVRow In DGV.Rows
                 If ChDGVRow IsNot RootRow Then
-                    ' A cell counts as empty only when its text is the empty string. A Nothing
-                    ' value makes ToString throw.
-                    If ChDGVRow.Cells(IntColumnNumber).Value.ToString = String.Empty Then
+                    ' A cell counts as empty when its text is the empty string. A Nothing
+                    ' value reads as the empty string.
+                    If Convert.ToString(ChDGVRow.Cells(IntColumnNumber).Value) = String.Empty Then
                         ChDGVRow.Cells(IntColumnNumber).Value = Value
                     End If
                 End If
