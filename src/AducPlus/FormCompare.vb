@@ -27,10 +27,13 @@ Namespace AducPlus
 
         Public Sub Compare()
             Try
+                ShowResultLabel(False)
+                compareForm.myListView1.Items.Clear()
                 ' The checks run in order and stop at the first failure. The not-found checks
                 ' assign firstGroup and secondGroup, which the group check, the same-group check
                 ' and LoadMembers depend on.
                 If HasInvalidInput() Then
+                    UpdateStatus()
                     Exit Sub
                 End If
                 LoadMembers()
