@@ -136,15 +136,15 @@ Namespace AducPlus
                 ' other items go through ADChange with the second box only.
                 If sMyList.ObjCategory = Localization.StringTableTwo.Message63 Then
                     bFlag = ownerForm.FormRemoteSam.ChangePassword(sMyList, ownerForm.myTextbox1.Text, ownerForm.myTextbox2.Text)
-                    If ownerForm.myCheckBox1.Checked Then
-                        ' bFlag is overwritten here, so when the box is checked the form closes
-                        ' only if the next-logon change succeeds.
+                    If bFlag AndAlso ownerForm.myCheckBox1.Checked Then
+                        ' The next-logon change runs only after the password is set, so when the
+                        ' box is checked the form closes only if both changes succeed.
                         bFlag = ownerForm.FormRemoteSam.ChangePasswordOnNextLogon(sMyList, Localization.ConfigTexts.ConfigTextSix)
                     End If
                 Else
                     Dim qAdChange As New ADChange(sMyList, True, False)
                     bFlag = qAdChange.SetPassword(ownerForm.myTextbox2.Text)
-                    If ownerForm.myCheckBox1.Checked Then
+                    If bFlag AndAlso ownerForm.myCheckBox1.Checked Then
                         qAdChange = New ADChange(sMyList, True)
                         bFlag = qAdChange.Change(New AddProp(Localization.LocalizedStrings.strFrAdUserMustchangepasswordatnextlogon), Localization.ConfigTexts.ConfigTextSix)
                     End If
