@@ -215,6 +215,9 @@ Public Class FormCopyToComputer
       Dim strDestFileUnc As String = strDestFolderPath & strSourceExeNoPath
 
       Dim bolIsRun As Boolean = Helpers.FilesHelper.FileCopy(strSourceFileUnc, strDestFileUnc, True, True)
+      If Not bolIsRun Then
+        Exit Sub
+      End If
       ' The command line must be rewritten before PathToExe is overwritten, because Replace
       ' searches for the old PathToExe.
       sRunItem.Data.CommandLine = sRunItem.Data.CommandLine.Replace(sRunItem.Data.PathToExe, strLocScriptPathOrg)
