@@ -208,6 +208,10 @@ Namespace AducPlus
 
 
         Private Sub FinVar()
+            If CheckButton1Not() Then
+                Exit Sub
+            End If
+
             StartTimer()
         End Sub
 
@@ -239,7 +243,7 @@ Namespace AducPlus
 
             frCur.myButton1.Text = InterfaceStrings2.strFrInterfaceGet
 
-            frCur.myLabel1.Text = InterfaceStrings2.strFrInterfaceInvestigatedofcomputers(ThreadCounter.ToString(), ThreadArrItems.Count.ToString())
+            frCur.myLabel1.Text = InterfaceStrings2.strFrInterfaceInvestigatedofcomputers(ThreadCounter.ToString(), If(ThreadArrItems Is Nothing, 0, ThreadArrItems.Count).ToString())
 
             StopTimer()
 
@@ -489,7 +493,7 @@ Namespace AducPlus
         ''' from dividing by zero.
         ''' </summary>
         Private Function CheckNoItems() As Boolean
-            If ThreadArrItems.Count = 0 Then
+            If ThreadArrItems Is Nothing OrElse ThreadArrItems.Count = 0 Then
                 CheckColumns()
                 EndWait()
                 Return True
