@@ -294,9 +294,9 @@ Public Class FormDynamicDisList
         Next
     End Sub
     Private Sub AddStoredValue(ByVal prop As AddProp, ByVal entry As String)
-        ' This is a plain substring test that, unlike MetadataContains, is case-sensitive. An
-        ' entry is used for every property whose metadata name appears anywhere in it.
-        If entry.Contains(prop.ExchangeQueryMetadataName) = False Then Exit Sub
+        ' This test, unlike MetadataContains, is case-sensitive. An entry is used only for the
+        ' property whose metadata name is the whole text before the first iyx.
+        If Split(entry, Localization.Separators.iyx)(0) <> prop.ExchangeQueryMetadataName Then Exit Sub
         ' Values are appended and never cleared here. The AddProp objects come from
         ' Arrs.ArrDynamicDisList and are reused each time the tree is filled. A missing iyx
         ' throws, which CheckStoredNode catches.
