@@ -1801,7 +1801,7 @@ Namespace AducPlus
                         aProp.NewValue = aProp.OldValue
                         DoRollBackChange(globalInfo, aProp)
                     End If
-                    ' OldValue keeps the read value after a successful write here, unlike in
+                    ' OldValue keeps the read value after a successful write here, as in
                     ' DoLoadToChange.
                     Return blnChange
                 End If
@@ -1895,10 +1895,8 @@ Namespace AducPlus
                                 aProp.NewValue = aProp.OldValue
                                 Return False
                             Else
-                                ' After a successful write OldValue takes the new value, so the
-                                ' prop no longer counts as changed and a rollback that passes
-                                ' OldValue skips it.
-                                aProp.OldValue = aProp.NewValue
+                                ' After a successful write OldValue keeps the read value, so a
+                                ' rollback that passes OldValue restores it.
                                 Exit For
                             End If
                         End If
@@ -2549,10 +2547,11 @@ Namespace AducPlus
         ''' <returns></returns>
         ''' <remarks></remarks>
         Private Shared Function DoCheckRow(ByVal sRow As myDataGridViewRow, ByVal strProperty As String, ByVal bIsOutputBox As Boolean) As Boolean
-            ' On failure the cell goes back to the read value and False is returned.
+            ' On failure the cell goes back to the read value and False is returned. An emptied
+            ' cell clears the limit and is not checked.
             Try
                 'check if the value is valid, if not set old value
-                If DoCheckValue(sRow.Cells(1).Value.ToString, strProperty, True, bIsOutputBox) Then Return True
+                If DoCheckValue(sRow.Cells(1).Value.ToString, strProperty, sRow.Cells(1).Value.ToString = String.Empty, bIsOutputBox) Then Return True
                 sRow.Cells(1).Value = sRow.PropData.OldValue
             Catch ex As Exception
                 Call New ErrControl(ex).FormErCon()
@@ -2585,14 +2584,15 @@ Namespace AducPlus
                             Return False
                         End If
                     Next
+                    If CDec(strText) > 2097151 Then
+                        Call Exits.IsNotValid(strProperty, bIsOutputBox)
+                        Return False
+                    End If
                 Else
                     'Test if proprty is not empty string for integers
                     If strText = String.Empty Then
                         ' An empty value is reported and rejected, so a limit that is switched on
                         ' needs a number.
-                        Call Exits.IsNotValid(strProperty, bIsOutputBox)
-                        Return False
-                    ElseIf CInt(strText) > 2097151 Then
                         Call Exits.IsNotValid(strProperty, bIsOutputBox)
                         Return False
                     End If
