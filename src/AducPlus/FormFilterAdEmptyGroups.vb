@@ -63,7 +63,12 @@ Namespace AducPlus
             If Form.IsWait = False Then Exit Sub
             If objThread Is Nothing Then Exit Sub
             If objThread.IsAlive = False Then Exit Sub
-            objThread.Abort()
+            ' Aborted from a pool thread so the UI thread stays free to serve a pending Form.Invoke.
+            ThreadPool.QueueUserWorkItem(AddressOf AbortWorker, objThread)
+        End Sub
+
+        Private Sub AbortWorker(ByVal state As Object)
+            CType(state, Thread).Abort()
         End Sub
 
         Public Sub Buttons(ByVal sButton As myButton)
@@ -99,8 +104,8 @@ Namespace AducPlus
 
         Private Sub DoProcessItems()
             If Me.FilterAdProps.ArrIsGathered = False Then Exit Sub
-            ' _IsThreadCompleted is only set when a run starts, so filtering again waits for the
-            ' first run.
+            ' _IsThreadCompleted is cleared when a run starts and set when it ends, so filtering
+            ' again waits for the run to finish.
             If Me._IsThreadCompleted = False Then Exit Sub
             Me.FilterAdProps.PreRun()
             DoProcessItemsThread()
@@ -115,7 +120,7 @@ Namespace AducPlus
         Private Sub Start_frInterfaceRun()
 
             Me.FilterAdProps.intProcessedThreadItems = 0
-            Me._IsThreadCompleted = True
+            Me._IsThreadCompleted = False
             Me.FilterAdProps.PreRun()
             Dim a As New FilterAdSurround(Form) : a.SetForm(False)
             objThread = New Thread(AddressOf RunThread)
@@ -139,12 +144,14 @@ Namespace AducPlus
                     RunThreadDoItem(ithreadData)
                 Next
 
+            Catch ex As ThreadAbortException
             Catch ex As Exception
 
                 Dim a As New ErrControl(ex) : a.FormErCon()
 
             Finally
 
+                Me._IsThreadCompleted = True
                 ' Nothing signals the end of the run; no item is added for it, but DoOther still
                 ' runs.
                 RunThreadReturnProc(Nothing)
@@ -168,6 +175,7 @@ Namespace AducPlus
                 ' Skipped items are not counted as processed.
                 RunThreadProcessedCounter()
 
+            Catch ex As ThreadAbortException
             Catch ex As Exception
 
                 Dim a As New ErrControl(ex) : a.FormErCon()
