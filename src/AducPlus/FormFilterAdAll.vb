@@ -32,7 +32,11 @@ Public Class FormFilterAdAll
         If Form.IsWait = False Then Exit Sub
         If Thread Is Nothing Then Exit Sub
         If Thread.IsAlive = False Then Exit Sub
-        Thread.Abort()
+        ' Aborted from a pool thread so the UI thread stays free to serve a pending Form.Invoke.
+        System.Threading.ThreadPool.QueueUserWorkItem(AddressOf AbortWorker, Thread)
+    End Sub
+    Private Sub AbortWorker(ByVal state As Object)
+        CType(state, System.Threading.Thread).Abort()
     End Sub
     ''' <summary>
     ''' The caption set by FilterAdSurround decides between run and stop.
@@ -91,6 +95,7 @@ Public Class FormFilterAdAll
                 If IsAbortedInternal() = True Then Exit Sub
                 RunItem(ThreadData)
             Next
+        Catch ex As System.Threading.ThreadAbortException
         Catch ex As Exception
             Dim ErrorControl As New ErrControl(ex)
             ErrorControl.FormErCon()
@@ -105,6 +110,7 @@ Public Class FormFilterAdAll
             If CheckProps(a.lItem) = True Then Exit Sub
             GetThreadItem(a)
             SetCounter()
+        Catch ex As System.Threading.ThreadAbortException
         Catch ex As Exception
             Dim ErrorControl As New ErrControl(ex)
             ErrorControl.FormErCon()

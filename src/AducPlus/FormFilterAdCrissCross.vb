@@ -64,7 +64,12 @@ Namespace AducPlus
             If Form.IsWait = False Then Exit Sub
             If objThread Is Nothing Then Exit Sub
             If objThread.IsAlive = False Then Exit Sub
-            objThread.Abort()
+            ' Aborted from a pool thread so the UI thread stays free to serve a pending Form.Invoke.
+            ThreadPool.QueueUserWorkItem(AddressOf AbortWorker, objThread)
+        End Sub
+
+        Private Sub AbortWorker(ByVal state As Object)
+            CType(state, Thread).Abort()
         End Sub
 
         Public Sub Buttons(ByVal sButton As myButton)
@@ -95,8 +100,8 @@ Namespace AducPlus
         Private Sub DoTextboxesProcessItems()
 
             ' Re-filters the already gathered items on the UI thread without a new scan.
-            ' _IsThreadCompleted is only set by Start_frInterfaceRun, so nothing happens before
-            ' the first run.
+            ' _IsThreadCompleted is cleared when a run starts and set when it ends, so nothing
+            ' happens before the first run ends.
             If Me.FilterAdProps.ArrIsGathered = False Then Exit Sub
             If Me._IsThreadCompleted = False Then Exit Sub
 
@@ -113,7 +118,7 @@ Namespace AducPlus
         Private Sub Start_frInterfaceRun()
 
             Me.FilterAdProps.intProcessedThreadItems = 0
-            Me._IsThreadCompleted = True
+            Me._IsThreadCompleted = False
 
             Start_frInterfaceRunVars()
             Me.FilterAdProps.PreRun()
@@ -157,12 +162,14 @@ Namespace AducPlus
                     RunThreadDoItem(ithreadData)
                 Next
 
+            Catch ex As ThreadAbortException
             Catch ex As Exception
 
                 Dim a As New ErrControl(ex) : a.FormErCon()
 
             Finally
 
+                Me._IsThreadCompleted = True
                 ' Nothing marks the end of the run: the UI handler adds no item for it but still
                 ' calls DoOther.
                 RunThreadReturnProc(Nothing)
@@ -179,6 +186,7 @@ Namespace AducPlus
                 RunThreadDoBuildData(sThreadData)
                 RunThreadProcessedCounter()
 
+            Catch ex As ThreadAbortException
             Catch ex As Exception
 
                 Dim a As New ErrControl(ex) : a.FormErCon()

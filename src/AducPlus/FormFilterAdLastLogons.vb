@@ -54,7 +54,12 @@ Namespace AducPlus
             If Form.IsWait = False Then Exit Sub
             If objThread Is Nothing Then Exit Sub
             If objThread.IsAlive = False Then Exit Sub
-            objThread.Abort()
+            ' Aborted from a pool thread so the UI thread stays free to serve a pending Form.Invoke.
+            ThreadPool.QueueUserWorkItem(AddressOf AbortWorker, objThread)
+        End Sub
+
+        Private Sub AbortWorker(ByVal state As Object)
+            CType(state, Thread).Abort()
         End Sub
 
         Public Sub Buttons(ByVal sButton As myButton)
@@ -108,6 +113,7 @@ Namespace AducPlus
                     RunThreadDoItem(ithreadData)
                 Next
 
+            Catch ex As ThreadAbortException
             Catch ex As Exception
 
                 Dim a As New ErrControl(ex) : a.FormErCon()
@@ -134,6 +140,7 @@ Namespace AducPlus
                 ' name.
                 RunThreadDoBuildThreadData(sThreadData)
 
+            Catch ex As ThreadAbortException
             Catch ex As Exception
 
                 Dim a As New ErrControl(ex) : a.FormErCon()

@@ -55,9 +55,12 @@ Namespace AducPlus
             If Form.IsWait = False Then Exit Sub
             If objThread Is Nothing Then Exit Sub
             If objThread.IsAlive = False Then Exit Sub
-            ' Thread.Abort raises an exception on the worker, which its Catch and Finally blocks
-            ' then see.
-            objThread.Abort()
+            ' Aborted from a pool thread so the UI thread stays free to serve a pending Form.Invoke.
+            ThreadPool.QueueUserWorkItem(AddressOf AbortWorker, objThread)
+        End Sub
+
+        Private Sub AbortWorker(ByVal state As Object)
+            CType(state, Thread).Abort()
         End Sub
 
         Public Sub Buttons(ByVal sButton As myButton)
@@ -93,6 +96,7 @@ Namespace AducPlus
                     RunThreadDoItem(ithreadData)
                 Next
 
+            Catch ex As ThreadAbortException
             Catch ex As Exception
 
                 Dim a As New ErrControl(ex) : a.FormErCon()
@@ -118,6 +122,7 @@ Namespace AducPlus
                 RunThreadDoBuildData(sThreadData)
                 RunThreadProcessedCounter()
 
+            Catch ex As ThreadAbortException
             Catch ex As Exception
 
                 Dim a As New ErrControl(ex) : a.FormErCon()

@@ -79,7 +79,12 @@ Public Class FormFilterOnObsolete
         If Not Form.IsWait Then Return
         If myThread Is Nothing Then Return
         If Not myThread.IsAlive Then Return
-        myThread.Abort()
+        ' Aborted from a pool thread so the UI thread stays free to serve a pending Form.Invoke.
+        ThreadPool.QueueUserWorkItem(AddressOf AbortWorker, myThread)
+    End Sub
+
+    Private Sub AbortWorker(ByVal state As Object)
+        CType(state, Thread).Abort()
     End Sub
 
     Public Sub Buttons(ByVal sButton As myButton)
@@ -286,6 +291,7 @@ Public Class FormFilterOnObsolete
                 If BeAborted() = True Then Return
                 RunThreadItem(myThreadData)
             Next
+        Catch ex As ThreadAbortException
         Catch ex As Exception
             Dim myErrControl As New ErrControl(ex)
             myErrControl.FormErCon()
@@ -306,6 +312,7 @@ Public Class FormFilterOnObsolete
             CreateSubItems(threadData)
             DoNewDoNewStuff(threadData)
             SetProcessedCounter()
+        Catch ex As ThreadAbortException
         Catch ex As Exception
             Dim myErrControl As New ErrControl(ex)
             myErrControl.FormErCon()
