@@ -95,6 +95,7 @@ Public Class FormFindAdColumn
 	
 	Public Sub lBoxDoubleClick()
 		 ReadSelection()
+		 If selectedProp Is Nothing Then Return
 		 CheckSelected()
 		 CloseForm()
 	End Sub
