@@ -360,7 +360,14 @@ Public Class FormFindAndReplace
         If F.myCheckBox1.Checked Then
             ' Only the matched part is swapped. For example, "Sales East" with index "East" and
             ' replacement "West" becomes "Sales West".
-            FSAddAdThreadItem.Row.Cells(4).Value = FSAddAdThreadItem.Row.Cells(1).Value.ToString.Replace(index.ToString, replaceValue.ToString).ToString
+            ' With an empty search value or an empty attribute cell there is nothing to swap, so the
+            ' current value is kept and Implement reports it as already set.
+            Dim currentValue As Object = FSAddAdThreadItem.Row.Cells(1).Value
+            If index.ToString = String.Empty OrElse currentValue Is Nothing OrElse currentValue.ToString = String.Empty Then
+                FSAddAdThreadItem.Row.Cells(4).Value = FSAddAdThreadItem.Row.Cells(3).Value
+            Else
+                FSAddAdThreadItem.Row.Cells(4).Value = currentValue.ToString.Replace(index.ToString, replaceValue.ToString).ToString
+            End If
         Else
             FSAddAdThreadItem.Row.Cells(4).Value = replaceValue.ToString
         End If
@@ -388,6 +395,8 @@ Public Class FormFindAndReplace
     Private Sub ProcessOneReplaceItem(ByVal FSAddAdThreadItem As AddAdThreadItem, ByVal FSAllThreads As AllThreads)
         ' Unlike the search loop, this checks only the interrupt flag.
         If F.IsInterrupted Then Exit Sub
+        ' Items the search never gave a row have nothing to change.
+        If FSAddAdThreadItem.Row Is Nothing Then Exit Sub
         ProcessReplaceValues(FSAllThreads, FSAddAdThreadItem)
     End Sub
 
