@@ -93,12 +93,14 @@ Public Class FormFindCurrentUser
         'Begin Updating and Adding: myListView
         Try
             FormLogView.myListView1.BeginUpdate()
-            For Each tmpItem In LogArrayList
-                ' Nothing entries are skipped.
-                If tmpItem IsNot Nothing Then
-                    FormLogView.myListView1.Items.Add(tmpItem)
-                End If
-            Next
+            SyncLock LogArrayList
+                For Each tmpItem In LogArrayList
+                    ' Nothing entries are skipped.
+                    If tmpItem IsNot Nothing Then
+                        FormLogView.myListView1.Items.Add(tmpItem)
+                    End If
+                Next
+            End SyncLock
         Catch ex As Exception
             Dim myEx As New ErrControl(ex)
             myEx.FormErCon()
@@ -170,7 +172,9 @@ Public Class FormFindCurrentUser
             Exit Sub
         End If
 
-        LogArrayList.Clear()
+        SyncLock LogArrayList
+            LogArrayList.Clear()
+        End SyncLock
     End Sub
     Private Sub StartStartThreadFindList()
         ' Runs only on the first search. Later searches reuse the list already fetched.
@@ -284,14 +288,18 @@ Public Class FormFindCurrentUser
     Private Sub NewReportThreadView()
         Dim ThreadItem As AddRemoteThreadItem
         ' Computers handled in an earlier search are counted again, because StartSearching reset
-        ' ComputerCount to 0.
+        ' ComputerCount to 0. Each is compared again with this search's name; SetIdenticalUsername
+        ' only sets the flag, so the earlier search's result is cleared first.
         For Each ThreadItem In ThreadGetArrayList
             If ThreadItem.IsHandled Then
+                ThreadItem.IsIdenticalUsername = False
+                ThreadItem.SetIdenticalUsername(ThreadUsername)
                 ReturnUserOnline(ThreadItem)
             End If
         Next
     End Sub
     Private Sub StartFindingUserAcross()
+        If ThreadStoppingRun() Then Exit Sub
         StartTimer()
     End Sub
 
@@ -334,7 +342,7 @@ Public Class FormFindCurrentUser
     Private Sub ChangeHeading()
         ' Picks the message for none, one or several computers.
         If myFormMain.myListView1.Items.Count = 0 Then
-            myFormMain.myLabel2.Text = Localization.InterfaceStrings2.strFrInterfaceisnotloggedontoanycomputer(myFormMain.myTextbox1.Text, ThreadGetArrayList.Count.ToString())
+            myFormMain.myLabel2.Text = Localization.InterfaceStrings2.strFrInterfaceisnotloggedontoanycomputer(myFormMain.myTextbox1.Text, If(ThreadGetArrayList Is Nothing, 0, ThreadGetArrayList.Count).ToString())
         ElseIf myFormMain.myListView1.Items.Count = 1 Then
             myFormMain.myLabel2.Text = Localization.InterfaceStrings2.strFrInterfaceloggedontothefollowingcomputer(myFormMain.myTextbox1.Text)
         Else
@@ -448,7 +456,9 @@ Public Class FormFindCurrentUser
         sThreadItem.LogItem = sThreadItem.lItem.CloneAndStrip
         sThreadItem.LogItem.SubItems.Add(New mySubItem(sThreadItem.Connection, New AddProp(Localization.LocalizedStrings.strFrConnection)))
         sThreadItem.LogItem.SubItems.Add(New mySubItem(sThreadItem.Username, New AddProp(Localization.WmiLabels.strFrUserName)))
-        LogArrayList.Add(sThreadItem.LogItem)
+        SyncLock LogArrayList
+            LogArrayList.Add(sThreadItem.LogItem)
+        End SyncLock
 
     End Sub
     Public Sub ProcessDelegate(ByVal sThreadItem As AddRemoteThreadItem)
@@ -542,8 +552,8 @@ Public Class FormFindCurrentUser
     End Function
 
     Private Function ThreadGetArrayListNotSet() As Boolean
-        ' An empty computer list ends the search at once.
-        If ThreadGetArrayList.Count <> 0 Then Exit Function
+        ' A missing or empty computer list ends the search at once.
+        If ThreadGetArrayList IsNot Nothing AndAlso ThreadGetArrayList.Count <> 0 Then Exit Function
 
         DisplayToolStripStatus()
         StopSearching()
