@@ -802,6 +802,8 @@ Public Class FormGetActiveDirectoryAcls
                             If Not sIntDiep1 = (sIntDiep2 - 1) Then
                                 GetDirectoryEntry(mTNode, sIntDiep1 + 1, sIntDiep2)
                             End If
+                        Case Else
+                            dEntry.Dispose()
                     End Select
                 Catch ex As Exception
                 End Try
