@@ -348,6 +348,7 @@ Public Class FormGroupConvert
   Catch ex As Exception
    Dim objErr As New ErrControl(ex)
    objErr.FormErCon()
+   Return True
   End Try
  End Function
  Private Function CheckMember(ByVal strDistName As String) As Boolean
