@@ -454,7 +454,7 @@ Public Class FormHomeDirectory
     End Sub
     Private Sub ApplyOkRootSb1()
         Me.myInfo.GridView.SetValue(Me.myInfo.Identifier, Me.myInfo.DirData.NewDirPath)
-        Me.myInfo.GridView.SetValue(LocalizedStrings.strFrHomeDrive, Me.myInfo.DirData.HomeDrive)
+        If Me.myInfo.IsHome Then Me.myInfo.GridView.SetValue(LocalizedStrings.strFrHomeDrive, Me.myInfo.DirData.HomeDrive)
     End Sub
     Private Sub ApplyOkRootSp()
         If Not Me.myInfo.Form.AskingForm.FormType.TypeIsPropertiesAdAndProps() Then Exit Sub
@@ -512,6 +512,7 @@ Public Class FormHomeDirectory
         Me.myInfo.DirData.NewDirPath = Me.myInfo.Form.myTextbox1.Text
     End Sub
     Private Sub ApplyOkRootSbDefine5()
+        If Me.myInfo.Form.myComboBox4.SelectedItem Is Nothing Then Exit Sub
         Me.myInfo.DirData.HomeDrive = Me.myInfo.Form.myComboBox4.SelectedItem.ToString
     End Sub
     Private Sub ApplyOkRootSbDefine6()
