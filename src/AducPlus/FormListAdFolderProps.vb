@@ -87,6 +87,7 @@ Public Class FormListAdFolderProps
 
         ' Clearing first keeps a new container run from mixing with rows from the previous one.
         FromThreadListview()
+        PropsFromThread = New PropsFromThread(FormS)
         FromThread.DoAll()
     End Sub
 
@@ -95,6 +96,7 @@ Public Class FormListAdFolderProps
             Exit Sub
         End If
 
+        PropsFromMenu = New PropsFromMenu(FormS)
         FromMenu.DoAll()
     End Sub
 
@@ -159,8 +161,8 @@ Public Class FormListAdFolderProps
     End Sub
 
     ''' <summary>
-    ''' One instance per form is created lazily and reused for every run. DoAll resets its per-run
-    ''' state.
+    ''' Each run creates a fresh instance, so a worker from an earlier run keeps its own state. The
+    ''' property returns the current one.
     ''' </summary>
     Private ReadOnly Property FromThread As PropsFromThread
         Get
@@ -385,6 +387,7 @@ Public Class PropsFromThread
 
     Private Sub CursorWUI()
         If Not WorkThreadAktiv() Then
+            FinishDirectoryEntry()
             Exit Sub
         End If
 
@@ -404,6 +407,7 @@ Public Class PropsFromThread
             myErrControl.FormErCon()
         Finally
             FinishDirectoryEntry()
+            RemoveHandler myListView.Disposed, AddressOf CursorWUIDisposedEventHandler
             FinishThreadFS()
             EnableFormS()
             CursorW(False)
@@ -500,6 +504,7 @@ Public Class PropsFromThread
         End Get
         Set(ByVal Value As Integer)
             _ThreadNumber = Value
+            If Value = 0 Then RemoveHandler myListView.Disposed, AddressOf CursorWUIDisposedEventHandler
         End Set
     End Property
 
@@ -690,6 +695,7 @@ Public Class PropsFromMenu
             Dim myErrControl As New ErrControl(ex)
             myErrControl.FormErCon()
         Finally
+            RemoveHandler myListView.Disposed, AddressOf CursorWUIDisposedEventHandler
             EnableFormS()
             DisableFormS()
             CursorW(False)
@@ -750,6 +756,7 @@ Public Class PropsFromMenu
         End Get
         Set(ByVal Value As Integer)
             _ThreadNumber = Value
+            If Value = 0 Then RemoveHandler myListView.Disposed, AddressOf CursorWUIDisposedEventHandler
         End Set
     End Property
 
