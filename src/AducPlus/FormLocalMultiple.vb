@@ -3,6 +3,9 @@ Public Class FormLocalMultiple
 
     Private frm As FormSecond
 
+    ' 1 while a worker is still inside RunThread, 0 otherwise.
+    Private m_Running As Integer
+
     Public Sub New(ByVal sForm As FormSecond)
 
         frm = sForm
@@ -24,6 +27,10 @@ Public Class FormLocalMultiple
     End Sub
 
     Private Sub StartThread()
+
+        ' A worker that was told to stop may still be finishing its current machine. Starting
+        ' now would clear the flag it has not yet seen, so wait until it has left.
+        If System.Threading.Interlocked.CompareExchange(m_Running, 1, 0) <> 0 Then Return
 
         ' Reset IsInterrupted before the worker starts, or a flag left over from an earlier stop
         ' would end the new run at its first item.
@@ -101,6 +108,10 @@ Public Class FormLocalMultiple
 
             Dim FSErCon As New ErrControl(ex)
             FSErCon.FormErCon()
+
+        Finally
+
+            System.Threading.Interlocked.Exchange(m_Running, 0)
 
         End Try
 
