@@ -295,6 +295,7 @@ Namespace AducPlus
         End Sub
 
         Private Sub DoErrorItemRemoveFromList()
+            If myADMembership.IsRemoved Then Exit Sub
             Dim mlvi As myListViewItem
             For Each mlvi In SecondF.myListView1.Items
                 ' Compared case-insensitively, and only the first match is removed.
