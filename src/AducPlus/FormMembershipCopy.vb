@@ -312,8 +312,8 @@ Public Class FormMembershipCopy
         Return arrlHolder
     End Function
     ''' <summary>
-    ''' Returns True only when ADMembershipFast reports an ErrorItem. Success and a caught exception
-    ''' both return False, so callers go on to close the form.
+    ''' Returns True when ADMembershipFast reports an ErrorItem or an exception is caught, so the
+    ''' caller keeps the form open. Success returns False, and callers go on to close the form.
     ''' </summary>
     Private Function RemoveItemsFromServer(ByVal Litem As myListViewItem, _
                                            ByVal identifier As String, _
@@ -335,6 +335,7 @@ Public Class FormMembershipCopy
         Catch ex As Exception
             Dim errorHandler As New ErrControl(ex)
             errorHandler.FormErCon()
+            Return True
         End Try
     End Function
     ''' <summary>
@@ -353,6 +354,7 @@ Public Class FormMembershipCopy
         Catch ex As Exception
             Dim errorHandler As New ErrControl(ex)
             errorHandler.FormErCon()
+            Return True
         End Try
     End Function
     Private Function RemoveItemsFromServer(ByVal addDivideItem As AddGroupDivide) As Boolean
