@@ -1128,9 +1128,9 @@ NextAdd:
    Dim Returner As String = String.Empty
    Try
     For Each RuleProp As AddRuleProp In sArrayList
-     ' Repeats are dropped by a substring test on the text built so far. This also collapses an
-     ' account listed both explicitly and by inheritance.
-     If Returner.Contains(RuleProp.Name) Then Continue For
+     ' Repeats are dropped by matching whole delimited entries in the text built so far. This also
+     ' collapses an account listed both explicitly and by inheritance.
+     If (Returner & Helpers.Delimiters.SettingInstringDelimiter).Contains(Helpers.Delimiters.SettingInstringDelimiter & RuleProp.Name & Helpers.Delimiters.SettingInstringDelimiter) Then Continue For
      Returner = Returner & Helpers.Delimiters.SettingInstringDelimiter & RuleProp.Name
     Next RuleProp
     If Returner = String.Empty Then Exit Try
