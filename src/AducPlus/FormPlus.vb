@@ -117,7 +117,12 @@ Public Class FormPlus
     Private Sub ShowSecondForm()
         ' IsOpen is True only when every check in CheckSecurity passed.
         If mainForm.IsOpen = False Then Return
-        OpenSecondForm()
+        Try
+            OpenSecondForm()
+        Catch
+            mainForm.IsOpen = False
+            Throw
+        End Try
         ' Written only if BuildForm returned without throwing.
         WriteInitializedMessage()
     End Sub
