@@ -99,6 +99,9 @@ Public Class FormProcess
 
         Catch ex As Exception
 
+            ' No result reaches the UI delegate after a failed tick, so clear the flag here.
+            SetInThread(_addRemoteThreadItem)
+
             Dim FSErCon As New ErrControl(ex)
             FSErCon.FormErCon()
 
