@@ -32,12 +32,13 @@ Public Class FormPropertiesSAM
                 Exit Function
             End If
 
+            ' ObjectIsMissing and the view loaders both use FormRemoteSam, so it must exist before
+            ' they run.
+            EnsureRemoteSam()
             If ObjectIsMissing() Then
                 Exit Function
             End If
 
-            ' The view loaders call FormRemoteSam.LoadGrids, so it must exist before they run.
-            EnsureRemoteSam()
             LoadPropertiesView()
             ' Runs after the grids are built. When it disables myButton3, OK only closes the form.
             ApplyRemoteRestriction()
