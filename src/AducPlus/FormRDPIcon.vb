@@ -28,7 +28,7 @@ Public Class FormRDPIcon
         Finally
             'Alla fine dello script...
             MakeIconVisible()
-            MakeInvisible()
+            If Form.Control IsNot Nothing Then MakeInvisible()
         End Try
     End Sub
     ''' <summary>
