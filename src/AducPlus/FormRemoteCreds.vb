@@ -275,11 +275,13 @@ Public Class FormRemoteCreds
             ' run. ArrPasswords is cleared in DoBefore, so values are unique per run only.
             While um.Length <> 20
                 um = RKey.Generate(20, True)
-                If ArrPasswords.Contains(um) Then
-                    um = String.Empty
-                Else
-                    ArrPasswords.Add(um)
-                End If
+                SyncLock ArrPasswords
+                    If ArrPasswords.Contains(um) Then
+                        um = String.Empty
+                    Else
+                        ArrPasswords.Add(um)
+                    End If
+                End SyncLock
             End While
             a.Password = um
         Catch ex As Exception
@@ -328,11 +330,13 @@ Public Class FormRemoteCreds
             ' Same rule as for passwords, with 10 characters and ArrNames.
             While um.Length <> 10
                 um = RKey.Generate(10, False)
-                If ArrNames.Contains(um) Then
-                    um = String.Empty
-                Else
-                    ArrNames.Add(um)
-                End If
+                SyncLock ArrNames
+                    If ArrNames.Contains(um) Then
+                        um = String.Empty
+                    Else
+                        ArrNames.Add(um)
+                    End If
+                End SyncLock
             End While
             a.NewAdminName = um
         Catch ex As Exception
@@ -449,7 +453,7 @@ Public Class FormRemoteCreds
 
     Private Function _IsStop() As Boolean
         If FSForm.IsInterrupted = False Then Return Nothing
-        DoFinish()
+        FSForm.BeginInvoke(New Action(AddressOf DoFinish))
         Return True
     End Function
 
@@ -507,7 +511,7 @@ Public Class FormRemoteCreds
     Private Function _IsNoSam(ByVal a As AddRemoteThreadItem) As Boolean
         ' A domain controller has no local SAM account database, so the item stops here with the
         ' NoSam message.
-        If a.Checker.IsDomainController = True Then a.Message = InterfaceStrings.strFrInterfaceNoSam : Return True
+        If a.Checker.IsDomainController = True Then a.Success = InterfaceStrings.strFrInterfaceNoSam : Return True
     End Function
 
     Private Function _IsEmptyAdminName(ByVal a As AddRemoteThreadItem) As Boolean
