@@ -84,6 +84,7 @@ Public Class FormRemoteDesktopDistribute
         ' Items handled in earlier runs are written again and counted in the progress. If every
         ' item is already handled, the form stops right here.
         RunHandled()
+        If handledCount = ArrThreadItems.Count Then Return
         StartTimer()
     End Sub
     Private Sub StateIsDifferent()
@@ -271,9 +272,11 @@ Public Class FormRemoteDesktopDistribute
     Private Sub WriteServiceDistributed(sThreadItem As AddRemoteThreadItem)
         If Not Form.FormType.TypeIsRemoteDesktopAndDistributeServices Then Exit Sub
         ' Only the two successful install messages add a service row. The match is exact against
-        ' the localized strings.
+        ' the localized strings, with or without the appended terminator.
         If Not (sThreadItem.Message = InterfaceStrings.strFrInterfaceServiceIsInstalled Or
-                sThreadItem.Message = InterfaceStrings.strFrInterfaceServiceIsAlreadyInstalled) Then Exit Sub
+                sThreadItem.Message = InterfaceStrings.strFrInterfaceServiceIsInstalled & Separators.MessageEnd Or
+                sThreadItem.Message = InterfaceStrings.strFrInterfaceServiceIsAlreadyInstalled Or
+                sThreadItem.Message = InterfaceStrings.strFrInterfaceServiceIsAlreadyInstalled & Separators.MessageEnd) Then Exit Sub
         Dim objShow As New WMIshow(sThreadItem.ServiceItem.CloneAndStrip)
         objShow.AddItem(Form.myListView1)
     End Sub
