@@ -238,7 +238,7 @@ Private Function samePorts() As Boolean
 End Function
 
 Private Function invalidPorts() As Boolean
-  If notNumeric(Form.myTextbox3.Text) Or notNumeric(Form.myTextbox4.Text) Or notNumeric(Form.myTextbox5.Text) Then
+  If notNumeric(Form.myTextbox3.Text) Or notNumeric(Form.myTextbox4.Text) Or notNumeric(Form.myTextbox5.Text) Or notPort(Form.myTextbox3.Text) Or notPort(Form.myTextbox4.Text) Or notPort(Form.myTextbox5.Text) Then
     Dim Ask As New MessageAsker(Form)
     Ask.AskMessageBox(Localization.InterfaceStrings.strFrInterfaceYouhaveenteredinvalidport, Localization.StringResources.LocalizedText01)
     Return True
@@ -260,6 +260,14 @@ Private Function notNumeric(ByVal sText As String) As Boolean
   If Not IsNumeric(sText) Then
     Return True
   End If
+End Function
+
+Private Function notPort(ByVal sText As String) As Boolean
+  Dim port As Integer
+  If Not Integer.TryParse(sText, port) Then
+    Return True
+  End If
+  Return port < 1 Or port > 65535
 End Function
 End Class
 End Namespace
