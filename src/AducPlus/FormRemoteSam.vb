@@ -798,13 +798,16 @@ Public Class FormRemoteSam
 	''' </summary>
 	Public Function CheckExists(ByVal strSID As String) As Boolean
 		Try
-			' All children are checked regardless of class. Any exception ends the search, and the
-			' function returns False, the Boolean default.
+			' All children are checked regardless of class. A child whose SID cannot be read is
+			' skipped, and the function returns False, the Boolean default, when nothing matches.
 			For Each oChild As DirectoryEntry In myInfo.ConnRoot.Children
-				Dim strValue As String = GetSid(CType(oChild.InvokeGet(New AddProp(LocalizedStrings.strFrObjectSID).PropName), Byte()))
-				If strValue.ToLower(CultureInfo.CurrentCulture) = strSID.ToLower(CultureInfo.CurrentCulture) Then
-					Return True
-				End If
+				Try
+					Dim strValue As String = GetSid(CType(oChild.InvokeGet(New AddProp(LocalizedStrings.strFrObjectSID).PropName), Byte()))
+					If strValue.ToLower(CultureInfo.CurrentCulture) = strSID.ToLower(CultureInfo.CurrentCulture) Then
+						Return True
+					End If
+				Catch
+				End Try
 			Next
 		Catch ex As Exception
 		End Try
@@ -1163,6 +1166,10 @@ Public Class FormRemoteSam
 			If strIdentifier = LocalizedStrings.strFrReEnterPassword Then
 				Return True
 			ElseIf strIdentifier = LocalizedStrings.strFrPassword Then
+				ws.Password = ws.PropData.NewValue
+				If ws.CheckPassword Is Nothing AndAlso Not ws.DataGrid1 Is Nothing Then
+					ws.CheckPassword = ws.DataGrid1.GetValue(LocalizedStrings.strFrReEnterPassword)
+				End If
 				Return DoChangePassword(ws)
 			ElseIf strIdentifier = LocalizedStrings.strFrSamName Then
 				Return DoChangeRename(ws)
@@ -1310,7 +1317,7 @@ Public Class FormRemoteSam
 			Dim isDoneAdjust As Boolean
 			Dim sAddAdjust As AddAdjust
 			'get old value
-			Dim strOldValue As String = RetValue(ws, GetFullValue(ws))
+			Dim strOldValue As String = RetValue(ws, NoStrict.GetArrayToString(ws.AddDomain, ws.Computer, ws.ConnChild, ws.PropData))
 			'Retrieve new value
 			Dim strNewValue As String = RetValue(ws, ws.PropData.NewValue)
 			'Add to Add and Remove array
@@ -1455,7 +1462,11 @@ Public Class FormRemoteSam
 			' Text54 to remove. strProp is the member's full path from ReturnFullpath.
 			sGroup.Invoke(DoMembership, strProp)
 			sGroup.CommitChanges()
-			AddMessageMemberof(ws, strChildName)
+			If ws.PropData.Identifier = LocalizedStrings.strFrSamMembers Then
+				AddMessageMemberof(ws, strChildName)
+			Else
+				AddMessageMemberof(ws, strParentName)
+			End If
 			Return True
 		Catch
 			' Any failure, including a group that cannot be found, is reported by
@@ -1523,7 +1534,7 @@ Public Class FormRemoteSam
 			' NameSeparator & "bob". A qualified name without that prefix is resolved by Naming to
 			' domain plus sam account name. Empty text is returned unchanged.
 			If Not strScannedValue = String.Empty Then
-				If Not strScannedValue.ToLower(CultureInfo.CurrentCulture).StartsWith(ws.Computer.ToLower(CultureInfo.CurrentCulture)) _
+				If Not strScannedValue.ToLower(CultureInfo.CurrentCulture).StartsWith(ws.Computer.ToLower(CultureInfo.CurrentCulture) & Separators.NameSeparator) _
 				AndAlso Not strScannedValue.Contains(Separators.NameSeparator) Then
 					strScannedValue = ws.Computer.ToLower(CultureInfo.CurrentCulture) & Separators.NameSeparator & strScannedValue
 				ElseIf Not strScannedValue.ToLower(CultureInfo.CurrentCulture).StartsWith(ws.Computer.ToLower(CultureInfo.CurrentCulture)) _

@@ -89,6 +89,7 @@ Public Class NoStrict
                 End If
             End If
         Catch ex As Exception
+            Throw
         End Try
         Return strMembersList
     End Function
