@@ -24,8 +24,8 @@ Namespace AducPlus
         ''' </summary>
         Public Sub Load()
             Try
-                ' Stops the whole startup when the current root has an empty LDAP domain.
-                If IsPreinitializationNotPassed2() Then
+                ' Stops the whole startup when no current root is set or it has an empty LDAP domain.
+                If IsPreinitializationNotPassed() OrElse IsPreinitializationNotPassed2() Then
                     Exit Sub
                 End If
                 ' Runs before PrepareSetting, so these values are reset before the tree and caches
