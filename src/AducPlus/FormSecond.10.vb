@@ -150,10 +150,10 @@ Partial Public Class FormSecond
     myTabPage7.Builder.SetControl(New System.Drawing.Point(0, 0), New Size(459, 500), Localization.AnchorLayouts.AnchorAllSides)
     Me.myLabel17.ControlBuilder.SetControl(New System.Drawing.Point(20, 22), New Size(400, 24), Localization.AnchorLayouts.AnchorTopLeft, Localization.InterfaceStrings2.strFrInterfaceThefollowingLDAPqueryDP)
     ' This box ends at 40 + 210 = 250, just above the second label at 252. The second box ends at
-    ' 270 + 210 = 480.
+    ' 270 + 190 = 460.
     Me.myTextBox7.Builder.SetControl(New System.Drawing.Point(20, 40), New Size(419, 210), Localization.AnchorLayouts.AnchorTopLeftRight)
     Me.myLabel21.ControlBuilder.SetControl(New System.Drawing.Point(20, 252), New Size(400, 24), Localization.AnchorLayouts.AnchorTopLeft, Localization.InterfaceStrings2.strFrInterfaceThefollowingExchangequerywillberunDP)
-    Me.myTextBox8.Builder.SetControl(New System.Drawing.Point(20, 270), New Size(419, 210), Localization.AnchorLayouts.AnchorAllSides)
+    Me.myTextBox8.Builder.SetControl(New System.Drawing.Point(20, 270), New Size(419, 190), Localization.AnchorLayouts.AnchorAllSides)
 
     Me.myTabPage4.Builder.SetControl(New System.Drawing.Point(0, 0), New Size(459, 500), Localization.AnchorLayouts.AnchorAllSides)
     Me.myLabel13.ControlBuilder.SetControl(New System.Drawing.Point(0, 20), New Size(410, 12), Localization.AnchorLayouts.AnchorTopLeft, Localization.InterfaceStrings2.strFrInterfaceExchangeConfigurablePropertiesDP, FontStyle.Bold)
