@@ -31,7 +31,7 @@ Partial Public Class FormSecond
 
         ' Starts at y=27 to leave room for the menu strip added last. At x=2 with width 380 it
         ' leaves 2 px on each side of 384.
-        myGroupBox1.FScs.SetControl(New Point(2, 27), New Size(380, 342), AnchorLayouts.AnchorAllSides, InterfaceStrings2.strFrInterfaceMembersDP, FontStyle.Bold)
+        myGroupBox1.FScs.SetControl(New Point(2, 27), New Size(380, 342), AnchorLayouts.AnchorAllSides, myGroupBox1.Text, FontStyle.Bold)
 
         ' These two buttons and the panel are children of the group box, so their points are
         ' relative to it. The panel ends at 20+268=288, giving 16 px before the buttons at y=304.
