@@ -29,8 +29,8 @@ Partial Public Class FormSecond
 
 
         myListView1.ControlBuilder.SetControl(New Point(0, 24), New Size(688, 576), AnchorLayouts.AnchorAllSides)
-        myProgressBar1.Builder.SetControl(New Point(0, 600), New Size(725, 10), AnchorLayouts.AnchorBottomLeftRight)
-        myButton1.ControlBuilder.SetControl(New Point(440, 630), New Size(200, 22), AnchorStyles.Right, InterfaceStrings2.strFrInterfaceRun)
+        myProgressBar1.Builder.SetControl(New Point(0, 600), New Size(688, 10), AnchorLayouts.AnchorBottomLeftRight)
+        myButton1.ControlBuilder.SetControl(New Point(440, 630), New Size(200, 22), AnchorLayouts.AnchorBottomRight, InterfaceStrings2.strFrInterfaceRun)
 
         ' The status label is added to the strip before the strip is added to the form. Calling a
         ' fill method a second time would add the same label again.
@@ -59,7 +59,7 @@ Partial Public Class FormSecond
         End If
         myLabel1.ControlBuilder.SetControl(New Point(0, 30), New Size(688, 17), AnchorLayouts.AnchorTopLeft, InterfaceStrings2.strFrInterfaceIfyoualsowishtocollectFolderSizeandShareRights)
         myListView1.ControlBuilder.SetControl(New Point(0, 46), New Size(688, 554), AnchorLayouts.AnchorAllSides)
-        myProgressBar1.Builder.SetControl(New Point(0, 600), New Size(725, 10), AnchorLayouts.AnchorBottomLeftRight)
+        myProgressBar1.Builder.SetControl(New Point(0, 600), New Size(688, 10), AnchorLayouts.AnchorBottomLeftRight)
         myCheckBox1.ControlBuilder.SetControl(New Point(40, 630), New Size(200, 22), AnchorLayouts.AnchorBottomLeft, InterfaceStrings2.strFrInterfaceEntireSubtree)
         myButton1.ControlBuilder.SetControl(New Point(440, 630), New Size(200, 22), AnchorLayouts.AnchorBottomRight, InterfaceStrings2.strFrInterfaceRun)
         ' The menu variants' titles do not use InheritedItem, so these runs have no starting item.
