@@ -70,13 +70,13 @@ Partial Public Class FormSecond
             ' compare inside group box 1, the radio buttons and port button inside group box 2,
             ' and Connect and Cancel at form level.
             myTextbox1.TabIndex = 1
-            myButton1.TabIndex = 2
+            myButton3.TabIndex = 2
             myRadioButton1.TabIndex = 3
             myRadioButton2.TabIndex = 4
             myRadioButton3.TabIndex = 5
             myButton4.TabIndex = 6
-            myButton2.TabIndex = 7
-            myButton3.TabIndex = 8
+            myButton1.TabIndex = 7
+            myButton2.TabIndex = 8
             myGroupBox1.Controls.Add(myTextbox1)
             myGroupBox1.Controls.Add(myButton3)
             myGroupBox2.Controls.Add(myRadioButton1)
