@@ -26,7 +26,7 @@ Partial Public Class FormSecond
 
         Me.Text = InterfaceStrings2.strFrInterfaceRDPUploadFiles(InheritedItem.Text)
 
-        Me.myLabel1.ControlBuilder.SetControl(New System.Drawing.Point(335, 8), New System.Drawing.Size(260, 40), AnchorLayouts.AnchorTopRight, InterfaceStrings2.strFrInterfaceDragDroptoCopy, System.Drawing.FontStyle.Bold)
+        Me.myLabel1.ControlBuilder.SetControl(New System.Drawing.Point(335, 8), New System.Drawing.Size(260, 18), AnchorLayouts.AnchorTopRight, InterfaceStrings2.strFrInterfaceDragDroptoCopy, System.Drawing.FontStyle.Bold)
         ' The left tree spans x 0..400 and the right one x 410..810, leaving a 10-pixel gap. 26 +
         ' 574 = 600 fills the client height below the label. The left tree is anchored on all
         ' sides, so it absorbs any widening, while the right tree stays pinned to the right edge.
