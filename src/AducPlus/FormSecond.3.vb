@@ -350,7 +350,6 @@ Partial Public Class FormSecond
         Me.myTabPage1.Controls.Add(Me.myGroupBox1)
         Me.myTabPage1.Controls.Add(Me.myGroupBox2)
         Me.myTabPage1.Controls.Add(Me.myGroupBox3)
-        myTabPage1.Controls.Add(Me.myGroupBox4)
 
         Me.myTabPage2.Controls.Add(Me.myLabel2)
         Me.myTabPage2.Controls.Add(Me.myLabel3)
