@@ -107,7 +107,7 @@ Partial Public Class FormSecond
         Controls.Add(myLabel3)
         Controls.Add(myLinkLabel1)
         Controls.Add(myLinkLabel2)
-        Controls.Add(myLinkLabel3)
+        If FeatureFlags.HistoryEnabled Then Controls.Add(myLinkLabel3)
         Controls.Add(myLinkLabel4)
         Controls.Add(myButton1)
         Controls.Add(myButton2)
