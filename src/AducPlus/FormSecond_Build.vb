@@ -387,7 +387,7 @@ Namespace AducPlus
 
             myLabel1.ControlBuilder.SetControl(New Point(13, 180), New Size(440, 20), AnchorLayouts.AnchorTopLeft, InterfaceStrings2.strFrInterfaceTheGroupsHaveEffMembersInCommon)
 
-            myListView1.ControlBuilder.SetControl(New Point(0, 200), New Size(500, 272), AnchorLayouts.AnchorAllSides)
+            myListView1.ControlBuilder.SetControl(New Point(0, 200), New Size(400, 272), AnchorLayouts.AnchorAllSides)
 
             myButton3.ControlBuilder.SetControl(New Point(200, 490), New Size(84, 23), AnchorLayouts.AnchorBottomRight, InterfaceStrings2.strFrInterfaceOk)
 
@@ -471,8 +471,8 @@ Namespace AducPlus
             ' --- Set TabIndex property
             myGroupBox1.TabIndex = 1
             myButton1.TabIndex = 2
-            myButton2.TabIndex = 3
-            myButton3.TabIndex = 4
+            myButton3.TabIndex = 3
+            myButton4.TabIndex = 4
 
             ' --- Add control to form
             Controls.Add(myGroupBox1)
