@@ -135,6 +135,8 @@ Public Class FormSendDesktopMessage
     End Sub
 
     Private Sub ButtonInterrupt()
+        currentform.IsInterrupted = True
+        TimerStop()
         ProgressBarHide()
     End Sub
 
