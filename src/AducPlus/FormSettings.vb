@@ -142,6 +142,7 @@ Namespace AducPlus
                 Else
                     ' do nothing
                 End If
+                ResetChangeFlags()
                 SaveSettings()
                 settingsForm.Close()
             Catch ex As Exception
@@ -1753,7 +1754,7 @@ skip:
                 End If
             End If
             ' This runs after ExitOnPorts, so the three texts already differ. Once any box is
-            ' filled, all three must be filled and pass IsNumeric.
+            ' filled, all three must be filled and be whole port numbers.
             If settingsForm.myTextbox3.Text = String.Empty Then
                 GoTo skip
             ElseIf settingsForm.myTextbox4.Text = String.Empty Then
@@ -1776,8 +1777,9 @@ skip:
         End Function
         '*** SM
         Private Function IsNotNumeric(ByVal sString As String) As Boolean
-            ' IsNumeric is the only test applied to each port text.
-            If IsNumeric(sString) Then
+            ' Each port text must be a whole number from 1 to 65535.
+            Dim port As Integer
+            If Integer.TryParse(sString, NumberStyles.None, CultureInfo.InvariantCulture, port) AndAlso port >= 1 AndAlso port <= 65535 Then
                 Exit Function
             End If
             Return True
