@@ -93,7 +93,7 @@ Public Class FormShareFolder
 
     Private Sub DisableControlsOnNoShares()
 
-        ' Runs after binding and decides the controls from the share count alone. Administrative
+        ' Runs after binding and decides the controls from the share count and the selected share. Administrative
         ' shares are rejected again when the home permission or delete buttons are used.
         If Shares.Count = 0 Then
             Form.myComboBox1.Enabled = False
@@ -103,6 +103,7 @@ Public Class FormShareFolder
             Form.myComboBox1.Enabled = True
             Form.myButton2.Enabled = True
             Form.myButton3.Enabled = True
+            CheckSelectedIndexChanged(Form.myComboBox1, EventArgs.Empty)
         End If
 
     End Sub
