@@ -379,7 +379,12 @@ Partial Public Class FormUsersAndPrinters
             ' The hive file is loaded from a local copy. The remote file itself is only read.
             If Not Localization.Helpers.FilesHelper.FileCopy(sDirInfo.NTuserLoc, sDirInfo.CopiedDirLoc, True, False) Then Exit Sub
             If Not UserDat.LoadDatFile(sDirInfo.CopiedDirLoc, sDirInfo.ProfileDirUser) Then Exit Sub
-            sWorkingSet.ArrItems.Add(GetRegString(sDirInfo.RightsOwnerItem, Reg.OpenRegHive(sWorkingSet.LocalMachine, RegistryHive.Users), sDirInfo.ProfileDirUser))
+            Dim myHive As RegistryKey = Reg.OpenRegHive(sWorkingSet.LocalMachine, RegistryHive.Users)
+            Try
+                sWorkingSet.ArrItems.Add(GetRegString(sDirInfo.RightsOwnerItem, myHive, sDirInfo.ProfileDirUser))
+            Finally
+                CloseRegKey(myHive)
+            End Try
             UserDat.UnLoadDatFile(sDirInfo.ProfileDirUser)
         Catch ex As Exception
             Dim myErrControl As New ErrControl(ex)
