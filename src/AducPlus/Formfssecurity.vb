@@ -164,7 +164,7 @@ Namespace AducPlus
 					Exit Sub
 				End If
 				For Each myLSubItem2 As myListViewItem In myInfo.Form.myListView1.Items
-					If (myLSubItem2.Text = myLSubItem.Text) Then
+					If (myLSubItem IsNot Nothing) AndAlso (myLSubItem2.Text = myLSubItem.Text) Then
 						myLSubItem2.Selected = True
 						Exit For
 					End If
@@ -275,7 +275,8 @@ Namespace AducPlus
 				InheritanceCheckBox()
 				Owner()
 				myInfo.Form.Show()
-				SelectListviewItem(myInfo.Form.myListView1)
+				SelectItem(myInfo.SelectedItem)
+				If myInfo.Form.myListView1.SelectedItems.Count = 0 Then SelectListviewItem(myInfo.Form.myListView1)
 				' The pending flags are cleared so the next apply does not repeat this inheritance
 				' change. IsinheritancePreserve is not reset here.
 				ResetMe()
@@ -799,7 +800,7 @@ Namespace AducPlus
 		End Sub
 		Sub FromSearchAd(ByVal sFormType As BuildType, ByVal slItem As myListViewItem)
 			If (sFormType.TypeIsSearchAdAndSecurityAddObject) Then
-				myInfo.Form.FormFsSecurity.AddToListView(slItem)
+				If Not (myInfo.Form.FormFsSecurity Is Me) Then myInfo.Form.FormFsSecurity.AddToListView(slItem)
 				AddToListView(slItem)
 			ElseIf (sFormType.TypeIsSearchAdAndSecurityCopyObject) Then
 				DoCopy(slItem)
