@@ -473,7 +473,6 @@ Public Class FsSec
         Get
             If _arrProfileItems Is Nothing Then
                 _arrProfileItems = New ArrayList
-                BuildItems()
                 ManageItemsFromProfiles()
             End If
             Return _arrProfileItems
@@ -812,8 +811,8 @@ Public Class FsSec
     End Function
 
     ''' <summary>
-    ''' Only one flag is returned, checked in this order, case-sensitively. For "ContainerInherit,
-    ''' ObjectInherit" the result is ContainerInherit; text with no match gives None.
+    ''' Every flag whose name appears in the text, case-sensitively, is combined. For "ContainerInherit,
+    ''' ObjectInherit" the result is both flags; text with no match gives None.
     ''' </summary>
     Private Shared Function GetFsInheritanceFlags(ByVal strFlag As String) As InheritanceFlags
         Dim ct As InheritanceFlags = InheritanceFlags.None
@@ -822,8 +821,9 @@ Public Class FsSec
                 ct = InheritanceFlags.ContainerInherit
             ElseIf strFlag.Contains(CType(InheritanceFlags.None, InheritanceFlags).ToString) Then
                 ct = InheritanceFlags.None
-            ElseIf strFlag.Contains(CType(InheritanceFlags.ObjectInherit, InheritanceFlags).ToString) Then
-                ct = InheritanceFlags.ObjectInherit
+            End If
+            If strFlag.Contains(CType(InheritanceFlags.ObjectInherit, InheritanceFlags).ToString) Then
+                ct = ct Or InheritanceFlags.ObjectInherit
             End If
         Catch ex As Exception
             Dim myErCon As New ErrControl(ex)
@@ -833,18 +833,20 @@ Public Class FsSec
     End Function
 
     ''' <summary>
-    ''' None is checked first and one flag is returned. For "InheritOnly, NoPropagateInherit" the
-    ''' result is InheritOnly; text with no match gives None.
+    ''' Every flag whose name appears in the text is combined. For "InheritOnly, NoPropagateInherit" the
+    ''' result is both flags; text with no match gives None.
     ''' </summary>
     Private Shared Function GetFsPropagationFlags(ByVal strFlag As String) As PropagationFlags
         Dim ct As PropagationFlags = PropagationFlags.None
         Try
             If strFlag.Contains(CType(PropagationFlags.None, PropagationFlags).ToString) Then
                 ct = PropagationFlags.None
-            ElseIf strFlag.Contains(CType(PropagationFlags.InheritOnly, PropagationFlags).ToString) Then
-                ct = PropagationFlags.InheritOnly
-            ElseIf strFlag.Contains(CType(PropagationFlags.NoPropagateInherit, PropagationFlags).ToString) Then
-                ct = PropagationFlags.NoPropagateInherit
+            End If
+            If strFlag.Contains(CType(PropagationFlags.InheritOnly, PropagationFlags).ToString) Then
+                ct = ct Or PropagationFlags.InheritOnly
+            End If
+            If strFlag.Contains(CType(PropagationFlags.NoPropagateInherit, PropagationFlags).ToString) Then
+                ct = ct Or PropagationFlags.NoPropagateInherit
             End If
         Catch ex As Exception
             Dim myErCon As New ErrControl(ex)
