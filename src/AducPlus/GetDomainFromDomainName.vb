@@ -22,9 +22,9 @@ Public Class GetDomainFromDomainName
 		Get
 			If _addDom Is Nothing Then
 				SearchDomain()
-				If _addDom Is Nothing = False Then
-					_ldapDom = _addDom.LdapDom
-				End If
+			End If
+			If _addDom Is Nothing = False Then
+				_ldapDom = _addDom.LdapDom
 			End If
 			Return _ldapDom
 		End Get
