@@ -27,9 +27,9 @@ Public Class GetDomainFromDomainNameAndName
 		Get
 			If _addDom Is Nothing Then
 				SearchDomain()
-				If _addDom Is Nothing = False Then
-					_domainName = _addDom.DomainName
-				End If
+			End If
+			If _addDom Is Nothing = False Then
+				_domainName = _addDom.DomainName
 			End If
 			Return _domainName
 		End Get
