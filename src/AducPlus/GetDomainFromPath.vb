@@ -26,9 +26,9 @@ Public Class GetDomainFromPath
 		Get
 			If _domain Is Nothing Then
 				GetDom()
-				If _domain Is Nothing = False Then
-					_ldapDom = _domain.LdapDom
-				End If
+			End If
+			If _domain Is Nothing = False Then
+				_ldapDom = _domain.LdapDom
 			End If
 			Return _ldapDom
 		End Get
