@@ -67,7 +67,8 @@ Public Class GetDomainFromSid
 	Private Sub SearchDomain1(ByVal iaddompram As AddDomain)
 		' Example: the domain SID S-1-5-21-1-2-3 matches the account SID S-1-5-21-1-2-3-1104.
 		' Within one pass, the last matching domain is kept.
-		If _sid.StartsWith(iaddompram.SID.ToLower) = False Then Exit Sub
+		Dim dsid As String = iaddompram.SID.ToLower
+		If _sid <> dsid AndAlso _sid.StartsWith(dsid & Localization.Separators.Dash) = False Then Exit Sub
 		_domain = iaddompram
 	End Sub
 	Private Function NotEmpty() As Boolean
