@@ -143,6 +143,7 @@ Public Class GetRuleChanges
             If SecLitem.ActiveDirectoryRule.CompareTo(MyLitem.ActiveDirectoryRule, False) = True Then
                 ' This matches only under the looser comparison. CollidingACEs decides from the
                 ' inheritance settings which single rule survives.
+                If myArrRemove.Contains(SecLitem) Then Return True
                 CollidingACEs(MyLitem, SecLitem)
                 Return True
             End If
