@@ -445,7 +445,8 @@ Namespace AducPlus
                      For Each ADFS As AddDfs In Adomain.arrDFS
                         ' The first root, across all domains, whose UNCName is a case-insensitive
                         ' prefix of the path.
-                        If UNCpath.ToLower(System.Globalization.CultureInfo.CurrentCulture).StartsWith(ADFS.UNCName.ToLower(System.Globalization.CultureInfo.CurrentCulture)) Then
+                        If ADFS.UNCName = String.Empty Then
+                        ElseIf UNCpath.ToLower(System.Globalization.CultureInfo.CurrentCulture).StartsWith(ADFS.UNCName.ToLower(System.Globalization.CultureInfo.CurrentCulture)) Then
                            pDFSroot = ADFS
                            Return pDFSroot
                         End If
@@ -509,6 +510,7 @@ Namespace AducPlus
       End Property
       Private Sub SetUNCpath()
          SetUNCpathfirstSetting()
+         If pUNCpATH1 Is Nothing Then Exit Sub
          SamAccountnameSpecialCustomization()
          RemovelastBackSlash()
       End Sub
