@@ -39,6 +39,7 @@ Public Class mySubItem
         Dim temp As New mySubItem
         temp.Text = Me.Text
         temp.PropData = Me.PropData
+        temp.CachedValue = Me.m_CachedValue
         Return temp
     End Function
 
