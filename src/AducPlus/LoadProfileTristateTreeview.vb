@@ -224,15 +224,15 @@ Public Class LoadProfileTristateTreeview
     End Sub
 
     ''' <summary>
-    ''' This reads the accumulated flags, not just this child. One prohibited, unchecked child plus
-    ''' a different enabled child is enough to make it True.
+    ''' This reads this child only. It becomes True once a single child is both enabled and
+    ''' unchecked.
     ''' </summary>
     Private Sub UpdateUncheckedAndEnabledFound(ByVal parentNode As myTreeNode, ByVal childNode As myTreeNode)
         If parentNode.ProhibitData.UncheckedAndEnabledFound Then
             Exit Sub
         End If
 
-        parentNode.ProhibitData.UncheckedAndEnabledFound = (parentNode.ProhibitData.EnabledFound AndAlso parentNode.ProhibitData.UncheckedFound)
+        parentNode.ProhibitData.UncheckedAndEnabledFound = (Not childNode.ProhibitData.IsProhibited AndAlso Not IsProfileValueChecked(childNode))
     End Sub
 
     Private Sub ApplyDisabledState(ByVal node As myTreeNode)
