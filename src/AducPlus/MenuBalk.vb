@@ -1214,7 +1214,7 @@ Public Class MenuBalk
             MenuToolFunctionsChangeComputer = True
         End If
         If Not Helpers.AppHelper.SettingDisableRemoveRDPService Then
-            AddItem(SubMenu, strFrMenuChangeDistributedRDPService)
+            AddItem(SubMenu, strFrMenuRemoveDistributedRDPService)
             MenuToolFunctionsChangeComputer = True
         End If
     End Function
