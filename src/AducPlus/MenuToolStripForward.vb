@@ -27,6 +27,7 @@ Public Class MenuToolStripForward
             ' Ancestors are expanded before the target is searched for, so the lookup below can
             ' find the target among their children.
             RetDNreece(tBack)
+            m_TNodeReturn = Nothing
             ReturnPristnRecr(tBack.AdsPath, m_FormSecond.myTreeView1.RootNode)
 
             If m_TNodeReturn Is Nothing Then Exit Sub
@@ -38,7 +39,7 @@ Public Class MenuToolStripForward
             CErr.FormErCon()
         Finally
             m_FormSecond.myTreeView1.EndUpdate()
-            m_FormSecond.CurSet(True)
+            m_FormSecond.CurSet(False)
         End Try
     End Sub
 
@@ -81,6 +82,7 @@ Public Class MenuToolStripForward
             ActivateBackButton()
             DeActivateForwardButton()
             RetDNreece(tBack)
+            m_TNodeReturn = Nothing
             ReturnPristnRecr(tBack.AdsPath, m_FormSecond.myTreeView1.RootNode)
             If m_TNodeReturn Is Nothing Then Exit Sub
             m_FormSecond.myTreeView1.AdTnodeClick(m_TNodeReturn, False)
@@ -89,7 +91,7 @@ Public Class MenuToolStripForward
             CErr.FormErCon()
         Finally
             m_FormSecond.myTreeView1.EndUpdate()
-            m_FormSecond.CurSet(True)
+            m_FormSecond.CurSet(False)
         End Try
     End Sub
 
@@ -127,6 +129,7 @@ Public Class MenuToolStripForward
         DirectoryEntryM = New ArrayList
 
         RetParentPaths(tDirectoryEntry, DirectoryEntryM)
+        tDirectoryEntry.Dispose()
         RetRecr(DirectoryEntryM)
     End Sub
 
@@ -138,12 +141,14 @@ Public Class MenuToolStripForward
     Private Sub RetParentPaths(ByVal sDirectoryEntry As DirectoryEntry, ByVal sArrayListBuffer As ArrayList)
         Try
             If sDirectoryEntry.Path.ToLower(System.Globalization.CultureInfo.CurrentCulture) = m_FormSecond.myTreeView1.RootNode.AdsPath.ToLower(System.Globalization.CultureInfo.CurrentCulture) Then Exit Sub
-            If sDirectoryEntry.Parent.Path.ToLower(System.Globalization.CultureInfo.CurrentCulture) = m_FormSecond.myTreeView1.RootNode.AdsPath.ToLower(System.Globalization.CultureInfo.CurrentCulture) Then
-                sArrayListBuffer.Add(sDirectoryEntry.Parent.Path)
-                Exit Sub
-            End If
-            sArrayListBuffer.Add(sDirectoryEntry.Parent.Path)
-            RetParentPaths(sDirectoryEntry.Parent, sArrayListBuffer)
+            Using tParent As DirectoryEntry = sDirectoryEntry.Parent
+                If tParent.Path.ToLower(System.Globalization.CultureInfo.CurrentCulture) = m_FormSecond.myTreeView1.RootNode.AdsPath.ToLower(System.Globalization.CultureInfo.CurrentCulture) Then
+                    sArrayListBuffer.Add(tParent.Path)
+                    Exit Sub
+                End If
+                sArrayListBuffer.Add(tParent.Path)
+                RetParentPaths(tParent, sArrayListBuffer)
+            End Using
         Catch ex As Exception
             Dim CErr = New ErrControl(ex)
             CErr.FormErCon()
