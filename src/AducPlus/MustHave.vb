@@ -267,7 +267,11 @@ Public Class MustHave
                     RaiseEvent UserAndComputerInfo()
                     ' Replace runs on the already upper-cased name, so the removed text matches
                     ' only in its upper-case form.
-                    strComputerDomainName = Domain.GetComputerDomain().GetDirectoryEntry.Name.ToUpper.Replace(Localization.StringResources2.Value017, String.Empty).ToUpper
+                    Using objDomain = Domain.GetComputerDomain()
+                        Using objEntry = objDomain.GetDirectoryEntry
+                            strComputerDomainName = objEntry.Name.ToUpper.Replace(Localization.StringResources2.Value017, String.Empty).ToUpper
+                        End Using
+                    End Using
                 End If
             Catch ex As Exception
                 strComputerDomainName = Nothing
@@ -344,8 +348,12 @@ Public Class MustHave
                     RaiseEvent ADInfo()
                     ' FindOne returns Nothing when no object matches. Reading Path then throws,
                     ' and the catch stores Nothing. The user name goes into the filter as it is.
-                    Dim objUser = New DirectorySearcher(New DirectoryEntry(UserRootLdapDom, Nothing, Nothing, Localization.UiControls.AuthType), Localization.StringResources.LocalizedText20 & User & Localization.StringResources.LocalizedText21, New String() {Localization.StringResources.LocalizedText22}, SearchScope.Subtree).FindOne
-                    strUserAdsPath = objUser.Path
+                    Using objEntry = New DirectoryEntry(UserRootLdapDom, Nothing, Nothing, Localization.UiControls.AuthType)
+                        Using objSearcher = New DirectorySearcher(objEntry, Localization.StringResources.LocalizedText20 & User & Localization.StringResources.LocalizedText21, New String() {Localization.StringResources.LocalizedText22}, SearchScope.Subtree)
+                            Dim objUser = objSearcher.FindOne
+                            strUserAdsPath = objUser.Path
+                        End Using
+                    End Using
                 End If
             Catch ex As Exception
                 strUserAdsPath = Nothing
@@ -359,8 +367,12 @@ Public Class MustHave
             Try
                 If strComputerAdsPath Is Nothing Then
                     RaiseEvent ADInfo()
-                    Dim objComputer = New DirectorySearcher(New DirectoryEntry(ComputerRootLdapDom, Nothing, Nothing, Localization.UiControls.AuthType), Localization.StringResources.LocalizedText23 & Computer & Localization.StringResources.LocalizedText21, New String() {Localization.StringResources.LocalizedText24}, SearchScope.Subtree).FindOne
-                    strComputerAdsPath = objComputer.Path
+                    Using objEntry = New DirectoryEntry(ComputerRootLdapDom, Nothing, Nothing, Localization.UiControls.AuthType)
+                        Using objSearcher = New DirectorySearcher(objEntry, Localization.StringResources.LocalizedText23 & Computer & Localization.StringResources.LocalizedText21, New String() {Localization.StringResources.LocalizedText24}, SearchScope.Subtree)
+                            Dim objComputer = objSearcher.FindOne
+                            strComputerAdsPath = objComputer.Path
+                        End Using
+                    End Using
                 End If
             Catch ex As Exception
                 strComputerAdsPath = Nothing

@@ -149,6 +149,7 @@ Namespace System.DirectoryServices.ActiveDirectory
     End Class
 
     Public Class Domain
+        Implements IDisposable
         Private ReadOnly dnsDomain As String
 
         Private Sub New(ByVal name As String)
@@ -245,6 +246,10 @@ Namespace System.DirectoryServices.ActiveDirectory
         Public Overrides Function ToString() As String
             Return Name
         End Function
+
+        ' The stand-in holds no connection of its own; its entries are disposed by their callers.
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
     End Class
 
     Public Class Forest
