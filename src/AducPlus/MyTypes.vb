@@ -504,10 +504,10 @@ Namespace AducPlus
                 If sDirInfo Is Nothing Then Return strlocalPath
                 Dim strfullName As String = sDirInfo.FullName
                 Dim strroot As String = sDirInfo.Root.FullName
-                ' For a root such as "C:\", the character before the trailing backslash is the
+                ' For a root such as "C:\", the character before the colon is the
                 ' drive letter. Example: "C:\Temp\Logs" gives "C", the separator, then
                 ' "Temp\Logs".
-                strDrive = strroot.Substring(strroot.Length - 2, 1)
+                strDrive = strroot.Substring(strroot.Length - 3, 1)
                 strlocalPath = strDrive & Localization.Separators.AdminShareSeparator & strfullName.Replace(strroot, String.Empty)
             Catch ex As System.Exception
                 Dim err As New ErrControl(ex)
