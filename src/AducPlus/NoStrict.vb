@@ -22,8 +22,8 @@ Public Class NoStrict
     ''' <returns>ArrayList--System.Collections.ArrayList</returns>
     ''' <remarks>if connection is nothing or ADS_GROUP_TYPE_GLOBAL_GROUP(2) or ADS_GROUP_TYPE_LOCAL_GROUP(4) or LDAP query is nothing function will return empty collection</remarks>
     Public Shared Function GetToArray(ByVal sAddDomain As AddDomain, ByVal strComputer As String, ByVal sConnChild As DirectoryEntry, ByVal sPropData As AddProp) As ArrayList
-        ' Any exception ends enumeration silently, so members collected before the failure are
-        ' still returned and the list may be partial.
+        ' Any exception ends enumeration and is passed on to the caller, so a partial list is
+        ' never returned.
         Dim arrSIDtoString As New ArrayList
         Try
             If Not (sConnChild Is Nothing) Then
@@ -38,6 +38,7 @@ Public Class NoStrict
                 Next
             End If
         Catch ex As Exception
+            Throw
         End Try
         Return arrSIDtoString
     End Function
