@@ -45,21 +45,25 @@ Public Class OpenTXTtoTreeview
         If Not Me._secondForm.FormType.IsComputerInfo Then Exit Sub
         ' IsDoNot stays True while nodes are being checked and is set back to False afterwards.
         Me._secondForm.IsDoNot = True
-        Me._openTxtFile()
-        ' Only the subtree of the first root node is searched, and that root itself is never
-        ' compared.
-        Me._openTxtNodes(Me._secondForm.myTreeView1.Nodes.Item(0))
-        Me._secondForm.IsDoNot = False
+        Try
+            Me._openTxtFile()
+            ' Only the subtree of the first root node is searched, and that root itself is never
+            ' compared.
+            Me._openTxtNodes(Me._secondForm.myTreeView1.Nodes.Item(0))
+        Finally
+            Me._secondForm.IsDoNot = False
+        End Try
     End Sub
 
     Private Sub _openTxtFile()
         'It loads the selection file into an array list.
         Try
             ' Each line becomes one entry, read until Peek returns -1 at end of file.
-            Dim myReader As System.IO.StreamReader = System.IO.File.OpenText(Me._sharedFile.TxtOpenDialog.FileName)
-            Do While myReader.Peek <> -1
-                Me._tArrayList.Add(myReader.ReadLine())
-            Loop
+            Using myReader As System.IO.StreamReader = System.IO.File.OpenText(Me._sharedFile.TxtOpenDialog.FileName)
+                Do While myReader.Peek <> -1
+                    Me._tArrayList.Add(myReader.ReadLine())
+                Loop
+            End Using
 
         Catch ex As Exception
             Dim errControl As New AducPlus.ErrControl(ex)
