@@ -19,7 +19,7 @@ Public Class ShareServers
     ''' <summary>
     ''' The timer keeps its default repeat, so a tick that finds bPerformingAction set does nothing
     ''' and the clear is tried again one interval later. Elapsed is raised on a thread-pool thread,
-    ''' so the clear can run alongside a UI-thread call.
+    ''' so the check and the clear are made under objLock.
     ''' </summary>
     Private tmrControl As New System.Timers.Timer
 
@@ -29,6 +29,7 @@ Public Class ShareServers
     ''' in the middle of one.
     ''' </summary>
     Private bPerformingAction As Boolean
+    Private ReadOnly objLock As New Object
 
     '********************************************************************************************
     'Public Sub
@@ -74,17 +75,25 @@ Public Class ShareServers
 
         'handles elapsed event
         'Only do if we are not actually in progress of getting our data
-        If Me.bPerformingAction = True Then
+        SyncLock objLock
+            If Me.bPerformingAction = True Then
 
-        Else
-            'Clears our servers (after if)
-            Me.Clear()
+            Else
+                'Clears our servers (after if)
+                Me.Clear()
 
-            'Now stops our timer
-            tmrControl.Stop()
+                'Now stops our timer
+                tmrControl.Stop()
 
-        End If
+            End If
+        End SyncLock
 
+    End Sub
+
+    Private Sub BeginAction()
+        SyncLock objLock
+            Me.bPerformingAction = True
+        End SyncLock
     End Sub
 
     '********************************************************************************************
@@ -105,7 +114,7 @@ Public Class ShareServers
         Try
             ' Must be set before the IsMember check so that a tick cannot clear the list between
             ' the check and the add.
-            Me.bPerformingAction = True
+            Call Me.BeginAction()
 
             ' A cached server is not queried again. Its shares come from the cached checker, and
             ' sChecker.Shares is left untouched.
@@ -243,6 +252,7 @@ Public Class ShareServers
 
         'our share to return
         Dim objShareProp As AddShareProps = Nothing
+        Dim bWasPerforming As Boolean = Me.bPerformingAction
 
         Try
             Me.bPerformingAction = True
@@ -262,7 +272,7 @@ Public Class ShareServers
             Dim objEr As New ErrControl(ex)
             objEr.FormErCon()
         Finally
-            Me.bPerformingAction = False
+            Me.bPerformingAction = bWasPerforming
         End Try
         'return our share
 
@@ -320,7 +330,7 @@ Public Class ShareServers
     Public Sub RemoveShare(ByVal sLitem As myListViewItem, ByVal sShareName As String)
 
         Try
-            Me.bPerformingAction = True
+            Call Me.BeginAction()
             'Checks to see if our collection has the server, if it doesn't we could run into problems
             If Me.IsMember(sLitem.Text) = True Then
 
@@ -373,7 +383,7 @@ Public Class ShareServers
 
         Try
             ' When the server is not cached, nothing is added and no adjustment is recorded.
-            Me.bPerformingAction = True
+            Call Me.BeginAction()
             'we add it to our class
             'Checks to see if our collection has the server, if it doesn't we could run into problems
             If Me.IsMember(sLitem.Text) = True Then
@@ -422,7 +432,7 @@ Public Class ShareServers
             ' If no share matches both path and name, reading objShare.AdsPaths throws. The error
             ' form is then shown before anything is removed. The replacement entry keeps the old
             ' entry's AdsPaths and Checker and is appended at the end of the list.
-            Me.bPerformingAction = True
+            Call Me.BeginAction()
             'we add it to our class
             'Checks to see if our collection has the server, if it doesn't we could run into problems
             If Me.IsMember(sLitem.Text) = True Then
@@ -522,6 +532,7 @@ Public Class ShareServers
         Get
             ' Comparison is case-insensitive under the current culture, like IsMember, so a name
             ' that passes IsMember is found here.
+            objCurrentServer = Nothing
             For Each objShareServer As ShareServer In Me
                 If objShareServer.ComputerName.ToLower(CultureInfo.CurrentCulture) = sComputerName.ToLower(CultureInfo.CurrentCulture) Then
                     objCurrentServer = objShareServer
@@ -575,6 +586,7 @@ Public Class DfsLinkProps
 
     Private tmrControl As New System.Timers.Timer
     Private bPerformingAction As Boolean
+    Private ReadOnly objLock As New Object
 
     Public Sub New()
         'handles our elapsed event
@@ -590,16 +602,18 @@ Public Class DfsLinkProps
     Private Sub HandlesLinkTimer(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
         'handles elapsed event
         'Only do if we are not actually in progress of getting our data
-        If Me.bPerformingAction = True Then
+        SyncLock objLock
+            If Me.bPerformingAction = True Then
 
-        Else
-            'Clears our links (after if)
-            Me.Clear()
+            Else
+                'Clears our links (after if)
+                Me.Clear()
 
-            'Now stops our timer
-            tmrControl.Stop()
+                'Now stops our timer
+                tmrControl.Stop()
 
-        End If
+            End If
+        End SyncLock
     End Sub
 
     ''' <summary>
@@ -614,7 +628,9 @@ Public Class DfsLinkProps
         Try
 
             ' Exit Try below still runs Finally, so the flag is cleared on the cached path too.
-            Me.bPerformingAction = True
+            SyncLock objLock
+                Me.bPerformingAction = True
+            End SyncLock
 
             'first attempts to find them in our collection
             LinkProperty = FindLink(sDfsLink)
