@@ -458,6 +458,7 @@ Public Class Printing
     ''' accepted a connection. The first check that returns True ends the chain with False.
     ''' </summary>
     Private Function CheckAll() As Boolean
+        SetDefaultPrinter()
         If CheckForm() Then
         Else
             InputReg()
@@ -542,6 +543,7 @@ Public Class Printing
         Catch ex As Exception
             Dim erc As New ErrControl(ex)
             erc.FormErCon()
+            Return True
         End Try
     End Function
 
