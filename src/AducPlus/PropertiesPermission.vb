@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Globalization
 Imports System.Threading
 Imports Localization
 
@@ -20,6 +21,7 @@ Public Class FormShareProps
     Private mSharePermissions As List(Of SharePermissionEntry)
     Private mSharePermissionsString As String
     Private mMaximumAllowed As Int32
+    Private mOkMultiple As LoadShareOkShareChangeMultiple
     Sub New(ByVal sForm As FormSecond)
         Form = sForm
     End Sub
@@ -134,14 +136,14 @@ Public Class FormShareProps
             If Me.IsMissingPermissions Then
                 Exit Sub
             End If
-            Dim objOk As New LoadShareOkShareChangeMultiple(Me)
-            objOk.Ok()
+            If mOkMultiple Is Nothing OrElse Form.myButton1.Text = InterfaceStrings2.strFrInterfaceOk Then mOkMultiple = New LoadShareOkShareChangeMultiple(Me)
+            mOkMultiple.Ok()
         ElseIf Form.FormType.TypeIsFileSystemAndSharingChangeMultipleProfileShare Then
             If Me.IsMissingPermissions Then
                 Exit Sub
             End If
-            Dim objOk As New LoadShareOkShareChangeMultiple(Me)
-            objOk.Ok()
+            If mOkMultiple Is Nothing OrElse Form.myButton1.Text = InterfaceStrings2.strFrInterfaceOk Then mOkMultiple = New LoadShareOkShareChangeMultiple(Me)
+            mOkMultiple.Ok()
         ElseIf Form.FormType.TypeIsFileSystemAndSharingDelSubs Then
             Dim objOk As New LoadShareOkDelSubShares(Me)
             objOk.Ok()
@@ -300,7 +302,8 @@ Public Class FormShareProps
     End Function
     Private Function IsMaximumeNotNumeric() As Boolean
         If AllowMaximum Then Exit Function
-        If IsNumeric(Form.myTextbox3.Text) Then Exit Function
+        Dim intValue As Int32
+        If Int32.TryParse(Form.myTextbox3.Text, NumberStyles.Integer Or NumberStyles.AllowThousands, CultureInfo.CurrentCulture, intValue) AndAlso intValue >= 0 Then Exit Function
         Dim objAsk As New MessageAsker(Nothing)
         objAsk.AskMessageBox(InterfaceStrings.strFrInterfacestrValuestrText1(Form.myTextbox3.Text), InterfaceStrings2.strFrInterfaceInformation)
         Return True
