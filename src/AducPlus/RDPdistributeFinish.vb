@@ -9,6 +9,7 @@ Public Class RDPdistributeFinish
     Private FormDistribute As FormRemoteDesktopDistribute
     Private FinishTimer As New System.Timers.Timer
     Private isInTick As Boolean
+    Private ReadOnly TickLock As New Object
     Private isFinished As Boolean
     Public Sub New(sFormDistribute As FormRemoteDesktopDistribute)
         FormDistribute = sFormDistribute
@@ -22,12 +23,19 @@ Public Class RDPdistributeFinish
         Try
             ' The timer raises Elapsed on pool threads, so ticks can overlap. Overlapping ticks
             ' are skipped.
-            If isInTick Then Return
-            isInTick = True
-            CheckThreadsDone()
-            FinishOnDone()
-            isInTick = False
+            SyncLock TickLock
+                If isInTick Then Return
+                isInTick = True
+            End SyncLock
+            Try
+                CheckThreadsDone()
+                FinishOnDone()
+            Finally
+                isInTick = False
+            End Try
         Catch ex As Exception
+            ' A closed form can take no Finish, so the timer stops.
+            If FormDistribute.Form.IsDisposed Then Close()
             Dim ErrCon As New ErrControl(ex)
             ErrCon.FormErCon()
         End Try
