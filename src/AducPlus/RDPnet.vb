@@ -224,6 +224,7 @@ Public Class BytesReceived
         Try
             Do
                 intBytesRead = fStream.Read(bytBytesBuffer, 0, bytBytesBuffer.Length)
+                If intBytesRead = 0 Then Exit Do
                 ReDim Preserve bytBytesBuffer(intBytesRead - 1)
                 ReDim Preserve fReceivedBytes(fReceivedBytes.Length + intBytesRead - 1)
                 Array.Copy(bytBytesBuffer, 0, fReceivedBytes, _
@@ -337,6 +338,7 @@ Public Class BytesReceived
     ''' <returns>False if a known header is found; True to read on.</returns>
     Private Function ToNextLoop() As Boolean
 
+        If fReceivedBytes.Length < fHeader.Length Then Return True
         Array.Copy(fReceivedBytes, fReceivedBytes.Length - fHeader.Length, _
         fHeader, 0, fHeader.Length)
 
