@@ -8,7 +8,7 @@ Public Class RandomKey
         Dim VarResult As Double
         Dim sbuilder As New Text.StringBuilder
         Try
-            For intI As Integer = 0 To sIntLength
+            For intI As Integer = 0 To sIntLength - 1
                 ' The first draw always runs because both start at 0. Later redraws stop adjacent
                 ' characters from sharing a branch value.
                 Do While VarResult = VarLastResult
