@@ -65,17 +65,21 @@ Namespace AducPlus
                 AssignThreadNumber()
                 CollectItems()
                 StartWorkerThread()
-            Catch erException As Exception
-                Dim erControl As New ErrControl(erException)
-                erControl.FormErCon()
-            Finally
                 ' The wait cursor stays on until FinishOnUi switches it off after the worker ends.
                 SetWaitCursor(True)
+            Catch erException As Exception
+                DetachDisposedHandler()
+                Dim erControl As New ErrControl(erException)
+                erControl.FormErCon()
             End Try
         End Sub
 
         Private Sub AttachDisposedHandler()
             AddHandler targetListView.Disposed, AddressOf OnListDisposed
+        End Sub
+
+        Private Sub DetachDisposedHandler()
+            RemoveHandler targetListView.Disposed, AddressOf OnListDisposed
         End Sub
 
         Private Sub AssignThreadNumber()
@@ -184,6 +188,9 @@ Namespace AducPlus
 
         Private Sub InvokeFinish()
             If Not CanContinue() Then
+                If Not isListDisposed Then
+                    targetListView.Invoke(New UpdateDelegate(AddressOf DetachDisposedHandler))
+                End If
                 Exit Sub
             End If
             targetListView.Invoke(New UpdateDelegate(AddressOf FinishOnUi))
@@ -197,6 +204,7 @@ Namespace AducPlus
                 erControl.FormErCon()
             Finally
                 SetWaitCursor(False)
+                DetachDisposedHandler()
             End Try
         End Sub
 
