@@ -398,14 +398,14 @@ Namespace AducPlus
 		End Function
 
 		''' <summary>
-		''' PosTo is the first dot marker anywhere in Res, not the first one after the domain
-		''' marker. It must lie after PosFrom, or Substring throws.
+		''' PosTo is the last dot marker in Res, which ends the domain name. It must lie after
+		''' PosFrom, or Substring throws.
 		''' </summary>
 		Private Function SetRbIntDomainFromDn(ByVal Res As String) As String
 			'text: "Object C:/... in domain xxx.xxx."
 			Dim PosFrom, PosTo As Integer
 			PosFrom = Res.IndexOf(LocalizedStrings2.strFrInterfaceInDomainSpace) + LocalizedStrings2.strFrInterfaceInDomainSpace.Length
-			PosTo = Res.IndexOf(LocalizedStrings2.strFrInterfaceDot)
+			PosTo = Res.LastIndexOf(LocalizedStrings2.strFrInterfaceDot)
 			Return Res.Substring(PosFrom, PosTo - PosFrom)
 		End Function
 
