@@ -52,6 +52,7 @@ Public Class RollBackAD
                 Exit Sub
             End If
 
+            mSkipAction = False
             MarkHandledIfSkipped(sRollBackData)
             ProcessItem(sRollBackData)
 
@@ -141,12 +142,12 @@ Public Class RollBackAD
     Private Sub OpenAdChange()
 
         ' Cleared first so that ApplyChange does nothing when the search found no item.
+        DoCloseConn()
         FSAdChange = Nothing
         If lItem Is Nothing Then
             Exit Sub
         End If
 
-        DoCloseConn()
         FSAdChange = New ADChange(lItem, True, True)
 
     End Sub
