@@ -50,6 +50,7 @@ Public Class RollBackAdSEC
 
     Private Sub FindItem()
         PreviousName = mData.AdsPath
+        mItem = Nothing
 
         If ExitOnNoDomain() = True Then
             Exit Sub
@@ -62,13 +63,13 @@ Public Class RollBackAdSEC
 
     Private Sub OpenSecurity()
 
-        ' Cleared first so that ApplyChange does nothing when no item was found.
+        ' Closed and cleared first so that ApplyChange does nothing when no item was found.
+        DoCloseConn()
         mSec = Nothing
         If mItem Is Nothing Then
             Exit Sub
         End If
 
-        DoCloseConn()
         mSec = New ADSec(mItem, True)
 
 
