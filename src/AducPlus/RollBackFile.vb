@@ -54,6 +54,7 @@ Public Class RollBackFile
         End If
 
         PreviousName = mData.Computer
+        mComputer = Nothing
         If ExitOnNoDomain() = True Then
             Exit Sub
         End If
