@@ -48,6 +48,7 @@ Public Class RollBackProcess
         End If
 
         PreviousName = mData.Computer
+        mComputer = Nothing
         If ExitOnNoDomain() = True Then
             Exit Sub
         End If
@@ -104,6 +105,7 @@ Public Class RollBackProcess
 
         Dim WriteOutput As New WriteOutput
         WriteOutput.WriteToOutputBox(InterfaceStrings.strFrInterfaceProcessdoesnotexistonComputer(mData.ProcessCommandLine, mData.ProcessID.ToString, mData.Computer))
+        mProcess = Nothing
 
     End Sub
 
@@ -111,6 +113,10 @@ Public Class RollBackProcess
 
         ' mWmi is Nothing only when the computer was not found.
         If mWmi Is Nothing Then
+            Exit Sub
+        End If
+
+        If mData.EventId <> 3002 AndAlso mProcess Is Nothing Then
             Exit Sub
         End If
 
