@@ -27,6 +27,10 @@ Public Class RollBackSAM
                 Exit Sub
             End If
 
+            If ExitOnLocalSam() = True OrElse ExitOnSamPassword() = True Then
+                Exit Sub
+            End If
+
 
             FindComputer()
             OpenRemoteSam()
@@ -49,6 +53,7 @@ Public Class RollBackSAM
         End If
 
         PreviousName = mData.Computer
+        mComputer = Nothing
         If ExitOnNoDomain() = True Then
             Exit Sub
         End If
@@ -59,13 +64,13 @@ Public Class RollBackSAM
     End Sub
 
     Private Sub OpenRemoteSam()
-        ' Cleared first so that ApplyChange does nothing when the computer was not found.
+        ' Closed and cleared first so that ApplyChange does nothing when the computer was not found.
+        DoCloseConn()
         mRemoteSam = Nothing
         If mComputer Is Nothing Then
             Exit Sub
         End If
 
-        DoCloseConn()
         mRemoteSam = New FormRemoteSam(mComputer.Checker)
 
     End Sub
@@ -109,7 +114,7 @@ Public Class RollBackSAM
 
     Private Sub ApplyChange()
         'Do all but change password
-        If mRemoteSam Is Nothing Then
+        If mRemoteSam Is Nothing OrElse mSamItem Is Nothing Then
             Exit Sub
         End If
 
