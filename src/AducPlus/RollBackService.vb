@@ -58,6 +58,7 @@ Namespace AducPlus
             ' The name is recorded before the domain check, so a following item for the same
             ' computer skips both the check and the search.
             PreviousName = roll.Computer
+            strInitialLitem = Nothing
 
             If ExitOnDomainConnection() Then
                 Exit Sub
@@ -88,7 +89,7 @@ Namespace AducPlus
                 Exit Sub
             End If
 
-            If Not strInitialLitem.Checker(False, True) Then
+            If Not strInitialLitem.Checker.IsConnectedOk(False, True) Then
                 Exit Sub
             End If
 
