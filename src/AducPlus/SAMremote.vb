@@ -20,6 +20,8 @@ Public Class SAMremote
                 ' never drops a group.
                 If myDE.SchemaClassName.ToLower(Globalization.CultureInfo.CurrentCulture) = [of].qq.hve Then
                     myArray.Add(New AddSamTokenSID(myInfo.ComputerItem, myDE))
+                Else
+                    myDE.Dispose()
                 End If
             Next
         Catch myException As Exception
@@ -27,6 +29,9 @@ Public Class SAMremote
             ' may be none.
             Dim myEr As New ErrControl(myException)
             myEr.FormErCon()
+        Finally
+            DoCloseConn(myInfo.ConnRoot)
+            myInfo.ConnRoot = Nothing
         End Try
         Return myArray
     End Function
