@@ -101,6 +101,7 @@ Public Class SamAccounts
         End If
         nConn.Dispose()
         nConn.Close()
+        If nConn Is mainConn Then mainConn = Nothing
         nConn = Nothing
     End Sub
 
