@@ -527,9 +527,9 @@ Public Class SamChangeFromScan
             If membershipMethod = StringTableOne.Text30 Then
                 strNewGroup = oldGroups & Helpers.AppHelper.SettingInstringDelimiter & groupName
             ElseIf membershipMethod = StringTableOne.Text54 Then
-                ' For a removal, every case-insensitive occurrence of the group name is cut out of
+                ' For a removal, every case-insensitive entry equal to the group name is cut out of
                 ' the old list. The result is therefore lower-cased.
-                strNewGroup = oldGroups.ToLower(Globalization.CultureInfo.CurrentCulture).Replace(groupName.ToLower(Globalization.CultureInfo.CurrentCulture), String.Empty)
+                strNewGroup = (Helpers.AppHelper.SettingInstringDelimiter & oldGroups.ToLower(Globalization.CultureInfo.CurrentCulture) & Helpers.AppHelper.SettingInstringDelimiter).Replace(Helpers.AppHelper.SettingInstringDelimiter & groupName.ToLower(Globalization.CultureInfo.CurrentCulture) & Helpers.AppHelper.SettingInstringDelimiter, Helpers.AppHelper.SettingInstringDelimiter)
             End If
 
             strNewGroup = Misc.DoString(strNewGroup)
@@ -892,7 +892,7 @@ Public Class SamChangeFromScan
     ''' </summary>
     Public Function CheckObjectExists(ByVal strNameToCheck As String, ByVal strObjectType As String) As Boolean
 
-        Dim sde As System.DirectoryServices.DirectoryEntry
+        Dim sde As System.DirectoryServices.DirectoryEntry = Nothing
 
         Try
             If Exits.ExitOnIsNotLocal(strNameToCheck, Checker.Computer) = True Then : Exit Function : End If
@@ -905,6 +905,8 @@ Public Class SamChangeFromScan
             Return True
 
         Catch ex As Exception
+        Finally
+            FreeDirectoryEntry(sde)
         End Try
 
     End Function
@@ -962,11 +964,13 @@ Public Class SamChangeFromScan
     ''' <remarks></remarks>
     Private Sub AddUserMembership(ByVal propMembership As AddProp)
 
+        Dim sds As DirectoryServices.DirectoryEntry = Nothing
+
         Try
             If isItemGroup = False Then : Exit Sub : End If
 
             Dim undoItem As New AddAdjust(propMembership, samItem.Text, Checker.Computer)
-            Dim sds As DirectoryServices.DirectoryEntry = ConnRoot.Children.Find(samItem.Text)
+            sds = ConnRoot.Children.Find(samItem.Text)
 
             undoItem.PropData.NewValue = GetMembershipString(propMembership, sds)
 
@@ -978,6 +982,8 @@ Public Class SamChangeFromScan
 
         Catch ex As Exception
             Dim err As New ErrControl(ex) : err.FormErCon()
+        Finally
+            FreeDirectoryEntry(sds)
         End Try
 
     End Sub
@@ -1155,8 +1161,8 @@ Public Class SamChangeFromScan
     Private Function IsAlreadyMember() As Boolean
 
         If membershipMethod = StringTableOne.Text30 Then
-            ' This is a substring test on the lower-cased membership list.
-            If oldGroups.ToLower(Globalization.CultureInfo.CurrentCulture).Contains(groupName.ToLower(Globalization.CultureInfo.CurrentCulture)) Then
+            ' The group name must equal a whole entry of the membership list, ignoring case.
+            If CheckAgainstGroupMembership(groupName, oldGroups).Count = 0 Then
                 Dim write As New WriteOutput
                 write.WriteToOutputBox(InterfaceStrings.strFrInterfaceisalreadymemberofon(groupName, samItem.Text, Checker.Computer))
                 Return True
@@ -1173,7 +1179,7 @@ Public Class SamChangeFromScan
     Private Function IsRemovingNotMember() As Boolean
 
         If membershipMethod = StringTableOne.Text54 Then
-            If Not oldGroups.ToLower(Globalization.CultureInfo.CurrentCulture).Contains(groupName.ToLower(Globalization.CultureInfo.CurrentCulture)) Then
+            If CheckAgainstGroupMembership(groupName, oldGroups).Count > 0 Then
                 Dim write As New WriteOutput
                 write.WriteToOutputBox(InterfaceStrings.strFrInterfaceisnotamemberofon(groupName, samItem.Text, Checker.Computer))
                 Return True
