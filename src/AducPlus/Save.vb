@@ -306,8 +306,11 @@ Public Class ZipFile
             ' OpenOrCreate adds to an existing package; creating a part whose name is already in
             ' it fails, and DoZip then stays False.
             mPack = System.IO.Packaging.Package.Open(strDestinationPath, System.IO.FileMode.OpenOrCreate, System.IO.FileAccess.ReadWrite)
-            FileZip(mPack, mStrFilePath)
-            mPack.Close()
+            Try
+                FileZip(mPack, mStrFilePath)
+            Finally
+                mPack.Close()
+            End Try
             DoZip = True
         Catch ex As Exception
             Dim message As New ErrControl(ex)
