@@ -49,7 +49,8 @@ Public Class SaveListviewToTXT
     Private Function ConvertLviewToTEXT() As Boolean
         Try
             If parentForm.myListView1 Is Nothing Then Return True
-            ' Every write appends, so the output goes after anything already in the chosen file.
+            ' The chosen file is emptied first; every later write appends to it.
+            My.Computer.FileSystem.WriteAllText(fileHelper.TxtSaveDialog.FileName, String.Empty, False)
             For Each strToColumnTxtCREATEtxt As System.Windows.Forms.ColumnHeader In parentForm.myListView1.Columns
                 ' The last header gets no trailing delimiter.
                 If Not strToColumnTxtCREATEtxt.Index = parentForm.myListView1.Columns.Count - 1 Then

@@ -34,7 +34,8 @@ Public Class SaveListviewsToTXT
     Private Sub WriteListviews()
         Try
             ' A False result stops the remaining list views and the completion message. A missing
-            ' list view returns True and is just skipped.
+            ' list view returns True and is just skipped. The chosen file is emptied first.
+            My.Computer.FileSystem.WriteAllText(fileHelper.TxtSaveDialog.FileName, String.Empty, False)
             If Not ConvertLviewstoTEXT(parentForm.myListView1) Then Exit Sub
             If Not ConvertLviewstoTEXT(parentForm.myListView2) Then Exit Sub
             If Not ConvertLviewstoTEXT(parentForm.myListView3) Then Exit Sub

@@ -32,7 +32,9 @@ Public Class SaveOutputboxToTXT
     Private Sub SaveOutput()
         Try
             ' A form that is both a tool and an output-box type appends both boxes to the same
-            ' file and gets two completion messages. A throw in the first step skips the second.
+            ' file, which is emptied first, and gets two completion messages. A throw in the first
+            ' step skips the second.
+            My.Computer.FileSystem.WriteAllText(fileHelper.TxtSaveDialog.FileName, String.Empty, False)
             SaveToolOutput()
             SaveOutputBox2()
         Catch ex As Exception
