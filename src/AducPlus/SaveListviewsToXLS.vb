@@ -79,8 +79,8 @@ Public Class SaveListviewsToXLS
         Try
             ' FileMode.Create truncates an existing file, so the seek to the end lands at 0 and
             ' the file holds only this export.
-            Dim FileStreamDoOnConvertLviewsToExcel As New FileStream(fileHelper.XlsSaveDialog.FileName, FileMode.Create, FileAccess.Write)
-            Dim StreamWriterWithFileStreamDoOnConvertLviewsToExcel As New StreamWriter(FileStreamDoOnConvertLviewsToExcel)
+            Using FileStreamDoOnConvertLviewsToExcel As New FileStream(fileHelper.XlsSaveDialog.FileName, FileMode.Create, FileAccess.Write)
+            Using StreamWriterWithFileStreamDoOnConvertLviewsToExcel As New StreamWriter(FileStreamDoOnConvertLviewsToExcel)
             With StreamWriterWithFileStreamDoOnConvertLviewsToExcel
                 .BaseStream.Seek(0, SeekOrigin.End)
                 ' WriteLine adds one more line terminator after the collected text.
@@ -88,6 +88,8 @@ Public Class SaveListviewsToXLS
                 ' Close flushes the writer and closes the underlying FileStream.
                 .Close()
             End With
+            End Using
+            End Using
             Dim messagingOnDoAddMessage As New Messaging(fileHelper.XlsSaveDialog.FileName, Localization.StringTableOne.Text18)
             messagingOnDoAddMessage.DoAddMessage()
         Catch ex As Exception
