@@ -62,13 +62,15 @@ Public Class SavePrintersToXLS
     Private Sub DoConvertPrintersToXLS()
         Try
             ' FileMode.Create replaces any existing file, so the seek to the end stays at 0.
-            Dim FileStreamCONVERTPrinterstoXls As New FileStream(fileHelper.XlsSaveDialog.FileName, FileMode.Create, FileAccess.Write)
-            Dim StreamWriterWithFileStreamCONVERTPrinterstoXls As New StreamWriter(FileStreamCONVERTPrinterstoXls)
+            Using FileStreamCONVERTPrinterstoXls As New FileStream(fileHelper.XlsSaveDialog.FileName, FileMode.Create, FileAccess.Write)
+            Using StreamWriterWithFileStreamCONVERTPrinterstoXls As New StreamWriter(FileStreamCONVERTPrinterstoXls)
             With StreamWriterWithFileStreamCONVERTPrinterstoXls
                 .BaseStream.Seek(0, SeekOrigin.End)
                 .WriteLine(Me.excelText)
                 .Close()
             End With
+            End Using
+            End Using
             ' Reached only when the write succeeds; otherwise OutPutMessage reports the error
             ' instead.
             Dim messagingOnCREATEtxt As New Messaging(fileHelper.XlsSaveDialog.FileName, Localization.StringTableOne.Text18)
