@@ -72,8 +72,8 @@ Public Class SendMail
         Get
             If Me.m_objSmtpClient Is Nothing Then
                 Me.m_objSmtpClient = New SmtpClient
-                Me.m_objSmtpClient.Host = Me.strMailSmtp
             End If
+            Me.m_objSmtpClient.Host = Me.strMailSmtp
             Return Me.m_objSmtpClient
         End Get
     End Property
