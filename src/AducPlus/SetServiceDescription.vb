@@ -15,13 +15,18 @@ Public Class SetServiceDescription
                                                       ByVal strDescription As String)
         Try
 
-            Dim rootService As Microsoft.Win32.RegistryKey = _
+            Using rootService As Microsoft.Win32.RegistryKey = _
                 Microsoft.Win32.Registry.LocalMachine.OpenSubKey(StringTable.GetServiceRegPath1())
-            Dim SYSTEM As Microsoft.Win32.RegistryKey = rootService.OpenSubKey(StringTable.GetServiceRegPath2())
-            Dim CCS_services As Microsoft.Win32.RegistryKey = SYSTEM.OpenSubKey(StringTable.GetServiceRegPath3())
-            Dim AccServiceName As Microsoft.Win32.RegistryKey = CCS_services.OpenSubKey(strServiceName, True)
+            Using SYSTEM As Microsoft.Win32.RegistryKey = rootService.OpenSubKey(StringTable.GetServiceRegPath2())
+            Using CCS_services As Microsoft.Win32.RegistryKey = SYSTEM.OpenSubKey(StringTable.GetServiceRegPath3())
+            Using AccServiceName As Microsoft.Win32.RegistryKey = CCS_services.OpenSubKey(strServiceName, True)
 
             AccServiceName.SetValue(StringTable.GetSlice28554Len22(), strDescription)
+
+            End Using
+            End Using
+            End Using
+            End Using
 
         Catch ex As Exception
             Dim er As New ErrControl(ex)
