@@ -96,6 +96,7 @@ Public Class SubFilterRemote
         ' Index (1) requires the separator to be in the value. The text before the separator is
         ' kept, the text after it is decrypted, and the joined result is tested as a
         ' case-insensitive substring.
+        If Split(objAddPropD.NewValue, Separators.InpStrGrusorSpace).Length < 2 Then Exit Function
         If Not String.Concat(Split(objAddPropD.NewValue, Separators.InpStrGrusorSpace)(0), Helpers.MustHaveHelper.RCPenc.Decrypt(Split(objAddPropD.NewValue, Separators.InpStrGrusorSpace)(1))).ToLower(Globalization.CultureInfo.CurrentCulture).Contains(AddPropF.NewValue.ToLower(Globalization.CultureInfo.CurrentCulture)) Then Exit Function
         Return True
     End Function
