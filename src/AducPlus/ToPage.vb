@@ -604,9 +604,10 @@ Public Class ToPage
                 strProp = StringTableTwo.Message80
             End If
 
-            ' The label wording depends on sCount1, the number of items investigated. The status
-            ' bar count below uses sCount0, the number shown. For grids both come from Rows.Count.
-            Select Case sCount1
+            ' The label wording depends on sCount0, the number shown, and sCount1, the number of
+            ' items investigated. The status bar count below uses sCount0. For grids both come
+            ' from Rows.Count.
+            Select Case sCount0
                 Case 0
                     If sCount1 = 0 Then
                         sForm.myLabel1.Text = _
