@@ -52,9 +52,11 @@ Public Class WMIGetShareOnName
 
 
         ' With several matches the last one wins. Each object is disposed right after it is read.
-        For Each _ManObj As ManagementObject In Me.Query.Get()
-            DoShareProj(_ManObj)
-        Next
+        Using _ManColl As ManagementObjectCollection = Me.Query.Get()
+            For Each _ManObj As ManagementObject In _ManColl
+                DoShareProj(_ManObj)
+            Next
+        End Using
     End Sub
 
     Private Sub DoShareProj(ByVal ObjMan As ManagementObject)
