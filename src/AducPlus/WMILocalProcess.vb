@@ -138,11 +138,12 @@ Public Class WMILocalProcess
         Dim ReturnArrList As New ArrayList
 
         Try
-            Dim QueryLoacl As ManagementObjectCollection = Query.Get()
+            Using QueryLoacl As ManagementObjectCollection = Query.Get()
 
-            For Each Mobj As ManagementObject In QueryLoacl
-                ReturnArrList.Add(Mobj)
-            Next
+                For Each Mobj As ManagementObject In QueryLoacl
+                    ReturnArrList.Add(Mobj)
+                Next
+            End Using
         Catch ex As Exception
             Dim DoEx As New ErrControl(ex)
             DoEx.FormErCon()
