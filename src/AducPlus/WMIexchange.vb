@@ -11,20 +11,23 @@ Public Class WMIexchange
         myConnChecker = sChecker
     End Sub
     ''' <summary>
-    ''' mySize is never reset. When nothing matches or the query fails, the value from an earlier
-    ''' call on this instance is returned, and with several matches the last one wins.
+    ''' mySize is reset at each call. When nothing matches or the query fails, 0 is returned,
+    ''' and with several matches the last one wins.
     ''' </summary>
     Public Function MailboxSize(ByVal strWin32 As String, _
                                 ByVal strIdentifier As String, _
                                 ByVal strDisplayName As String) As ULong
         Try
+            mySize = 0
             ObjQuery = New Management.ObjectQuery(Localization.WmiQueries.strFrSELECTPropFROMwhereDisplayName( _
                                                   New AddProp(strIdentifier).PropName, strWin32, strDisplayName))
             ' When Exchange is not connected, Query returns Nothing. Get then throws, and the
             ' error is shown by the handler below.
-            For Each item As Management.ManagementObject In Query.Get()
-                GetProperty(item, strIdentifier)
-            Next
+            Using results As Management.ManagementObjectCollection = Query.Get()
+                For Each item As Management.ManagementObject In results
+                    GetProperty(item, strIdentifier)
+                Next
+            End Using
         Catch ex As Exception
             Call New ErrControl(ex).FormErCon()
         Finally
