@@ -46,18 +46,25 @@ Public Class WMIfolder
     'возвращает локальную букву диска для пути в NetFolderLoc---------------
     Public Function GetDriveLetters(ByVal tNode As myTreeNode) As ArrayList
         Dim arrLst As New ArrayList
+        Dim searcher As ManagementObjectSearcher = Nothing
+        Dim coll As ManagementObjectCollection = Nothing
         Try
             myInfo.Node = tNode
             myInfo.ObjQuery = New ObjectQuery(Localization.WmiQueries.strFrSELECTDeviceIDnameFROMWin32_LogicalDisk)
             ' The loop variable is the ManObj field itself. After the loop it holds only the last
             ' disk object, which is the one Finally disposes.
-            For Each myInfo.ManObj In myInfo.Query.Get()
+            searcher = myInfo.Query
+            coll = searcher.Get()
+            For Each myInfo.ManObj In coll
                 arrLst.Add(New myTreeNode(myInfo.ManObj, Localization.StringTableTwo.Message32, myInfo.Node, True, myInfo.AddDomain))
             Next
         Catch ex As Exception
             Call New ErrControl(ex).FormErCon()
         Finally
-            ClearClassProperty(myInfo.ManObj, myInfo.Query)
+            If Not coll Is Nothing Then
+                coll.Dispose()
+            End If
+            ClearClassProperty(myInfo.ManObj, searcher)
         End Try
         Return arrLst
     End Function
