@@ -187,10 +187,16 @@ Namespace AducPlus
 		Private Function AddDateProp(ByVal a_oManagementObject As ManagementObject, ByVal a_str As String) As Boolean
 			Try
 				If a_oManagementObject.Properties(a_str).Type = CimType.DateTime Then
-					' The value is read as a Windows file time and shown in local time; results
-					' containing StrConst.DateInvalidA or DateInvalidB are shown as
-					' StrText.DateUnknown.
-					Dim strPropValue As String = System.DateTime.FromFileTime(CType(a_oManagementObject.GetPropertyValue(a_str), Long)).ToString
+					' The value is read as a WMI date string, or as a Windows file time when it is not
+					' text, and shown in local time; results containing StrConst.DateInvalidA or
+					' DateInvalidB are shown as StrText.DateUnknown.
+					Dim objDate As Object = a_oManagementObject.GetPropertyValue(a_str)
+					Dim strPropValue As String
+					If TypeOf objDate Is String Then
+						strPropValue = ManagementDateTimeConverter.ToDateTime(CStr(objDate)).ToString
+					Else
+						strPropValue = System.DateTime.FromFileTime(CType(objDate, Long)).ToString
+					End If
 					If strPropValue.ToString.Contains(StrConst.DateInvalidA) Or strPropValue.ToString.Contains(StrConst.DateInvalidB) Then strPropValue = StrText.DateUnknown
 					_addRemoteThreadItem.arrScanItems.Add(New AddProp(a_str, strPropValue))
 					Return True
@@ -377,7 +383,8 @@ Namespace AducPlus
 
             End Try
 
-            Return _addWmiProcess.WmiItem
+            If _addWmiProcess IsNot Nothing Then Return _addWmiProcess.WmiItem
+            Return Nothing
 
         End Function
 
