@@ -336,9 +336,11 @@ Public Class WMIprocess
     Public ReadOnly Property ManObj() As ManagementObject
         Get
             If (sManObj Is Nothing) Then
-                For Each mManObj As ManagementObject In Query.Get
-                    sManObj = mManObj
-                Next
+                Using mManColl As ManagementObjectCollection = Query.Get
+                    For Each mManObj As ManagementObject In mManColl
+                        sManObj = mManObj
+                    Next
+                End Using
             End If
             Return sManObj
         End Get
