@@ -74,9 +74,9 @@ Public Class WMIprocessValue
 
     Private Function DoDateTime() As Boolean
         If Not (sPropData.Type = TypeCode.DateTime) Then Exit Function
-        ' The value is read as a Windows file time and shown in local time. A negative value
+        ' The value is read as a DMTF date string and shown in local time. A malformed value
         ' throws and is swallowed by the caller.
-        Dim dFileTime As Date = Date.FromFileTime(CLng(sManObj.GetPropertyValue(sPropData.PropName)))
+        Dim dFileTime As Date = ManagementDateTimeConverter.ToDateTime(CStr(sManObj.GetPropertyValue(sPropData.PropName)))
         sValue = dFileTime.ToString()
         Return True
     End Function
