@@ -477,7 +477,7 @@ Namespace AducPlus
             End If
 
             If Not Me._WmiService.Data.IsStoppableOn OrElse Not Me._WmiService.Data.IsStoppable Then
-                Me.WmiInfo(Localization.WmiMessages.strFrWmiServiceEventViewerStateStopped)
+                If Me._WmiService.Data.State <> Localization.WmiMessages.strFrWmiServiceStateStopped Then Me.WmiInfo(Localization.WmiMessages.strFrWmiServiceEventViewerStateStopped)
                 Exit Sub
             End If
 
@@ -573,6 +573,7 @@ Namespace AducPlus
             Catch ex As Exception
                 Dim er As New ErrControl(ex)
                 er.FormErCon()
+                Me.WmiProgressBarFirstValueAddOne()
                 Exit Sub
             End Try
         End Sub
@@ -801,9 +802,12 @@ Namespace AducPlus
                     ' With no match the field stays Nothing and the query reruns on the next
                     ' access. Callers then fail on GetMethodParameters or InvokeMethod inside
                     ' their own Try.
-                    For Each objManagement As ManagementObject In Me.Query.Get
-                        Me._WmiManObj = objManagement
-                    Next
+                    Using objCollection As ManagementObjectCollection = Me.Query.Get
+                        For Each objManagement As ManagementObject In objCollection
+                            If Me._WmiManObj IsNot Nothing Then Me._WmiManObj.Dispose()
+                            Me._WmiManObj = objManagement
+                        Next
+                    End Using
                 End If
                 Return Me._WmiManObj
             End Get
