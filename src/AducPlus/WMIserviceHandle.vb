@@ -226,6 +226,7 @@ Public Class WMIserviceHandle
             ' WmiHandleService.
             NS = New WMIserviceHandle(ADep.WmiItem)
             NS.ChangeServiceState(Me.strMenuOption)
+            NS.DisposeME()
         Next
     End Sub
 
@@ -372,7 +373,7 @@ Public Class WMIserviceHandle
         ' Stopping needs both flags. Pausing below needs both flags as well.
         If itemServ.Data.IsStoppableOn = True AndAlso itemServ.Data.IsStoppable = True Then
             ServiceStartPauseResume(strMenuOption, StringTableTwo2.TextA)
-        Else
+        ElseIf itemServ.Data.State <> WmiMessages.strFrWmiServiceStateStopped Then
             FlagItemAlreadyServiceStatus(WmiMessages.strFrWmiServiceEventViewerStateStopped)
         End If
     End Sub
@@ -413,6 +414,7 @@ Public Class WMIserviceHandle
     ''' <remarks></remarks>
     Private Sub ServiceStartPauseResume(ByVal strMenuOption As String, ByVal StrStartPauseResume As String)
         '==Methode anwenden==================================================================
+        DisposeObj(ObjPar_Out)
         ObjPar_Out = ManObj.InvokeMethod(StrStartPauseResume, Nothing, Nothing)
 
         '====ErrCodes check==================================================================
@@ -438,8 +440,8 @@ Public Class WMIserviceHandle
 
     Private Sub DoWaitWNewSleep()
         Try
-            ServiceUpdate()
             DoAddTimeCount()
+            ServiceUpdate()
         Catch ex As Exception
             Dim ErrC As New ErrControl(ex)
             ErrC.FormErCon()
