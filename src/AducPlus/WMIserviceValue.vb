@@ -64,6 +64,8 @@ Public Class WMIserviceValue
             Me.StrReturnValue = WmiMessages.strFrWmiServiceStateStartPending
         ElseIf Variable.ToLower(CultureInfo.CurrentCulture) = QuaternaryStrings.QuaternaryLowerA Then
             Me.StrReturnValue = WmiMessages.strFrWmiServiceStatePending
+        Else
+            Me.StrReturnValue = CType(Me.objValue, String)
         End If
         Return True
     End Function
