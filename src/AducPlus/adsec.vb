@@ -598,7 +598,9 @@ Public Class ADSec
             If a.Path.ToLower(CultureInfo.CurrentCulture) = myInfo.DomainClass.LdapDom.ToLower(CultureInfo.CurrentCulture) Then
                 Exit Sub
             End If
-            FillInParentRules(a.Parent)
+            Using pa As DirectoryEntry = a.Parent
+                FillInParentRules(pa)
+            End Using
         Catch ex As Exception
             Dim er As New ErrControl(ex)
             er.FormErCon()
@@ -900,6 +902,9 @@ Public Class ADSec
             If s.Contains(ActiveDirectorySecurityInheritance.All.ToString) = True Then
                 iType = ActiveDirectorySecurityInheritance.All
                 Return iType
+            ElseIf s.Contains(ActiveDirectorySecurityInheritance.SelfAndChildren.ToString) = True Then
+                iType = ActiveDirectorySecurityInheritance.SelfAndChildren
+                Return iType
             ElseIf s.Contains(ActiveDirectorySecurityInheritance.Children.ToString) = True Then
                 iType = ActiveDirectorySecurityInheritance.Children
                 Return iType
@@ -908,9 +913,6 @@ Public Class ADSec
                 Return iType
             ElseIf s.Contains(ActiveDirectorySecurityInheritance.None.ToString) = True Then
                 iType = ActiveDirectorySecurityInheritance.None
-                Return iType
-            ElseIf s.Contains(ActiveDirectorySecurityInheritance.SelfAndChildren.ToString) = True Then
-                iType = ActiveDirectorySecurityInheritance.SelfAndChildren
             End If
         Catch ex As Exception
             Dim er As New ErrControl(ex)
