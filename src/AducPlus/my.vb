@@ -435,12 +435,15 @@ Partial Public Class TViewDataProcessing
             Dim ser As XmlSerializer = New XmlSerializer(GetType(TreeViewAclData))
             ' FileMode.Create replaces any existing file at strPath.
             Dim myStream As FileStream = New FileStream(strPath, System.IO.FileMode.Create)
-            ' A null encoding makes XmlTextWriter write UTF-8 and omit the encoding attribute from
-            ' the XML declaration.
-            Dim myWriter As XmlTextWriter = New XmlTextWriter(myStream, Nothing)
-            ser.Serialize(myWriter, New TreeViewAclData(sTreeView))
-            myWriter.Close()
-            myStream.Close()
+            Try
+                ' A null encoding makes XmlTextWriter write UTF-8 and omit the encoding attribute from
+                ' the XML declaration.
+                Dim myWriter As XmlTextWriter = New XmlTextWriter(myStream, Nothing)
+                ser.Serialize(myWriter, New TreeViewAclData(sTreeView))
+                myWriter.Close()
+            Finally
+                myStream.Close()
+            End Try
             myStream = Nothing
             ' This is sent only after the writer and stream are closed, so the reported file is
             ' complete.
@@ -457,14 +460,17 @@ Partial Public Class TViewDataProcessing
         Try
             Dim ser As XmlSerializer = New XmlSerializer(GetType(TreeViewAclData))
             Dim sReader As FileStream = New FileStream(strPath, System.IO.FileMode.Open)
-            Dim myReader As XmlTextReader = New XmlTextReader(sReader)
-            ' With no resolver, the reader does not fetch external resources such as a DTD named
-            ' in the file.
-            myReader.XmlResolver = Nothing
-            data = CType(ser.Deserialize(myReader), TreeViewAclData)
-            data.PopulateTree(sTreeView)
-            myReader.Close()
-            sReader.Close()
+            Try
+                Dim myReader As XmlTextReader = New XmlTextReader(sReader)
+                ' With no resolver, the reader does not fetch external resources such as a DTD named
+                ' in the file.
+                myReader.XmlResolver = Nothing
+                data = CType(ser.Deserialize(myReader), TreeViewAclData)
+                data.PopulateTree(sTreeView)
+                myReader.Close()
+            Finally
+                sReader.Close()
+            End Try
             sReader = Nothing
         Catch ex As Exception
             Dim objErrControl As New ErrControl(ex)
@@ -476,11 +482,14 @@ Partial Public Class TViewDataProcessing
         Try
             Dim ser As XmlSerializer = New XmlSerializer(GetType(TreeViewDataHelp))
             Dim myStream As FileStream = New FileStream(strPath, System.IO.FileMode.Create)
-            Dim myWriter As XmlTextWriter = New XmlTextWriter(myStream, Nothing)
-            ' Unlike the ACL and tutorial saves, no saved-file message is posted here.
-            ser.Serialize(myWriter, New TreeViewDataHelp(sTreeView))
-            myWriter.Close()
-            myStream.Close()
+            Try
+                Dim myWriter As XmlTextWriter = New XmlTextWriter(myStream, Nothing)
+                ' Unlike the ACL and tutorial saves, no saved-file message is posted here.
+                ser.Serialize(myWriter, New TreeViewDataHelp(sTreeView))
+                myWriter.Close()
+            Finally
+                myStream.Close()
+            End Try
             myStream = Nothing
         Catch ex As Exception
             Dim objErrControl As New ErrControl(ex)
@@ -492,10 +501,10 @@ Partial Public Class TViewDataProcessing
         Dim data As TreeViewDataHelp
         Try
             Dim ser As XmlSerializer = New XmlSerializer(GetType(TreeViewDataHelp))
-            Dim myEncoder As System.Text.ASCIIEncoding = New System.Text.ASCIIEncoding()
+            Dim myEncoder As System.Text.UTF8Encoding = New System.Text.UTF8Encoding()
             Dim myByteArray() As Byte
             ' strPath here is the XML text itself, not a file name. Its characters become bytes
-            ' through ASCII, so any character above 127 is read back as '?'.
+            ' through UTF-8, so characters above 127 are kept.
             myByteArray = myEncoder.GetBytes(strPath)
             Dim myMemoryStream As MemoryStream = New MemoryStream(myByteArray)
             Dim myReader As XmlTextReader = New XmlTextReader(myMemoryStream)
@@ -512,10 +521,13 @@ Partial Public Class TViewDataProcessing
         Try
             Dim ser As XmlSerializer = New XmlSerializer(GetType(TreeViewTutorialData))
             Dim myStream As FileStream = New FileStream(strPath, System.IO.FileMode.Create)
-            Dim myWriter As XmlTextWriter = New XmlTextWriter(myStream, Nothing)
-            ser.Serialize(myWriter, New TreeViewTutorialData(sTreeView))
-            myWriter.Close()
-            myStream.Close()
+            Try
+                Dim myWriter As XmlTextWriter = New XmlTextWriter(myStream, Nothing)
+                ser.Serialize(myWriter, New TreeViewTutorialData(sTreeView))
+                myWriter.Close()
+            Finally
+                myStream.Close()
+            End Try
             myStream = Nothing
             Dim objAdd As New Messaging(strPath, StringTableOne.Text18)
             objAdd.DoAddMessage()
@@ -632,6 +644,8 @@ End Class
 Public Class UserDat
 
     Public Declare Function GetCurrentProcess Lib "kernel32" () As IntPtr
+    Private Declare Function CloseHandle Lib "kernel32" (ByVal hObject As IntPtr) As Int32
+    Private Declare Function AdjustTokenPrivileges Lib "advapi32.dll" (ByVal TokenHandle As IntPtr, ByVal DisableAllPrivileges As Boolean, ByRef NewState As TOKEN_PRIVILEGES, ByVal BufferLength As Int32, ByVal PreviousState As IntPtr, ByVal ReturnLength As IntPtr) As Int32
     Public Declare Function OpenProcessToken Lib "advapi32.dll" (ByVal ProcessHandle As IntPtr, ByVal DesiredAccess As Int32, ByRef TokenHandle As IntPtr) As Int32
 
     Public Declare Function LookupPrivilegeValue Lib "advapi32.dll" (ByVal lpSystemName As String, ByVal lpName As String, ByRef lpLuid As LUID) As Int32
@@ -698,6 +712,15 @@ Public Class UserDat
                 ' also ends with False, so callers see False for every failure.
                 Exit Function
             End If
+
+            Dim tp As TOKEN_PRIVILEGES
+            tp.PrivilegeCount = 1
+            tp.Privileges.Attributes = 2
+            LookupPrivilegeValue(Nothing, "SeBackupPrivilege", tp.Privileges.pLuid)
+            AdjustTokenPrivileges(lpTokenHandle, False, tp, 0, IntPtr.Zero, IntPtr.Zero)
+            LookupPrivilegeValue(Nothing, "SeRestorePrivilege", tp.Privileges.pLuid)
+            AdjustTokenPrivileges(lpTokenHandle, False, tp, 0, IntPtr.Zero, IntPtr.Zero)
+            CloseHandle(lpTokenHandle)
 
 
             Dim thing As Integer
