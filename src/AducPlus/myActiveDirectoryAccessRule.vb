@@ -523,8 +523,10 @@ Namespace AducPlus
                         Exit Function
                     End If
                 Else
-                    ' Expects InheritedObjectType to match an entry in ArrClassRights.
-                    GetApplyTo = GetAddRightClass(Me.InheritedObjectType.ToString).StringApplyTo
+                    ' Expects InheritedObjectType to match an entry in ArrClassRights. With no
+                    ' match the result is empty.
+                    Dim xClass As AddRight = GetAddRightClass(Me.InheritedObjectType.ToString)
+                    If Not xClass Is Nothing Then GetApplyTo = xClass.StringApplyTo
                 End If
             Catch ex As Exception
                 Dim xErr As New ErrControl(ex)
