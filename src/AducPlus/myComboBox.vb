@@ -31,8 +31,8 @@ Public Class myComboBox
             If Not Me.Form.FormType.IsSearchAd Then Exit Sub
 
             If Me.Name <> LabelStrings.LabelText027 Then Exit Sub
-            ' Items must be AddProp. With no selection SelectedIndex is -1, Items.Item throws, and
-            ' the error is shown through ErrControl.
+            ' Items must be AddProp. With no selection SelectedIndex is -1, and no tooltip is set.
+            If Me.SelectedIndex < 0 Then Exit Sub
             ElemOk = CType(Me.Items.Item(Me.SelectedIndex), AddProp).Identifier
             ' The same ToolTip is reused for every hover; SetToolTip replaces the previous text
             ' with the Identifier of the current item.
