@@ -46,6 +46,27 @@ Public Class SettingsTests
     End Sub
 
     ''' <summary>
+    ''' Ok with a port number above 65535 in the first port box is refused: the window stays open
+    ''' and the port of the session is unchanged.
+    ''' </summary>
+    <Fact>
+    Public Sub J76_PortAboveRangeIsRefusedOnOk()
+        Dim before As Integer = Helpers.AppHelper.SettingPortOne
+        Dim f = OpenSettings()
+        Try
+            Assert.Equal(before.ToString(), f.myTextbox3.Text)
+            f.myTextbox3.Text = "70000"
+            Dialogs.Answering(AddressOf Dialogs.Dismiss, AddressOf f.myButton3.PerformClick)
+            Assert.False(f.IsDisposed)
+            Assert.Equal(before, Helpers.AppHelper.SettingPortOne)
+        Finally
+            Helpers.AppHelper.AppProps.DoSetProp(ControlNames.AppPortOne, before.ToString())
+            If Not f.IsDisposed Then f.Close() : f.Dispose()
+            WindowTests.Tool.Enabled = True
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' A line written on a worker thread, named as AllThreads names its workers, waits in the
     ''' buffer and stays out of the tool window's output box; the window's thread, named as the
     ''' start names it, writes it into the box.
