@@ -135,6 +135,60 @@ Public Class RemoteControlTests
         IO.Directory.Delete(root, True)
     End Sub
 
+    ''' <summary>A message whose first read brings fewer bytes than a header is read on to its header.</summary>
+    <Fact>
+    Public Sub MessageInShortFirstPartIsReadWhole()
+        Dim line As Byte() = System.Text.Encoding.ASCII.GetBytes("remote line")
+        Dim whole As Byte() = line.Concat(ProcessNames.HeaderString).ToArray()
+        Dim got As BytesReceived = ReceiveFrom({whole.Take(3).ToArray(), whole.Skip(3).ToArray()}, False)
+        Assert.NotNull(got)
+        Assert.Equal(whole, got.ReceivedBytes)
+        Assert.True(got.IsString)
+    End Sub
+
+    ''' <summary>A peer that closes before a header ends the read with what came.</summary>
+    <Fact>
+    Public Sub PeerClosingBeforeHeaderEndsTheRead()
+        Dim line As Byte() = System.Text.Encoding.ASCII.GetBytes("no header here")
+        Dim got As BytesReceived = ReceiveFrom({line}, True)
+        Assert.NotNull(got)
+        Assert.Equal(line, got.ReceivedBytes)
+    End Sub
+
+    ''' <summary>
+    ''' Sends the parts over a loopback connection, a short pause between them, then closes it.
+    ''' Read on a thread of its own, Nothing when the reading has not ended within ten seconds.
+    ''' </summary>
+    Private Shared Function ReceiveFrom(ByVal sParts As Byte()(), ByVal sOnOwnThread As Boolean) As BytesReceived
+        Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        listener.Start()
+        Dim port As Integer = CType(listener.LocalEndpoint, Net.IPEndPoint).Port
+        Dim sender As Threading.Tasks.Task = Threading.Tasks.Task.Run(
+            Sub()
+                Using peer As Net.Sockets.TcpClient = listener.AcceptTcpClient()
+                    For Each part As Byte() In sParts
+                        peer.GetStream().Write(part, 0, part.Length)
+                        peer.GetStream().Flush()
+                        Threading.Thread.Sleep(300)
+                    Next
+                End Using
+            End Sub)
+        Dim client As New Net.Sockets.TcpClient()
+        client.Connect(Net.IPAddress.Loopback, port)
+        Dim got As BytesReceived = Nothing
+        Dim ended As Boolean = True
+        If sOnOwnThread Then
+            ended = Threading.Tasks.Task.Run(Sub() got = New BytesReceived(client.GetStream())).Wait(TimeSpan.FromSeconds(10))
+        Else
+            got = New BytesReceived(client.GetStream())
+        End If
+        sender.Wait(TimeSpan.FromSeconds(10))
+        listener.Stop()
+        If Not ended Then Return Nothing
+        client.Close()
+        Return got
+    End Function
+
     ''' <summary>Random local administrator password (with specials) and name (letters and digits).</summary>
     <Fact>
     Public Sub J61_RandomAdministratorPasswordAndName()
