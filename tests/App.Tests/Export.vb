@@ -48,6 +48,34 @@ Public Class ExportTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' An existing file chosen in the dialog, its replacement confirmed, holds only the saved list
+    ''' afterwards.
+    ''' </summary>
+    <Fact>
+    Public Sub J83_ListViewSavedOverAnExistingFileReplacesIt()
+        Dim f = StaffList()
+        Dim file As String = TempFile(".txt")
+        IO.File.WriteAllText(file, "old line")
+        Try
+            Dialogs.Answering(Sub(d)
+                                  If Dialogs.FileDialogOf(d) Is Nothing Then
+                                      d.DialogResult = DialogResult.OK
+                                  Else
+                                      ' Later, so that the replace question it raises is answered too.
+                                      d.BeginInvoke(Sub() Dialogs.PickFile(d, file))
+                                  End If
+                              End Sub,
+                              Sub() Call New MenuRedirect(f).TextFunctions(MenuText.strFrMenuSaveListViewtoTXT))
+            Dim lines = IO.File.ReadAllText(file).Split({StringTable.LineBreak}, StringSplitOptions.RemoveEmptyEntries)
+            Assert.DoesNotContain("old line", IO.File.ReadAllText(file))
+            Assert.Equal(3, lines.Length)
+        Finally
+            Done(f)
+            If IO.File.Exists(file) Then IO.File.Delete(file)
+        End Try
+    End Sub
+
     ''' <summary>The bitmap window's Save draws the asking window's list into the chosen file and closes.</summary>
     <Fact>
     Public Sub J84_ListViewIsSavedAsBitmap()
