@@ -12,6 +12,16 @@ Public Class FilterAdSurround
         IsEnable = sIsEnable
         SetFormDo()
     End Sub
+    ''' <summary>
+    ''' Aborts a filter window's worker from a pool thread, so the UI thread stays free to serve a
+    ''' pending Form.Invoke of that worker.
+    ''' </summary>
+    Public Shared Sub AbortWorker(ByVal sThread As System.Threading.Thread)
+        System.Threading.ThreadPool.QueueUserWorkItem(AddressOf AbortOnPool, sThread)
+    End Sub
+    Private Shared Sub AbortOnPool(ByVal state As Object)
+        CType(state, System.Threading.Thread).Abort()
+    End Sub
     Private Sub SetFormDo()
         Try
             ' Buttons chooses between run and stop by this caption, so the caption carries the run

@@ -32,11 +32,7 @@ Public Class FormFilterAdAll
         If Form.IsWait = False Then Exit Sub
         If Thread Is Nothing Then Exit Sub
         If Thread.IsAlive = False Then Exit Sub
-        ' Aborted from a pool thread so the UI thread stays free to serve a pending Form.Invoke.
-        System.Threading.ThreadPool.QueueUserWorkItem(AddressOf AbortWorker, Thread)
-    End Sub
-    Private Sub AbortWorker(ByVal state As Object)
-        CType(state, System.Threading.Thread).Abort()
+        FilterAdSurround.AbortWorker(Thread)
     End Sub
     ''' <summary>
     ''' The caption set by FilterAdSurround decides between run and stop.

@@ -63,12 +63,7 @@ Namespace AducPlus
             If Form.IsWait = False Then Exit Sub
             If objThread Is Nothing Then Exit Sub
             If objThread.IsAlive = False Then Exit Sub
-            ' Aborted from a pool thread so the UI thread stays free to serve a pending Form.Invoke.
-            ThreadPool.QueueUserWorkItem(AddressOf AbortWorker, objThread)
-        End Sub
-
-        Private Sub AbortWorker(ByVal state As Object)
-            CType(state, Thread).Abort()
+            FilterAdSurround.AbortWorker(objThread)
         End Sub
 
         Public Sub Buttons(ByVal sButton As myButton)

@@ -79,12 +79,7 @@ Public Class FormFilterOnObsolete
         If Not Form.IsWait Then Return
         If myThread Is Nothing Then Return
         If Not myThread.IsAlive Then Return
-        ' Aborted from a pool thread so the UI thread stays free to serve a pending Form.Invoke.
-        ThreadPool.QueueUserWorkItem(AddressOf AbortWorker, myThread)
-    End Sub
-
-    Private Sub AbortWorker(ByVal state As Object)
-        CType(state, Thread).Abort()
+        FilterAdSurround.AbortWorker(myThread)
     End Sub
 
     Public Sub Buttons(ByVal sButton As myButton)
