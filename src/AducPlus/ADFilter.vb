@@ -37,10 +37,11 @@ Public Class ADFilter
                     className = srEntry.SchemaClassName.ToLower(CultureInfo.CurrentCulture)
                 End Using
                 If className = Localization.StringTableTwo.Message05 Or className = Localization.StringTableTwo.Message06 Or className = Localization.StringTableTwo.Message08 Then
-                    If New ADDomain().GetDomainFromPath(srX.Path) Is Nothing Then
+                    Dim srDomain As AddDomain = New ADDomain().GetDomainFromPath(srX.Path)
+                    If srDomain Is Nothing Then
                         Call New WriteOutput().WriteToOutputBox(Localization.InterfaceStrings.strFrInterfaceDomainOfcouldnotbecontacted(srX.Path))
                     Else
-                        res += Localization.Helpers.Delimiters.SettingInstringDelimiter & New ADDomain().GetDomainFromPath(srX.Path).DomainName & Localization.Separators.DomainSeparator & _
+                        res += Localization.Helpers.Delimiters.SettingInstringDelimiter & srDomain.DomainName & Localization.Separators.DomainSeparator & _
                             New ADEntry(srX.Path).RetAttrToString(Localization.LocalizedStrings.strFrAdName)
                     End If
                 Else
