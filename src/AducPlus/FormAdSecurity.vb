@@ -1424,9 +1424,7 @@ Partial Public Class FormAdSecurity
         If sBoolCheck Then
             SetAllChecked(sForm.myDataGridView1, sIntColumn)
         Else
-            For Each lArr As AddRight In Arrs.ArrADGenericRights()
-                SetOneGenericUnChecked(sForm.myDataGridView1, lArr.RightName, sIntColumn)
-            Next
+            SetAllUnChecked(sForm.myDataGridView1, sIntColumn)
         End If
         SetOneGenericUnChecked(sForm.myDataGridView1, HomeRightsSets.ixo, sIntColumn)
         SetOneGenericUnChecked(sForm.myDataGridView1, HomeRightsSets.ixp, sIntColumn)
