@@ -12,6 +12,14 @@ Public MustInherit Class ProgramTest
         GetType(MustHave).GetField("strArgs", BindingFlags.NonPublic Or BindingFlags.Instance) _
             .SetValue(Helpers.MustHaveHelper, New String() {GetType(MustHave).Assembly.Location})
     End Sub
+
+    ''' <summary>
+    ''' The start builds the tool window, and agrees to the terms, before the user takes any step;
+    ''' built inside a test's own answering, the terms would be answered by that test instead.
+    ''' </summary>
+    Protected Sub New()
+        Dim unused As FormSecond = WindowTests.Tool
+    End Sub
 End Class
 
 ''' <summary>
