@@ -932,8 +932,8 @@ Public Class myDataGridView
     Private Sub mydatafoamfamgridview_CellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs) Handles Me.CellFormatting
         If Form Is Nothing Then Exit Sub
         If Not Form.FormType.IsBulk Then Exit Sub
-        ' Once the bulk test has run, every formatted cell gets a tooltip naming its row index.
-        If Form.FormBulk.myInfo.IsTestHasRun Then
+        ' Once the bulk test has run, every formatted non-header cell gets a tooltip naming its row index.
+        If Form.FormBulk.myInfo.IsTestHasRun AndAlso e.RowIndex >= 0 Then
             With Rows(e.RowIndex).Cells(e.ColumnIndex)
                 .ToolTipText = MenuText.strFrMenusRowToolTipText(e.RowIndex.ToString)
             End With
@@ -1122,8 +1122,10 @@ Public Class myDataGridView
                 ' Validating and validated shall be called when enter is pressed
                 ' But they are probably not  called due to the new modifications
                 ' Thereby calling this
-                OnRowValidating(New DataGridViewCellCancelEventArgs(CurrentCell.ColumnIndex, CurrentCell.RowIndex))
-                OnRowValidated(New DataGridViewCellEventArgs(CurrentCell.ColumnIndex, CurrentCell.RowIndex))
+                If CurrentCell IsNot Nothing Then
+                    OnRowValidating(New DataGridViewCellCancelEventArgs(CurrentCell.ColumnIndex, CurrentCell.RowIndex))
+                    OnRowValidated(New DataGridViewCellEventArgs(CurrentCell.ColumnIndex, CurrentCell.RowIndex))
+                End If
         End Select
 
         ' The base ProcessDialogKey is never called, so DataGridView's own handling of every

@@ -138,6 +138,27 @@ Public Class ExportTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Tab pressed in the bulk window's grid before a file is loaded (no current cell) is passed on
+    ''' as unprocessed, as in any other window.
+    ''' </summary>
+    <Fact>
+    Public Sub J27_TabInTheEmptyBulkGridIsPassedOn()
+        ListCaches.Cache3.Clear()
+        ListCaches.Cache3.Add(New ADEntry(DirectoryTests.PathOf("OU=Staff,OU=Company")).RetItem())
+        Dim f As New FormSecond(WindowTests.Tool)
+        f.BuildForm(PrimaryStrings.Text009)
+        ListCaches.Cache3.Clear()
+        Try
+            Dim g As myDataGridView = f.myDataGridView1
+            Assert.Null(g.CurrentCell)
+            Dim m As System.Windows.Forms.Message = System.Windows.Forms.Message.Create(g.Handle, &H100, New IntPtr(Keys.Tab), IntPtr.Zero)
+            Assert.False(g.PreProcessMessage(m))
+        Finally
+            Done(f)
+        End Try
+    End Sub
+
     ''' <summary>A header that names no attribute of the list leaves its column excluded.</summary>
     <Fact>
     Public Sub J28_ModifyFileWithUnknownHeaderLeavesColumnExcluded()
