@@ -14,9 +14,9 @@ Public Class myDataGridViewColumnRichText
         End Get
         Set(ByVal value As DataGridViewCell)
             ' Nothing is passed to the base. Any other cell whose type is not
-            ' myDataGridViewRichTextCell or one of its base types throws InvalidCastException.
+            ' myDataGridViewRichTextCell or a type derived from it throws InvalidCastException.
             If value IsNot Nothing AndAlso _
-                Not value.[GetType]().IsAssignableFrom(GetType(myDataGridViewRichTextCell)) Then
+                Not GetType(myDataGridViewRichTextCell).IsAssignableFrom(value.[GetType]()) Then
                 Throw New InvalidCastException(Localization.InterfaceStrings.strFrInterfaceMustbeaDataGridViewRichTextCell)
             End If
             MyBase.CellTemplate = value
