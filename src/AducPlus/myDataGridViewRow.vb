@@ -84,6 +84,7 @@ Public Class myDataGridViewRow
         Try
             If sConn Is Nothing Then Return
             Me.strObjCategory = strObjCategory
+            Me.ObjCategory = strObjCategory
             Me.PropData = New AddProp(Localization.LocalizedStrings.strFrAdName)
             Me.AdsPath = sConn.Path
             Me.AddDomain = New ADDomain().GetDomainFromPath(Me.AdsPath)
