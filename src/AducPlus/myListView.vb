@@ -416,8 +416,8 @@ Public Class myListView : Inherits ListView
     Public Sub SaveToBitmap(ByVal sAskingform As FormSecond, ByVal sBoolSaveAsIs As Boolean)
 
         Try
-            Dim bmpRet As Bitmap
-            Dim lvAsIs As myListView
+            Dim bmpRet As Bitmap = Nothing
+            Dim lvAsIs As myListView = Nothing
 
             Try
                 lvAsIs = Me.Clone
@@ -429,7 +429,7 @@ Public Class myListView : Inherits ListView
                 bmpRet = New Bitmap(lvAsIs.Width, lvAsIs.Height)
                 lvAsIs.DrawToBitmap(bmpRet, New Rectangle(New Point(0, 0), lvAsIs.Size))
 
-                Dim sfdmyListView As New SaveFileDialog
+                Using sfdmyListView As New SaveFileDialog
                 With sfdmyListView
                     .Filter = ExtraStringResources.Value001
                     .FilterIndex = 1
@@ -447,10 +447,14 @@ Public Class myListView : Inherits ListView
                     ' cancelled.
                     sAskingform.Close()
                 End With
+                End Using
 
             Catch ex As Exception
                 Dim passEx As New ErrControl(ex)
                 passEx.FormErCon()
+            Finally
+                If bmpRet IsNot Nothing Then bmpRet.Dispose()
+                If lvAsIs IsNot Nothing Then lvAsIs.Dispose()
             End Try
 
         Finally
@@ -1104,7 +1108,7 @@ Public Class myListView : Inherits ListView
                         ' myButton12 stays disabled when the text box already holds this share and
                         ' home database pair.
                         If Not Me.Form.myTextbox1.Text.ToLower(CultureInfo.CurrentCulture) _
-                        = itm.SubItems(1).Text + Separators.SplitDelim + itm.SubItems(2).Text.ToLower(CultureInfo.CurrentCulture) Then
+                        = (itm.SubItems(1).Text + Separators.SplitDelim + itm.SubItems(2).Text).ToLower(CultureInfo.CurrentCulture) Then
                             Me.Form.myButton12.Enabled = True
                         End If
                         Me.Form.myButton13.Enabled = True
@@ -1272,7 +1276,8 @@ Public Class myListView : Inherits ListView
             If Me.Form.FormType.IsSecurity _
             AndAlso Me.Form.FormType.IsCopyRules Then
 
-                ' Assumes a row is selected. SelectedItem returns Nothing when none is.
+                ' SelectedItem returns Nothing when no row is selected, and then nothing changes.
+                If Me.SelectedItem Is Nothing Then Exit Sub
                 CType(Me.Form.myLabel1, Label).Text = InterfaceStrings2.strFrInterfaceCopytoDP(Me.SelectedItem.Text)
                 Me.Form.myButton1.Enabled = True
                 Me.Form.myButton3.Enabled = True

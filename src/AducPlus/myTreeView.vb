@@ -170,9 +170,9 @@ Public Class myTreeView : Inherits TreeView
 
 	Public Sub SaveToBitmap(ByVal sAskingform As FormSecond, ByVal sBoolSaveAsIs As Boolean)
 		Try
-			Dim TreeExpanded As myTreeView
-			Dim BitMap As Bitmap
-			Dim CurrentSaveFileDialog As SaveFileDialog
+			Dim TreeExpanded As myTreeView = Nothing
+			Dim BitMap As Bitmap = Nothing
+			Dim CurrentSaveFileDialog As SaveFileDialog = Nothing
 			Try
 				' Drawing a clone leaves the live tree's size and expansion untouched. The clone
 				' is built without a form, so its handlers stop at their Form guard.
@@ -202,6 +202,10 @@ Public Class myTreeView : Inherits TreeView
 			Catch ex As Exception
 				Dim ErrObj As New ErrControl(ex)
 				Call ErrObj.FormErCon()
+			Finally
+				If CurrentSaveFileDialog IsNot Nothing Then CurrentSaveFileDialog.Dispose()
+				If BitMap IsNot Nothing Then BitMap.Dispose()
+				If TreeExpanded IsNot Nothing Then TreeExpanded.Dispose()
 			End Try
 		Finally
 			Dim Finite As New Finish
