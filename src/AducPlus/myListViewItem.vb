@@ -1573,8 +1573,10 @@ Public Class myListViewItem : Inherits ListViewItem
             If Not IsCriticalSystemObjectIsAsked Then
                 ' The attribute is read once per item. Clearing IsCriticalSystemObjectIsAsked
                 ' forces a re-read. CBool throws on a string it cannot convert, and because the
-                ' flag is set only after the conversion succeeds, the next Get tries again.
-                mIsCriticalSystemObject = CBool(New ADEntry(AdsPath).RetAttrToString(LocalizedStrings.strFrIsCriticalSystemObject))
+                ' flag is set only after the conversion succeeds, the next Get tries again. A
+                ' missing attribute reads as False.
+                Dim strCritical As String = New ADEntry(AdsPath).RetAttrToString(LocalizedStrings.strFrIsCriticalSystemObject)
+                mIsCriticalSystemObject = strCritical <> String.Empty AndAlso CBool(strCritical)
                 IsCriticalSystemObjectIsAsked = True
             End If
             Return mIsCriticalSystemObject

@@ -750,7 +750,8 @@ Public Class myTreeNode
             ' The directory is queried only once. Setting the property does not mark it as asked,
             ' so a first read afterwards overwrites the set value.
             If Not IsCriticalSystemObjectIsAsked Then
-                IsCriticalSystemObjects = New ADEntry(AdsPath).RetAttrToString(LocalizedStrings.strFrIsCriticalSystemObject) : IsCriticalSystemObjectIsAsked = True
+                Dim strCritical As String = New ADEntry(AdsPath).RetAttrToString(LocalizedStrings.strFrIsCriticalSystemObject)
+                IsCriticalSystemObjects = strCritical <> String.Empty AndAlso CBool(strCritical) : IsCriticalSystemObjectIsAsked = True
             End If
             Return IsCriticalSystemObjects
         End Get

@@ -212,6 +212,41 @@ Public Class ChangeTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' In the tool window's list, an ordinary container (one the directory does not mark critical)
+    ''' dragged over an OU may be dropped there: the drag-over leaves Move.
+    ''' </summary>
+    <Fact>
+    Public Sub J11_ContainerDraggedOverAnOuInTheListMayBeMoved()
+        Dim tag As String = Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim staffEntry As New DirectoryEntry(DirectoryTests.PathOf(Staff))
+        Dim made As New List(Of String)
+        Try
+            For Each k As String() In {New String() {"CN=chgj11c" & tag, "container"}, New String() {"OU=chgj11o" & tag, "organizationalUnit"}}
+                Dim e As DirectoryEntry = staffEntry.Children.Add(k(0), k(1))
+                e.Properties("objectClass").Value = k(1)
+                e.CommitChanges()
+                made.Add(k(0) & "," & Staff)
+            Next
+            Dim list As myListView = WindowTests.Tool.myListView1
+            Call New ADChildren(DirectoryTests.PathOf(Staff)).LviewChildren(list, Nothing)
+            Dim source As myListViewItem = list.Items.Cast(Of myListViewItem)().Single(Function(i) i.AdsPath.ToUpperInvariant().Contains(made(0).ToUpperInvariant()))
+            Dim target As myListViewItem = list.Items.Cast(Of myListViewItem)().Single(Function(i) i.AdsPath.ToUpperInvariant().Contains(made(1).ToUpperInvariant()))
+            Assert.True(source.IsContainer)
+            list.SelectedItems.Clear()
+            source.Selected = True
+            target.EnsureVisible()
+            Dim pt As System.Drawing.Point = list.PointToScreen(New System.Drawing.Point(target.Bounds.X + 2, target.Bounds.Y + 2))
+            Dim drag As New DragEventArgs(New DataObject(source), 0, pt.X, pt.Y, DragDropEffects.Move, DragDropEffects.None)
+            GetType(Control).GetMethod("OnDragOver", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+                .Invoke(list, New Object() {drag})
+            Assert.Equal(DragDropEffects.Move, drag.Effect)
+        Finally
+            WindowTests.Tool.myListView1.SelectedItems.Clear()
+            Remove(made.ToArray())
+        End Try
+    End Sub
+
     ''' <summary>The reset password is the one the directory then accepts in a bind.</summary>
     <Fact>
     Public Sub J13_ResetPasswordLetsTheUserBind()
