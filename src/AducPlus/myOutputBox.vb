@@ -64,6 +64,7 @@ Public Class myOutPutBox : Inherits ListBox
     ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDoubleClick
         Try
             Form.CurSet(True)
+            If Me.SelectedItem Is Nothing Then Exit Sub
             ' Output box items show only their stripped message. Any other item uses its ToString.
             If Me.SelectedItem.GetType Is GetType(myOutputBoxItem) Then
                 Dim Ask As New MessageAsker(Form)

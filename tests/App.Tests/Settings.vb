@@ -89,6 +89,18 @@ Public Class SettingsTests
     End Sub
 
     ''' <summary>
+    ''' A double-click on the tool window's output box with no line selected opens nothing and
+    ''' reports no error.
+    ''' </summary>
+    <Fact>
+    Public Sub J01_DoubleClickOnOutputBoxWithNoLineSelectedReportsNoError()
+        Dim box As myOutPutBox = WindowTests.Tool.Controls.OfType(Of myOutPutBox)().First()
+        box.ClearSelected()
+        Assert.Empty(ReportedErrors.During(Sub() GetType(Windows.Forms.Control).GetMethod("OnMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+            .Invoke(box, New Object() {New Windows.Forms.MouseEventArgs(Windows.Forms.MouseButtons.Left, 2, 1, 1, 0)})))
+    End Sub
+
+    ''' <summary>
     ''' A member of Domain Admins passes the administrator test that SID-history work asks of the
     ''' logged-on user (J26); a user outside it does not.
     ''' </summary>
