@@ -93,6 +93,7 @@ Public Class myPrintDocument : Inherits PrintDocument
             Dim myPrintPreviewDialogI As New myPrintPreviewDialog(Me)
             myPrintPreviewDialogI.TopMost = True
             myPrintPreviewDialogI.ShowDialog()
+            myPrintPreviewDialogI.Dispose()
         Catch ex As Exception
             Dim cEr As New ErrControl(ex)
             cEr.FormErCon()
@@ -182,13 +183,17 @@ Public Class myPrintDocument : Inherits PrintDocument
     End Function
 
     Private Sub PageBeginPrint_PrintPageEventHandler(ByVal sender As Object, ByVal e As PrintEventArgs) Handles Me.BeginPrint
+        RemoveHandler Me.PrintPage, AddressOf PrintBitMapHandler
         AddHandler Me.PrintPage, AddressOf PrintBitMapHandler
     End Sub
 
     Public Sub PrintLineHandler(ByVal sender As Object, ByVal args As System.Drawing.Printing.PrintPageEventArgs)
         Try
-            Dim FontI As New Font(StringTableOne2.Value, 10)
-            args.Graphics.DrawString(Line, New Font(FontI, FontStyle.Regular), Brushes.Black, 50, 50)
+            Using FontI As New Font(StringTableOne2.Value, 10)
+                Using FontR As New Font(FontI, FontStyle.Regular)
+                    args.Graphics.DrawString(Line, FontR, Brushes.Black, 50, 50)
+                End Using
+            End Using
         Catch ex As Exception
             Dim cEr As New ErrControl(ex)
             cEr.FormErCon()
