@@ -238,9 +238,9 @@ Public Class myRichTextBox
     ''' IsInsideWord
     ''' </summary>
     Private Function SetThe(ByVal sItem As LocationData, ByVal sIndex As Integer, ByVal sLocY As Integer, ByVal sPosY As Integer) As Boolean
-        ' Both bounds are exclusive. Example: with start 10, end 15, Deviate 8 and line top 40,
-        ' indices 11 to 14 and Y 33 to 47 count as inside.
-        If sIndex > sItem.startIndex AndAlso sIndex < sItem.endIndex AndAlso sLocY < sPosY + sItem.Deviate AndAlso sLocY > sPosY - sItem.Deviate Then
+        ' The start index is inclusive and the other bounds are exclusive. Example: with start 10, end 15, Deviate 8 and line top 40,
+        ' indices 10 to 14 and Y 33 to 47 count as inside.
+        If sIndex >= sItem.startIndex AndAlso sIndex < sItem.endIndex AndAlso sLocY < sPosY + sItem.Deviate AndAlso sLocY > sPosY - sItem.Deviate Then
             Return True
         End If
         Return False
