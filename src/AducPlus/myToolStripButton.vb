@@ -111,7 +111,7 @@ Namespace AducPlus
                 ' when saving is off or cancelled.
                 If IsToBitmap = False Then Exit Sub
                 Dim sPath As Bitmap = PrintDocument.Image
-                Dim obSaveWin As New SaveFileDialog
+                Using obSaveWin As New SaveFileDialog
                 With obSaveWin
                     .Filter = Localization.ExtraStringResources.Value001
                     .FilterIndex = 1
@@ -126,6 +126,7 @@ Namespace AducPlus
                         objb.DoAddMessage()
                     End If
                 End With
+                End Using
 
             Catch ex As Exception
                 Dim objEr As New ErrControl(ex)
