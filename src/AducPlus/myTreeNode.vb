@@ -462,7 +462,11 @@ Public Class myTreeNode
             Dim sADEntry As New ADEntry(AdsPath, True)
             ' SID and Sec are stored on this node before the walk. A failure here returns an empty
             ' list.
-            SID = sADEntry.RetAttrToString(LocalizedStrings.strFrObjectSID) : Sec = sADEntry.RetSec : sADEntry.DoCloseConn()
+            Try
+                SID = sADEntry.RetAttrToString(LocalizedStrings.strFrObjectSID) : Sec = sADEntry.RetSec
+            Finally
+                sADEntry.DoCloseConn()
+            End Try
             IsFirstNode = True : IsGetAcl = True : sArr.Add(Me) : AddToArray(Me, sArr)
         Catch ex As Exception
             Dim ER As New ErrControl(ex) : Call ER.FormErCon()
