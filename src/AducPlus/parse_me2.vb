@@ -144,29 +144,29 @@ Public Class ConnCheckPing
 
     Private Sub PingOnNetbios()
         If Helpers.AppHelper.SettingOnNetbios = False Then Exit Sub
-        ' This is skipped once an earlier target answered. IsPingable reflects only the latest
+        ' This is skipped once an earlier target answered. IsUp reflects only the latest
         ' ConnPing.
-        If Me.IsPingable = True Then Exit Sub
+        If Me.IsUp = True Then Exit Sub
         Pingit(Me.NetbiosName)
-        IsPingableOnNetbios = Me.IsPingable
+        IsPingableOnNetbios = Me.IsUp
     End Sub
 
     Private Sub PingOnAdDnsHostName()
         ' The DNS host name step is also gated by SettingOnNetbios, so turning that setting off
         ' drops both name-based attempts.
         If Helpers.AppHelper.SettingOnNetbios = False Then Exit Sub
-        If Me.IsPingable = True Then Exit Sub
+        If Me.IsUp = True Then Exit Sub
         Pingit(Me.adDnsHostName)
-        IsPingableOnAdDnsHostName = Me.IsPingable
+        IsPingableOnAdDnsHostName = Me.IsUp
     End Sub
 
     Private Sub PingOnIpAddress()
         If Helpers.AppHelper.SettingOnIpAddress = False Then Exit Sub
-        If Me.IsPingable = True Then Exit Sub
+        If Me.IsUp = True Then Exit Sub
         ' The address comes from a DNS lookup of the NetBIOS name. The lookup runs only when this
         ' step is reached.
         Pingit(Me.connCheckDns.IpAddress)
-        IsPingableOnIpAddress = Me.IsPingable
+        IsPingableOnIpAddress = Me.IsUp
     End Sub
 
     '***************************************************************************
@@ -201,7 +201,7 @@ Public Class ConnCheckPing
     Private Function PingitIsTrue() As Boolean
         If Me.IsPingable = False Then Exit Function
         If Me.IsUp = True Then Exit Function
-        If Me.myPingCount = Helpers.AppHelper.SettingPingRetries Then Exit Function
+        If Me.myPingCount >= Helpers.AppHelper.SettingPingRetries Then Exit Function
         Return True
     End Function
 
