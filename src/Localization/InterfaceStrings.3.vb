@@ -79,9 +79,9 @@ Partial Module InterfaceStrings
     Public ReadOnly Property strFrInterfacecannotberemovedasaMemberfrombecauseisthePrimaryGroupof(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String, ByVal strText4 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return "De " & strText1 & " kan niet als " & ObjectTypeStrings.strFrPopularObjTypeMember & " worden verwijderd van de " & strText2 & " " & strText2 & " omdat het de Primary " & LocalizedStrings.strFrPrimaryGroup & " is van de " & strText1 & "."
+                Return "De " & strText1 & " kan niet als " & ObjectTypeStrings.strFrPopularObjTypeMember & " worden verwijderd van de " & strText2 & " " & strText3 & " omdat het de Primary " & LocalizedStrings.strFrPrimaryGroup & " is van de " & strText4 & "."
             Else
-                Return "The " & strText1 & " cannot be removed as " & ObjectTypeStrings.strFrPopularObjTypeMember & " from the " & strText2 & " " & strText2 & " because it is the " & LocalizedStrings.strFrPrimaryGroup & " of the " & strText1 & "."
+                Return "The " & strText1 & " cannot be removed as " & ObjectTypeStrings.strFrPopularObjTypeMember & " from the " & strText2 & " " & strText3 & " because it is the " & LocalizedStrings.strFrPrimaryGroup & " of the " & strText4 & "."
             End If
         End Get
     End Property
@@ -89,9 +89,9 @@ Partial Module InterfaceStrings
     Public ReadOnly Property strFrInterfaceTheinputstringmustbeeitheraSID(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String, ByVal strText4 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return "De ingevoerde " & strText1 & " moet óf een SID" & strText1 & " óf een SamAccountName" & strText3 & " moet óf een SID" & strText3 & " zijn."
+                Return "De ingevoerde string moet óf een SID" & strText1 & " " & strText2 & " óf een SamAccountName " & strText3 & " " & strText4 & " zijn."
             Else
-                Return "The input string must be either a SID" & strText1 & " " & strText1 & " or a SamAccountName " & strText3 & " " & strText3 & "."
+                Return "The input string must be either a SID" & strText1 & " " & strText2 & " or a SamAccountName " & strText3 & " " & strText4 & "."
             End If
         End Get
     End Property
