@@ -452,7 +452,7 @@ Partial Module InterfaceStrings
             ' strText1 is inserted without quotes, and strText2 follows as a separate sentence
             ' ending in a period.
             If Helpers.AppHelper.IsDutchInterface = True Then
-                Return "RDP mail server name is set to " & strText1 & " gesetzt. " & strText2 & "."
+                Return "Der Name des RDP-Mailservers ist auf " & strText1 & " gesetzt. " & strText2 & "."
             End If
             Return "RDP mail server name is set to " & strText1 & ".  " & strText2 & "."
         End Get
