@@ -119,7 +119,7 @@ Partial Module InterfaceStrings2
                 ' For example, ("C:\a", "D:\b") gives "Van C:\a naar D:\b ".
                 Return "Van " + strText1 + " naar " + strText2 + " "
             Else
-                Return "Of " + strText1 + " to " + strText2 + " "
+                Return "From " + strText1 + " to " + strText2 + " "
             End If
         End Get
     End Property
@@ -134,7 +134,7 @@ Partial Module InterfaceStrings2
                 ' For example, ("512", "2048") gives "Aantal gegevens 512 van 2048 bytes ".
                 Return "Aantal gegevens " + strText1 + " van " + strText2 + " bytes "
             Else
-                Return "Amount of data " + strText1 + " van " + strText2 + " bytes "
+                Return "Amount of data " + strText1 + " of " + strText2 + " bytes "
             End If
         End Get
     End Property
