@@ -734,10 +734,9 @@ Partial Module InterfaceStrings2
     Public ReadOnly Property strFrInterfacefromauthenticatedusersonly() As String
         Get ' des utilisateurs authentifiés seulement
             If True = Helpers.AppHelper.IsDutchInterface Then
-                ' The branches differ only in the last part. When IsDutchInterface is True the
-                ' third argument is vbNullString and contributes nothing; otherwise FR_AUT is
-                ' appended after the users type name.
-                Return String.Concat(FR_SER, ObjectTypeStrings.strFrPopularObjTypeUsers, vbNullString)
+                ' Both branches build the same value: FR_AUT is appended after the users type
+                ' name.
+                Return String.Concat(FR_SER, ObjectTypeStrings.strFrPopularObjTypeUsers, FR_AUT)
             Else
                 Return String.Concat(FR_SER, ObjectTypeStrings.strFrPopularObjTypeUsers, FR_AUT)
             End If
