@@ -28,7 +28,7 @@ Partial Module InterfaceStrings2
                 ' own.
                 Return "Verkrijg " & PopularObjectTypes.strFrPopularObjTypeComputer & "informatie op " & strText1 & "."
             Else
-                Return "Get " & PopularObjectTypes.strFrPopularObjTypeComputer & "information on " & strText1 & "."
+                Return "Get " & PopularObjectTypes.strFrPopularObjTypeComputer & " information on " & strText1 & "."
             End If
         End Get
     End Property
@@ -450,7 +450,7 @@ Partial Module InterfaceStrings2
             If Helpers.AppHelper.IsDutchInterface = True Then
                 Return "" & strText1 & " " & ObjectTypeStrings.strFrPopularObjTypeObjects & " heeft te veel securiteitsinformatie." & " Gebruik de filter om de securiteitsinformatie te verkrijgen die u nodig heeft."
             Else
-                Return "Investigated " & strText1 & " objects has too much security information" + " Use the filter to get the security information you need."
+                Return "Investigated " & strText1 & " objects has too much security information." + " Use the filter to get the security information you need."
             End If
         End Get
     End Property
