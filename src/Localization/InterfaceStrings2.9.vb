@@ -98,7 +98,7 @@ Partial Module InterfaceStrings2
             If Helpers.AppHelper.IsDutchInterface = True Then
                 Return "Bent U zeker dat U dit " & ObjectTypeStrings.strFrPopularObjTypeObject & " wilt verplaatsen?"
             Else
-                Return "Are you sure you want to move this" & ObjectTypeStrings.strFrPopularObjTypeObject & "?"
+                Return "Are you sure you want to move this " & ObjectTypeStrings.strFrPopularObjTypeObject & "?"
             End If
         End Get
     End Property
