@@ -910,10 +910,10 @@ Namespace Localization
             Get
                 Dim bTmp As Boolean = True
                 If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
-                    Return StringTable.kin() & strText1 & StringTable.ozd() & strText2 & StringTable.oze() & strText3 & StringTable.ozf() & strText4 & StringTable.lny() & strText1 & StringTable.ozg() & strText6 & StringTable.ozh()
+                    Return StringTable.kin() & strText1 & StringTable.ozd() & strText2 & StringTable.oze() & strText3 & StringTable.ozf() & strText4 & StringTable.lny() & strText5 & StringTable.ozg() & strText6 & StringTable.ozh()
                 Else
                     'English
-                    Return StringTable.kin() & strText1 & StringTable.ozi() & strText2 & StringTable.ozj() & strText3 & StringTable.ozk() & strText4 & StringTable.lny() & strText1 & StringTable.ozl() & strText6 & StringTable.ozh()
+                    Return StringTable.kin() & strText1 & StringTable.ozi() & strText2 & StringTable.ozj() & strText3 & StringTable.ozk() & strText4 & StringTable.lny() & strText5 & StringTable.ozl() & strText6 & StringTable.ozh()
                 End If
             End Get
         End Property
