@@ -271,9 +271,9 @@ Module MenuStrings
         Get
             Select Case Helpers.AppHelper.IsDutchMenus
                 Case True
-                    Return "Hervat"
+                    Return "Herstarten"
                 Case Else
-                    Return "Resume"
+                    Return "Restart"
             End Select
         End Get
     End Property
