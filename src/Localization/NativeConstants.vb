@@ -111,7 +111,7 @@ Module NativeConstants
     Public Const API_FAILURE As Long = 0L
     Public Const STARTF_USESHOWWINDOW As Long = 1L
     Public Const SW_HIDE As Long = 0L
-    Public Const SW_SHOW As Long = 1L
+    Public Const SW_SHOW As Long = 5L
 
     Public Const KEYEVENTF_EXTENDEDKEY As Integer = 1
     Public Const KEYEVENTF_KEYUP As Integer = 2
