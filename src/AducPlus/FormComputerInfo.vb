@@ -259,8 +259,8 @@ Namespace AducPlus
 
 				If Not CanStartItem() Then Exit Sub
 
-				Dim STRT As New AllThreads(ownerForm, AddressOf ProcessDelegate, currentItem)
-				STRT.Start()
+				Dim itemThread As New AllThreads(ownerForm, AddressOf ProcessDelegate, currentItem)
+				itemThread.Start()
 			Catch ex As Exception
 				Dim oEx As New ErrControl(ex)
 				oEx.FormErCon()

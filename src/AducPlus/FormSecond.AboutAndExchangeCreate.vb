@@ -236,7 +236,7 @@ Partial Public Class FormSecond
         myComboBox2.Name = LabelStrings.LabelText028
 
         '3 Process application
-        Dim msel As AddExchange
+        Dim firstServer As AddExchange
         Dim tmpMailBox As AddExchange
 
         '   ComboBox1
@@ -247,11 +247,11 @@ Partial Public Class FormSecond
         myComboBox1.DisplayMember = ResourceStrings.ResourceString03
 
         '   ComboBox2
-        msel = myComboBox1.Items(0)
+        firstServer = myComboBox1.Items(0)
         ' Only stores whose ServerName matches the first listed server are offered. Items(0) above
         ' throws if arrMailServers is empty.
         For Each tmpMailBox In InheritedItem.AddDomain.arrMailboxStores
-            If tmpMailBox.ServerName = msel.ServerName Then myComboBox2.Items.Add(tmpMailBox)
+            If tmpMailBox.ServerName = firstServer.ServerName Then myComboBox2.Items.Add(tmpMailBox)
         Next
 
         ' myComboBox2 is filled with the AddExchange objects directly, not bound, so DisplayMember

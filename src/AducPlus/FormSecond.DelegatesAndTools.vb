@@ -57,8 +57,8 @@ Partial Public Class FormSecond
             ' and output box.
             tmpFormGetActionBulk.WriteArrayToBox(Me.FormBulk.myInfo.IsTestRun, Me.FormBulk.myInfo.OutPutBox)
 
-            Dim tmpGains As New Finish
-            tmpGains.DoImmediateAdjust()
+            Dim tmpFinish As New Finish
+            tmpFinish.DoImmediateAdjust()
 
             ' A value outside the bar's range throws into the Catch below. That skips the counter
             ' on the next line, and the run may then never reach DoEndRun.
@@ -213,8 +213,8 @@ Partial Public Class FormSecond
             ' bar.
             myProgressBar1.Visible = False
             myProgressBar1.Value = 0
-            Dim tmpGains As New Finish
-            tmpGains.DoFinish()
+            Dim tmpFinish As New Finish
+            tmpFinish.DoFinish()
         Catch Ex As Exception
             Dim tmpErrControl As New ErrControl(Ex)
             tmpErrControl.FormErCon()

@@ -441,12 +441,12 @@ Namespace AducPlus
 
             ' Stays empty when FormType is neither the clear nor the delete type; the action
             ' button then has no caption and the dialog title is left unchanged.
-            Dim senButTex As String = String.Empty
+            Dim actionButtonText As String = String.Empty
             If FormType.TypeIsEventViewerAndClear Then
-                senButTex = InterfaceStrings2.strFrInterfaceClear
+                actionButtonText = InterfaceStrings2.strFrInterfaceClear
                 Text = InterfaceStrings2.strFrInterfaceSpaceClearEventViewer
             ElseIf FormType.TypeIsEventViewerAndDelete Then
-                senButTex = InterfaceStrings2.strFrInterfaceDelete
+                actionButtonText = InterfaceStrings2.strFrInterfaceDelete
                 Text = InterfaceStrings2.strFrInterfaceSpaceDeleteEventViewer
             End If
 
@@ -457,7 +457,7 @@ Namespace AducPlus
 
             myButton1.ControlBuilder.SetControl(New Point(307, 26), New Size(74, 23), AnchorLayouts.AnchorTopRight, InterfaceStrings2.strFrInterfaceFind)
 
-            myButton3.ControlBuilder.SetControl(New Point(210, 112), New Size(74, 23), AnchorLayouts.AnchorBottomRight, senButTex)
+            myButton3.ControlBuilder.SetControl(New Point(210, 112), New Size(74, 23), AnchorLayouts.AnchorBottomRight, actionButtonText)
 
             myButton4.ControlBuilder.SetControl(New Point(290, 112), New Size(74, 23), AnchorLayouts.AnchorBottomRight, InterfaceStrings2.strFrInterfaceCancel)
 
