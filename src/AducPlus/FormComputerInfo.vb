@@ -100,7 +100,7 @@ Namespace AducPlus
 							' Header is the upper-cased class text plus the property text, e.g.
 							' "PROCESSOR Name".
 							ownerForm.myDataGridView1.Columns.Add(New myDataGridViewColumn(Node.PropData,
-								CStr(RootNode.Text.ToUpper(Globalization.CultureInfo.CurrentCulture) & " " & Node.Text), True))
+								RootNode.Text.ToUpper(Globalization.CultureInfo.CurrentCulture) & " " & Node.Text, True))
 						End If
 					Next
 				Next

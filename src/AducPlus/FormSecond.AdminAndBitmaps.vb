@@ -190,10 +190,9 @@ Partial Public Class FormSecond
         Me.ClientSize = New Size(400, 186)
         Me.MinimumSize = New Size(400, 186)
         Me.Text = InterfaceStrings2.strFrInterfaceImportaSIDfromatrustedDomain(InheritedItem.Text)
-        Dim strupdatething As String = InterfaceStrings2.strFrInterfaceSourceObject
 
         'group1
-        myGroupBox1.FScs.SetControl(New Point(0, 48), New Size(400, 70), AnchorLayouts.AnchorTopLeftRight, strupdatething, FontStyle.Bold)
+        myGroupBox1.FScs.SetControl(New Point(0, 48), New Size(400, 70), AnchorLayouts.AnchorTopLeftRight, InterfaceStrings2.strFrInterfaceSourceObject, FontStyle.Bold)
         myTextbox1.Builder.SetControl(New Point(12, 27), New Size(284, 20), AnchorLayouts.AnchorTopLeftRight)
         myButton1.ControlBuilder.SetControl(New Point(307, 26), New Size(74, 23), AnchorLayouts.AnchorTopRight, InterfaceStrings2.strFrInterfaceFind)
         ' OK, Cancel and Apply are 74 wide at x = 147, 227 and 307, leaving 6-pixel gaps. Apply
