@@ -2,8 +2,6 @@ Option Strict On
 Option Explicit On
 Option Infer Off
 
-Imports ourUtilities
-
 Namespace AducPlus
 ''' <summary>
 ''' Builds a tree of profile permission items from the flat Prohibits list and shows each item's
