@@ -362,8 +362,7 @@ Public Class ADSidHistory
     End Function
     Private Function FromSIDHNaming(ByVal sSid As String) As myListViewItem
         Dim myNaming As New Naming(sSid)
-        Dim ret As myListViewItem = myNaming.ReturnItem
-        Return ret
+        Return myNaming.ReturnItem
     End Function
 
     Private Sub AlreadyAddedSIDH(ByVal SourceItem As myListViewItem)

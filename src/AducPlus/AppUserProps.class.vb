@@ -42,8 +42,7 @@ Public Class AppUserProps
         Get
             ' This is built on every call from MustHaveHelper.User. DomainNamePlusSamAccountName
             ' instead uses the SamAccountName read from Active Directory.
-            Dim str As String = Localization.Helpers.MustHaveHelper.UserDomainName & Localization.Separators.strSlash & Localization.Helpers.MustHaveHelper.User
-            Return str
+            Return Localization.Helpers.MustHaveHelper.UserDomainName & Localization.Separators.strSlash & Localization.Helpers.MustHaveHelper.User
         End Get
     End Property
 

@@ -338,23 +338,21 @@ Public Class BulkItem
     End Sub
 
     Private Function IsEmptyValue(ByVal value As String, ByVal identifier As String) As Boolean
-        Const ce As Boolean = True
         If Not value = String.Empty Then Return False
         WriteMessage(Localization.InterfaceStrings.strFrInterfaceOnrowisempty(mRow.Index.ToString, identifier), True)
         mRow.SetCellColor(identifier)
-        Return ce
+        Return True
     End Function
 
     ''' <summary>
     ''' Reports when the modify target was not found, which stops all further tests for the row.
     ''' </summary>
     Private Function ItemNotFound() As Boolean
-        Const ce As Boolean = True
         If mItem IsNot Nothing Then Return False
         WriteMessage(Localization.InterfaceStrings.strFrInterfaceOnrowdoesnotexistasainpath(mRow.Index.ToString, _
         Localization.LocalizedStrings.strFrAdName, mInfo.ObjCategory, mInfo.Root), True)
         mRow.SetCellColor(Localization.LocalizedStrings.strFrAdName)
-        Return ce
+        Return True
     End Function
 #Region "checknames"
     ''' <summary>
@@ -507,21 +505,19 @@ Public Class BulkItem
     End Sub
 
     Private Function PasswordIsEmpty() As Boolean
-        Const ce As Boolean = True
         If Not mItem.GetValue(Localization.LocalizedStrings.strFrPassword) = String.Empty Then Return False
         WriteMessage(Localization.InterfaceStrings.strFrInterfaceOnrowyoumustenteraPassword(mRow.Index.ToString), True)
         mRow.SetCellColor(Localization.LocalizedStrings.strFrPassword)
-        Return ce
+        Return True
     End Function
 
     Private Function PasswordIsTooShort() As Boolean
-        Const ce As Boolean = True
         ' The test is strictly less than, so a password exactly the minimum length passes. With a
         ' minimum of 7, six characters are reported.
         If mItem.GetValue(Localization.LocalizedStrings.strFrPassword).Length < mInfo.AddDomain.MinPwLength Then
             WriteMessage(Localization.InterfaceStrings.strFrInterfaceOnrowthePasswordlengthissmallerthantheminimalpasswordlengthofrequiredwithindomain(mRow.Index.ToString, mInfo.AddDomain.MinPwLength.ToString, mInfo.AddDomain.DnsDomain), True)
             mRow.SetCellColor(Localization.LocalizedStrings.strFrPassword)
-            Return ce
+            Return True
         End If
         Return False
     End Function
@@ -801,7 +797,6 @@ Public Class BulkItem
     End Function
 
     Private Function IsRestricted() As Boolean
-        Const ce As Boolean = True
         ' A restricted entry is reported and processing stops before any test or change.
         If mItem Is Nothing Then Return False
         Dim cls As New AppIsRestricted(mItem.AdsPath)
@@ -809,7 +804,7 @@ Public Class BulkItem
             WriteMessage(Localization.InterfaceStrings.strFrInterfaceOnrowcannotbeadjustedduetoaccessrestrictionswhichhavebeensetbyprofile(mRow.Index.ToString, Localization.LocalizedStrings.strFrAdName, _
             mItem.Text, Localization.Helpers.AppHelper.AppUser.ProfileGroup.ProfileName), True)
             mRow.SetCellColor(Localization.LocalizedStrings.strFrAdName)
-            Return ce
+            Return True
         End If
         Return False
     End Function

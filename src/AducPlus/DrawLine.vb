@@ -108,15 +108,13 @@ Public Class DrawLine
 
     Public ReadOnly Property StartPoint() As Point
         Get
-            Dim a As Point = New Point(LocX1, LocY1)
-            Return a
+            Return New Point(LocX1, LocY1)
         End Get
     End Property
 
     Public ReadOnly Property EndPoint() As Point
         Get
-            Dim a As Point = New Point(LocX2, LocY2)
-            Return a
+            Return New Point(LocX2, LocY2)
         End Get
     End Property
 

@@ -150,8 +150,7 @@ Public Class FilterAdData
 		Get
 			' Every read of TrueLastLogon or LastLogonServer queries the servers again, so reading
 			' both costs two rounds.
-			Dim cs As New LastLogonData(LastLogons, Domain, LocalizedStrings.strFrLastLogon, ArrServers)
-			Return cs
+			Return New LastLogonData(LastLogons, Domain, LocalizedStrings.strFrLastLogon, ArrServers)
 		End Get
 	End Property
 	'To get lastlogon array list
@@ -186,8 +185,7 @@ Public Class FilterAdData
 	Private ReadOnly Property LastLogonTimeStampData() As LastLogonData
 		Get
 			' Every read queries the servers again, as for last logon.
-			Dim cs As New LastLogonData(LastLogonTimeStamps, Domain, LocalizedStrings.strFrLastLogonTimeStamp, ArrServers)
-			Return cs
+			Return New LastLogonData(LastLogonTimeStamps, Domain, LocalizedStrings.strFrLastLogonTimeStamp, ArrServers)
 		End Get
 	End Property
 	'To get logontimestamp array list
@@ -221,8 +219,7 @@ Public Class FilterAdData
 	Private ReadOnly Property LastLogonBothData() As LastLogonData
 		Get
 			' The combined list holds both kinds of value, under the both-logons identifier.
-			Dim cs As New LastLogonData(LastLogonBoth, Domain, LocalizedStrings.strFrBothLogons, ArrServers)
-			Return cs
+			Return New LastLogonData(LastLogonBoth, Domain, LocalizedStrings.strFrBothLogons, ArrServers)
 		End Get
 	End Property
 	'To get both logon array list

@@ -535,8 +535,7 @@ Namespace AducPlus
             ' For a PropName "A" & sep & "B" & sep & "C", where sep is Separators.iyw, the key
             ' name is "B" and the key path is ObjectStateFlags.hgo & sep & "B".
             Dim keyName As String = strArr(strArr.Length - 2)
-            Dim keyPath As String = ObjectStateFlags.hgo & Separators.iyw & keyName
-            Return keyPath
+            Return ObjectStateFlags.hgo & Separators.iyw & keyName
         End Function
         '*** MM
         Private Sub EnableRegistryRemove()
