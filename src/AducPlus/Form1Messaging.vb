@@ -34,7 +34,7 @@ Public Class Form1Messaging
     Private Sub WriteText(ByVal strText As String)
         ' Refresh repaints at once, so each line shows even while the UI thread is still busy with
         ' startup.
-        mainForm.RichTextBox1.AppendText(CStr(strText & Environment.NewLine))
+        mainForm.RichTextBox1.AppendText(strText & Environment.NewLine)
         mainForm.RichTextBox1.Refresh()
     End Sub
     ''' <summary>

@@ -818,13 +818,13 @@ Namespace AducPlus
                 ' non-empty value.
                 Dim aValue As String = String.Empty
                 If sForm.myTextbox1.Text <> String.Empty Then
-                    aValue = CStr(sForm.myTextbox1.Text & Separators.izc)
+                    aValue = sForm.myTextbox1.Text & Separators.izc
                 End If
                 If sForm.myTextbox2.Text <> String.Empty Then
                     If aValue <> String.Empty Then
-                        aValue = CStr(aValue & sForm.myTextbox2.Text)
+                        aValue = aValue & sForm.myTextbox2.Text
                     Else
-                        aValue = CStr(Separators.izc & sForm.myTextbox2.Text)
+                        aValue = Separators.izc & sForm.myTextbox2.Text
                     End If
                 End If
                 DoUpdateExchangeProp(myInfo, LocalizedStrings.strFrExchangeInternetLocatorService, aValue)
