@@ -295,7 +295,7 @@ Public Class AllThreads
 
     Public Sub KillThread(ByVal sBoolAbort As Boolean)
         Try
-            ' This is set before anything else so doic drops every later callback, even when no
+            ' This is set before anything else so InvokeUI drops every later callback, even when no
             ' abort follows or the abort fails.
             Me.BoolIsInterrupted = True
             If Not Me.Form.myTimer1 Is Nothing Then
@@ -326,21 +326,21 @@ Public Class AllThreads
         Dim a(0) As Object
         a(0) = sThreadItem
 
-        Me.doic(a)
+        Me.InvokeUI(a)
     End Sub
 
     Public Sub NotifyUIAdThreadItem(ByVal sThreadItem As AddAdThreadItem)
         Dim a(0) As Object
         a(0) = sThreadItem
 
-        Me.doic(a)
+        Me.InvokeUI(a)
     End Sub
 
     Public Sub NotifyUIarrItems(ByVal sArrItems As ArrayList)
         Dim a(0) As Object
         a(0) = sArrItems
 
-        Me.doic(a)
+        Me.InvokeUI(a)
     End Sub
 
     Public Sub NotifyUIDefault(ByVal sIntValue As Integer, ByVal slItem As myListViewItem)
@@ -348,7 +348,7 @@ Public Class AllThreads
         a(0) = sIntValue
         a(1) = slItem
 
-        Me.doic(a)
+        Me.InvokeUI(a)
     End Sub
 
 
@@ -357,7 +357,7 @@ Public Class AllThreads
         a(0) = sIntValue
         a(1) = sAddHomePath
 
-        Me.doic(a)
+        Me.InvokeUI(a)
     End Sub
 
     Public Sub NotifyUIAcl(ByVal sIntPercentComplete As Integer, ByVal sIntDirCount As Integer, ByVal sNode As myTreeNode)
@@ -366,17 +366,17 @@ Public Class AllThreads
         a(1) = sIntDirCount
         a(2) = sNode
 
-        Me.doic(a)
+        Me.InvokeUI(a)
     End Sub
 
     Public Sub NotifyUIListviewItem(ByVal slItem As myListViewItem)
         Dim a(0) As Object
         a(0) = slItem
 
-        Me.doic(a)
+        Me.InvokeUI(a)
     End Sub
 
-    Private Sub doic(ByVal a() As Object)
+    Private Sub InvokeUI(ByVal a() As Object)
         Try
             ' Once KillThread has run, results are discarded here instead of being shown.
             If Me.BoolIsInterrupted = True Then Exit Sub

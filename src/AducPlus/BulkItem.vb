@@ -738,14 +738,14 @@ Public Class BulkItem
     ''' same as an empty cell, so callers use HasColumn where the two must differ.
     ''' </summary>
     Private Function GetCellValue(ByVal identifier As String) As String
-        Dim ce As String = String.Empty
+        Dim cellValue As String = String.Empty
         For Each cell As myDataGridViewTextBoxCell In mRow.Cells
             If cell.PropData.Identifier = identifier Then
-                ce = cell.Value.ToString
+                cellValue = cell.Value.ToString
                 Exit For
             End If
         Next
-        Return ce
+        Return cellValue
     End Function
 
     ''' <summary>

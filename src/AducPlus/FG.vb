@@ -1,11 +1,11 @@
 Namespace AducPlus
 Partial Module FG
-    Friend ReadOnly Property CheckUpdateMainForm As XML
+    Friend ReadOnly Property CheckUpdateXml As XML
         Get
             Return Localization.Helpers.XmlHelperIci
         End Get
     End Property
-    Friend ReadOnly Property RootDomain As App
+    Friend ReadOnly Property AppHelper As App
         Get
             Return Localization.Helpers.AppHelper
         End Get

@@ -139,7 +139,7 @@ Namespace AducPlus
                 ComBox.BindingContext = New BindingContext
                 ' Group types depend on the current root domain, so this list is rebuilt each time
                 ' the dialog loads.
-                ComBox.DataSource = Arrs.ArrGroupTypes(FG.RootDomain.CurrentRoot)
+                ComBox.DataSource = Arrs.ArrGroupTypes(FG.AppHelper.CurrentRoot)
                 ComboboxOnly()
                 Return True
             End If

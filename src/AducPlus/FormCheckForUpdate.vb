@@ -39,7 +39,7 @@ Namespace AducPlus
         Private Sub SetRoot()
             Dim ChNode As myTreeNode
 
-            For Each ChNode In FG.CheckUpdateMainForm.CheckUpdateTview.Nodes
+            For Each ChNode In FG.CheckUpdateXml.CheckUpdateTview.Nodes
                 ' Case-insensitive match on the product name. The first match wins. With no match
                 ' m_tRoot stays Nothing.
                 If ChNode.Text.ToLower(CultureInfo.CurrentCulture) = tProduct.ProductName.ToLower(CultureInfo.CurrentCulture) Then
@@ -87,8 +87,8 @@ Namespace AducPlus
 
         Private Function FromClass() As Boolean
             ' Continue only when both calls return True.
-            If Not FG.CheckUpdateMainForm(False) Then Exit Function
-            If Not FG.CheckUpdateMainForm.IsNoCheckUpdateNodes(False) Then Exit Function
+            If Not FG.CheckUpdateXml(False) Then Exit Function
+            If Not FG.CheckUpdateXml.IsNoCheckUpdateNodes(False) Then Exit Function
 
             Return True
         End Function

@@ -230,7 +230,7 @@ Public Class PropsFromThread
 
             ' Conn is rebound for each run. A new ThreadNumber is drawn here and stamped on the
             ' list view by Listview().
-            con()
+            ResetRunState()
             Load()
             Listview()
             FormListView()
@@ -243,7 +243,7 @@ Public Class PropsFromThread
         End Try
     End Sub
 
-    Private Sub con()
+    Private Sub ResetRunState()
         Conn = Nothing
         ThreadNumber = -100
     End Sub
@@ -558,7 +558,7 @@ Public Class PropsFromMenu
 
     Public Sub DoAll()
         Try
-            con()
+            ResetRunState()
             Load()
             Listview()
             ListTolv()
@@ -572,7 +572,7 @@ Public Class PropsFromMenu
         End Try
     End Sub
 
-    Private Sub con()
+    Private Sub ResetRunState()
         ThreadNumber = -100
         arrMyListViewItem = New ArrayList
     End Sub
