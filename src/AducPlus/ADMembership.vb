@@ -391,7 +391,7 @@ Public Class ADMembership
         If blnIsPrimaryGroup(MyItem, myCon) Then Exit Sub
 
         If myWorkingSet.IsTestRun Then Exit Sub
-        If rem_er(LocalizedStrings.strFrAdMembers, myWorkingSet.Conn, MyItem, myCon) Then
+        If remover(LocalizedStrings.strFrAdMembers, myWorkingSet.Conn, MyItem, myCon) Then
             JustPurpose(myCon.AdsPath, myCon, LocalizedStrings.strFrAdMemberOf, myWorkingSet.IsFromRollback)
         End If
     End Sub
@@ -414,7 +414,7 @@ Public Class ADMembership
         If myWorkingSet.ArrRemoved.Count = 0 Then Exit Sub
         Dim myCon As myListViewItem
         For Each myCon In myWorkingSet.ArrRemoved
-            rem_er(myCon)
+            remover(myCon)
         Next
     End Sub
     ''' <summary>
@@ -444,7 +444,7 @@ Public Class ADMembership
             DoCloseEntry(dirUser)
         End Try
     End Function
-    Private Function rem_er(ByVal myCon As myListViewItem) As Boolean
+    Private Function remover(ByVal myCon As myListViewItem) As Boolean
         Dim dirUser As DirectoryServices.DirectoryEntry = Nothing
         Try
             If blnIsRestricted(MyItem, StringTableOne.Text34) Then Exit Function
@@ -452,9 +452,9 @@ Public Class ADMembership
             If Not myCon.IsGroup Then Exit Function
             If myWorkingSet.IsTestRun Then Exit Function
             dirUser = New DirectoryServices.DirectoryEntry(myCon.AdsPath.Replace(StringResources2.Value006, StringResources2.Value005), Nothing, Nothing, DirectoryServices.AuthenticationTypes.Secure)
-            If rem_er(LocalizedStrings.strFrAdMembers, dirUser, myCon, MyItem) Then
+            If remover(LocalizedStrings.strFrAdMembers, dirUser, myCon, MyItem) Then
                 JustPurpose(myCon.AdsPath, myCon, LocalizedStrings.strFrAdMembers, myWorkingSet.IsFromRollback)
-                rem_er = True
+                remover = True
             End If
         Catch ex As Exception
             Dim errControl As New ErrControl(ex)
@@ -503,10 +503,10 @@ Public Class ADMembership
     Private Sub JustRemovedBehalf(ByVal myCon As myListViewItem)
         If blnIsRestricted(myCon, StringTableOne.Text34) Then Exit Sub
         If myWorkingSet.IsTestRun Then Exit Sub
-        rem_er(myWorkingSet.Identifier, myWorkingSet.Conn, MyItem, myCon)
+        remover(myWorkingSet.Identifier, myWorkingSet.Conn, MyItem, myCon)
     End Sub
     ''' <summary>
-    ''' Uses the same path substitution as the inline connections in adder and rem_er. The caller
+    ''' Uses the same path substitution as the inline connections in adder and remover. The caller
     ''' owns the returned entry and has to close it.
     ''' </summary>
     Private Function GetDirConn(ByVal myCon As myListViewItem) As DirectoryServices.DirectoryEntry
@@ -603,7 +603,7 @@ Public Class ADMembership
             End If
         Next
     End Function
-    Private Function rem_er(ByVal strAdP As String, _
+    Private Function remover(ByVal strAdP As String, _
     ByVal dirMail As DirectoryServices.DirectoryEntry, _
     ByVal MyItem As myListViewItem, _
     ByVal myCon As myListViewItem) As Boolean
