@@ -43,12 +43,12 @@ Public Class ADResult
         End Sub
 
     End Structure
-    Private ait As Info
+    Private myInfo As Info
     Public Sub New(ByVal strAdsPath As String, Optional ByVal sBoolKeepConnOpen As Boolean = False)
-        ait = New Info(strAdsPath, sBoolKeepConnOpen)
+        myInfo = New Info(strAdsPath, sBoolKeepConnOpen)
     End Sub
     Public Sub New(ByVal sConn As DirectoryEntry, Optional ByVal sBoolKeepConnOpen As Boolean = False)
-        ait = New Info(sConn, sBoolKeepConnOpen)
+        myInfo = New Info(sConn, sBoolKeepConnOpen)
     End Sub
 
 
@@ -62,17 +62,17 @@ Public Class ADResult
         Try
             ' With IsKeepConnOpen set, each call adds another name here, so later searches also
             ' load the names of earlier calls.
-            ait.Searcher.PropertiesToLoad.Add(New AddProp(strIdentifier).PropName)
-            ait.Result = ait.Searcher.FindOne()
-            If ait.Result IsNot Nothing Then
+            myInfo.Searcher.PropertiesToLoad.Add(New AddProp(strIdentifier).PropName)
+            myInfo.Result = myInfo.Searcher.FindOne()
+            If myInfo.Result IsNot Nothing Then
                 ' For a multi-valued attribute only the last value is kept.
-                For Each x In ait.Result.Properties(New AddProp(strIdentifier).PropName)
+                For Each x In myInfo.Result.Properties(New AddProp(strIdentifier).PropName)
                     CreateDate = Helpers.ConversionsHelper.ConvertToDateTime(CLng(x))
                 Next
             End If
         Catch ex As Exception
             Dim e As New ErrControl(ex) : e.FormErCon()
-        Finally : CloseConnFromInfo(ait)
+        Finally : CloseConnFromInfo(myInfo)
         End Try
         Return CreateDate
     End Function
@@ -82,32 +82,32 @@ Public Class ADResult
     Public Function RetInt64ToString(ByVal strIdentifier As String) As String
         Dim CreateDate As String = String.Empty
         Try
-            ait.Searcher.PropertiesToLoad.Add(New AddProp(strIdentifier).PropName)
-            ait.Result = ait.Searcher.FindOne()
-            If ait.Result IsNot Nothing Then
-                For Each x In ait.Result.Properties(New AddProp(strIdentifier).PropName)
+            myInfo.Searcher.PropertiesToLoad.Add(New AddProp(strIdentifier).PropName)
+            myInfo.Result = myInfo.Searcher.FindOne()
+            If myInfo.Result IsNot Nothing Then
+                For Each x In myInfo.Result.Properties(New AddProp(strIdentifier).PropName)
                     CreateDate = x.ToString
                 Next
             End If
         Catch ex As Exception
             Dim e As New ErrControl(ex) : e.FormErCon()
-        Finally : CloseConnFromInfo(ait)
+        Finally : CloseConnFromInfo(myInfo)
         End Try
         Return CreateDate
     End Function
     Public Function GetLargeInteger(ByVal strIdentifier As String) As Int64
         Dim CreateDate As Int64 = 0
         Try
-            ait.Searcher.PropertiesToLoad.Add(New AddProp(strIdentifier).PropName)
-            ait.Result = ait.Searcher.FindOne()
-            If ait.Result IsNot Nothing Then
-                For Each x In ait.Result.Properties(New AddProp(strIdentifier).PropName)
+            myInfo.Searcher.PropertiesToLoad.Add(New AddProp(strIdentifier).PropName)
+            myInfo.Result = myInfo.Searcher.FindOne()
+            If myInfo.Result IsNot Nothing Then
+                For Each x In myInfo.Result.Properties(New AddProp(strIdentifier).PropName)
                     CreateDate = Conversions.ObjToInt64(x)
                 Next
             End If
         Catch ex As Exception
             Dim e As New ErrControl(ex) : e.FormErCon()
-        Finally : CloseConnFromInfo(ait)
+        Finally : CloseConnFromInfo(myInfo)
         End Try
         Return CreateDate
     End Function
@@ -116,17 +116,17 @@ Public Class ADResult
         Dim retValue As String = String.Empty
         Dim StrValue As System.Object
         Try
-            ait.Searcher.PropertiesToLoad.Add(New AddProp(strIdentifier).PropName)
-            ait.Result = ait.Searcher.FindOne()
-            If ait.Result IsNot Nothing Then
-                For Each StrValue In ait.Result.Properties(New AddProp(strIdentifier).PropName)
+            myInfo.Searcher.PropertiesToLoad.Add(New AddProp(strIdentifier).PropName)
+            myInfo.Result = myInfo.Searcher.FindOne()
+            If myInfo.Result IsNot Nothing Then
+                For Each StrValue In myInfo.Result.Properties(New AddProp(strIdentifier).PropName)
                     retValue = StrValue.ToString()
                 Next
             End If
         Catch ex As Exception
             Dim e As New ErrControl(ex) : e.FormErCon()
         Finally
-            CloseConnFromInfo(ait)
+            CloseConnFromInfo(myInfo)
         End Try
         Return retValue
     End Function
@@ -134,10 +134,10 @@ Public Class ADResult
         Dim retValue As String = String.Empty
         Dim StrValue As System.Object
         Try
-            ait.Searcher.PropertiesToLoad.Add(New AddProp(strIdentifier).PropName)
-            ait.Result = ait.Searcher.FindOne()
-            If ait.Result IsNot Nothing Then
-                For Each StrValue In ait.Result.Properties(New AddProp(strIdentifier).PropName)
+            myInfo.Searcher.PropertiesToLoad.Add(New AddProp(strIdentifier).PropName)
+            myInfo.Result = myInfo.Searcher.FindOne()
+            If myInfo.Result IsNot Nothing Then
+                For Each StrValue In myInfo.Result.Properties(New AddProp(strIdentifier).PropName)
                     ' Each value must be a Byte array. Any other type makes CType throw, and the
                     ' error is reported here.
                     retValue = Helpers.ConversionsHelper.ConvertGuidToOctectString(CType(StrValue, Byte()))
@@ -146,7 +146,7 @@ Public Class ADResult
         Catch ex As Exception
             Dim e As New ErrControl(ex) : e.FormErCon()
         Finally
-            CloseConnFromInfo(ait)
+            CloseConnFromInfo(myInfo)
         End Try
         Return retValue
     End Function
@@ -157,10 +157,10 @@ Public Class ADResult
     Public Function CheckExists() As Boolean
         Dim RetM As Boolean
         Try
-            ait.Result = ait.Searcher.FindOne()
-            If Not (ait.Result Is Nothing) Then RetM = True
+            myInfo.Result = myInfo.Searcher.FindOne()
+            If Not (myInfo.Result Is Nothing) Then RetM = True
         Catch ex As Exception
-        Finally : CloseConnFromInfo(ait)
+        Finally : CloseConnFromInfo(myInfo)
         End Try
         Return RetM
     End Function
@@ -204,8 +204,8 @@ Public Class ADResult
     ''' </summary>
     Public Sub DoCloseConn()
         Try
-            If ait.Conn IsNot Nothing Then ait.Conn.Close()
-            If ait.Conn IsNot Nothing Then ait.Conn.Dispose()
+            If myInfo.Conn IsNot Nothing Then myInfo.Conn.Close()
+            If myInfo.Conn IsNot Nothing Then myInfo.Conn.Dispose()
         Catch ex As Exception
             Dim e As New ErrControl(ex) : e.FormErCon()
         End Try

@@ -5,13 +5,13 @@ Imports Localization
 Namespace AducPlus
 ''' <summary>
 ''' Looks up one deleted object by the name taken from its AdsPath and shows or returns its
-''' attributes; every public method runs one search through M_s_Ed_Info and closes it in Finally.
+''' attributes; every public method runs one search through myInfo and closes it in Finally.
 ''' </summary>
 Public Class ADTombStone
-    Private M_s_Ed_Info As Info
+    Private myInfo As Info
     Public Sub New(ByVal strAdsPath As String, Optional ByVal sIsKeepConnOpen As Boolean = False)
-        M_s_Ed_Info = New Info(strAdsPath)
-        M_s_Ed_Info.IsKeepConnOpen = sIsKeepConnOpen
+        myInfo = New Info(strAdsPath)
+        myInfo.IsKeepConnOpen = sIsKeepConnOpen
     End Sub
 
     ''' <summary>
@@ -107,91 +107,91 @@ Public Class ADTombStone
 
 
     Public Sub AddAttrs(ByVal slItem As myListViewItem, ByVal sListView As myListView)
-        With M_s_Ed_Info
+        With myInfo
             Try
                 .lItem = slItem
                 .lView = sListView
 
                 .PropsRetrievalStart = sListView.PropsRetrievalStart
 
-                .PropsToLoad = GetColumns(M_s_Ed_Info)
-                .Result = GetSearcher(M_s_Ed_Info).FindOne
+                .PropsToLoad = GetColumns(myInfo)
+                .Result = GetSearcher(myInfo).FindOne
 
                 ' Return inside Try still runs the Finally, so DoClose runs on the not-found path
                 ' too and the list stays unchanged.
                 If (.Result Is Nothing) Then Return
 
-                AddItemProps(M_s_Ed_Info)
+                AddItemProps(myInfo)
             Catch ex As Exception
                 Dim ER As New ErrControl(ex) : ER.FormErCon()
             Finally
-                DoClose(M_s_Ed_Info)
+                DoClose(myInfo)
             End Try
         End With
     End Sub
     Public Sub AddItem(ByVal sListView As myListView)
-        With M_s_Ed_Info
+        With myInfo
             Try
                 .lView = sListView
 
                 .PropsRetrievalStart = sListView.PropsRetrievalStart
 
-                .PropsToLoad = GetColumns(M_s_Ed_Info)
-                .Result = GetSearcher(M_s_Ed_Info).FindOne
+                .PropsToLoad = GetColumns(myInfo)
+                .Result = GetSearcher(myInfo).FindOne
 
                 If (.Result Is Nothing) Then Return
 
                 .lItem = New myListViewItem(.Result, .ObjCategory)
-                AddItemProps(M_s_Ed_Info)
+                AddItemProps(myInfo)
 
                 sListView.Items.Add(.lItem)
             Catch ex As Exception
                 Dim ER As New ErrControl(ex) : ER.FormErCon()
             Finally
-                DoClose(M_s_Ed_Info)
+                DoClose(myInfo)
             End Try
         End With
     End Sub
     Public Function RetItem() As myListViewItem
-        With M_s_Ed_Info
+        With myInfo
             Try
                 ' PropsToLoad is not filled from columns here, so the item only gets sub-items for
                 ' identifiers already in the list.
-                .Result = GetSearcher(M_s_Ed_Info).FindOne
+                .Result = GetSearcher(myInfo).FindOne
 
                 ' Exit Try jumps past End Try, so when nothing is found the function returns
                 ' whatever lItem held before.
                 If (.Result Is Nothing) Then Exit Try
 
                 .lItem = New myListViewItem(.Result, .ObjCategory)
-                AddItemProps(M_s_Ed_Info)
+                AddItemProps(myInfo)
             Catch ex As Exception
                 Dim ER As New ErrControl(ex) : ER.FormErCon()
             Finally
-                DoClose(M_s_Ed_Info)
+                DoClose(myInfo)
             End Try
 
             Return .lItem
         End With
     End Function
     Public Function RetItem(ByVal sListView As myListView) As myListViewItem
-        With M_s_Ed_Info
+        With myInfo
             Try
                 .lView = sListView
 
                 .PropsRetrievalStart = sListView.PropsRetrievalStart
 
-                .PropsToLoad = GetColumns(M_s_Ed_Info)
-                .Result = GetSearcher(M_s_Ed_Info).FindOne
+                .PropsToLoad = GetColumns(myInfo)
+                .Result = GetSearcher(myInfo).FindOne
 
                 If (.Result Is Nothing) Then Exit Try
 
                 .lItem = New myListViewItem(.Result, .ObjCategory)
-                AddItemProps(M_s_Ed_Info)
+                AddItemProps(myInfo)
             Catch ex As Exception
                 Dim ER As New ErrControl(ex) : ER.FormErCon()
             Finally
-                DoClose(M_s_Ed_Info)
+                DoClose(myInfo)
             End Try
 
             Return .lItem
@@ -199,11 +199,11 @@ Public Class ADTombStone
     End Function
 
     Public Sub FillGridView(ByVal sDataGrid As myDataGridView, ByVal sPropsToLoad As ArrayList)
-        With M_s_Ed_Info
+        With myInfo
             Try
                 .Dgrid = sDataGrid
                 .PropsToLoad = sPropsToLoad
-                .Result = GetSearcher(M_s_Ed_Info).FindOne
+                .Result = GetSearcher(myInfo).FindOne
 
                 ' When nothing is found the grid is left as it was; rows are cleared only once a
                 ' result exists.
@@ -211,92 +211,92 @@ Public Class ADTombStone
 
                 sDataGrid.Rows.Clear()
                 sDataGrid.AdsPath = .AdsPath
-                AddRows(M_s_Ed_Info)
+                AddRows(myInfo)
             Catch ex As Exception
                 Dim ER As New ErrControl(ex) : ER.FormErCon()
             Finally
-                DoClose(M_s_Ed_Info)
+                DoClose(myInfo)
             End Try
         End With
     End Sub
 
     Public Function RetAttrToString(ByVal strIdentifier As String) As String
-        With M_s_Ed_Info
+        With myInfo
             Try
                 ' Each call appends to PropsToLoad, so the searcher requests every identifier
                 ' asked for so far.
                 .PropsToLoad.Add(New AddProp(strIdentifier))
-                .Result = GetSearcher(M_s_Ed_Info).FindOne
+                .Result = GetSearcher(myInfo).FindOne
 
                 If (.Result Is Nothing) Then Exit Try
 
                 .PropData = New AddProp(strIdentifier)
                 .IsOriginalValue = False
-                .Value = RetAttrToString(M_s_Ed_Info)
+                .Value = RetAttrToString(myInfo)
             Catch ex As Exception
                 Dim ER As New ErrControl(ex) : ER.FormErCon()
             Finally
-                DoClose(M_s_Ed_Info)
+                DoClose(myInfo)
             End Try
 
             Return .Value
         End With
     End Function
     Public Function RetAttrToString(ByVal strIdentifier As String, ByVal sBoolOriginalValue As Boolean) As String
-        With M_s_Ed_Info
+        With myInfo
             Try
                 .PropsToLoad.Add(New AddProp(strIdentifier))
-                .Result = GetSearcher(M_s_Ed_Info).FindOne
+                .Result = GetSearcher(myInfo).FindOne
 
                 If (.Result Is Nothing) Then Exit Try
 
                 .PropData = New AddProp(strIdentifier)
                 .IsOriginalValue = sBoolOriginalValue
-                .Value = RetAttrToString(M_s_Ed_Info)
+                .Value = RetAttrToString(myInfo)
             Catch ex As Exception
                 Dim ER As New ErrControl(ex) : ER.FormErCon()
             Finally
-                DoClose(M_s_Ed_Info)
+                DoClose(myInfo)
             End Try
 
             Return .Value
         End With
     End Function
     Public Function RetAttrToString(ByVal sData As AddProp) As String
-        With M_s_Ed_Info
+        With myInfo
             Try
                 .PropsToLoad.Add(sData)
-                .Result = GetSearcher(M_s_Ed_Info).FindOne
+                .Result = GetSearcher(myInfo).FindOne
 
                 If (.Result Is Nothing) Then Exit Try
 
                 .PropData = sData
                 .IsOriginalValue = False
-                .Value = RetAttrToString(M_s_Ed_Info)
+                .Value = RetAttrToString(myInfo)
             Catch ex As Exception
                 Dim ER As New ErrControl(ex) : ER.FormErCon()
             Finally
-                DoClose(M_s_Ed_Info)
+                DoClose(myInfo)
             End Try
 
             Return .Value
         End With
     End Function
     Public Function RetAttrToArray(ByVal strIdentifier As String, ByVal sBoolOriginalValue As Boolean) As ArrayList
-        With M_s_Ed_Info
+        With myInfo
             Try
                 .PropsToLoad.Add(New AddProp(strIdentifier))
-                .Result = GetSearcher(M_s_Ed_Info).FindOne
+                .Result = GetSearcher(myInfo).FindOne
 
                 If (.Result Is Nothing) Then Exit Try
 
                 .PropData = New AddProp(strIdentifier)
                 .IsOriginalValue = sBoolOriginalValue
-                .arrMultiValued = RetAttrToArray(M_s_Ed_Info)
+                .arrMultiValued = RetAttrToArray(myInfo)
             Catch ex As Exception
                 Dim ER As New ErrControl(ex) : ER.FormErCon()
             Finally
-                DoClose(M_s_Ed_Info)
+                DoClose(myInfo)
             End Try
 
             Return .arrMultiValued
@@ -304,7 +304,7 @@ Public Class ADTombStone
     End Function
 
     Public Sub DoCloseConn()
-        With M_s_Ed_Info
+        With myInfo
             Try
                 If Not .Conn Is Nothing Then .Conn.Close()
                 If Not .Conn Is Nothing Then .Conn.Dispose()

@@ -7,7 +7,7 @@ Public Class DirectoryCreate
 
     ''' <summary>
     ''' WorkingSet is a value type, so each Shared method below receives its own copy. Changes made
-    ''' inside them never reach cez.
+    ''' inside them never reach myWorkingSet.
     ''' </summary>
     Private Structure WorkingSet
         Public ManagedItem As myListViewItem
@@ -23,9 +23,9 @@ Public Class DirectoryCreate
         End Sub
     End Structure
 
-    Private cez As WorkingSet
+    Private myWorkingSet As WorkingSet
     Public Sub New(ByVal sManagedItem As myListViewItem, Optional ByVal sIsToOutPutBox As Boolean = False)
-        cez = New WorkingSet(sManagedItem, sIsToOutPutBox)
+        myWorkingSet = New WorkingSet(sManagedItem, sIsToOutPutBox)
     End Sub
 
     Public Sub TestRun(ByVal sIdentifier As String, ByVal sOldHomeProfPath As String,
@@ -36,15 +36,15 @@ Public Class DirectoryCreate
 
         ' IsTestRun is set back to False once the simulation ends, so later CreateDir calls on this
         ' instance run for real.
-        cez.IsTestRun = True
-        cez.Row = sRow
+        myWorkingSet.IsTestRun = True
+        myWorkingSet.Row = sRow
         ' Row numbers in messages are 1-based, e.g. Index 0 is reported as row 1.
-        cez.IntRow = sRow.Index + 1
+        myWorkingSet.IntRow = sRow.Index + 1
         CreateDir(New AddDirData(sIdentifier, sOldHomeProfPath,
         sNewHomeProfPath, sHomeDrive,
         sIsCreateDir, sIsOwner, sIsProhibit, sAddRight,
-        sIsCreateShare, sShareName, cez.ManagedItem.AddDomain, sIsCopyData, sIsShowUI))
-        cez.IsTestRun = False
+        sIsCreateShare, sShareName, myWorkingSet.ManagedItem.AddDomain, sIsCopyData, sIsShowUI))
+        myWorkingSet.IsTestRun = False
     End Sub
 
     Public Sub CreateDir(ByVal sIdentifier As String, ByVal sOldHomeProfPath As String,
@@ -56,26 +56,26 @@ Public Class DirectoryCreate
         CreateDir(New AddDirData(sIdentifier, sOldHomeProfPath,
         sNewHomeProfPath, sHomeDrive,
         sIsCreateDir, sIsOwner, sIsProhibit, sAddRight,
-        sIsCreateShare, sShareName, cez.ManagedItem.AddDomain, sIsCopyData, sIsShowUI))
+        sIsCreateShare, sShareName, myWorkingSet.ManagedItem.AddDomain, sIsCopyData, sIsShowUI))
     End Sub
 
     Public Sub CreateDir(ByVal sDirData As AddDirData)
         If sDirData Is Nothing Then Exit Sub
 
-        ' DirData must be stored before CreateDir_FillCheck, which edits cez.DirData.
-        cez.DirData = sDirData
+        ' DirData must be stored before CreateDir_FillCheck, which edits myWorkingSet.DirData.
+        myWorkingSet.DirData = sDirData
         CreateDir_FillCheck()
-        CreateDir(cez)
+        CreateDir(myWorkingSet)
     End Sub
 
     Private Sub CreateDir_FillCheck()
         ' The placeholder match ignores case. When the placeholder is found, the whole path is
         ' lowercased as well as replaced with the SamAccountName.
-        If cez.DirData.NewDirPath.ToLower(Globalization.CultureInfo.CurrentCulture).Contains(Localization.PrimaryStrings2.PrimarySlot08) Then _
-            cez.DirData.NewDirPath = cez.DirData.NewDirPath.ToLower(Globalization.CultureInfo.CurrentCulture).Replace(Localization.PrimaryStrings2.PrimarySlot08, cez.ManagedItem.SamAccountName)
+        If myWorkingSet.DirData.NewDirPath.ToLower(Globalization.CultureInfo.CurrentCulture).Contains(Localization.PrimaryStrings2.PrimarySlot08) Then _
+            myWorkingSet.DirData.NewDirPath = myWorkingSet.DirData.NewDirPath.ToLower(Globalization.CultureInfo.CurrentCulture).Replace(Localization.PrimaryStrings2.PrimarySlot08, myWorkingSet.ManagedItem.SamAccountName)
 
-        If cez.DirData.OldDirPath.ToLower(Globalization.CultureInfo.CurrentCulture).Contains(Localization.PrimaryStrings2.PrimarySlot08) Then _
-            cez.DirData.OldDirPath = cez.DirData.OldDirPath.ToLower(Globalization.CultureInfo.CurrentCulture).Replace(Localization.PrimaryStrings2.PrimarySlot08, cez.ManagedItem.SamAccountName)
+        If myWorkingSet.DirData.OldDirPath.ToLower(Globalization.CultureInfo.CurrentCulture).Contains(Localization.PrimaryStrings2.PrimarySlot08) Then _
+            myWorkingSet.DirData.OldDirPath = myWorkingSet.DirData.OldDirPath.ToLower(Globalization.CultureInfo.CurrentCulture).Replace(Localization.PrimaryStrings2.PrimarySlot08, myWorkingSet.ManagedItem.SamAccountName)
     End Sub
 
     ''' <summary>
