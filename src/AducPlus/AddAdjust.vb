@@ -21,8 +21,8 @@ Public Class AddAdjust
     Private BoMov As Boolean
     Private BoEna As Boolean
     Private BoAtt As Boolean
-    Private BoCr8 As Boolean
-    Private IsDoe As Boolean
+    Private BoCre As Boolean
+    Private BoDon As Boolean
     Private BoAdd As Boolean
     Private BoPro As Boolean
     Private BoMem As Boolean
@@ -131,10 +131,10 @@ Public Class AddAdjust
     End Property
     Public Property IsDone() As Boolean
         Get
-            Return IsDoe
+            Return BoDon
         End Get
         Set(ByVal Value As Boolean)
-            IsDoe = Value
+            BoDon = Value
         End Set
     End Property
     Public Property IsRenamed() As Boolean
@@ -188,10 +188,10 @@ Public Class AddAdjust
     End Property
     Public Property IsCreated() As Boolean
         Get
-            Return BoCr8
+            Return BoCre
         End Get
         Set(ByVal Value As Boolean)
-            BoCr8 = Value
+            BoCre = Value
         End Set
     End Property
     Public Property IsProfile() As Boolean
