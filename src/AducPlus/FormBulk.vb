@@ -98,15 +98,15 @@ Public Class FormBulk
         Return strTemp
     End Function
     ''' <summary>
-    ''' This is the real or test run. DoEndSub must come before ThreadRun, because it empties
+    ''' This is the real or test run. DoResetRun must come before ThreadRun, because it empties
     ''' arrThreads, which RunThread then refills.
     ''' </summary>
     Private Sub LoadToGrid()
-        DoEndSub()
+        DoResetRun()
         DoStartRun()
-        Dim Doug As New ThreadRun(myInfo.Form)
-        Doug.DoThreads()
-        DoEndSun()
+        Dim runner As New ThreadRun(myInfo.Form)
+        runner.DoThreads()
+        DoLockTestRun()
         CommitBoxes()
         DoShowProgress()
     End Sub
@@ -114,7 +114,7 @@ Public Class FormBulk
     ''' Auto-filling and user-name conversion are forced on for the run whatever the check boxes
     ''' say. DoEndRun restores the flags from the check boxes.
     ''' </summary>
-    Private Sub DoEndSub()
+    Private Sub DoResetRun()
         intRowCount = myInfo.DataGridView.Rows.Count - 1
         intCounted = 0
         IsDisableAutoFilling = False
@@ -134,7 +134,7 @@ Public Class FormBulk
     ''' A test run locks the settings and turns myButton7 into Stop. Buttons dispatches on the
     ''' caption, so that same button then calls EndRun.
     ''' </summary>
-    Private Sub DoEndSun()
+    Private Sub DoLockTestRun()
         If Not myInfo.IsTestRun Then Exit Sub
         IsRemoveRow = False
         myInfo.Form.myGroupBox1.Enabled = False
@@ -147,8 +147,8 @@ Public Class FormBulk
         myInfo.Form.myButton7.Text = InterfaceStrings2.strFrInterfaceStop
     End Sub
     ''' <summary>
-    ''' A real run turns myButton1 into Stop. DoEndR or DoEndRu later gives it back its Modify or
-    ''' Import caption.
+    ''' A real run turns myButton1 into Stop. DoEndModifyRun or DoEndImportRun later gives it back
+    ''' its Modify or Import caption.
     ''' </summary>
     Private Sub CommitBoxes()
         If myInfo.IsTestRun Then Exit Sub
@@ -165,28 +165,28 @@ Public Class FormBulk
 #End Region
 #Region "Bulkload From Grid"
     Public Sub EndRun()
-        Dim Doug As New ThreadRun(myInfo.Form)
-        Doug.DoThreads()
+        Dim runner As New ThreadRun(myInfo.Form)
+        runner.DoThreads()
         DoEndRun()
     End Sub
     ''' <summary>
-    ''' CommitGrid must run first. DoEndSub set IsDisableAutoFilling and IsDisableUserNameConversion
+    ''' CommitGrid must run first. DoResetRun set IsDisableAutoFilling and IsDisableUserNameConversion
     ''' to False for the run, and they stay False until CommitGrid reads the check boxes again.
     ''' </summary>
     Public Sub DoEndRun()
         CommitGrid()
-        DoEndSu()
-        DoEndR()
-        DoEndRu()
-        DoCheckBoxes()
+        DoUnlockTestRun()
+        DoEndModifyRun()
+        DoEndImportRun()
+        DoHideProgress()
     End Sub
     Private Sub CommitGrid()
-        ' IsRemoveRow is restored here because DoEndSun clears it for a test run.
+        ' IsRemoveRow is restored here because DoLockTestRun clears it for a test run.
         IsRemoveRow = myInfo.Form.myCheckBox2.Checked
         IsDisableAutoFilling = myInfo.Form.myCheckBox5.Checked
         IsDisableUserNameConversion = myInfo.Form.myCheckBox6.Checked
     End Sub
-    Private Sub DoEndSu()
+    Private Sub DoUnlockTestRun()
         If Not myInfo.IsTestRun Then Exit Sub
         myInfo.Form.myGroupBox1.Enabled = True
         myInfo.Form.myGroupBox2.Enabled = True
@@ -201,10 +201,10 @@ Public Class FormBulk
         myInfo.OutPutBox.SetSelected(myInfo.OutPutBox.Items.Count - 1, True)
     End Sub
     ''' <summary>
-    ''' This finishes only a real run of a modify-all form. DoEndRu does the same for an import from
-    ''' a file.
+    ''' This finishes only a real run of a modify-all form. DoEndImportRun does the same for an
+    ''' import from a file.
     ''' </summary>
-    Private Sub DoEndR()
+    Private Sub DoEndModifyRun()
         If myInfo.IsTestRun Then Exit Sub
         If Not myInfo.FormType.IsBulkModifyAll Then Exit Sub
         myInfo.Form.myButton7.Enabled = True
@@ -213,7 +213,7 @@ Public Class FormBulk
         Dim Fin As New Finish()
         Fin.DoFinish()
     End Sub
-    Private Sub DoEndRu()
+    Private Sub DoEndImportRun()
         If myInfo.IsTestRun Then Exit Sub
         If Not myInfo.FormType.IsBulkImportFromFile Then Exit Sub
         myInfo.Form.myButton7.Enabled = True
@@ -222,7 +222,7 @@ Public Class FormBulk
         Dim Fin As New Finish()
         Fin.DoFinish()
     End Sub
-    Private Sub DoCheckBoxes()
+    Private Sub DoHideProgress()
         myInfo.Form.myProgressBar1.Value = 0
         myInfo.Form.myProgressBar1.Visible = False
         myInfo.Form.myProgressBar1.Refresh()
