@@ -8,8 +8,7 @@ Partial Module InterfaceStrings
             ' Dutch branch runs only when the flag is True, and every other case falls through to
             ' the English text. The flag is read on every Get, so a change of interface language
             ' shows up in the next message built.
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 ' Both languages share the kin() prefix, the two localized terms and the kji()
                 ' ending. Only the joining fragments differ, so the argument sits in the same
                 ' place in either text.
@@ -21,8 +20,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfacedoesnotexist(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 ' pis() and piu() close every "does not exist" text here, for an object, a folder
                 ' and a share. Editing either one changes all three messages.
                 Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.pis())
@@ -33,8 +31,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceLocalSharePath(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.ptl())
             End If
             Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.ptm())
@@ -43,8 +40,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfacefolderdoesnotexist(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 ' The folder and share messages differ only in the object-type term. lny()
                 ' separates that term from the name in both languages.
                 Return PopularObjectTypes.strFrPopularObjTypeFolder & CStr(StringTable.lny()) & strText1 & CStr(StringTable.pis())
@@ -55,8 +51,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfacesharedoesnotexist(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 Return PopularObjectTypes.strFrPopularObjTypeShare & CStr(StringTable.lny()) & strText1 & CStr(StringTable.pis())
             End If
             Return PopularObjectTypes.strFrPopularObjTypeShare & CStr(StringTable.lny()) & strText1 & CStr(StringTable.piu())
@@ -65,8 +60,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfacestrNamealreadyexists(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 ' strText1 opens the message. A Nothing value is joined by & as empty text, so the
                 ' message then starts with the fragment.
                 Return strText1 & CStr(StringTable.ptj())
@@ -77,8 +71,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceYoumustentera(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 Return CStr(StringTable.ptg()) & strText1 & CStr(StringTable.pth())
             End If
             Return CStr(StringTable.pti()) & strText1 & CStr(StringTable.ozh())
@@ -87,8 +80,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceThevalueforhasmorethan20characters(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 ' The length is not a parameter. The 20, 16 and 83 character variants share the
                 ' psx()/psz() opening and differ only in their closing fragment, so the wording of
                 ' each limit lives in that fragment and not in the caller.
@@ -100,8 +92,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceThevalueforhasmorethan16characters(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 Return CStr(StringTable.psx()) & strText1 & CStr(StringTable.pnn())
             End If
             Return CStr(StringTable.psz()) & strText1 & CStr(StringTable.pno())
@@ -110,8 +101,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceThevalueforhasmorethan83characters(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 Return CStr(StringTable.psx()) & strText1 & CStr(StringTable.pnl())
             End If
             Return CStr(StringTable.psz()) & strText1 & CStr(StringTable.pnm())
@@ -120,8 +110,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceUserPrincipalNamecouldnotbechanged(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 Return strText1 & CStr(StringTable.ptd()) & LocalizedStrings.strFrUserPrincipalName & CStr(StringTable.pte())
             End If
             Return strText1 & CStr(StringTable.ptf()) & LocalizedStrings.strFrUserPrincipalName & CStr(StringTable.ppq())
@@ -130,8 +119,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfacestrUserLogonNamecontainsasymbolthatnotallowed(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 Return strText1 & CStr(StringTable.ptb())
             End If
             Return strText1 & CStr(StringTable.ptc())
@@ -140,8 +128,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceThevalueforisnotvalidSpecifyavaluefrom0through2097151(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 ' This uses the same opening as the length messages. Only the closing fragment
                 ' differs.
                 Return CStr(StringTable.psx()) & strText1 & CStr(StringTable.psy())
@@ -152,8 +139,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceAmailboxforcouldnotbecreated(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 ' psv() and psw() end both the mailbox and the Exchange address failure texts, so
                 ' changing them alters both messages.
                 Return CStr(StringTable.ppc()) & strText1 & CStr(StringTable.psv())
@@ -164,8 +150,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceAnExchangeEmailAddressforcouldnotbecreated(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 Return CStr(StringTable.pow()) & strText1 & CStr(StringTable.psv())
             End If
             Return CStr(StringTable.poz()) & strText1 & CStr(StringTable.psw())
@@ -174,8 +159,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceThemailboxforcouldnotbemigrated(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 ' psr() and pst() end both migration failure texts in the same way.
                 Return CStr(StringTable.psm()) & strText1 & CStr(StringTable.psr())
             End If
@@ -185,8 +169,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceTheExchangeEmailAddressforcouldnotbemigrated(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 Return CStr(StringTable.psj()) & strText1 & CStr(StringTable.psr())
             End If
             Return CStr(StringTable.pss()) & strText1 & CStr(StringTable.pst())
@@ -195,8 +178,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceCreatedamailboxfor(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 ' The Dutch success text reuses ppc(), the same opening as the Dutch creation
                 ' failure. The two messages differ only in their closing fragment.
                 Return CStr(StringTable.ppc()) & strText1 & CStr(StringTable.pso())
@@ -209,8 +191,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceCreatedanExchangeEmailAddressfor(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 Return CStr(StringTable.pow()) & strText1 & CStr(StringTable.pso())
             End If
             Return CStr(StringTable.psp()) & strText1 & CStr(StringTable.ozh())
@@ -219,8 +200,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceMigratedthemailboxof(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 Return CStr(StringTable.psm()) & strText1 & CStr(StringTable.psk())
             End If
             Return CStr(StringTable.psn()) & strText1 & CStr(StringTable.ozh())
@@ -229,8 +209,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceMigratedtheExchangeEmailAddressof(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 Return CStr(StringTable.psj()) & strText1 & CStr(StringTable.psk())
             End If
             Return CStr(StringTable.psl()) & strText1 & CStr(StringTable.ozh())
@@ -239,8 +218,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceNoobjectwasfoundinLDAPpath(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 ' The Dutch text reuses prf(), the path joiner of the Dutch profile group message.
                 ' The English text uses its own psi().
                 Return CStr(StringTable.psh()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.prf()) & strText1 & CStr(StringTable.ozh())
@@ -251,8 +229,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceAnobjectfromanotherdomaincannotbemademanagerof(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 Return CStr(StringTable.psc()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.psd()) & LocalizedStrings.strFrManager & CStr(StringTable.pse()) & strText1 & CStr(StringTable.ozh())
             End If
             Return CStr(StringTable.psf()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.psg()) & LocalizedStrings.strFrManager & CStr(StringTable.pcg()) & strText1 & CStr(StringTable.ozh())
@@ -261,8 +238,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceThepasswordofcouldnotbesetCheckthepasswordstrength(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 ' The password term is inserted twice: once before the name, and again in the
                 ' strength advice that follows.
                 Return CStr(StringTable.pgt()) & LocalizedStrings.strFrPassword & CStr(StringTable.pce()) & strText1 & CStr(StringTable.pkq()) & LocalizedStrings.strFrPassword & CStr(StringTable.pkr())
@@ -273,8 +249,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceisnotoftherightobjecttype(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.psa()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.psb())
             End If
             Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.pms()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.psb())
@@ -283,8 +258,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceisanobjectfromaforeigndomain(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.prw()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.prx())
             End If
             ' Only the joining fragments differ between the languages. The object term is placed
@@ -295,8 +269,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfacecannotbemovedduetoaccessrestrictionswhichhavebeensetbyprofileFSAppAppUserProfileGroupProfileName(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 ' The profile name is read from the current application user on every call.
                 ' AppUser and its ProfileGroup must therefore be set before this message is
                 ' requested, or the getter raises a NullReferenceException instead of returning
@@ -312,8 +285,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfacecannotbedeletedduetoaccessrestrictionswhichhavebeensetbyprofileFSAppAppUserProfileGroupProfileName(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 ' This relies on AppUser.ProfileGroup being set, the same as the move message.
                 Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.prr()) & ObjectTypeStrings.strFrPopularObjTypeProfileGroup & CStr(StringTable.kjb()) & Helpers.AppHelper.AppUser.ProfileGroup.ProfileName & CStr(StringTable.prs())
             End If
@@ -323,8 +295,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceisnotauser(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.pnx()) & PopularObjectTypes.strFrPopularObjTypeUser & CStr(StringTable.kji())
             End If
             Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.pna()) & PopularObjectTypes.strFrPopularObjTypeUser & CStr(StringTable.kji())
@@ -337,8 +308,7 @@ Partial Module InterfaceStrings
     ''' </summary>
     Public ReadOnly Property strFrInterfaceYouhavenotselectedanyDomainControllers() As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 Return CStr(StringTable.prp())
             End If
             Return CStr(StringTable.prq())
@@ -347,8 +317,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceNoServersfoundwerefoundinpath(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 ' Servers, print queues, policies and deleted objects share one frame: the
                 ' prm()/prg() opening, the object-type term, then the path. For servers the
                 ' English text uses pro() where the other three use prh().
@@ -360,8 +329,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceNoPrinterswerefoundinpath(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 Return CStr(StringTable.prm()) & ObjectTypeStrings.strFrPopularObjTypePrintQueues & CStr(StringTable.prn()) & strText1 & CStr(StringTable.ozh())
             End If
             Return CStr(StringTable.prg()) & ObjectTypeStrings.strFrPopularObjTypePrintQueues & CStr(StringTable.prh()) & strText1 & CStr(StringTable.ozh())
@@ -370,8 +338,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceNoPolicieswerefoundinpath(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 Return CStr(StringTable.prm()) & ObjectTypeStrings.strFrPopularObjTypePolicies & CStr(StringTable.prn()) & strText1 & CStr(StringTable.ozh())
             End If
             Return CStr(StringTable.prg()) & ObjectTypeStrings.strFrPopularObjTypePolicies & CStr(StringTable.prh()) & strText1 & CStr(StringTable.ozh())
@@ -380,8 +347,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceNoDeletedObjectswerefoundinpath(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 Return CStr(StringTable.prm()) & ObjectTypeStrings.strFrPopularObjTypeDelObjects & CStr(StringTable.prn()) & strText1 & CStr(StringTable.ozh())
             End If
             Return CStr(StringTable.prg()) & ObjectTypeStrings.strFrPopularObjTypeDelObjects & CStr(StringTable.prh()) & strText1 & CStr(StringTable.ozh())
@@ -390,8 +356,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceTheServicedidnotinanordelyfashion(ByVal strText1 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 Return CStr(StringTable.ple()) & WmiObjectTypes.strFrPopularObjTypeService & CStr(StringTable.pri()) & strText1 & CStr(StringTable.prj())
             End If
             Return CStr(StringTable.pgv()) & WmiObjectTypes.strFrPopularObjTypeService & CStr(StringTable.prk()) & strText1 & CStr(StringTable.prl())
@@ -400,8 +365,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceNoProfileswerefoundinpathMeFormInheritedItemAdsPath(ByVal strText1 As String, ByVal strText2 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 ' strText1 comes before the profile group term and strText2 is the path at the
                 ' end, in both languages.
                 Return CStr(StringTable.pre()) & strText1 & CStr(StringTable.kjb()) & ObjectTypeStrings.strFrPopularObjTypeProfileGroups & CStr(StringTable.prf()) & strText2 & CStr(StringTable.ozh())
@@ -412,8 +376,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceUnabletochangeEventViewerLogFilesizeonexMessage(ByVal strText1 As String, ByVal strText2 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 ' The Dutch text has no leading fragment and starts directly with the event viewer
                 ' term. The empty string literal adds nothing to the result.
                 Return "" & ObjectTypeStrings.strFrPopularObjTypeEventviewer & CStr(StringTable.pca()) & ObjectTypeStrings.strFrPopularObjTypeFile & CStr(StringTable.pcb()) & strText1 & CStr(StringTable.prb()) & strText2
@@ -426,8 +389,7 @@ Partial Module InterfaceStrings
         Get
             ' strText1 and strText2 appear in the same order in both languages. Callers pass them
             ' the same way whatever the interface language.
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 Return CStr(StringTable.pgt()) & LocalizedStrings.strFrPassword & CStr(StringTable.pce()) & strText1 & CStr(StringTable.ozn()) & strText2 & CStr(StringTable.pqy())
             End If
             Return CStr(StringTable.pgv()) & LocalizedStrings.strFrPassword & CStr(StringTable.pcg()) & strText1 & CStr(StringTable.ozr()) & strText2 & CStr(StringTable.pra())
@@ -436,8 +398,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceUserMustchangepasswordatnextlogonofoncouldnotbeset(ByVal strText1 As String, ByVal strText2 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 ' The empty literal adds nothing here either. The text opens with the localized
                 ' option name in both languages.
                 Return "" & LocalizedStrings.strFrAdUserMustchangepasswordatnextlogon & CStr(StringTable.pce()) & strText1 & CStr(StringTable.ozn()) & strText2 & CStr(StringTable.pqy())
@@ -448,8 +409,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfacedoesnotexistindomainADDomainGetDomainNameFromName(ByVal strText1 As String, ByVal strText2 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 ' kfy() closes both languages. Only the fragment between the two arguments
                 ' differs.
                 Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.pqw()) & strText2 & CStr(StringTable.kfy())
@@ -460,8 +420,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceOnrowisempty(ByVal strText1 As String, ByVal strText2 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 ' Every import-row message opens with pgz()/phb() and places strText1 and strText2
                 ' around llt(). Only the closing fragment says what is wrong with the value.
                 ' Editing llt() or the opening changes all five row messages.
@@ -473,8 +432,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceOnrowisnotofvalueAllowaccessDenyaccessorControlaccessthroughRemoteAccessPolicy(ByVal strText1 As String, ByVal strText2 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 ' The allowed values are listed through the same localized terms the rest of the
                 ' tool uses, not as fixed text. Renaming one of those terms also changes the
                 ' choice shown here.
@@ -486,8 +444,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceOnrowisnotofaknownvalue(ByVal strText1 As String, ByVal strText2 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 Return CStr(StringTable.pgz()) & strText1 & CStr(StringTable.llt()) & strText2 & CStr(StringTable.pqq())
             End If
             Return CStr(StringTable.phb()) & strText1 & CStr(StringTable.llt()) & strText2 & CStr(StringTable.pqr())
@@ -496,8 +453,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceOnrowdoesnotcontainaknownsuffix(ByVal strText1 As String, ByVal strText2 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 Return CStr(StringTable.pgz()) & strText1 & CStr(StringTable.llt()) & strText2 & CStr(StringTable.pqo())
             End If
             Return CStr(StringTable.phb()) & strText1 & CStr(StringTable.llt()) & strText2 & CStr(StringTable.pqp())
@@ -506,8 +462,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfaceOnrowisnotaknownvalue(ByVal strText1 As String, ByVal strText2 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 Return CStr(StringTable.pgz()) & strText1 & CStr(StringTable.llt()) & strText2 & CStr(StringTable.pqm())
             End If
             Return CStr(StringTable.phb()) & strText1 & CStr(StringTable.llt()) & strText2 & CStr(StringTable.pqn())
@@ -516,8 +471,7 @@ Partial Module InterfaceStrings
 
     Public ReadOnly Property strFrInterfacecannotbeaddedasamembertoAnobjectcannotbeaddedasamembertoitself(ByVal strText1 As String, ByVal strText2 As String) As String
         Get
-            Dim aa As Boolean = True
-            If aa = Helpers.AppHelper.IsDutchInterface Then
+            If Helpers.AppHelper.IsDutchInterface = True Then
                 ' The member term appears twice: once after strText1, and again after the object
                 ' term near the end.
                 Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.pmu()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.pmm()) & strText2 & CStr(StringTable.pqe()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.pqh()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.pqi())
