@@ -41,29 +41,27 @@ Namespace Localization
     End Module
 
     ''' <summary>
-    ''' These fields are set when the module is first used, in the order they are written. A
-    ''' DirectCast fails if a call returns something other than a String, and the whole module then
-    ''' cannot be used.
+    ''' These fields are set when the module is first used, in the order they are written.
     ''' </summary>
     Module StringTableThree
-        Friend Text01 As String = DirectCast(StringTable.kcg(), String)
-        Friend Text02 As String = DirectCast(StringTable.kch(), String)
-        Friend Text03 As String = DirectCast(StringTable.kci(), String)
-        Friend Text04 As String = DirectCast(StringTable.kcj(), String)
-        Friend Text05 As String = DirectCast(StringTable.kck(), String)
-        Friend Text06 As String = DirectCast(StringTable.kcl(), String)
-        Friend Text07 As String = DirectCast(StringTable.kcm(), String)
-        Friend Text08 As String = DirectCast(StringTable.kcn(), String)
-        Friend Text09 As String = DirectCast(StringTable.kco(), String)
-        Friend Text10 As String = DirectCast(StringTable.kcp(), String)
-        Friend TextA As String = DirectCast(StringTable.kcq(), String)
-        Friend TextCapA As String = DirectCast(StringTable.kcr(), String)
-        Friend TextB As String = DirectCast(StringTable.kcs(), String)
-        Friend TextCapB As String = DirectCast(StringTable.kct(), String)
-        Friend TextC As String = DirectCast(StringTable.kcu(), String)
-        Friend TextCapC As String = DirectCast(StringTable.kcv(), String)
-        Friend TextD As String = DirectCast(StringTable.kcw(), String)
-        Friend TextCapD As String = DirectCast(StringTable.kcx(), String)
-        Friend TextE As String = DirectCast(StringTable.kcy(), String)
+        Friend Text01 As String = StringTable.kcg()
+        Friend Text02 As String = StringTable.kch()
+        Friend Text03 As String = StringTable.kci()
+        Friend Text04 As String = StringTable.kcj()
+        Friend Text05 As String = StringTable.kck()
+        Friend Text06 As String = StringTable.kcl()
+        Friend Text07 As String = StringTable.kcm()
+        Friend Text08 As String = StringTable.kcn()
+        Friend Text09 As String = StringTable.kco()
+        Friend Text10 As String = StringTable.kcp()
+        Friend TextA As String = StringTable.kcq()
+        Friend TextCapA As String = StringTable.kcr()
+        Friend TextB As String = StringTable.kcs()
+        Friend TextCapB As String = StringTable.kct()
+        Friend TextC As String = StringTable.kcu()
+        Friend TextCapC As String = StringTable.kcv()
+        Friend TextD As String = StringTable.kcw()
+        Friend TextCapD As String = StringTable.kcx()
+        Friend TextE As String = StringTable.kcy()
     End Module
 End Namespace
