@@ -14,12 +14,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceEventMultipleWSritten(ByVal strText1 As String) As String
             Get
-                ' Comparing a local True with IsDutchInterface is the same as testing
-                ' IsDutchInterface directly. Only a True result takes the Dutch branch; every
-                ' other result gives English. The same pattern repeats in every bilingual member
-                ' below.
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.per() & ObjectTypeStrings.strFrPopularObjTypeEventviewer & StringTable.lns() & strText1 & StringTable.pep()
                 Else
                     'English
@@ -33,8 +28,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceSingleWritten(ByVal strText1 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.peo() & ObjectTypeStrings.strFrPopularObjTypeEventviewer & StringTable.lns() & strText1 & StringTable.pep()
                 Else
                     'English
@@ -50,8 +44,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceSpaceFromSpace() As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.pce()
                 Else
                     'English
@@ -66,8 +59,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceSpaceToSpace() As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.ozp()
                 Else
                     'English
@@ -81,8 +73,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceInDomainSpace() As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.pel()
                 Else
                     'English
@@ -101,8 +92,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceNothingToNothing() As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.pej()
                 Else
                     'English
@@ -112,8 +102,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceNeverToNever() As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.peh()
                 Else
                     'English
@@ -123,8 +112,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceFalseToFalse() As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.pef()
                 Else
                     'English
@@ -134,8 +122,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceTrueToTrue() As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.ped()
                 Else
                     'English
@@ -149,8 +136,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceSaveddatatofile(ByVal strText1 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.peb() & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.lny() & strText1 & StringTable.kfy()
                 Else
                     'English
@@ -164,8 +150,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceFiledeletedfrom(ByVal strText1 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return "" & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.pdz() & strText1 & StringTable.kfy()
                 Else
                     'English
@@ -180,8 +165,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceDirectoryhasbeendeletedFromComputer(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return "" & PopularObjectTypes.strFrPopularObjTypeFolder & StringTable.lny() & strText1 & StringTable.pdx() & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.lny() & strText2 & StringTable.ozq() & strText3 & StringTable.kfy()
                 Else
                     'English
@@ -196,8 +180,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceEventViewerLogFileonhasbeencleared(ByVal strText1 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return "" & ObjectTypeStrings.strFrPopularObjTypeEventviewer & StringTable.pca() & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.pcz() & strText1 & StringTable.pdv()
                 Else
                     'English
@@ -211,8 +194,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceEventViewerLogFileonhasbeendeleted(ByVal strText1 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return "" & ObjectTypeStrings.strFrPopularObjTypeEventviewer & StringTable.pca() & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.pcz() & strText1 & StringTable.pcv()
                 Else
                     'English
@@ -222,8 +204,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceEventViewerLogFileonhasbeencreated(ByVal strText1 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return "" & ObjectTypeStrings.strFrPopularObjTypeEventviewer & StringTable.pca() & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.pcz() & strText1 & StringTable.pds()
                 Else
                     'English
@@ -237,8 +218,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceInheritancetohasbeencopied(ByVal strText1 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.pcr() & strText1 & StringTable.pcx()
                 Else
                     'English
@@ -248,8 +228,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceInheritancetohasbeenremoved(ByVal strText1 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.pcr() & strText1 & StringTable.pcv()
                 Else
                     'English
@@ -259,8 +238,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceInheritancetohasbeenrestored(ByVal strText1 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.pcr() & strText1 & StringTable.pcs()
                 Else
                     'English
@@ -274,8 +252,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceFilecopiedfromto(ByVal strText1 As String, ByVal strText2 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return "" & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.pdq() & strText1 & StringTable.ozp() & strText2 & StringTable.kfy()
                 Else
                     'English
@@ -289,8 +266,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceDirectoryhasbeencreatedoncomputer(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return "" & PopularObjectTypes.strFrPopularObjTypeFolder & StringTable.lny() & strText1 & StringTable.pdn() & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.lny() & strText2 & StringTable.ozq() & strText3 & StringTable.kfy()
                 Else
                     'English
@@ -304,8 +280,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceDatahasbeenwrittentofileoncomputer(ByVal strText1 As String, ByVal strText2 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.pdl() & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.lny() & strText1 & StringTable.pab() & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.lny() & strText2 & StringTable.kfy()
                 Else
                     'English
@@ -315,8 +290,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceDatacopiedfromto(ByVal strText1 As String, ByVal strText2 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.pdj() & strText1 & StringTable.ozp() & strText2 & StringTable.kfy()
                 Else
                     'English
@@ -331,8 +305,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceSharePropsInDomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String, ByVal strText4 As String, ByVal strText5 As String, ByVal strText6 As String, ByVal strText7 As String, ByVal strText8 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.kin() & strText1 & StringTable.pdd() & strText2 & StringTable.pab() & PopularObjectTypes.strFrPopularObjTypeFolder & StringTable.lny() & strText3 & StringTable.pde() & strText4 & StringTable.pdf() & strText5 & StringTable.ozo() & strText6 & StringTable.ozp() & strText7 & StringTable.ozq() & strText8 & StringTable.kfy()
                 Else
                     'English
@@ -346,8 +319,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceEventViewerLogFileonhasbeenmergedwithEventViewerLogFileon(ByVal strText1 As String, ByVal strText2 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return "" & ObjectTypeStrings.strFrPopularObjTypeEventviewer & StringTable.pca() & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.pcz() & strText1 & StringTable.pda() & ObjectTypeStrings.strFrPopularObjTypeEventviewer & StringTable.pca() & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.pcz() & strText2 & StringTable.kfy()
                 Else
                     'English
@@ -357,8 +329,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceInheritancetoindomainhasbeencopied(ByVal strText1 As String, ByVal strText2 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.pcr() & strText1 & StringTable.ozq() & strText2 & StringTable.pcx()
                 Else
                     'English
@@ -368,8 +339,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceInheritancetoindomainhasbeenremoved(ByVal strText1 As String, ByVal strText2 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.pcr() & strText1 & StringTable.ozq() & strText2 & StringTable.pcv()
                 Else
                     'English
@@ -379,8 +349,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceInheritancetoindomainhasbeenrestored(ByVal strText1 As String, ByVal strText2 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.pcr() & strText1 & StringTable.ozq() & strText2 & StringTable.pcs()
                 Else
                     'English
@@ -390,8 +359,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceRulehasbeenaddedto(ByVal strText1 As String, ByVal strText2 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return "" & ObjectTypeStrings.strFrPopularObjTypeRule & StringTable.lny() & strText1 & StringTable.pbf() & strText2 & StringTable.kfy()
                 Else
                     'English
@@ -401,8 +369,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceRulehasbeenremovedfrom(ByVal strText1 As String, ByVal strText2 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return "" & ObjectTypeStrings.strFrPopularObjTypeRule & StringTable.lny() & strText1 & StringTable.pba() & strText2 & StringTable.kfy()
                 Else
                     'English
@@ -417,8 +384,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfacePasswordofhasbeenresetindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return "" & LocalizedStrings.strFrPassword & StringTable.DecodeText4898Len10() & strText1 & StringTable.lny() & strText2 & StringTable.pcf() & strText3 & StringTable.kfy()
                 Else
                     'English
@@ -432,8 +398,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceObjecthasbeendisabledindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return strText1 & StringTable.lny() & strText2 & StringTable.pcp() & strText3 & StringTable.kfy()
                 Else
                     'English
@@ -443,8 +408,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceObjecthasbeenenabledindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return strText1 & StringTable.lny() & strText2 & StringTable.pcn() & strText3 & StringTable.kfy()
                 Else
                     'English
@@ -459,8 +423,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceRegistrykeyhasbeencreatedonindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.pcm() & strText1 & StringTable.pbp() & strText2 & StringTable.ozq() & strText3 & StringTable.kfy()
                 Else
                     'English
@@ -474,8 +437,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceonhasbeendisabledindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.kin() & strText1 & StringTable.ozn() & strText2 & StringTable.pck() & strText3 & StringTable.kfy()
                 Else
                     'English
@@ -485,8 +447,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceonhasbeenenabledindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.kin() & strText1 & StringTable.ozn() & strText2 & StringTable.pci() & strText3 & StringTable.kfy()
                 Else
                     'English
@@ -496,8 +457,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfacePasswordofonhasbeenresetindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     ' The Dutch branch follows strFrPassword with pce, the fragment
                     ' strFrInterfaceSpaceFromSpace returns, so editing pce changes this sentence
                     ' as well.
@@ -510,8 +470,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfacehasbeencreatedonindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.kin() & strText1 & StringTable.pbp() & strText2 & StringTable.ozq() & strText3 & StringTable.kfy()
                 Else
                     'English
@@ -524,8 +483,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceEventViewerLogFilesizeonhasbeenchangedfromtoKB(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return "" & ObjectTypeStrings.strFrPopularObjTypeEventviewer & StringTable.pca() & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.pcb() & strText1 & StringTable.ozo() & strText2 & StringTable.ozp() & strText3 & StringTable.pcc()
                 Else
                     'English
@@ -539,8 +497,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceServicehasbeensettoanunknownstate(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return strText1 & StringTable.lny() & strText2 & StringTable.ozn() & strText3 & StringTable.pby()
                 Else
                     'English
@@ -550,8 +507,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceRulehasbeenaddedtoindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return "" & ObjectTypeStrings.strFrPopularObjTypeRule & StringTable.lny() & strText1 & StringTable.pbf() & strText2 & StringTable.ozq() & strText3 & StringTable.kfy()
                 Else
                     'English
@@ -561,8 +517,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceRulehasbeenremovedfromindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return "" & ObjectTypeStrings.strFrPopularObjTypeRule & StringTable.lny() & strText1 & StringTable.pba() & strText2 & StringTable.ozq() & strText3 & StringTable.kfy()
                 Else
                     'English
@@ -572,8 +527,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceOwnerofhasbeenchangedfromto(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.pbx() & strText1 & StringTable.ozo() & strText2 & StringTable.ozp() & strText3 & StringTable.kfy()
                 Else
                     'English
@@ -583,8 +537,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceObjecthasbeendeletedfromindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String, ByVal strText4 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return strText1 & StringTable.lny() & strText2 & StringTable.pbv() & strText3 & StringTable.ozq() & strText4 & StringTable.kfy()
                 Else
                     'English
@@ -594,8 +547,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceObjecthasbeencreatedindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String, ByVal strText4 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return strText1 & StringTable.lny() & strText2 & StringTable.pbt() & strText3 & StringTable.ozq() & strText4 & StringTable.kfy()
                 Else
                     'English
@@ -605,8 +557,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceObjecthasbeenrestoredindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String, ByVal strText4 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return strText1 & StringTable.lny() & strText2 & StringTable.pbr() & strText3 & StringTable.ozq() & strText4 & StringTable.kfy()
                 Else
                     'English
@@ -621,8 +572,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceObjecthasbeendeletedindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return "" & WmiObjectTypes.strFrPopularObjTypeService & StringTable.lny() & strText1 & StringTable.pba() & strText2 & StringTable.ozq() & strText3 & StringTable.kfy()
                 Else
                     'English
@@ -636,8 +586,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceProcesswithprocessIDhasbeencreatedonindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String, ByVal strText4 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return "" & WmiObjectTypes.strFrPopularObjTypeProcess & StringTable.lny() & strText1 & StringTable.ozw() & strText2 & StringTable.pbp() & strText3 & StringTable.ozq() & strText4 & StringTable.kfy()
                 Else
                     'English
@@ -647,8 +596,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceObjectonhasbeencreatedindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return "" & WmiObjectTypes.strFrPopularObjTypeService & StringTable.lny() & strText1 & StringTable.pbp() & strText2 & StringTable.ozq() & strText3 & StringTable.kfy()
                 Else
                     'English
@@ -658,8 +606,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceObjectonhasbeenchangedindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return "" & WmiObjectTypes.strFrPopularObjTypeService & StringTable.lny() & strText1 & StringTable.pbn() & strText2 & StringTable.ozq() & strText3 & StringTable.kfy()
                 Else
                     'English
@@ -669,8 +616,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceProcesswithprocessIDonhasbeenterminatedindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String, ByVal strText4 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return "" & WmiObjectTypes.strFrPopularObjTypeProcess & StringTable.lny() & strText1 & StringTable.ozw() & strText2 & StringTable.ozn() & strText3 & StringTable.pbl() & strText4 & StringTable.kfy()
                 Else
                     'English
@@ -680,8 +626,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceRegistryValueonhasbeenaddedtoindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String, ByVal strText4 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.pbh() & strText1 & StringTable.ozn() & strText2 & StringTable.pbf() & strText3 & StringTable.ozq() & strText4 & StringTable.kfy()
                 Else
                     'English
@@ -691,8 +636,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceRegistryValueonhasbeendeletedindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.pbh() & strText1 & StringTable.pba() & strText2 & StringTable.ozq() & strText3 & StringTable.kfy()
                 Else
                     'English
@@ -706,8 +650,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceAddedtooncomputerindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String, ByVal strText4 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.pbc() & strText1 & StringTable.pbf() & strText2 & StringTable.pab() & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.lny() & strText3 & StringTable.ozq() & strText4 & StringTable.kfy()
                 Else
                     'English
@@ -717,8 +660,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceRemovedfromoncomputerindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String, ByVal strText4 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.pbc() & strText1 & StringTable.pba() & strText2 & StringTable.pab() & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.lny() & strText3 & StringTable.ozq() & strText4 & StringTable.kfy()
                 Else
                     'English
@@ -731,8 +673,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfacehasbeendeletedonindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String, ByVal strText4 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.kin() & strText1 & StringTable.paz() & strText2 & StringTable.pba() & strText3 & StringTable.ozq() & strText4 & StringTable.kfy()
                 Else
                     'English
@@ -747,8 +688,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceOwnerofindomainhasbeenchangedfromto(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String, ByVal strText4 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.pax() & strText1 & StringTable.ozq() & strText2 & StringTable.ozo() & strText3 & StringTable.ozp() & strText4 & StringTable.kfy()
                 Else
                     'English
@@ -761,8 +701,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceObjecthasbeenmovedfromtoindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String, ByVal strText4 As String, ByVal strText5 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return strText1 & StringTable.lny() & strText2 & StringTable.pav() & strText3 & StringTable.ozp() & strText4 & StringTable.ozq() & strText5 & StringTable.kfy()
                 Else
                     'English
@@ -772,8 +711,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceObjectonhasbeenindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String, ByVal strText4 As String, ByVal strText5 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return strText1 & StringTable.lny() & strText2 & StringTable.ozn() & strText3 & StringTable.pat() & strText4 & StringTable.ozq() & strText5 & StringTable.kfy()
                 Else
                     'English
@@ -783,8 +721,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceObjectonhasbeensettoindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String, ByVal strText4 As String, ByVal strText5 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return strText1 & StringTable.lny() & strText2 & StringTable.ozn() & strText3 & StringTable.par() & strText4 & StringTable.ozq() & strText5 & StringTable.kfy()
                 Else
                     'English
@@ -794,8 +731,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceStartModeofonhasbeenchangedfromtoindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String, ByVal strText4 As String, ByVal strText5 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.pap() & strText1 & StringTable.ozn() & strText2 & StringTable.ozo() & strText3 & StringTable.ozp() & strText4 & StringTable.ozq() & strText5 & StringTable.kfy()
                 Else
                     'English
@@ -805,8 +741,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceCommandlineofonhasbeenchangedfromtoindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String, ByVal strText4 As String, ByVal strText5 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.pan() & strText1 & StringTable.ozn() & strText2 & StringTable.ozo() & strText3 & StringTable.ozp() & strText4 & StringTable.ozq() & strText5 & StringTable.kfy()
                 Else
                     'English
@@ -820,8 +755,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceRegistrykeyonhasbeensetfromtoindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String, ByVal strText4 As String, ByVal strText5 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.pak() & strText1 & StringTable.ozn() & strText2 & StringTable.ozo() & strText3 & StringTable.ozp() & strText4 & StringTable.ozq() & strText5 & StringTable.kfy()
                 Else
                     'English
@@ -836,8 +770,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceShareoncomputerondirectorywithpathhasbeencreatedindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String, ByVal strText4 As String, ByVal strText5 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return "" & PopularObjectTypes.strFrPopularObjTypeShare & StringTable.lny() & strText1 & StringTable.pab() & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.lny() & strText2 & StringTable.pab() & PopularObjectTypes.strFrPopularObjTypeFolder & StringTable.lny() & strText3 & StringTable.pac() & strText4 & StringTable.pai() & strText5 & StringTable.kfy()
                 Else
                     'English
@@ -851,8 +784,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceShareoncomputerondirectorywithpathhasbeendeletedindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String, ByVal strText4 As String, ByVal strText5 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return "" & PopularObjectTypes.strFrPopularObjTypeShare & StringTable.lny() & strText1 & StringTable.pab() & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.lny() & strText2 & StringTable.pab() & PopularObjectTypes.strFrPopularObjTypeFolder & StringTable.lny() & strText3 & StringTable.pac() & strText4 & StringTable.pad() & strText5 & StringTable.kfy()
                 Else
                     'English
@@ -862,8 +794,7 @@ Namespace Localization
         End Property
         Public ReadOnly Property strFrInterfaceofhasbeenchangedfromtoindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String, ByVal strText4 As String, ByVal strText5 As String, ByVal strText6 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.kin() & strText1 & StringTable.ozz() & strText2 & StringTable.lny() & strText3 & StringTable.ozo() & strText4 & StringTable.ozp() & strText5 & StringTable.ozq() & strText6 & StringTable.kfy()
                 Else
                     'English
@@ -877,8 +808,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfacePriorityofprocesswithprocessIDonhasbeenchangedfromtoindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String, ByVal strText4 As String, ByVal strText5 As String, ByVal strText6 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.ozv() & WmiObjectTypes.strFrPopularObjTypeProcess & StringTable.lny() & strText1 & StringTable.ozw() & strText2 & StringTable.ozn() & strText3 & StringTable.ozo() & strText4 & StringTable.ozp() & strText5 & StringTable.ozq() & strText6 & StringTable.kfy()
                 Else
                     'English
@@ -893,8 +823,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfaceofonhasbeenchangedfromtoindomain(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String, ByVal strText4 As String, ByVal strText5 As String, ByVal strText6 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.kin() & strText1 & StringTable.ozm() & strText2 & StringTable.ozn() & strText3 & StringTable.ozo() & strText4 & StringTable.ozp() & strText5 & StringTable.ozq() & strText6 & StringTable.kfy()
                 Else
                     'English
@@ -908,8 +837,7 @@ Namespace Localization
         ''' </summary>
         Public ReadOnly Property strFrInterfacecouldnotbemadeofbecausedoesnotexistinsubtree(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String, ByVal strText4 As String, ByVal strText5 As String, ByVal strText6 As String) As String
             Get
-                Dim bTmp As Boolean = True
-                If (bTmp = Helpers.AppHelper.IsDutchInterface) Then
+                If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.kin() & strText1 & StringTable.ozd() & strText2 & StringTable.oze() & strText3 & StringTable.ozf() & strText4 & StringTable.lny() & strText5 & StringTable.ozg() & strText6 & StringTable.ozh()
                 Else
                     'English
