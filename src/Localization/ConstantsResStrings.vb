@@ -962,9 +962,9 @@ End Module
 ''' that into an empty string, which leaves only the StringTable suffix as the path.
 ''' </summary>
 Module EnvironmentPaths
-Friend EnvironmentPathA As String = Environment.GetEnvironmentVariable(PrimaryStrings2.PrimarySlot01) & StringTable.mxa
-Friend EnvironmentPathB As String = Environment.GetEnvironmentVariable(PrimaryStrings2.PrimarySlot01) & StringTable.mxb
-Friend EnvironmentPathC As String = Environment.GetEnvironmentVariable(PrimaryStrings2.PrimarySlot01) & StringTable.mxc
+Friend EnvironmentPathA As String = Environment.GetEnvironmentVariable(PrimaryStrings2.SystemRootVariable) & StringTable.mxa
+Friend EnvironmentPathB As String = Environment.GetEnvironmentVariable(PrimaryStrings2.SystemRootVariable) & StringTable.mxb
+Friend EnvironmentPathC As String = Environment.GetEnvironmentVariable(PrimaryStrings2.SystemRootVariable) & StringTable.mxc
 ''' <summary>
 ''' StaticPathD does not depend on the environment.
 ''' </summary>

@@ -1,6 +1,6 @@
 Namespace Localization
 Partial Module PrimaryStrings2
-    Friend Const PrimarySlot01 As String = "SystemRoot"
+    Friend Const SystemRootVariable As String = "SystemRoot"
     Friend Const PrimarySlot02 As String = "Desktop"
     Friend Const PrimarySlot03 As String = "Documents and Settings"
     Friend Const PrimarySlot04 As String = "Recent"
