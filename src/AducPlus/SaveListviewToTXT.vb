@@ -59,7 +59,7 @@ Public Class SaveListviewToTXT
                     My.Computer.FileSystem.WriteAllText(fileHelper.TxtSaveDialog.FileName, strToColumnTxtCREATEtxt.Text, True)
                 End If
             Next
-            My.Computer.FileSystem.WriteAllText(fileHelper.TxtSaveDialog.FileName, CStr(Localization.StringTable.LineBreak()), True)
+            My.Computer.FileSystem.WriteAllText(fileHelper.TxtSaveDialog.FileName, Localization.StringTable.LineBreak(), True)
             For Each mlvCurrentItemTxtCREATEtxt As myListViewItem In parentForm.myListView1.Items
                 My.Computer.FileSystem.WriteAllText(fileHelper.TxtSaveDialog.FileName, mlvCurrentItemTxtCREATEtxt.Text, True)
                 ' Middle columns only: column 0 came from the item text, and the last column is
@@ -81,10 +81,10 @@ Public Class SaveListviewToTXT
                         My.Computer.FileSystem.WriteAllText(fileHelper.TxtSaveDialog.FileName, Localization.Helpers.Delimiters.SettingSaveDelimiter & String.Empty, True)
                     End Try
                 End If
-                My.Computer.FileSystem.WriteAllText(fileHelper.TxtSaveDialog.FileName, CStr(Localization.StringTable.LineBreak()), True)
+                My.Computer.FileSystem.WriteAllText(fileHelper.TxtSaveDialog.FileName, Localization.StringTable.LineBreak(), True)
             Next
-            My.Computer.FileSystem.WriteAllText(fileHelper.TxtSaveDialog.FileName, CStr(Localization.StringTable.LineBreak()), True)
-            My.Computer.FileSystem.WriteAllText(fileHelper.TxtSaveDialog.FileName, CStr(Localization.StringTable.LineBreak()), True)
+            My.Computer.FileSystem.WriteAllText(fileHelper.TxtSaveDialog.FileName, Localization.StringTable.LineBreak(), True)
+            My.Computer.FileSystem.WriteAllText(fileHelper.TxtSaveDialog.FileName, Localization.StringTable.LineBreak(), True)
             Return True
         Catch ex As Exception
             fileHelper.OutPutMessage(ex)

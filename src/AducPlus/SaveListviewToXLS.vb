@@ -55,18 +55,18 @@ Public Class SaveListviewToXLS
             If parentForm.myListView1 Is Nothing Then Return True
             For Each strToColumnXlsCREATEtxt As System.Windows.Forms.ColumnHeader In parentForm.myListView1.Columns
                 Me.excelText.Append(strToColumnXlsCREATEtxt.Text)
-                Me.excelText.Append(CStr(Localization.StringTable.CellSeparator()))
+                Me.excelText.Append(Localization.StringTable.CellSeparator())
             Next
-            Me.excelText.Append(CStr(Localization.StringTable.LineBreak()))
+            Me.excelText.Append(Localization.StringTable.LineBreak())
             For Each mlvCurrentItemXlsCREATEtxt As myListViewItem In parentForm.myListView1.Items
                 For intColumnXlsCREATEtxt As Integer = 0 To mlvCurrentItemXlsCREATEtxt.SubItems.Count - 1
                     Me.excelText.Append(mlvCurrentItemXlsCREATEtxt.SubItems(intColumnXlsCREATEtxt).Text)
-                    Me.excelText.Append(CStr(Localization.StringTable.CellSeparator()))
+                    Me.excelText.Append(Localization.StringTable.CellSeparator())
                 Next
-                Me.excelText.Append(CStr(Localization.StringTable.LineBreak()))
+                Me.excelText.Append(Localization.StringTable.LineBreak())
             Next
-            Me.excelText.Append(CStr(Localization.StringTable.LineBreak()))
-            Me.excelText.Append(CStr(Localization.StringTable.LineBreak()))
+            Me.excelText.Append(Localization.StringTable.LineBreak())
+            Me.excelText.Append(Localization.StringTable.LineBreak())
             Return True
         Catch ex As Exception
             Dim Er As New ErrControl(ex)

@@ -64,7 +64,7 @@ Public Class SaveListviewsToTXT
                     My.Computer.FileSystem.WriteAllText(fileHelper.TxtSaveDialog.FileName, strToColumnTxtCREATEtxt.Text, True)
                 End If
             Next
-            My.Computer.FileSystem.WriteAllText(fileHelper.TxtSaveDialog.FileName, CStr(Localization.StringTable.LineBreak()), True)
+            My.Computer.FileSystem.WriteAllText(fileHelper.TxtSaveDialog.FileName, Localization.StringTable.LineBreak(), True)
             For Each mlvCurrentItemTxtCREATEtxt As myListViewItem In sListView.Items
                 My.Computer.FileSystem.WriteAllText(fileHelper.TxtSaveDialog.FileName, mlvCurrentItemTxtCREATEtxt.Text, True)
                 ' Covers the middle columns only. With 4 columns it writes subitems 1 and 2, since
@@ -87,11 +87,11 @@ Public Class SaveListviewsToTXT
                         My.Computer.FileSystem.WriteAllText(fileHelper.TxtSaveDialog.FileName, Localization.Helpers.Delimiters.SettingSaveDelimiter & String.Empty, True)
                     End Try
                 End If
-                My.Computer.FileSystem.WriteAllText(fileHelper.TxtSaveDialog.FileName, CStr(Localization.StringTable.LineBreak()), True)
+                My.Computer.FileSystem.WriteAllText(fileHelper.TxtSaveDialog.FileName, Localization.StringTable.LineBreak(), True)
             Next
             ' The two line breaks leave a blank line between one list view's block and the next.
-            My.Computer.FileSystem.WriteAllText(fileHelper.TxtSaveDialog.FileName, CStr(Localization.StringTable.LineBreak()), True)
-            My.Computer.FileSystem.WriteAllText(fileHelper.TxtSaveDialog.FileName, CStr(Localization.StringTable.LineBreak()), True)
+            My.Computer.FileSystem.WriteAllText(fileHelper.TxtSaveDialog.FileName, Localization.StringTable.LineBreak(), True)
+            My.Computer.FileSystem.WriteAllText(fileHelper.TxtSaveDialog.FileName, Localization.StringTable.LineBreak(), True)
             Return True
         Catch ex As Exception
             fileHelper.OutPutMessage(ex)

@@ -57,18 +57,18 @@ Public Class SaveListviewsToXLS
             If sListView Is Nothing Then Return True
             For Each strToColumnXlsCREATEtxt As System.Windows.Forms.ColumnHeader In sListView.Columns
                 Me.excelText.Append(strToColumnXlsCREATEtxt.Text)
-                Me.excelText.Append(CStr(Localization.StringTable.CellSeparator()))
+                Me.excelText.Append(Localization.StringTable.CellSeparator())
             Next
-            Me.excelText.Append(CStr(Localization.StringTable.LineBreak()))
+            Me.excelText.Append(Localization.StringTable.LineBreak())
             For Each mlvCurrentItemXlsCREATEtxt As myListViewItem In sListView.Items
                 For intColumnXlsCREATEtxt As Integer = 0 To mlvCurrentItemXlsCREATEtxt.SubItems.Count - 1
                     Me.excelText.Append(mlvCurrentItemXlsCREATEtxt.SubItems(intColumnXlsCREATEtxt).Text)
-                    Me.excelText.Append(CStr(Localization.StringTable.CellSeparator()))
+                    Me.excelText.Append(Localization.StringTable.CellSeparator())
                 Next
-                Me.excelText.Append(CStr(Localization.StringTable.LineBreak()))
+                Me.excelText.Append(Localization.StringTable.LineBreak())
             Next
-            Me.excelText.Append(CStr(Localization.StringTable.LineBreak()))
-            Me.excelText.Append(CStr(Localization.StringTable.LineBreak()))
+            Me.excelText.Append(Localization.StringTable.LineBreak())
+            Me.excelText.Append(Localization.StringTable.LineBreak())
             Return True
         Catch ex As Exception
             Dim Er As New ErrControl(ex)

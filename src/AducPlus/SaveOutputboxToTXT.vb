@@ -66,7 +66,7 @@ Public Class SaveOutputboxToTXT
         Next
     End Sub
     Private Sub WriteToTxTFile(ByVal str As String)
-        My.Computer.FileSystem.WriteAllText(fileHelper.TxtSaveDialog.FileName, str & CStr(Localization.StringTable.LineBreak()), True)
+        My.Computer.FileSystem.WriteAllText(fileHelper.TxtSaveDialog.FileName, str & Localization.StringTable.LineBreak(), True)
     End Sub
 End Class
 End Namespace

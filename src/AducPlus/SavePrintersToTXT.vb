@@ -74,7 +74,7 @@ Public Class SavePrintersToTXT
         ' list writes an empty file.
         printersText = String.Empty
         For Each strToRichTextBox As myListViewItem In arrList
-            printersText = printersText & strToRichTextBox.PrinterData.PrinterPath & CStr(Localization.StringTable.LineBreak())
+            printersText = printersText & strToRichTextBox.PrinterData.PrinterPath & Localization.StringTable.LineBreak()
         Next
     End Sub
     Private Sub AddPrinterTextToTxtFile(ByVal strDirectoryTxtCREATEtxt As String, ByVal PcNameTxtCREATEtxt As String, ByVal intWritePass As Integer)

@@ -34,13 +34,13 @@ Public Class SavePrintersToXLS
         Try
             ' The header row has two labels, each followed by a separator, then the line break.
             Me.excelText.Append(Localization.PopularObjectTypes.strFrPopularObjTypeUser)
-            Me.excelText.Append(CStr(Localization.StringTable.CellSeparator()))
+            Me.excelText.Append(Localization.StringTable.CellSeparator())
             Me.excelText.Append(Localization.ObjectTypeStrings.strFrPopularObjTypePrintQueues)
-            Me.excelText.Append(CStr(Localization.StringTable.CellSeparator()))
-            Me.excelText.Append(CStr(Localization.StringTable.LineBreak()))
+            Me.excelText.Append(Localization.StringTable.CellSeparator())
+            Me.excelText.Append(Localization.StringTable.LineBreak())
             For Each mlvFrExcelCREATEtxt As myListViewItem In sListView.Items
                 Me.excelText.Append(mlvFrExcelCREATEtxt.Text)
-                Me.excelText.Append(CStr(Localization.StringTable.CellSeparator()))
+                Me.excelText.Append(Localization.StringTable.CellSeparator())
                 ' Every path is followed by Value015 inside the same cell, so the second cell
                 ' holds all of them.
                 For Each mlvSPFrExcelCREATEtxt As myListViewItem In mlvFrExcelCREATEtxt.ArrPrintersAsItems
@@ -50,8 +50,8 @@ Public Class SavePrintersToXLS
                         Me.excelText.Append(mlvSPFrExcelCREATEtxt.PrinterData.PrinterPath & Localization.StringResources2.Value015)
                     End If
                 Next
-                Me.excelText.Append(CStr(Localization.StringTable.CellSeparator()))
-                Me.excelText.Append(CStr(Localization.StringTable.LineBreak()))
+                Me.excelText.Append(Localization.StringTable.CellSeparator())
+                Me.excelText.Append(Localization.StringTable.LineBreak())
             Next
             DoConvertPrintersToXLS()
         Catch ex As Exception

@@ -268,7 +268,7 @@ Public Class WMIprocess
                 ' Quotes the first token and keeps the second, splitting on Separators.Space.
                 ' Later tokens are dropped, and fewer than two tokens throws
                 ' IndexOutOfRangeException.
-                sCommandline = CStr(StringTable.Quote()) + Split(sWmiItem.Data.CommandLine, Separators.Space)(0) + CStr(StringTable.Quote()) + Separators.Space + Split(sWmiItem.Data.CommandLine, Separators.Space)(1)
+                sCommandline = StringTable.Quote() + Split(sWmiItem.Data.CommandLine, Separators.Space)(0) + StringTable.Quote() + Separators.Space + Split(sWmiItem.Data.CommandLine, Separators.Space)(1)
             Else
                 sCommandline = sWmiItem.Data.CommandLine
             End If

@@ -141,7 +141,7 @@ Public Class AddRemoteThreadItem
             ' looked up first.
             If strMessageToSend Is Nothing OrElse Not Me.UsernameIsFound Then Exit Sub
             Dim wmiCreator As New WMIcreate(Checker)
-            If Not wmiCreator.WmiSendMessage(EnvironmentPaths.EnvironmentPathC, EnvironmentPaths.EnvironmentPathC & StringResources2.Value113 & CStr(StringTable.Ρ()) & strMessageToSend & CStr(StringTable.Ρ()), 0) Then Exit Sub
+            If Not wmiCreator.WmiSendMessage(EnvironmentPaths.EnvironmentPathC, EnvironmentPaths.EnvironmentPathC & StringResources2.Value113 & StringTable.Ρ() & strMessageToSend & StringTable.Ρ(), 0) Then Exit Sub
             State = WmiMessages.strFrWmiMessagehasbeensent
         Catch ex As Exception
             Dim FormEr As New ErrControl(ex)

@@ -431,43 +431,43 @@ Public Class myFileSystemAccessRule
             End If
             'generate strToString
             strToString = _
-            CStr(StringTable.via()) _
+            StringTable.via() _
             & Name _
             & Labels.Q _
-            & CStr(StringTable.vib()) _
+            & StringTable.vib() _
             & AccessControlType.ToString() _
             & Labels.Q _
-            & CStr(StringTable.vic()) _
+            & StringTable.vic() _
             & RightsDisplayName _
             & Labels.Q _
-            & CStr(StringTable.vid()) _
+            & StringTable.vid() _
             & strRightsType _
             & Labels.Q _
-            & CStr(StringTable.vie()) _
+            & StringTable.vie() _
             & InheritedFrom _
             & Labels.Q _
-            & CStr(StringTable.vif()) _
+            & StringTable.vif() _
             & ApplyTo _
             & Labels.Q _
-            & CStr(StringTable.vig()) _
+            & StringTable.vig() _
             & (Not IsFlowOn).ToString() _
             & Labels.Q _
-            & CStr(StringTable.vih()) _
+            & StringTable.vih() _
             & IdentityReference.Value _
             & Labels.Q _
-            & CStr(StringTable.vii()) _
+            & StringTable.vii() _
             & FileSystemRights.ToString() _
             & Labels.Q _
-            & CStr(StringTable.vij()) _
+            & StringTable.vij() _
             & AccessControlType.ToString() _
             & Labels.Q _
-            & CStr(StringTable.vik()) _
+            & StringTable.vik() _
             & InheritanceFlags.ToString() _
             & Labels.Q _
-            & CStr(StringTable.vil()) _
+            & StringTable.vil() _
             & PropagationFlags _
             & Labels.Q _
-            & CStr(StringTable.vim()) _
+            & StringTable.vim() _
             & IsInherited _
             & Labels.Q
         Catch ex As Exception
@@ -585,36 +585,36 @@ Public Class myFileSystemAccessRule
                 'Applies to  Propagation  Inheritance
                 'This object and all child objects 0 0
                 Case InheritanceFlags = System.Security.AccessControl.InheritanceFlags.None AndAlso PropagationFlags = System.Security.AccessControl.PropagationFlags.None
-                    strApplyTo = CStr(StringTable.vht())
+                    strApplyTo = StringTable.vht()
                     'This container and all child containers 0 Container Inherit
                 Case InheritanceFlags = System.Security.AccessControl.InheritanceFlags.ContainerInherit AndAlso PropagationFlags = (Security.AccessControl.PropagationFlags.InheritOnly Or Security.AccessControl.PropagationFlags.NoPropagateInherit)
-                    strApplyTo = CStr(StringTable.vhu())
+                    strApplyTo = StringTable.vhu()
                 Case InheritanceFlags = System.Security.AccessControl.InheritanceFlags.ContainerInherit AndAlso PropagationFlags = System.Security.AccessControl.PropagationFlags.InheritOnly
-                    strApplyTo = CStr(StringTable.vhu())
+                    strApplyTo = StringTable.vhu()
                 Case InheritanceFlags = System.Security.AccessControl.InheritanceFlags.ContainerInherit AndAlso PropagationFlags = System.Security.AccessControl.PropagationFlags.NoPropagateInherit
-                    strApplyTo = CStr(StringTable.vhv())
+                    strApplyTo = StringTable.vhv()
                 Case InheritanceFlags = System.Security.AccessControl.InheritanceFlags.ContainerInherit AndAlso PropagationFlags = System.Security.AccessControl.PropagationFlags.None
-                    strApplyTo = CStr(StringTable.vhv())
+                    strApplyTo = StringTable.vhv()
 
                     'This object and child objects 0 Object Inherit
                 Case InheritanceFlags = System.Security.AccessControl.InheritanceFlags.ObjectInherit AndAlso PropagationFlags = (Security.AccessControl.PropagationFlags.InheritOnly Or Security.AccessControl.PropagationFlags.NoPropagateInherit)
-                    strApplyTo = CStr(StringTable.vhw())
+                    strApplyTo = StringTable.vhw()
                 Case InheritanceFlags = System.Security.AccessControl.InheritanceFlags.ObjectInherit AndAlso PropagationFlags = System.Security.AccessControl.PropagationFlags.InheritOnly
-                    strApplyTo = CStr(StringTable.vhw())
+                    strApplyTo = StringTable.vhw()
                 Case InheritanceFlags = System.Security.AccessControl.InheritanceFlags.ObjectInherit AndAlso PropagationFlags = System.Security.AccessControl.PropagationFlags.NoPropagateInherit
-                    strApplyTo = CStr(StringTable.vhx())
+                    strApplyTo = StringTable.vhx()
                 Case InheritanceFlags = System.Security.AccessControl.InheritanceFlags.ObjectInherit AndAlso PropagationFlags = System.Security.AccessControl.PropagationFlags.None
-                    strApplyTo = CStr(StringTable.vhx())
+                    strApplyTo = StringTable.vhx()
 
                     'Objects only 0 0 Container Inherit + Object Inherit
                 Case InheritanceFlags = (Security.AccessControl.InheritanceFlags.ContainerInherit Or Security.AccessControl.InheritanceFlags.ObjectInherit) AndAlso PropagationFlags = (Security.AccessControl.PropagationFlags.InheritOnly Or Security.AccessControl.PropagationFlags.NoPropagateInherit)
-                    strApplyTo = CStr(StringTable.vhy())
+                    strApplyTo = StringTable.vhy()
                 Case InheritanceFlags = (Security.AccessControl.InheritanceFlags.ContainerInherit Or Security.AccessControl.InheritanceFlags.ObjectInherit) AndAlso PropagationFlags = System.Security.AccessControl.PropagationFlags.InheritOnly
-                    strApplyTo = CStr(StringTable.vhy())
+                    strApplyTo = StringTable.vhy()
                 Case InheritanceFlags = (Security.AccessControl.InheritanceFlags.ContainerInherit Or Security.AccessControl.InheritanceFlags.ObjectInherit) AndAlso PropagationFlags = System.Security.AccessControl.PropagationFlags.NoPropagateInherit
-                    strApplyTo = CStr(StringTable.vhz())
+                    strApplyTo = StringTable.vhz()
                 Case InheritanceFlags = (Security.AccessControl.InheritanceFlags.ContainerInherit Or Security.AccessControl.InheritanceFlags.ObjectInherit) AndAlso PropagationFlags = System.Security.AccessControl.PropagationFlags.None
-                    strApplyTo = CStr(StringTable.vhz())
+                    strApplyTo = StringTable.vhz()
             End Select
         Catch ex As Exception
             Dim ercon As New ErrControl(ex)

@@ -878,7 +878,7 @@ Public Class myListViewItem : Inherits ListViewItem
                 Dim strDeletedName() As String
                 ' Deleted-object names keep only the part before the first separator. If the
                 ' separator is absent, Split returns the whole name unchanged.
-                strDeletedName = Split(mName, CStr(StringTable.vqt()))
+                strDeletedName = Split(mName, StringTable.vqt())
                 mName = strDeletedName(0)
             End If
 
