@@ -28,7 +28,7 @@ Public Class ServiceRDP
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         components = New System.ComponentModel.Container()
-        Me.ServiceName = CType([of].rz.vdh, String)
+        Me.ServiceName = [of].rz.vdh
     End Sub
 
     Public Sub New(ByVal sForm As Form1)

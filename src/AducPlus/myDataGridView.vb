@@ -475,8 +475,7 @@ Public Class myDataGridView
     ''' </summary>
     Public Function AsItem() As myListViewItem
         Dim myADentry = New ADEntry(AdsPath)
-        Dim mylItem As myListViewItem = myADentry.RetItem()
-        Return mylItem
+        Return myADentry.RetItem()
     End Function
     ''' <summary>
     ''' The fastest - best version 
