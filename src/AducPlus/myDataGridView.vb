@@ -7,7 +7,7 @@ Public Class myDataGridView
     Public ControlBuilder As BuildControl = New BuildControl(Me)
     Private myMenuHandler As AllClickItemGeneric
     Private intCellCount As Integer
-    Private fromAddListClass As FormSecond
+    Private myForm As FormSecond
     Private bIsExchange As Boolean
     Private strAdsPath As String
     Private strObjCategory As String
@@ -994,14 +994,14 @@ Public Class myDataGridView
     ''' </summary>
     Public Property Form() As FormSecond
         Get
-            If fromAddListClass Is Nothing Then fromAddListClass = CType(Me.FindForm, FormSecond)
-            Return fromAddListClass
+            If myForm Is Nothing Then myForm = CType(Me.FindForm, FormSecond)
+            Return myForm
         End Get
         Set(ByVal value As FormSecond)
             ' Assigning Nothing does not clear the cache. It falls back to whatever form currently
             ' hosts the grid.
             If value Is Nothing Then value = CType(Me.FindForm, FormSecond)
-            fromAddListClass = value
+            myForm = value
         End Set
     End Property
 

@@ -31,7 +31,7 @@ Public Class myRadioButton
     Public Builder As BuildControl
     Public ControlBuilder As BuildControl
     Public ObjCategory As String
-    Private FSeF As FormSecond
+    Private myForm As FormSecond
 
     ''' <summary>
     ''' myRadioButton
@@ -50,13 +50,13 @@ Public Class myRadioButton
     ''' </summary>
     Public Property Form() As FormSecond
         Get
-            If FSeF Is Nothing Then
-                FSeF = CType(Me.FindForm, FormSecond)
+            If myForm Is Nothing Then
+                myForm = CType(Me.FindForm, FormSecond)
             End If
-            Return FSeF
+            Return myForm
         End Get
         Set(ByVal value As FormSecond)
-            FSeF = value
+            myForm = value
         End Set
     End Property
 
@@ -114,18 +114,18 @@ Public Class myRadioButton
             Form.myTextbox2.Enabled = True
         ElseIf Me.Name = LabelStrings.LabelText008 Then
             Form.myListView1.Enabled = False
-            ' FSeF is already filled here because the Form getter ran first.
-            Helpers.GridHelpers.grayItems(FSeF.myListView1)
+            ' myForm is already filled here because the Form getter ran first.
+            Helpers.GridHelpers.grayItems(myForm.myListView1)
             Form.myButton3.Enabled = False
             Form.myButton4.Enabled = False
         ElseIf Me.Name = LabelStrings.LabelText009 Then
             Form.myListView1.Enabled = True
-            Helpers.GridHelpers.whiteItems(FSeF.myListView1)
+            Helpers.GridHelpers.whiteItems(myForm.myListView1)
             Form.myButton3.Enabled = True
             Form.myButton4.Enabled = True
         ElseIf Me.Name = LabelStrings.LabelText010 Then
             Form.myListView1.Enabled = True
-            Helpers.GridHelpers.whiteItems(FSeF.myListView1)
+            Helpers.GridHelpers.whiteItems(myForm.myListView1)
             Form.myButton3.Enabled = True
             Form.myButton4.Enabled = True
         End If

@@ -27,7 +27,7 @@ Public Class myRichTextBox
 
     Public Builder As BuildControl
 
-    Private FSeF As FormSecond
+    Private myForm As FormSecond
 
     Public Node As myTreeNode
 
@@ -100,7 +100,7 @@ Public Class myRichTextBox
             If Form Is Nothing Then
                 Return
             End If
-            FSeF.CurSet(True)
+            myForm.CurSet(True)
             FyB(eve)
 
         Catch eX As Exception
@@ -108,13 +108,13 @@ Public Class myRichTextBox
             EXCon.FormErCon()
 
         Finally
-            FSeF.CurSet(False)
+            myForm.CurSet(False)
         End Try
 
     End Sub '    myRichTextBoxKeyDown
 
     Private Sub FyB(ByVal eve As KeyEventArgs)
-        If Not FSeF.FormType.IsSearchAd Then
+        If Not myForm.FormType.IsSearchAd Then
             Return
         End If
         ' Only Enter on an AD search form starts the search. Other keys pass through.
@@ -252,16 +252,16 @@ Public Class myRichTextBox
     ''' </summary>
     Public Property Form() As FormSecond
         Get
-            If FSeF Is Nothing Then
-                FSeF = CType(Me.FindForm, FormSecond)
+            If myForm Is Nothing Then
+                myForm = CType(Me.FindForm, FormSecond)
             End If
-            Return FSeF
+            Return myForm
         End Get
         Set(ByVal value As FormSecond)
             If value Is Nothing Then
                 value = CType(Me.FindForm, FormSecond)
             End If
-            FSeF = value
+            myForm = value
         End Set
     End Property
 

@@ -16,7 +16,7 @@ Namespace AducPlus
 Public Class myTabControl
     Inherits TabControl
     Public Builder As BuildControl
-    Private FSeF As FormSecond
+    Private myForm As FormSecond
 
     ''' <summary>
     ''' myTabControl
@@ -104,13 +104,13 @@ Public Class myTabControl
     ''' </summary>
     Public Property Form() As FormSecond
         Get
-            If FSeF Is Nothing Then
-                FSeF = CType(Me.FindForm, FormSecond)
+            If myForm Is Nothing Then
+                myForm = CType(Me.FindForm, FormSecond)
             End If
-            Return FSeF
+            Return myForm
         End Get
         Set(ByVal value As FormSecond)
-            FSeF = value
+            myForm = value
         End Set
     End Property
 

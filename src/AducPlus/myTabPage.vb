@@ -19,7 +19,7 @@ Public Class myTabPage
     Public FormTypes As String
     Public DoTypes As String 
 
-    Private FSeF As FormSecond 
+    Private myForm As FormSecond 
 
     Public Sub New()
         Builder = New BuildControl(Me)
@@ -44,13 +44,13 @@ Public Class myTabPage
         If Form Is Nothing Then
             Return
         End If
-        If FSeF.FormType.IsRemoteUsersAndGroups Then
+        If myForm.FormType.IsRemoteUsersAndGroups Then
             ' Matches on Name, while myTabControl compares Text. The same status update can
             ' therefore run from both controls.
             If Me.Name = LabelStrings.LabelText031 Then
-                Helpers.GridHelpers.ToolStrip(FSeF.myListView1, FSeF.myToolStripStatusLabel1)
+                Helpers.GridHelpers.ToolStrip(myForm.myListView1, myForm.myToolStripStatusLabel1)
             ElseIf Me.Name = LabelStrings.LabelText032 Then
-                Helpers.GridHelpers.ToolStrip(FSeF.myListView2, FSeF.myToolStripStatusLabel1)
+                Helpers.GridHelpers.ToolStrip(myForm.myListView2, myForm.myToolStripStatusLabel1)
             End If
 
         End If
@@ -61,13 +61,13 @@ Public Class myTabPage
     ''' </summary>
     Public Property Form() As FormSecond
         Get
-            If FSeF Is Nothing Then
-                FSeF = CType(Me.FindForm, FormSecond)
+            If myForm Is Nothing Then
+                myForm = CType(Me.FindForm, FormSecond)
             End If
-            Return FSeF
+            Return myForm
         End Get
         Set(ByVal value As FormSecond)
-            FSeF = value
+            myForm = value
         End Set
     End Property
 

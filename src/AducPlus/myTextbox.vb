@@ -24,7 +24,7 @@ Public Class myTextbox
     Inherits TextBox
     Public Builder As BuildControl
     Public FScs As BuildControl
-    Private FSeF As FormSecond
+    Private myForm As FormSecond
 
     Private myListViewItem1 As myListViewItem
 
@@ -305,13 +305,13 @@ Public Class myTextbox
 
     Public Property Form() As FormSecond
         Get
-            If FSeF Is Nothing Then
-                FSeF = CType(Me.FindForm, FormSecond)
+            If myForm Is Nothing Then
+                myForm = CType(Me.FindForm, FormSecond)
             End If
-            Return FSeF
+            Return myForm
         End Get
         Set(ByVal value As FormSecond)
-            FSeF = value
+            myForm = value
         End Set
     End Property
 

@@ -15,7 +15,7 @@ Namespace AducPlus
 ''' </summary>
 Public Class myTimer
     Inherits System.Timers.Timer
-    Private FSeF As FormSecond
+    Private myForm As FormSecond
     Private FSallThreads As AllThreads
 
     ''' <summary>
@@ -24,8 +24,8 @@ Public Class myTimer
     ''' <param name="sForm">sForm</param>
     Public Sub New(ByVal sForm As FormSecond)
         ' The interval is taken from the form once. The timer stays stopped until it is enabled.
-        Me.FSeF = sForm
-        Me.Interval = FSeF.TimerInterval
+        Me.myForm = sForm
+        Me.Interval = myForm.TimerInterval
     End Sub '    New
 
     ''' <summary>
@@ -34,11 +34,11 @@ Public Class myTimer
     ''' <param name="sForm">sForm</param>
     ''' <param name="sFSallThreads">sFSallThreads</param>
     Public Sub New(ByVal sForm As FormSecond, ByVal sFSallThreads As AllThreads)
-        Me.FSeF = sForm
+        Me.myForm = sForm
         ' Only this constructor sets FSallThreads. With the other constructor, FProcess passes
         ' Nothing.
         Me.FSallThreads = sFSallThreads
-        Me.Interval = FSeF.TimerInterval
+        Me.Interval = myForm.TimerInterval
     End Sub '    New
 
     ''' <summary>
@@ -72,69 +72,69 @@ Public Class myTimer
     End Sub '    Tick
 
     Private Sub FFindCurrentUser()
-        If Not FSeF.FormType.TypeIsThreadedAndCurrentUser Then
+        If Not myForm.FormType.TypeIsThreadedAndCurrentUser Then
             Return
         End If
-        FSeF.FormFindCurrentUser.TimerTick()
+        myForm.FormFindCurrentUser.TimerTick()
     End Sub
     
     Private Sub FCurrentUsers()
-        If Not FSeF.FormType.TypeIsThreadedAndCurUsers Then
+        If Not myForm.FormType.TypeIsThreadedAndCurUsers Then
             Return
         End If
-        FSeF.FormCurrentUsers.TimerTick()
+        myForm.FormCurrentUsers.TimerTick()
     End Sub
 
     Private Sub FScan()
-        If Not FSeF.FormType.IsScan Then
+        If Not myForm.FormType.IsScan Then
             Return
         End If
-        FSeF.FormScanRemote.TimerTick()
+        myForm.FormScanRemote.TimerTick()
     End Sub
 
     Private Sub FMultipleRCPServices()
-        If Not FSeF.FormType.IsMultipleRCPServices Then
+        If Not myForm.FormType.IsMultipleRCPServices Then
             Return
         End If
-        FSeF.FormRemoteDesktopDistribute.TimerTick()
+        myForm.FormRemoteDesktopDistribute.TimerTick()
     End Sub ' FMultipleRCPServices
 
     Private Sub FComputerInfo()
-        If Not FSeF.FormType.IsComputerInfo Then
+        If Not myForm.FormType.IsComputerInfo Then
             Return
         End If
-        FSeF.FormComputerInfo.TimerTick()
+        myForm.FormComputerInfo.TimerTick()
     End Sub
 
     Private Sub FRemoteCreds()
-        If Not FSeF.FormType.IsRemoteCreds Then
+        If Not myForm.FormType.IsRemoteCreds Then
             Return
         End If
-        FSeF.FormRemoteCreds.TimerTick()
+        myForm.FormRemoteCreds.TimerTick()
     End Sub
 
     Private Sub FShut()
-        If Not FSeF.FormType.IsShut Then
+        If Not myForm.FormType.IsShut Then
             Return
         End If
-        FSeF.FormComputerShut.TimerTick()
+        myForm.FormComputerShut.TimerTick()
     End Sub
 
     Private Sub FSendDesktopMessage()
-        If Not FSeF.FormType.TypeIsThreadedAndSendDesktopMessage Then
+        If Not myForm.FormType.TypeIsThreadedAndSendDesktopMessage Then
             Return
         End If
-        FSeF.FormSendDesktopMessage.TimerTick()
+        myForm.FormSendDesktopMessage.TimerTick()
     End Sub
 
     Private Sub FProcess()
-        If Not FSeF.FormType.IsProcess Then
+        If Not myForm.FormType.IsProcess Then
             Return
         End If
         ' Read again on every tick so setting changes apply. Assigning Interval on a running timer
         ' restarts its countdown, and the value must be above zero.
         Me.Interval = CType(Helpers.Delimiters.SettingProcessesRefresh, Double)
-        FSeF.FormProcess.TimerTick(FSallThreads)
+        myForm.FormProcess.TimerTick(FSallThreads)
     End Sub
 
 End Class
