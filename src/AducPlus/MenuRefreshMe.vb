@@ -1,9 +1,9 @@
 Namespace AducPlus
 Public Class MenuRefreshMe
-    Private fis As FormSecond
+    Private myForm As FormSecond
 
     Public Sub New(ByVal sForm As FormSecond)
-        fis = sForm
+        myForm = sForm
     End Sub
 
     ''' <summary>
@@ -12,7 +12,7 @@ Public Class MenuRefreshMe
     ''' </summary>
     Public Sub RefreshMe()
         Try
-            fis.CurSet(True)
+            myForm.CurSet(True)
 
             RefreshADUCandPublicFolders()
 
@@ -33,7 +33,7 @@ Public Class MenuRefreshMe
         Finally
 
             ' This is in Finally so the busy cursor is cleared even when a reload fails.
-            fis.CurSet(False)
+            myForm.CurSet(False)
 
         End Try
     End Sub
@@ -42,53 +42,53 @@ Public Class MenuRefreshMe
     Private Sub RefreshADUCandPublicFolders()
         'проверяем что форма - ToolStripMenuItem "ADUC - Пользователи зарегистрированные в домене"
 
-        If Not fis.FormType.TypeIsToolAduc Then Return
+        If Not myForm.FormType.TypeIsToolAduc Then Return
 
         ' The list and the tree node are both emptied first so that reloading children does not
         ' append duplicates.
-        fis.myListView1.Items.Clear()
-        fis.PublicNode.Nodes.Clear()
+        myForm.myListView1.Items.Clear()
+        myForm.PublicNode.Nodes.Clear()
 
-        Dim myChildren As New ADChildren(fis.PublicNode)
-        myChildren.AllChildren(fis.myListView1, fis.myToolStripStatusLabel1)
+        Dim myChildren As New ADChildren(myForm.PublicNode)
+        myChildren.AllChildren(myForm.myListView1, myForm.myToolStripStatusLabel1)
     End Sub
 
     Private Sub RefreshSearch()
 
-        If Not fis.FormType.IsListAll Then Return
+        If Not myForm.FormType.IsListAll Then Return
 
         ' Only one branch runs. A list-all form that matches none of them keeps its current items,
         ' because each branch does its own clearing.
-        If fis.FormType.TypeIsListAllAndPrinters Then
+        If myForm.FormType.TypeIsListAllAndPrinters Then
 
             'очищаем панель
-            fis.myListView1.Items.Clear()
+            myForm.myListView1.Items.Clear()
             'проверяем что форма - ToolStripMenuItem "Принтеры зарегистрированные в домене"
-            Dim myfind As New ADFind(fis.InheritedItem.AdsPath, Localization.StringTableTwo.Message11, String.Empty, String.Empty, False, True)
-            myfind.FindAllAddItems(fis.myListView1, True)
+            Dim myfind As New ADFind(myForm.InheritedItem.AdsPath, Localization.StringTableTwo.Message11, String.Empty, String.Empty, False, True)
+            myfind.FindAllAddItems(myForm.myListView1, True)
 
-        ElseIf fis.FormType.TypeIsListAllAndPolicies Then
+        ElseIf myForm.FormType.TypeIsListAllAndPolicies Then
             'очищаем панель
-            fis.myListView1.Items.Clear()
+            myForm.myListView1.Items.Clear()
             'проверяем что форма - ToolStripMenuItem "Групповые политики"
-            Dim myfind As New ADFind(fis.InheritedItem.AdsPath, Localization.StringTableTwo.Message22, String.Empty, String.Empty, False, True)
-            myfind.FindAllAddItems(fis.myListView1, True)
+            Dim myfind As New ADFind(myForm.InheritedItem.AdsPath, Localization.StringTableTwo.Message22, String.Empty, String.Empty, False, True)
+            myfind.FindAllAddItems(myForm.myListView1, True)
 
-        ElseIf fis.FormType.TypeIsListAllAndList Then
+        ElseIf myForm.FormType.TypeIsListAllAndList Then
             'очищаем панель
-            fis.myListView1.Items.Clear()
+            myForm.myListView1.Items.Clear()
 
-            Dim myfind As New ADFind(fis.InheritedItem.AdsPath, Localization.StringTableTwo.Message04, Localization.LocalizedStrings.strFrOperatingSystem, Localization.LocalizedStrings.strFrServer, False, True) 'проверяем что форма - ToolStripMenuItem "Компьютеры зарегистрированные в домене"
+            Dim myfind As New ADFind(myForm.InheritedItem.AdsPath, Localization.StringTableTwo.Message04, Localization.LocalizedStrings.strFrOperatingSystem, Localization.LocalizedStrings.strFrServer, False, True) 'проверяем что форма - ToolStripMenuItem "Компьютеры зарегистрированные в домене"
 
-            myfind.FindAllAddItems(fis.myListView1, True)
+            myfind.FindAllAddItems(myForm.myListView1, True)
 
-        ElseIf fis.FormType.TypeIsListAllAndNewWindow Then
+        ElseIf myForm.FormType.TypeIsListAllAndNewWindow Then
             'ADChildren
             'очищаем панель
-            fis.myListView1.Items.Clear()
+            myForm.myListView1.Items.Clear()
 
-            Dim myChildren As New ADChildren(fis.InheritedItem.AdsPath)
-            myChildren.LviewChildren(fis.myListView1, fis.myToolStripStatusLabel1)
+            Dim myChildren As New ADChildren(myForm.InheritedItem.AdsPath)
+            myChildren.LviewChildren(myForm.myListView1, myForm.myToolStripStatusLabel1)
 
         End If
 
@@ -96,37 +96,37 @@ Public Class MenuRefreshMe
 
     'EventLog and All Logs
     Private Sub RefreshEventLogAndAllLogs()
-        If Not fis.FormType.TypeIsEventviewerAndAll Then Return
+        If Not myForm.FormType.TypeIsEventviewerAndAll Then Return
 
-        fis.myListView1.Items.Clear()
+        myForm.myListView1.Items.Clear()
         ' This forces an immediate repaint so the emptied list shows before the event log load
         ' starts.
-        fis.myListView1.Refresh()
+        myForm.myListView1.Refresh()
 
-        Dim myEvent As New EventViewer(fis)
+        Dim myEvent As New EventViewer(myForm)
 
         myEvent.AddItems(Localization.Helpers.AppHelper.SettingEventComputer)
 
     End Sub
 
     Private Sub RefreshFormService()
-        If Not fis.FormType.IsService Then Return
-        fis.FormService.Refresh()
+        If Not myForm.FormType.IsService Then Return
+        myForm.FormService.Refresh()
     End Sub
 
     Private Sub RefreshTaskList()
-        If Not fis.FormType.TypeIsRemoteAndProcessHistory Then Return
-        fis.FormProcess.LoadHistory(fis)
+        If Not myForm.FormType.TypeIsRemoteAndProcessHistory Then Return
+        myForm.FormProcess.LoadHistory(myForm)
     End Sub
 
     Private Sub RefreshTwoLists()
 
-        If Not fis.FormType.IsTwoLists Then Return
+        If Not myForm.FormType.IsTwoLists Then Return
 
         ' Both lists are cleared here, before ThreadRun refills them.
-        fis.myListView1.Items.Clear()
-        fis.myListView2.Items.Clear()
-        Dim thrRun As New ThreadRun(fis)
+        myForm.myListView1.Items.Clear()
+        myForm.myListView2.Items.Clear()
+        Dim thrRun As New ThreadRun(myForm)
         thrRun.DoThreads()
     End Sub
 

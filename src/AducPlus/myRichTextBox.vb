@@ -101,7 +101,7 @@ Public Class myRichTextBox
                 Return
             End If
             myForm.CurSet(True)
-            FyB(eve)
+            SearchOnEnter(eve)
 
         Catch eX As Exception
             Dim EXCon As New ErrControl(eX)
@@ -113,7 +113,7 @@ Public Class myRichTextBox
 
     End Sub '    myRichTextBoxKeyDown
 
-    Private Sub FyB(ByVal eve As KeyEventArgs)
+    Private Sub SearchOnEnter(ByVal eve As KeyEventArgs)
         If Not myForm.FormType.IsSearchAd Then
             Return
         End If
@@ -122,7 +122,7 @@ Public Class myRichTextBox
             Return
         End If
         Form.FormAdSearch.DoSearchAd()
-    End Sub ' FyB
+    End Sub ' SearchOnEnter
 
     ''' <summary>
     ''' myRichTextBoxClick

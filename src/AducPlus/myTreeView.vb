@@ -1,7 +1,7 @@
 Namespace AducPlus
 Public Class myTreeView : Inherits TreeView
 	Public ControlBuilder As New BuildControl(Me)
-	Private Bug As AllClickItemGeneric
+	Private clickItem As AllClickItemGeneric
 	Private LocalPos As Point
 	Private TNodeRight As myTreeNode
 	Private ffForm As FormSecond
@@ -371,14 +371,14 @@ Public Class myTreeView : Inherits TreeView
 			' CloneToLitem reads the current cursor position, not the event's, and gives Nothing
 			' when no node lies under it. CatchData still runs in that case; only the menu steps
 			' below need a node.
-			Bug = New AllClickItemGeneric(Form, Me, CloneToLitem())
-			Bug.ClearAll()
-			Call Bug.CatchData()
+			clickItem = New AllClickItemGeneric(Form, Me, CloneToLitem())
+			clickItem.ClearAll()
+			Call clickItem.CatchData()
 			If Not DoIsTnode() Then Exit Sub
-			Bug.AddToFrLItems()
-			Bug.SetMenuHandler()
-			Bug.LoadConMenuStrip()
-			Bug.ShowConMenuStrip()
+			clickItem.AddToFrLItems()
+			clickItem.SetMenuHandler()
+			clickItem.LoadConMenuStrip()
+			clickItem.ShowConMenuStrip()
 		Catch ex As Exception
 			Dim ErrObj As New ErrControl(ex)
 			Call ErrObj.FormErCon()
