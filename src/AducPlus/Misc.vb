@@ -112,7 +112,7 @@ Public Class Misc
         ' ConfigTextEleven.
         Try
             'ScopeDomainLocal = 4
-            If CInt(sGroupType) And 4 Then
+            If CInt(sGroupType) And Localization.NativeConstants.ADS_GROUP_TYPE_LOCAL_GROUP Then
                 'Security vs. Distribution
                 'BasicSecurityType = 0x80000000 equals Integer.MinValue
                 If CInt(sGroupType) And Integer.MinValue Then
@@ -127,7 +127,7 @@ Public Class Misc
             End If
 
             'ScopeGlobal = 2
-            If CInt(sGroupType) And 2 Then
+            If CInt(sGroupType) And Localization.NativeConstants.ADS_GROUP_TYPE_GLOBAL_GROUP Then
                 ' And Integer.MinValue is nonzero, hence True, only for negative values, i.e. when
                 ' bit 31 is set.
                 If CInt(sGroupType) And Integer.MinValue Then
@@ -142,7 +142,7 @@ Public Class Misc
             End If
 
             'ScopeUniversal = 8
-            If CInt(sGroupType) And 8 Then
+            If CInt(sGroupType) And Localization.NativeConstants.ADS_GROUP_TYPE_UNIVERSAL_GROUP Then
                 If CInt(sGroupType) And Integer.MinValue Then
                     'Security group
                     strGroupType = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupUniversal

@@ -266,7 +266,7 @@ L0:
         Dim AccountEnabled As String = String.Empty
         Try
             Dim intFlags As Integer = intInp
-            If (intFlags And 2) <> 0 Then
+            If (intFlags And CInt(ADS_USER_FLAG_ENUM.ADS_UF_ACCOUNTDISABLE)) <> 0 Then
                 AccountEnabled = Localization.StringResources2.Value001
             End If
         Catch ex As Exception

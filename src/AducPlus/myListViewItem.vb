@@ -861,7 +861,7 @@ Public Class myListViewItem : Inherits ListViewItem
         Dim strToRet As String = String.Empty
         Try
             ' Example: 514 (512 + 2) returns the disabled prefix, and 512 returns an empty string.
-            If (intDisabled And 2) <> 0 Then
+            If (intDisabled And CInt(ADS_USER_FLAG_ENUM.ADS_UF_ACCOUNTDISABLE)) <> 0 Then
                 strToRet = StringResources2.Value001
             End If
 
