@@ -6,14 +6,14 @@ Namespace AducPlus
 Public Class Symmetric
     'AES
     Private Key As String
-    Private Four As String
+    Private IV As String
     Private MyAlg As System.Security.Cryptography.AesManaged
     Private MyKeyByte As Byte()
-    Private MyFourByte As Byte()
+    Private MyIVByte As Byte()
 
-    Public Sub New(ByVal strKey As String, ByVal strFour As String)
+    Public Sub New(ByVal strKey As String, ByVal strIV As String)
         Key = strKey
-        Four = strFour
+        IV = strIV
     End Sub
 
     Public Function Encrypt(ByVal strInput As String) As String
@@ -34,7 +34,7 @@ Public Class Symmetric
             If MyAlg Is Nothing Then
                 MyAlg = New System.Security.Cryptography.AesManaged
                 MyAlg.Key = KeyByte
-                MyAlg.IV = FourByte
+                MyAlg.IV = IVByte
             End If
             Return MyAlg
         End Get
@@ -49,12 +49,12 @@ Public Class Symmetric
         End Get
     End Property
 
-    Private ReadOnly Property FourByte() As Byte()
+    Private ReadOnly Property IVByte() As Byte()
         Get
-            If MyFourByte Is Nothing Then
-                MyFourByte = System.Text.Encoding.ASCII.GetBytes(Four)
+            If MyIVByte Is Nothing Then
+                MyIVByte = System.Text.Encoding.ASCII.GetBytes(IV)
             End If
-            Return MyFourByte
+            Return MyIVByte
         End Get
     End Property
 End Class
