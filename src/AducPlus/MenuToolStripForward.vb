@@ -26,9 +26,9 @@ Public Class MenuToolStripForward
             DeActivateBackButton()
             ' Ancestors are expanded before the target is searched for, so the lookup below can
             ' find the target among their children.
-            RetDNreece(tBack)
+            ExpandToNode(tBack)
             m_TNodeReturn = Nothing
-            ReturnPristnRecr(tBack.AdsPath, m_FormSecond.myTreeView1.RootNode)
+            FindNodeByPath(tBack.AdsPath, m_FormSecond.myTreeView1.RootNode)
 
             If m_TNodeReturn Is Nothing Then Exit Sub
             ' False keeps the revisit out of the history, since in AdTnodeClick below that flag is
@@ -81,9 +81,9 @@ Public Class MenuToolStripForward
             m_FormSecond.myTreeView1.BeginUpdate()
             ActivateBackButton()
             DeActivateForwardButton()
-            RetDNreece(tBack)
+            ExpandToNode(tBack)
             m_TNodeReturn = Nothing
-            ReturnPristnRecr(tBack.AdsPath, m_FormSecond.myTreeView1.RootNode)
+            FindNodeByPath(tBack.AdsPath, m_FormSecond.myTreeView1.RootNode)
             If m_TNodeReturn Is Nothing Then Exit Sub
             m_FormSecond.myTreeView1.AdTnodeClick(m_TNodeReturn, False)
         Catch ex As Exception
@@ -121,7 +121,7 @@ Public Class MenuToolStripForward
         If NumericLimits.ValueLowerA = ListCaches.IwzList.Count - 1 Then UiControls.ToolButton3.Enabled = False
     End Sub
 
-    Private Sub RetDNreece(ByVal sTNode As myTreeNode)
+    Private Sub ExpandToNode(ByVal sTNode As myTreeNode)
         Dim DirectoryEntryM As ArrayList
         ' Passing Nothing for user name and password binds with the current user's credentials and
         ' the configured AuthType.
@@ -130,7 +130,7 @@ Public Class MenuToolStripForward
 
         RetParentPaths(tDirectoryEntry, DirectoryEntryM)
         tDirectoryEntry.Dispose()
-        RetRecr(DirectoryEntryM)
+        ExpandParentPaths(DirectoryEntryM)
     End Sub
 
     ''' <summary>
@@ -155,7 +155,7 @@ Public Class MenuToolStripForward
         End Try
     End Sub
 
-    Private Sub RetRecr(ByVal sArrayListBuffer As ArrayList)
+    Private Sub ExpandParentPaths(ByVal sArrayListBuffer As ArrayList)
         Try
 
             Dim tTnodeROOT As myTreeNode
@@ -163,7 +163,7 @@ Public Class MenuToolStripForward
             ' Walks from the end so the root is expanded first and each ancestor is expanded
             ' before its child is looked up.
             For n As Integer = sArrayListBuffer.Count - 1 To 0 Step -1
-                ReturnPristnRecr(sArrayListBuffer(n).ToString, tTnodeROOT)
+                FindNodeByPath(sArrayListBuffer(n).ToString, tTnodeROOT)
                 If m_TNodeReturn.IsExpanded = False Then m_TNodeReturn.Expand()
             Next
 
@@ -177,7 +177,7 @@ Public Class MenuToolStripForward
     ''' Depth-first search of sTNodeTemp and its loaded descendants for sAdsPth, compared
     ''' case-insensitively. A match is left in m_TNodeReturn, which is not cleared beforehand.
     ''' </summary>
-    Private Sub ReturnPristnRecr(ByVal sAdsPth As String, ByVal sTNodeTemp As myTreeNode)
+    Private Sub FindNodeByPath(ByVal sAdsPth As String, ByVal sTNodeTemp As myTreeNode)
         Try
             If sTNodeTemp.AdsPath.ToLower(System.Globalization.CultureInfo.CurrentCulture) = sAdsPth.ToLower(System.Globalization.CultureInfo.CurrentCulture) Then
                 m_TNodeReturn = sTNodeTemp
@@ -188,7 +188,7 @@ Public Class MenuToolStripForward
                         m_TNodeReturn = TNode
                         Exit For
 
-                    Else : ReturnPristnRecr(sAdsPth, TNode)
+                    Else : FindNodeByPath(sAdsPth, TNode)
                     End If
                 Next
             End If

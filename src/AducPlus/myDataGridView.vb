@@ -680,7 +680,7 @@ Public Class myDataGridView
         End Try
     End Sub
 
-    Private Sub mydatafoamfamgridview_CellClick(ByVal a As Object, _
+    Private Sub myDataGridView_CellClick(ByVal a As Object, _
                                                 ByVal b As DataGridViewCellEventArgs) _
                                             Handles Me.CellClick
         ' Clicks on the column header row carry RowIndex -1 and are ignored.
@@ -718,7 +718,7 @@ Public Class myDataGridView
 
     End Sub
 
-    Private Sub my_MVC_CellFoamClick(
+    Private Sub myDataGridView_CellValueChanged(
                     ByVal a As Object,
                     ByVal b As DataGridViewCellEventArgs) _
                 Handles Me.CellValueChanged
@@ -870,7 +870,7 @@ Public Class myDataGridView
         End Try
     End Sub
 
-    Private Sub mydatafoamfamgridview_CellMouseUpClick(ByVal a As Object, _
+    Private Sub myDataGridView_CellMouseUp(ByVal a As Object, _
                                                         ByVal b As DataGridViewCellMouseEventArgs) _
                                     Handles Me.CellMouseUp
         If Form Is Nothing Then Exit Sub
@@ -928,7 +928,7 @@ Public Class myDataGridView
         End If
     End Sub
 
-    Private Sub mydatafoamfamgridview_CellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs) Handles Me.CellFormatting
+    Private Sub myDataGridView_CellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs) Handles Me.CellFormatting
         If Form Is Nothing Then Exit Sub
         If Not Form.FormType.IsBulk Then Exit Sub
         ' Once the bulk test has run, every formatted non-header cell gets a tooltip naming its row index.

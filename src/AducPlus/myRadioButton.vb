@@ -93,13 +93,13 @@ Public Class myRadioButton
         If Not Form.FormType.IsExchange Then
             Return
         End If
-        FextRest()
+        FExRestrictions()
         FExOpt()
-        FExLdaEx()
-        FFetExR()
+        FExLdapFilter()
+        FExOther()
     End Sub
 
-    Private Sub FextRest()
+    Private Sub FExRestrictions()
         If Not Form.FormType.TypeIsExchangeAndDeliveryRestrictions Then
             Return
         End If
@@ -150,18 +150,18 @@ Public Class myRadioButton
         End If
     End Sub '    FExOpt
 
-    Private Sub FExLdaEx()
+    Private Sub FExLdapFilter()
         If Not Form.FormType.TypeIsExchangeAndLdapAndExchangeFilter Then
             Return
         End If
         Form.FormExchange.ADDynamicDisList.RadioButtonReact(Me)
-    End Sub '    FExLdaEx
+    End Sub '    FExLdapFilter
 
     ''' <summary>
     ''' Catch-all for Exchange forms that none of the three subtypes above handle. It acts only once
     ''' ADDynamicDisList exists.
     ''' </summary>
-    Private Sub FFetExR()
+    Private Sub FExOther()
         If Not Form.FormType.IsExchange Then
             Return
         End If
@@ -179,7 +179,7 @@ Public Class myRadioButton
         End If
 
         Form.FormExchange.ADDynamicDisList.RadioButtonReact(Me)
-    End Sub '    FFetExR
+    End Sub '    FExOther
 
     Private Sub FFilterObsolete()
         If Not Form.FormType.IsFilterOnObsolete Then

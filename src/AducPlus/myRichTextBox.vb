@@ -176,7 +176,7 @@ Public Class myRichTextBox
         ' The character under the click and its line's top Y feed the same hit-test that MouseMove
         ' uses.
         Dim indx As Integer = CType(sEnd, myRichTextBox).GetCharIndexFromPosition(eve.Location)
-        SelLocationD(indx, eve.Location.Y, CType(sEnd, myRichTextBox).GetPositionFromCharIndex(indx).Y)
+        SetSelectedLocationData(indx, eve.Location.Y, CType(sEnd, myRichTextBox).GetPositionFromCharIndex(indx).Y)
         Dim FserF As FormSecond = New FormSecond(Form)
         FserF.BuildForm(PrimaryStrings.Text223)
 
@@ -188,7 +188,7 @@ Public Class myRichTextBox
     ''' <param name="sIndex">sIndex</param>
     ''' <param name="sLocY">sLocY</param>
     ''' <param name="sPosY">sPosY</param>
-    Private Sub SelLocationD(ByVal sIndex As Integer, ByVal sLocY As Integer, ByVal sPosY As Integer)
+    Private Sub SetSelectedLocationData(ByVal sIndex As Integer, ByVal sLocY As Integer, ByVal sPosY As Integer)
         ' The first matching word wins. With no match, SelectedLocationData keeps whatever it held
         ' before.
         For Each Iti As LocationData In Me.arrLocationData
