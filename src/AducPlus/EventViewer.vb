@@ -531,7 +531,7 @@ Partial Public Class EventViewer
         Try
 
             Dim NewFullMessage As String = strFullMessage
-            NewFullMessage = NewFullMessage.Replace(CStr(StringTable.RemoveTextFromPacket()), String.Empty)
+            NewFullMessage = NewFullMessage.Replace(StringTable.RemoveTextFromPacket(), String.Empty)
             NewFullMessage = NewFullMessage.Replace(ExtraPathStrings.ExtraPathPrefix, String.Empty)
             NewFullMessage = NewFullMessage.Replace(ExtraPathStrings.ExtraPathSuffix, String.Empty)
             ' Splitting is case-sensitive with no limit on parts. Element 0 is the text before the

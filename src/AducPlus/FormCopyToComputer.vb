@@ -201,7 +201,7 @@ Public Class FormCopyToComputer
       Dim strDestDirPathNoRoot As String = System.IO.Path.GetDirectoryName(strDestFolderPath).Replace(strDestPathRoot, String.Empty)
       Dim strCopySourceName As String = sItem.Text
       Dim strCopySourceServer As String = sRunItem.Computer
-      Dim strCopySourceExe As String = sRunItem.Data.CommandLine.Replace(CStr(StringTable.Ρ()), String.Empty).Trim
+      Dim strCopySourceExe As String = sRunItem.Data.CommandLine.Replace(StringTable.Ρ(), String.Empty).Trim
 
       Dim strSourcePathRoot As String = System.IO.Path.GetPathRoot(strCopySourceExe)
       Dim strSourcePathRootUnc As String = System.IO.Path.GetPathRoot(strCopySourceExe).Replace(StringResources2.Value080, Separators.A)
@@ -209,7 +209,7 @@ Public Class FormCopyToComputer
       Dim strSourceExeNoPath As String = System.IO.Path.GetFileName(sRunItem.Data.PathToExe)
       ' This is the file's local path on the target computer, so the new command line works when
       ' run there.
-      Dim strLocScriptPathOrg As String = CType(Me.m_Info.tView.SelectedNode, myTreeNode).FolderData.LocalPath & CStr(StringTable.kic()) & strSourceExeNoPath
+      Dim strLocScriptPathOrg As String = CType(Me.m_Info.tView.SelectedNode, myTreeNode).FolderData.LocalPath & StringTable.kic() & strSourceExeNoPath
 
       Dim strSourceFileUnc As String = StringResources2.Value051 & strCopySourceServer & Separators.iyw & strSourcePathRootUnc & Separators.iyw & strSourceDirPathNoRoot & Separators.iyw & strSourceExeNoPath
       Dim strDestFileUnc As String = strDestFolderPath & strSourceExeNoPath

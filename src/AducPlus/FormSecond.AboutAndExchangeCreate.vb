@@ -33,7 +33,7 @@ Partial Public Class FormSecond
         '    ProductNameString
         myLabel4.FScs.SetControl(New Point(0, 8), New Size(456, 12), AnchorLayouts.AnchorTopLeftRight, Helpers.ToolsGeneralHelper.ProductName)
         '    Appversion
-        myLabel5.FScs.SetControl(New Point(0, 22), New Size(456, 12), AnchorLayouts.AnchorTopLeftRight, String.Format(CStr(StringTable.VersionFormat()), _
+        myLabel5.FScs.SetControl(New Point(0, 22), New Size(456, 12), AnchorLayouts.AnchorTopLeftRight, String.Format(StringTable.VersionFormat(), _
                                                                                           Helpers.ToolsGeneralHelper.AppVersion))
         '    Release date
         myLabel7.FScs.SetControl(New Point(0, 36), New Size(456, 12), AnchorLayouts.AnchorTopLeftRight, InterfaceStrings2.strFrInterfacereleasedate)

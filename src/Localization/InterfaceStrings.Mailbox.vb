@@ -12,9 +12,9 @@ Partial Module InterfaceStrings
                 ' Both languages share the kin() prefix, the two localized terms and the kji()
                 ' ending. Only the joining fragments differ, so the argument sits in the same
                 ' place in either text.
-                Return CStr(StringTable.kin()) & LocalizedStrings.strFrManagerCanUpdate & CStr(StringTable.ptn()) & strText1 & CStr(StringTable.pto()) & LocalizedStrings.strFrManagedBy & CStr(StringTable.ptp()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.kji())
+                Return StringTable.kin() & LocalizedStrings.strFrManagerCanUpdate & StringTable.ptn() & strText1 & StringTable.pto() & LocalizedStrings.strFrManagedBy & StringTable.ptp() & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.kji()
             End If
-            Return CStr(StringTable.kin()) & LocalizedStrings.strFrManagerCanUpdate & CStr(StringTable.ptq()) & strText1 & CStr(StringTable.ptr()) & LocalizedStrings.strFrManagedBy & CStr(StringTable.pts()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.kji())
+            Return StringTable.kin() & LocalizedStrings.strFrManagerCanUpdate & StringTable.ptq() & strText1 & StringTable.ptr() & LocalizedStrings.strFrManagedBy & StringTable.pts() & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.kji()
         End Get
     End Property
 
@@ -23,18 +23,18 @@ Partial Module InterfaceStrings
             If Helpers.AppHelper.IsDutchInterface = True Then
                 ' pis() and piu() close every "does not exist" text here, for an object, a folder
                 ' and a share. Editing either one changes all three messages.
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.pis())
+                Return StringTable.kin() & strText1 & StringTable.pis()
             End If
-            Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.piu())
+            Return StringTable.kin() & strText1 & StringTable.piu()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfaceLocalSharePath(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface = True Then
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.ptl())
+                Return StringTable.kin() & strText1 & StringTable.ptl()
             End If
-            Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.ptm())
+            Return StringTable.kin() & strText1 & StringTable.ptm()
         End Get
     End Property
 
@@ -43,18 +43,18 @@ Partial Module InterfaceStrings
             If Helpers.AppHelper.IsDutchInterface = True Then
                 ' The folder and share messages differ only in the object-type term. lny()
                 ' separates that term from the name in both languages.
-                Return PopularObjectTypes.strFrPopularObjTypeFolder & CStr(StringTable.lny()) & strText1 & CStr(StringTable.pis())
+                Return PopularObjectTypes.strFrPopularObjTypeFolder & StringTable.lny() & strText1 & StringTable.pis()
             End If
-            Return PopularObjectTypes.strFrPopularObjTypeFolder & CStr(StringTable.lny()) & strText1 & CStr(StringTable.piu())
+            Return PopularObjectTypes.strFrPopularObjTypeFolder & StringTable.lny() & strText1 & StringTable.piu()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesharedoesnotexist(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface = True Then
-                Return PopularObjectTypes.strFrPopularObjTypeShare & CStr(StringTable.lny()) & strText1 & CStr(StringTable.pis())
+                Return PopularObjectTypes.strFrPopularObjTypeShare & StringTable.lny() & strText1 & StringTable.pis()
             End If
-            Return PopularObjectTypes.strFrPopularObjTypeShare & CStr(StringTable.lny()) & strText1 & CStr(StringTable.piu())
+            Return PopularObjectTypes.strFrPopularObjTypeShare & StringTable.lny() & strText1 & StringTable.piu()
         End Get
     End Property
 
@@ -63,18 +63,18 @@ Partial Module InterfaceStrings
             If Helpers.AppHelper.IsDutchInterface = True Then
                 ' strText1 opens the message. A Nothing value is joined by & as empty text, so the
                 ' message then starts with the fragment.
-                Return strText1 & CStr(StringTable.ptj())
+                Return strText1 & StringTable.ptj()
             End If
-            Return strText1 & CStr(StringTable.ptk())
+            Return strText1 & StringTable.ptk()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfaceYoumustentera(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface = True Then
-                Return CStr(StringTable.ptg()) & strText1 & CStr(StringTable.pth())
+                Return StringTable.ptg() & strText1 & StringTable.pth()
             End If
-            Return CStr(StringTable.pti()) & strText1 & CStr(StringTable.ozh())
+            Return StringTable.pti() & strText1 & StringTable.ozh()
         End Get
     End Property
 
@@ -84,45 +84,45 @@ Partial Module InterfaceStrings
                 ' The length is not a parameter. The 20, 16 and 83 character variants share the
                 ' psx()/psz() opening and differ only in their closing fragment, so the wording of
                 ' each limit lives in that fragment and not in the caller.
-                Return CStr(StringTable.psx()) & strText1 & CStr(StringTable.pnp())
+                Return StringTable.psx() & strText1 & StringTable.pnp()
             End If
-            Return CStr(StringTable.psz()) & strText1 & CStr(StringTable.pnq())
+            Return StringTable.psz() & strText1 & StringTable.pnq()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfaceThevalueforhasmorethan16characters(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface = True Then
-                Return CStr(StringTable.psx()) & strText1 & CStr(StringTable.pnn())
+                Return StringTable.psx() & strText1 & StringTable.pnn()
             End If
-            Return CStr(StringTable.psz()) & strText1 & CStr(StringTable.pno())
+            Return StringTable.psz() & strText1 & StringTable.pno()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfaceThevalueforhasmorethan83characters(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface = True Then
-                Return CStr(StringTable.psx()) & strText1 & CStr(StringTable.pnl())
+                Return StringTable.psx() & strText1 & StringTable.pnl()
             End If
-            Return CStr(StringTable.psz()) & strText1 & CStr(StringTable.pnm())
+            Return StringTable.psz() & strText1 & StringTable.pnm()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfaceUserPrincipalNamecouldnotbechanged(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface = True Then
-                Return strText1 & CStr(StringTable.ptd()) & LocalizedStrings.strFrUserPrincipalName & CStr(StringTable.pte())
+                Return strText1 & StringTable.ptd() & LocalizedStrings.strFrUserPrincipalName & StringTable.pte()
             End If
-            Return strText1 & CStr(StringTable.ptf()) & LocalizedStrings.strFrUserPrincipalName & CStr(StringTable.ppq())
+            Return strText1 & StringTable.ptf() & LocalizedStrings.strFrUserPrincipalName & StringTable.ppq()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacestrUserLogonNamecontainsasymbolthatnotallowed(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface = True Then
-                Return strText1 & CStr(StringTable.ptb())
+                Return strText1 & StringTable.ptb()
             End If
-            Return strText1 & CStr(StringTable.ptc())
+            Return strText1 & StringTable.ptc()
         End Get
     End Property
 
@@ -131,9 +131,9 @@ Partial Module InterfaceStrings
             If Helpers.AppHelper.IsDutchInterface = True Then
                 ' This uses the same opening as the length messages. Only the closing fragment
                 ' differs.
-                Return CStr(StringTable.psx()) & strText1 & CStr(StringTable.psy())
+                Return StringTable.psx() & strText1 & StringTable.psy()
             End If
-            Return CStr(StringTable.psz()) & strText1 & CStr(StringTable.pta())
+            Return StringTable.psz() & strText1 & StringTable.pta()
         End Get
     End Property
 
@@ -142,18 +142,18 @@ Partial Module InterfaceStrings
             If Helpers.AppHelper.IsDutchInterface = True Then
                 ' psv() and psw() end both the mailbox and the Exchange address failure texts, so
                 ' changing them alters both messages.
-                Return CStr(StringTable.ppc()) & strText1 & CStr(StringTable.psv())
+                Return StringTable.ppc() & strText1 & StringTable.psv()
             End If
-            Return CStr(StringTable.ppd()) & strText1 & CStr(StringTable.psw())
+            Return StringTable.ppd() & strText1 & StringTable.psw()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfaceAnExchangeEmailAddressforcouldnotbecreated(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface = True Then
-                Return CStr(StringTable.pow()) & strText1 & CStr(StringTable.psv())
+                Return StringTable.pow() & strText1 & StringTable.psv()
             End If
-            Return CStr(StringTable.poz()) & strText1 & CStr(StringTable.psw())
+            Return StringTable.poz() & strText1 & StringTable.psw()
         End Get
     End Property
 
@@ -161,18 +161,18 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface = True Then
                 ' psr() and pst() end both migration failure texts in the same way.
-                Return CStr(StringTable.psm()) & strText1 & CStr(StringTable.psr())
+                Return StringTable.psm() & strText1 & StringTable.psr()
             End If
-            Return CStr(StringTable.psu()) & strText1 & CStr(StringTable.pst())
+            Return StringTable.psu() & strText1 & StringTable.pst()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfaceTheExchangeEmailAddressforcouldnotbemigrated(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface = True Then
-                Return CStr(StringTable.psj()) & strText1 & CStr(StringTable.psr())
+                Return StringTable.psj() & strText1 & StringTable.psr()
             End If
-            Return CStr(StringTable.pss()) & strText1 & CStr(StringTable.pst())
+            Return StringTable.pss() & strText1 & StringTable.pst()
         End Get
     End Property
 
@@ -181,38 +181,38 @@ Partial Module InterfaceStrings
             If Helpers.AppHelper.IsDutchInterface = True Then
                 ' The Dutch success text reuses ppc(), the same opening as the Dutch creation
                 ' failure. The two messages differ only in their closing fragment.
-                Return CStr(StringTable.ppc()) & strText1 & CStr(StringTable.pso())
+                Return StringTable.ppc() & strText1 & StringTable.pso()
             End If
             ' In English the success texts end with the general ozh() closing. The Dutch ones use
             ' their own closings instead, pso() and psk().
-            Return CStr(StringTable.psq()) & strText1 & CStr(StringTable.ozh())
+            Return StringTable.psq() & strText1 & StringTable.ozh()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfaceCreatedanExchangeEmailAddressfor(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface = True Then
-                Return CStr(StringTable.pow()) & strText1 & CStr(StringTable.pso())
+                Return StringTable.pow() & strText1 & StringTable.pso()
             End If
-            Return CStr(StringTable.psp()) & strText1 & CStr(StringTable.ozh())
+            Return StringTable.psp() & strText1 & StringTable.ozh()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfaceMigratedthemailboxof(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface = True Then
-                Return CStr(StringTable.psm()) & strText1 & CStr(StringTable.psk())
+                Return StringTable.psm() & strText1 & StringTable.psk()
             End If
-            Return CStr(StringTable.psn()) & strText1 & CStr(StringTable.ozh())
+            Return StringTable.psn() & strText1 & StringTable.ozh()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfaceMigratedtheExchangeEmailAddressof(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface = True Then
-                Return CStr(StringTable.psj()) & strText1 & CStr(StringTable.psk())
+                Return StringTable.psj() & strText1 & StringTable.psk()
             End If
-            Return CStr(StringTable.psl()) & strText1 & CStr(StringTable.ozh())
+            Return StringTable.psl() & strText1 & StringTable.ozh()
         End Get
     End Property
 
@@ -221,18 +221,18 @@ Partial Module InterfaceStrings
             If Helpers.AppHelper.IsDutchInterface = True Then
                 ' The Dutch text reuses prf(), the path joiner of the Dutch profile group message.
                 ' The English text uses its own psi().
-                Return CStr(StringTable.psh()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.prf()) & strText1 & CStr(StringTable.ozh())
+                Return StringTable.psh() & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.prf() & strText1 & StringTable.ozh()
             End If
-            Return CStr(StringTable.prg()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.psi()) & strText1 & CStr(StringTable.ozh())
+            Return StringTable.prg() & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.psi() & strText1 & StringTable.ozh()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfaceAnobjectfromanotherdomaincannotbemademanagerof(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface = True Then
-                Return CStr(StringTable.psc()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.psd()) & LocalizedStrings.strFrManager & CStr(StringTable.pse()) & strText1 & CStr(StringTable.ozh())
+                Return StringTable.psc() & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.psd() & LocalizedStrings.strFrManager & StringTable.pse() & strText1 & StringTable.ozh()
             End If
-            Return CStr(StringTable.psf()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.psg()) & LocalizedStrings.strFrManager & CStr(StringTable.pcg()) & strText1 & CStr(StringTable.ozh())
+            Return StringTable.psf() & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.psg() & LocalizedStrings.strFrManager & StringTable.pcg() & strText1 & StringTable.ozh()
         End Get
     End Property
 
@@ -241,29 +241,29 @@ Partial Module InterfaceStrings
             If Helpers.AppHelper.IsDutchInterface = True Then
                 ' The password term is inserted twice: once before the name, and again in the
                 ' strength advice that follows.
-                Return CStr(StringTable.pgt()) & LocalizedStrings.strFrPassword & CStr(StringTable.pce()) & strText1 & CStr(StringTable.pkq()) & LocalizedStrings.strFrPassword & CStr(StringTable.pkr())
+                Return StringTable.pgt() & LocalizedStrings.strFrPassword & StringTable.pce() & strText1 & StringTable.pkq() & LocalizedStrings.strFrPassword & StringTable.pkr()
             End If
-            Return CStr(StringTable.pgv()) & LocalizedStrings.strFrPassword & CStr(StringTable.pcg()) & strText1 & CStr(StringTable.pks()) & LocalizedStrings.strFrPassword & CStr(StringTable.pkt())
+            Return StringTable.pgv() & LocalizedStrings.strFrPassword & StringTable.pcg() & strText1 & StringTable.pks() & LocalizedStrings.strFrPassword & StringTable.pkt()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfaceisnotoftherightobjecttype(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface = True Then
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.psa()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.psb())
+                Return StringTable.kin() & strText1 & StringTable.psa() & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.psb()
             End If
-            Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.pms()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.psb())
+            Return StringTable.kin() & strText1 & StringTable.pms() & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.psb()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfaceisanobjectfromaforeigndomain(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface = True Then
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.prw()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.prx())
+                Return StringTable.kin() & strText1 & StringTable.prw() & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.prx()
             End If
             ' Only the joining fragments differ between the languages. The object term is placed
             ' after strText1 in both.
-            Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.pry()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.prz())
+            Return StringTable.kin() & strText1 & StringTable.pry() & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.prz()
         End Get
     End Property
 
@@ -274,12 +274,12 @@ Partial Module InterfaceStrings
                 ' AppUser and its ProfileGroup must therefore be set before this message is
                 ' requested, or the getter raises a NullReferenceException instead of returning
                 ' text.
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.pru()) & ObjectTypeStrings.strFrPopularObjTypeProfileGroup & CStr(StringTable.kjb()) & Helpers.AppHelper.AppUser.ProfileGroup.ProfileName & CStr(StringTable.prs())
+                Return StringTable.kin() & strText1 & StringTable.pru() & ObjectTypeStrings.strFrPopularObjTypeProfileGroup & StringTable.kjb() & Helpers.AppHelper.AppUser.ProfileGroup.ProfileName & StringTable.prs()
             End If
             ' The English text joins the profile name with lny() and ends with ozh(). The delete
             ' message uses kjb() and kji() at those points, so the move and delete texts are not
             ' interchangeable templates.
-            Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.prv()) & ObjectTypeStrings.strFrPopularObjTypeProfileGroup & CStr(StringTable.lny()) & Helpers.AppHelper.AppUser.ProfileGroup.ProfileName & CStr(StringTable.ozh())
+            Return StringTable.kin() & strText1 & StringTable.prv() & ObjectTypeStrings.strFrPopularObjTypeProfileGroup & StringTable.lny() & Helpers.AppHelper.AppUser.ProfileGroup.ProfileName & StringTable.ozh()
         End Get
     End Property
 
@@ -287,18 +287,18 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface = True Then
                 ' This relies on AppUser.ProfileGroup being set, the same as the move message.
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.prr()) & ObjectTypeStrings.strFrPopularObjTypeProfileGroup & CStr(StringTable.kjb()) & Helpers.AppHelper.AppUser.ProfileGroup.ProfileName & CStr(StringTable.prs())
+                Return StringTable.kin() & strText1 & StringTable.prr() & ObjectTypeStrings.strFrPopularObjTypeProfileGroup & StringTable.kjb() & Helpers.AppHelper.AppUser.ProfileGroup.ProfileName & StringTable.prs()
             End If
-            Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.prt()) & ObjectTypeStrings.strFrPopularObjTypeProfileGroup & CStr(StringTable.kjb()) & Helpers.AppHelper.AppUser.ProfileGroup.ProfileName & CStr(StringTable.kji())
+            Return StringTable.kin() & strText1 & StringTable.prt() & ObjectTypeStrings.strFrPopularObjTypeProfileGroup & StringTable.kjb() & Helpers.AppHelper.AppUser.ProfileGroup.ProfileName & StringTable.kji()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfaceisnotauser(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface = True Then
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.pnx()) & PopularObjectTypes.strFrPopularObjTypeUser & CStr(StringTable.kji())
+                Return StringTable.kin() & strText1 & StringTable.pnx() & PopularObjectTypes.strFrPopularObjTypeUser & StringTable.kji()
             End If
-            Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.pna()) & PopularObjectTypes.strFrPopularObjTypeUser & CStr(StringTable.kji())
+            Return StringTable.kin() & strText1 & StringTable.pna() & PopularObjectTypes.strFrPopularObjTypeUser & StringTable.kji()
         End Get
     End Property
 
@@ -309,9 +309,9 @@ Partial Module InterfaceStrings
     Public ReadOnly Property strFrInterfaceYouhavenotselectedanyDomainControllers() As String
         Get
             If Helpers.AppHelper.IsDutchInterface = True Then
-                Return CStr(StringTable.prp())
+                Return StringTable.prp()
             End If
-            Return CStr(StringTable.prq())
+            Return StringTable.prq()
         End Get
     End Property
 
@@ -321,45 +321,45 @@ Partial Module InterfaceStrings
                 ' Servers, print queues, policies and deleted objects share one frame: the
                 ' prm()/prg() opening, the object-type term, then the path. For servers the
                 ' English text uses pro() where the other three use prh().
-                Return CStr(StringTable.prm()) & ObjectTypeStrings.strFrPopularObjTypeServers & CStr(StringTable.prn()) & strText1 & CStr(StringTable.ozh())
+                Return StringTable.prm() & ObjectTypeStrings.strFrPopularObjTypeServers & StringTable.prn() & strText1 & StringTable.ozh()
             End If
-            Return CStr(StringTable.prg()) & ObjectTypeStrings.strFrPopularObjTypeServers & CStr(StringTable.pro()) & strText1 & CStr(StringTable.ozh())
+            Return StringTable.prg() & ObjectTypeStrings.strFrPopularObjTypeServers & StringTable.pro() & strText1 & StringTable.ozh()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfaceNoPrinterswerefoundinpath(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface = True Then
-                Return CStr(StringTable.prm()) & ObjectTypeStrings.strFrPopularObjTypePrintQueues & CStr(StringTable.prn()) & strText1 & CStr(StringTable.ozh())
+                Return StringTable.prm() & ObjectTypeStrings.strFrPopularObjTypePrintQueues & StringTable.prn() & strText1 & StringTable.ozh()
             End If
-            Return CStr(StringTable.prg()) & ObjectTypeStrings.strFrPopularObjTypePrintQueues & CStr(StringTable.prh()) & strText1 & CStr(StringTable.ozh())
+            Return StringTable.prg() & ObjectTypeStrings.strFrPopularObjTypePrintQueues & StringTable.prh() & strText1 & StringTable.ozh()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfaceNoPolicieswerefoundinpath(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface = True Then
-                Return CStr(StringTable.prm()) & ObjectTypeStrings.strFrPopularObjTypePolicies & CStr(StringTable.prn()) & strText1 & CStr(StringTable.ozh())
+                Return StringTable.prm() & ObjectTypeStrings.strFrPopularObjTypePolicies & StringTable.prn() & strText1 & StringTable.ozh()
             End If
-            Return CStr(StringTable.prg()) & ObjectTypeStrings.strFrPopularObjTypePolicies & CStr(StringTable.prh()) & strText1 & CStr(StringTable.ozh())
+            Return StringTable.prg() & ObjectTypeStrings.strFrPopularObjTypePolicies & StringTable.prh() & strText1 & StringTable.ozh()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfaceNoDeletedObjectswerefoundinpath(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface = True Then
-                Return CStr(StringTable.prm()) & ObjectTypeStrings.strFrPopularObjTypeDelObjects & CStr(StringTable.prn()) & strText1 & CStr(StringTable.ozh())
+                Return StringTable.prm() & ObjectTypeStrings.strFrPopularObjTypeDelObjects & StringTable.prn() & strText1 & StringTable.ozh()
             End If
-            Return CStr(StringTable.prg()) & ObjectTypeStrings.strFrPopularObjTypeDelObjects & CStr(StringTable.prh()) & strText1 & CStr(StringTable.ozh())
+            Return StringTable.prg() & ObjectTypeStrings.strFrPopularObjTypeDelObjects & StringTable.prh() & strText1 & StringTable.ozh()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfaceTheServicedidnotinanordelyfashion(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface = True Then
-                Return CStr(StringTable.ple()) & WmiObjectTypes.strFrPopularObjTypeService & CStr(StringTable.pri()) & strText1 & CStr(StringTable.prj())
+                Return StringTable.ple() & WmiObjectTypes.strFrPopularObjTypeService & StringTable.pri() & strText1 & StringTable.prj()
             End If
-            Return CStr(StringTable.pgv()) & WmiObjectTypes.strFrPopularObjTypeService & CStr(StringTable.prk()) & strText1 & CStr(StringTable.prl())
+            Return StringTable.pgv() & WmiObjectTypes.strFrPopularObjTypeService & StringTable.prk() & strText1 & StringTable.prl()
         End Get
     End Property
 
@@ -368,9 +368,9 @@ Partial Module InterfaceStrings
             If Helpers.AppHelper.IsDutchInterface = True Then
                 ' strText1 comes before the profile group term and strText2 is the path at the
                 ' end, in both languages.
-                Return CStr(StringTable.pre()) & strText1 & CStr(StringTable.kjb()) & ObjectTypeStrings.strFrPopularObjTypeProfileGroups & CStr(StringTable.prf()) & strText2 & CStr(StringTable.ozh())
+                Return StringTable.pre() & strText1 & StringTable.kjb() & ObjectTypeStrings.strFrPopularObjTypeProfileGroups & StringTable.prf() & strText2 & StringTable.ozh()
             End If
-            Return CStr(StringTable.prg()) & strText1 & CStr(StringTable.kjb()) & ObjectTypeStrings.strFrPopularObjTypeProfileGroups & CStr(StringTable.prh()) & strText2 & CStr(StringTable.ozh())
+            Return StringTable.prg() & strText1 & StringTable.kjb() & ObjectTypeStrings.strFrPopularObjTypeProfileGroups & StringTable.prh() & strText2 & StringTable.ozh()
         End Get
     End Property
 
@@ -379,9 +379,9 @@ Partial Module InterfaceStrings
             If Helpers.AppHelper.IsDutchInterface = True Then
                 ' The Dutch text has no leading fragment and starts directly with the event viewer
                 ' term. The empty string literal adds nothing to the result.
-                Return "" & ObjectTypeStrings.strFrPopularObjTypeEventviewer & CStr(StringTable.pca()) & ObjectTypeStrings.strFrPopularObjTypeFile & CStr(StringTable.pcb()) & strText1 & CStr(StringTable.prb()) & strText2
+                Return "" & ObjectTypeStrings.strFrPopularObjTypeEventviewer & StringTable.pca() & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.pcb() & strText1 & StringTable.prb() & strText2
             End If
-            Return CStr(StringTable.prc()) & ObjectTypeStrings.strFrPopularObjTypeEventviewer & CStr(StringTable.pca()) & ObjectTypeStrings.strFrPopularObjTypeFile & CStr(StringTable.pcd()) & strText1 & CStr(StringTable.prd()) & strText2
+            Return StringTable.prc() & ObjectTypeStrings.strFrPopularObjTypeEventviewer & StringTable.pca() & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.pcd() & strText1 & StringTable.prd() & strText2
         End Get
     End Property
 
@@ -390,9 +390,9 @@ Partial Module InterfaceStrings
             ' strText1 and strText2 appear in the same order in both languages. Callers pass them
             ' the same way whatever the interface language.
             If Helpers.AppHelper.IsDutchInterface = True Then
-                Return CStr(StringTable.pgt()) & LocalizedStrings.strFrPassword & CStr(StringTable.pce()) & strText1 & CStr(StringTable.ozn()) & strText2 & CStr(StringTable.pqy())
+                Return StringTable.pgt() & LocalizedStrings.strFrPassword & StringTable.pce() & strText1 & StringTable.ozn() & strText2 & StringTable.pqy()
             End If
-            Return CStr(StringTable.pgv()) & LocalizedStrings.strFrPassword & CStr(StringTable.pcg()) & strText1 & CStr(StringTable.ozr()) & strText2 & CStr(StringTable.pra())
+            Return StringTable.pgv() & LocalizedStrings.strFrPassword & StringTable.pcg() & strText1 & StringTable.ozr() & strText2 & StringTable.pra()
         End Get
     End Property
 
@@ -401,9 +401,9 @@ Partial Module InterfaceStrings
             If Helpers.AppHelper.IsDutchInterface = True Then
                 ' The empty literal adds nothing here either. The text opens with the localized
                 ' option name in both languages.
-                Return "" & LocalizedStrings.strFrAdUserMustchangepasswordatnextlogon & CStr(StringTable.pce()) & strText1 & CStr(StringTable.ozn()) & strText2 & CStr(StringTable.pqy())
+                Return "" & LocalizedStrings.strFrAdUserMustchangepasswordatnextlogon & StringTable.pce() & strText1 & StringTable.ozn() & strText2 & StringTable.pqy()
             End If
-            Return "" & LocalizedStrings.strFrAdUserMustchangepasswordatnextlogon & CStr(StringTable.pcg()) & strText1 & CStr(StringTable.ozr()) & strText2 & CStr(StringTable.pqz())
+            Return "" & LocalizedStrings.strFrAdUserMustchangepasswordatnextlogon & StringTable.pcg() & strText1 & StringTable.ozr() & strText2 & StringTable.pqz()
         End Get
     End Property
 
@@ -412,9 +412,9 @@ Partial Module InterfaceStrings
             If Helpers.AppHelper.IsDutchInterface = True Then
                 ' kfy() closes both languages. Only the fragment between the two arguments
                 ' differs.
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.pqw()) & strText2 & CStr(StringTable.kfy())
+                Return StringTable.kin() & strText1 & StringTable.pqw() & strText2 & StringTable.kfy()
             End If
-            Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.pqx()) & strText2 & CStr(StringTable.kfy())
+            Return StringTable.kin() & strText1 & StringTable.pqx() & strText2 & StringTable.kfy()
         End Get
     End Property
 
@@ -424,9 +424,9 @@ Partial Module InterfaceStrings
                 ' Every import-row message opens with pgz()/phb() and places strText1 and strText2
                 ' around llt(). Only the closing fragment says what is wrong with the value.
                 ' Editing llt() or the opening changes all five row messages.
-                Return CStr(StringTable.pgz()) & strText1 & CStr(StringTable.llt()) & strText2 & CStr(StringTable.pqu())
+                Return StringTable.pgz() & strText1 & StringTable.llt() & strText2 & StringTable.pqu()
             End If
-            Return CStr(StringTable.phb()) & strText1 & CStr(StringTable.llt()) & strText2 & CStr(StringTable.pqv())
+            Return StringTable.phb() & strText1 & StringTable.llt() & strText2 & StringTable.pqv()
         End Get
     End Property
 
@@ -436,36 +436,36 @@ Partial Module InterfaceStrings
                 ' The allowed values are listed through the same localized terms the rest of the
                 ' tool uses, not as fixed text. Renaming one of those terms also changes the
                 ' choice shown here.
-                Return CStr(StringTable.pgz()) & strText1 & CStr(StringTable.llt()) & strText2 & CStr(StringTable.pqs()) & LocalizedStrings.strFrAdAllowaccess & CStr(StringTable.pkf()) & LocalizedStrings.strFrAdDenyaccess & CStr(StringTable.ozj()) & LocalizedStrings.strFrAdControlaccessthroughRemoteAccessPolicy & CStr(StringTable.ozh())
+                Return StringTable.pgz() & strText1 & StringTable.llt() & strText2 & StringTable.pqs() & LocalizedStrings.strFrAdAllowaccess & StringTable.pkf() & LocalizedStrings.strFrAdDenyaccess & StringTable.ozj() & LocalizedStrings.strFrAdControlaccessthroughRemoteAccessPolicy & StringTable.ozh()
             End If
-            Return CStr(StringTable.phb()) & strText1 & CStr(StringTable.llt()) & strText2 & CStr(StringTable.pqt()) & LocalizedStrings.strFrAdAllowaccess & CStr(StringTable.pkf()) & LocalizedStrings.strFrAdDenyaccess & CStr(StringTable.pkj()) & LocalizedStrings.strFrAdControlaccessthroughRemoteAccessPolicy & CStr(StringTable.ozh())
+            Return StringTable.phb() & strText1 & StringTable.llt() & strText2 & StringTable.pqt() & LocalizedStrings.strFrAdAllowaccess & StringTable.pkf() & LocalizedStrings.strFrAdDenyaccess & StringTable.pkj() & LocalizedStrings.strFrAdControlaccessthroughRemoteAccessPolicy & StringTable.ozh()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfaceOnrowisnotofaknownvalue(ByVal strText1 As String, ByVal strText2 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface = True Then
-                Return CStr(StringTable.pgz()) & strText1 & CStr(StringTable.llt()) & strText2 & CStr(StringTable.pqq())
+                Return StringTable.pgz() & strText1 & StringTable.llt() & strText2 & StringTable.pqq()
             End If
-            Return CStr(StringTable.phb()) & strText1 & CStr(StringTable.llt()) & strText2 & CStr(StringTable.pqr())
+            Return StringTable.phb() & strText1 & StringTable.llt() & strText2 & StringTable.pqr()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfaceOnrowdoesnotcontainaknownsuffix(ByVal strText1 As String, ByVal strText2 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface = True Then
-                Return CStr(StringTable.pgz()) & strText1 & CStr(StringTable.llt()) & strText2 & CStr(StringTable.pqo())
+                Return StringTable.pgz() & strText1 & StringTable.llt() & strText2 & StringTable.pqo()
             End If
-            Return CStr(StringTable.phb()) & strText1 & CStr(StringTable.llt()) & strText2 & CStr(StringTable.pqp())
+            Return StringTable.phb() & strText1 & StringTable.llt() & strText2 & StringTable.pqp()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfaceOnrowisnotaknownvalue(ByVal strText1 As String, ByVal strText2 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface = True Then
-                Return CStr(StringTable.pgz()) & strText1 & CStr(StringTable.llt()) & strText2 & CStr(StringTable.pqm())
+                Return StringTable.pgz() & strText1 & StringTable.llt() & strText2 & StringTable.pqm()
             End If
-            Return CStr(StringTable.phb()) & strText1 & CStr(StringTable.llt()) & strText2 & CStr(StringTable.pqn())
+            Return StringTable.phb() & strText1 & StringTable.llt() & strText2 & StringTable.pqn()
         End Get
     End Property
 
@@ -474,9 +474,9 @@ Partial Module InterfaceStrings
             If Helpers.AppHelper.IsDutchInterface = True Then
                 ' The member term appears twice: once after strText1, and again after the object
                 ' term near the end.
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.pmu()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.pmm()) & strText2 & CStr(StringTable.pqe()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.pqh()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.pqi())
+                Return StringTable.kin() & strText1 & StringTable.pmu() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.pmm() & strText2 & StringTable.pqe() & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.pqh() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.pqi()
             End If
-            Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.pmy()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.pmj()) & strText2 & CStr(StringTable.pqj()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.pqk()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.pql())
+            Return StringTable.kin() & strText1 & StringTable.pmy() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.pmj() & strText2 & StringTable.pqj() & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.pqk() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.pql()
         End Get
     End Property
 

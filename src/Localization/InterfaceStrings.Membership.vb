@@ -14,36 +14,36 @@ Partial Module InterfaceStrings
 				' The two branches use different fragment keys around the same arguments. A
 				' fragment added to one branch needs a counterpart in the other, or the two
 				' languages will no longer match.
-				strFrInterfacecannotbeaddedasamembertoAdomainlocalgroupcannotbeaddedtoaglobalgroup = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pmu()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.pmm()) & strText2 & CStr(StringTable.pqe()) & ObjectTypeStrings.strFrPopularObjTypeDomainLocalGroup & CStr(StringTable.ppx()) & ObjectTypeStrings.strFrPopularObjTypeGlobalGroup & CStr(StringTable.pqc())
+				strFrInterfacecannotbeaddedasamembertoAdomainlocalgroupcannotbeaddedtoaglobalgroup = StringTable.kin() & strText1 & StringTable.pmu() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.pmm() & strText2 & StringTable.pqe() & ObjectTypeStrings.strFrPopularObjTypeDomainLocalGroup & StringTable.ppx() & ObjectTypeStrings.strFrPopularObjTypeGlobalGroup & StringTable.pqc()
 			Else
-				strFrInterfacecannotbeaddedasamembertoAdomainlocalgroupcannotbeaddedtoaglobalgroup = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pmy()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.pmj()) & strText2 & CStr(StringTable.pmn()) & ObjectTypeStrings.strFrPopularObjTypeDomainLocalGroup & CStr(StringTable.pml()) & ObjectTypeStrings.strFrPopularObjTypeGlobalGroup & CStr(StringTable.kia())
+				strFrInterfacecannotbeaddedasamembertoAdomainlocalgroupcannotbeaddedtoaglobalgroup = StringTable.kin() & strText1 & StringTable.pmy() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.pmj() & strText2 & StringTable.pmn() & ObjectTypeStrings.strFrPopularObjTypeDomainLocalGroup & StringTable.pml() & ObjectTypeStrings.strFrPopularObjTypeGlobalGroup & StringTable.kia()
 			End If
 		End Get
 	End Property
 	Public ReadOnly Property strFrInterfacecannotbeaddedasamembertoAdomainlocalgroupcannotbeaddedtoauniversalgroup(ByVal strText1 As String, ByVal strText2 As String) As String
 		Get
 			If Helpers.AppHelper.IsDutchInterface = True Then
-				strFrInterfacecannotbeaddedasamembertoAdomainlocalgroupcannotbeaddedtoauniversalgroup = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pmu()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.pmm()) & strText2 & CStr(StringTable.pqe()) & ObjectTypeStrings.strFrPopularObjTypeDomainLocalGroup & CStr(StringTable.ppx()) & ObjectTypeStrings.strFrPopularObjTypeUniversalGroup & CStr(StringTable.pqc())
+				strFrInterfacecannotbeaddedasamembertoAdomainlocalgroupcannotbeaddedtoauniversalgroup = StringTable.kin() & strText1 & StringTable.pmu() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.pmm() & strText2 & StringTable.pqe() & ObjectTypeStrings.strFrPopularObjTypeDomainLocalGroup & StringTable.ppx() & ObjectTypeStrings.strFrPopularObjTypeUniversalGroup & StringTable.pqc()
 			Else
-				strFrInterfacecannotbeaddedasamembertoAdomainlocalgroupcannotbeaddedtoauniversalgroup = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pmy()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.pmj()) & strText2 & CStr(StringTable.pmn()) & ObjectTypeStrings.strFrPopularObjTypeDomainLocalGroup & CStr(StringTable.pml()) & ObjectTypeStrings.strFrPopularObjTypeUniversalGroup & CStr(StringTable.kia())
+				strFrInterfacecannotbeaddedasamembertoAdomainlocalgroupcannotbeaddedtoauniversalgroup = StringTable.kin() & strText1 & StringTable.pmy() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.pmj() & strText2 & StringTable.pmn() & ObjectTypeStrings.strFrPopularObjTypeDomainLocalGroup & StringTable.pml() & ObjectTypeStrings.strFrPopularObjTypeUniversalGroup & StringTable.kia()
 			End If
 		End Get
 	End Property
 	Public ReadOnly Property strFrInterfacecannotbeaddedasamembertoAuniversalgroupcannotbeaddedtoaglobalgroup(ByVal strText1 As String, ByVal strText2 As String) As String
 		Get
 			If Helpers.AppHelper.IsDutchInterface = True Then
-				strFrInterfacecannotbeaddedasamembertoAuniversalgroupcannotbeaddedtoaglobalgroup = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pmu()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.pmm()) & strText2 & CStr(StringTable.pqe()) & ObjectTypeStrings.strFrPopularObjTypeUniversalGroup & CStr(StringTable.ppx()) & ObjectTypeStrings.strFrPopularObjTypeGlobalGroup & CStr(StringTable.pqc())
+				strFrInterfacecannotbeaddedasamembertoAuniversalgroupcannotbeaddedtoaglobalgroup = StringTable.kin() & strText1 & StringTable.pmu() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.pmm() & strText2 & StringTable.pqe() & ObjectTypeStrings.strFrPopularObjTypeUniversalGroup & StringTable.ppx() & ObjectTypeStrings.strFrPopularObjTypeGlobalGroup & StringTable.pqc()
 			Else
-				strFrInterfacecannotbeaddedasamembertoAuniversalgroupcannotbeaddedtoaglobalgroup = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pmy()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.pmj()) & strText2 & CStr(StringTable.pmn()) & ObjectTypeStrings.strFrPopularObjTypeUniversalGroup & CStr(StringTable.pml()) & ObjectTypeStrings.strFrPopularObjTypeGlobalGroup & CStr(StringTable.kia())
+				strFrInterfacecannotbeaddedasamembertoAuniversalgroupcannotbeaddedtoaglobalgroup = StringTable.kin() & strText1 & StringTable.pmy() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.pmj() & strText2 & StringTable.pmn() & ObjectTypeStrings.strFrPopularObjTypeUniversalGroup & StringTable.pml() & ObjectTypeStrings.strFrPopularObjTypeGlobalGroup & StringTable.kia()
 			End If
 		End Get
 	End Property
 	Public ReadOnly Property strFrInterfacecannotbeaddedasamembertoAforeignobjectcannotbeaddedtoaGlobalgroup(ByVal strText1 As String, ByVal strText2 As String) As String
 		Get
 			If Helpers.AppHelper.IsDutchInterface = True Then
-				strFrInterfacecannotbeaddedasamembertoAforeignobjectcannotbeaddedtoaGlobalgroup = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pmu()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.pmm()) & strText2 & CStr(StringTable.pqb()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.ppx()) & ObjectTypeStrings.strFrPopularObjTypeGlobalGroup & CStr(StringTable.pqc())
+				strFrInterfacecannotbeaddedasamembertoAforeignobjectcannotbeaddedtoaGlobalgroup = StringTable.kin() & strText1 & StringTable.pmu() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.pmm() & strText2 & StringTable.pqb() & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.ppx() & ObjectTypeStrings.strFrPopularObjTypeGlobalGroup & StringTable.pqc()
 			Else
-				strFrInterfacecannotbeaddedasamembertoAforeignobjectcannotbeaddedtoaGlobalgroup = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pmy()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.pmj()) & strText2 & CStr(StringTable.pqd()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.pml()) & ObjectTypeStrings.strFrPopularObjTypeGlobalGroup & CStr(StringTable.kia())
+				strFrInterfacecannotbeaddedasamembertoAforeignobjectcannotbeaddedtoaGlobalgroup = StringTable.kin() & strText1 & StringTable.pmy() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.pmj() & strText2 & StringTable.pqd() & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.pml() & ObjectTypeStrings.strFrPopularObjTypeGlobalGroup & StringTable.kia()
 			End If
 		End Get
 	End Property
@@ -52,9 +52,9 @@ Partial Module InterfaceStrings
 			If Helpers.AppHelper.IsDutchInterface = True Then
 				' Between the two type names this message uses pqf in Dutch and pqg in English
 				' instead of ppx and pml, so edits to ppx or pml leave its wording unchanged.
-				strFrInterfacecannotbeaddedasamembertoAGlobalGroupcannotbeaddedtoaForeignUniversalgroup = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pmu()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.pmm()) & strText2 & CStr(StringTable.pqe()) & ObjectTypeStrings.strFrPopularObjTypeGlobalGroup & CStr(StringTable.pqf()) & ObjectTypeStrings.strFrPopularObjTypeUniversalGroup & CStr(StringTable.pqc())
+				strFrInterfacecannotbeaddedasamembertoAGlobalGroupcannotbeaddedtoaForeignUniversalgroup = StringTable.kin() & strText1 & StringTable.pmu() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.pmm() & strText2 & StringTable.pqe() & ObjectTypeStrings.strFrPopularObjTypeGlobalGroup & StringTable.pqf() & ObjectTypeStrings.strFrPopularObjTypeUniversalGroup & StringTable.pqc()
 			Else
-				strFrInterfacecannotbeaddedasamembertoAGlobalGroupcannotbeaddedtoaForeignUniversalgroup = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pmy()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.pmj()) & strText2 & CStr(StringTable.pmn()) & ObjectTypeStrings.strFrPopularObjTypeGlobalGroup & CStr(StringTable.pqg()) & ObjectTypeStrings.strFrPopularObjTypeUniversalGroup & CStr(StringTable.kia())
+				strFrInterfacecannotbeaddedasamembertoAGlobalGroupcannotbeaddedtoaForeignUniversalgroup = StringTable.kin() & strText1 & StringTable.pmy() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.pmj() & strText2 & StringTable.pmn() & ObjectTypeStrings.strFrPopularObjTypeGlobalGroup & StringTable.pqg() & ObjectTypeStrings.strFrPopularObjTypeUniversalGroup & StringTable.kia()
 			End If
 		End Get
 	End Property
@@ -63,18 +63,18 @@ Partial Module InterfaceStrings
 			If Helpers.AppHelper.IsDutchInterface = True Then
 				' The LocalGroup type name fills both type slots here. It comes from
 				' PopularObjectTypes, not from ObjectTypeStrings as in the sibling messages.
-				strFrInterfacecannotbeaddedasamembertoAforeignLocalgroupcannotbeaddedtoaLocalgroup = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pmu()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.pmm()) & strText2 & CStr(StringTable.pmg()) & PopularObjectTypes.strFrPopularObjTypeLocalGroup & CStr(StringTable.ppx()) & PopularObjectTypes.strFrPopularObjTypeLocalGroup & CStr(StringTable.pqc())
+				strFrInterfacecannotbeaddedasamembertoAforeignLocalgroupcannotbeaddedtoaLocalgroup = StringTable.kin() & strText1 & StringTable.pmu() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.pmm() & strText2 & StringTable.pmg() & PopularObjectTypes.strFrPopularObjTypeLocalGroup & StringTable.ppx() & PopularObjectTypes.strFrPopularObjTypeLocalGroup & StringTable.pqc()
 			Else
-				strFrInterfacecannotbeaddedasamembertoAforeignLocalgroupcannotbeaddedtoaLocalgroup = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pmy()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.pmj()) & strText2 & CStr(StringTable.pqd()) & PopularObjectTypes.strFrPopularObjTypeLocalGroup & CStr(StringTable.pml()) & PopularObjectTypes.strFrPopularObjTypeLocalGroup & CStr(StringTable.kia())
+				strFrInterfacecannotbeaddedasamembertoAforeignLocalgroupcannotbeaddedtoaLocalgroup = StringTable.kin() & strText1 & StringTable.pmy() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.pmj() & strText2 & StringTable.pqd() & PopularObjectTypes.strFrPopularObjTypeLocalGroup & StringTable.pml() & PopularObjectTypes.strFrPopularObjTypeLocalGroup & StringTable.kia()
 			End If
 		End Get
 	End Property
 	Public ReadOnly Property strFrInterfacecannotbeaddedasamembertoAforeignobjectcannotbeaddedtoaUniversalgroup(ByVal strText1 As String, ByVal strText2 As String) As String
 		Get
 			If Helpers.AppHelper.IsDutchInterface = True Then
-				strFrInterfacecannotbeaddedasamembertoAforeignobjectcannotbeaddedtoaUniversalgroup = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pmu()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.pmm()) & strText2 & CStr(StringTable.pqb()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.ppx()) & ObjectTypeStrings.strFrPopularObjTypeUniversalGroup & CStr(StringTable.pqc())
+				strFrInterfacecannotbeaddedasamembertoAforeignobjectcannotbeaddedtoaUniversalgroup = StringTable.kin() & strText1 & StringTable.pmu() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.pmm() & strText2 & StringTable.pqb() & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.ppx() & ObjectTypeStrings.strFrPopularObjTypeUniversalGroup & StringTable.pqc()
 			Else
-				strFrInterfacecannotbeaddedasamembertoAforeignobjectcannotbeaddedtoaUniversalgroup = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pmy()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.pmj()) & strText2 & CStr(StringTable.pqd()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.pml()) & ObjectTypeStrings.strFrPopularObjTypeUniversalGroup & CStr(StringTable.kia())
+				strFrInterfacecannotbeaddedasamembertoAforeignobjectcannotbeaddedtoaUniversalgroup = StringTable.kin() & strText1 & StringTable.pmy() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.pmj() & strText2 & StringTable.pqd() & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.pml() & ObjectTypeStrings.strFrPopularObjTypeUniversalGroup & StringTable.kia()
 			End If
 		End Get
 	End Property
@@ -86,9 +86,9 @@ Partial Module InterfaceStrings
 	Public ReadOnly Property strFrInterfacecouldnotbeaddedasamembertoAKnownForeignSecurityPrincipalcannotbeaddedtoagroupinthesamedomain(ByVal strText1 As String, ByVal strText2 As String) As String
 		Get
 			If Helpers.AppHelper.IsDutchInterface = True Then
-				strFrInterfacecouldnotbeaddedasamembertoAKnownForeignSecurityPrincipalcannotbeaddedtoagroupinthesamedomain = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pmu()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.pmm()) & strText2 & CStr(StringTable.ppw()) & PopularObjectTypes.strFrPopularObjTypeForeignSecurityPrincipal & CStr(StringTable.ppx()) & PopularObjectTypes.strFrPopularObjTypeGroup & CStr(StringTable.ppy())
+				strFrInterfacecouldnotbeaddedasamembertoAKnownForeignSecurityPrincipalcannotbeaddedtoagroupinthesamedomain = StringTable.kin() & strText1 & StringTable.pmu() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.pmm() & strText2 & StringTable.ppw() & PopularObjectTypes.strFrPopularObjTypeForeignSecurityPrincipal & StringTable.ppx() & PopularObjectTypes.strFrPopularObjTypeGroup & StringTable.ppy()
 			Else
-				strFrInterfacecouldnotbeaddedasamembertoAKnownForeignSecurityPrincipalcannotbeaddedtoagroupinthesamedomain = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pmi()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.pmj()) & strText2 & CStr(StringTable.ppz()) & PopularObjectTypes.strFrPopularObjTypeForeignSecurityPrincipal & CStr(StringTable.pml()) & PopularObjectTypes.strFrPopularObjTypeGroup & CStr(StringTable.pqa())
+				strFrInterfacecouldnotbeaddedasamembertoAKnownForeignSecurityPrincipalcannotbeaddedtoagroupinthesamedomain = StringTable.kin() & strText1 & StringTable.pmi() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.pmj() & strText2 & StringTable.ppz() & PopularObjectTypes.strFrPopularObjTypeForeignSecurityPrincipal & StringTable.pml() & PopularObjectTypes.strFrPopularObjTypeGroup & StringTable.pqa()
 			End If
 		End Get
 	End Property
@@ -99,9 +99,9 @@ Partial Module InterfaceStrings
 	Public ReadOnly Property strFrInterfacealreadyhasprinter(ByVal strText1 As String, ByVal strText2 As String) As String
 		Get
 			If Helpers.AppHelper.IsDutchInterface = True Then
-				strFrInterfacealreadyhasprinter = CStr(StringTable.kin()) & strText1 & CStr(StringTable.ppt()) & PopularObjectTypes.strFrPopularObjTypePrintQueue & CStr(StringTable.lny()) & strText2 & CStr(StringTable.ppu())
+				strFrInterfacealreadyhasprinter = StringTable.kin() & strText1 & StringTable.ppt() & PopularObjectTypes.strFrPopularObjTypePrintQueue & StringTable.lny() & strText2 & StringTable.ppu()
 			Else
-				strFrInterfacealreadyhasprinter = CStr(StringTable.kin()) & strText1 & CStr(StringTable.ppv()) & PopularObjectTypes.strFrPopularObjTypePrintQueue & CStr(StringTable.lny()) & strText2 & CStr(StringTable.ozh())
+				strFrInterfacealreadyhasprinter = StringTable.kin() & strText1 & StringTable.ppv() & PopularObjectTypes.strFrPopularObjTypePrintQueue & StringTable.lny() & strText2 & StringTable.ozh()
 			End If
 		End Get
 	End Property
@@ -110,9 +110,9 @@ Partial Module InterfaceStrings
 			If Helpers.AppHelper.IsDutchInterface = True Then
 				' This opens with the localized UPN label instead of kin. Only the middle fragment
 				' differs between the languages.
-				strFrInterfaceUserPrincipalNamealreadyexistsinpath = LocalizedStrings.strFrUserPrincipalName & CStr(StringTable.lny()) & strText1 & CStr(StringTable.ppr()) & strText2 & CStr(StringTable.ozh())
+				strFrInterfaceUserPrincipalNamealreadyexistsinpath = LocalizedStrings.strFrUserPrincipalName & StringTable.lny() & strText1 & StringTable.ppr() & strText2 & StringTable.ozh()
 			Else
-				strFrInterfaceUserPrincipalNamealreadyexistsinpath = LocalizedStrings.strFrUserPrincipalName & CStr(StringTable.lny()) & strText1 & CStr(StringTable.pps()) & strText2 & CStr(StringTable.ozh())
+				strFrInterfaceUserPrincipalNamealreadyexistsinpath = LocalizedStrings.strFrUserPrincipalName & StringTable.lny() & strText1 & StringTable.pps() & strText2 & StringTable.ozh()
 			End If
 		End Get
 	End Property
@@ -121,18 +121,18 @@ Partial Module InterfaceStrings
 			If Helpers.AppHelper.IsDutchInterface = True Then
 				' There is no opening fragment, so the caller's strText1 is the first thing shown,
 				' followed by lny and strText2.
-				strFrInterfaceisnotofaknownvaluesotheUserPrincipalNamecouldnotbechanged = strText1 & CStr(StringTable.lny()) & strText2 & CStr(StringTable.ppo()) & LocalizedStrings.strFrUserPrincipalName & CStr(StringTable.ppp())
+				strFrInterfaceisnotofaknownvaluesotheUserPrincipalNamecouldnotbechanged = strText1 & StringTable.lny() & strText2 & StringTable.ppo() & LocalizedStrings.strFrUserPrincipalName & StringTable.ppp()
 			Else
-				strFrInterfaceisnotofaknownvaluesotheUserPrincipalNamecouldnotbechanged = strText1 & CStr(StringTable.lny()) & strText2 & CStr(StringTable.pmc()) & LocalizedStrings.strFrUserPrincipalName & CStr(StringTable.ppq())
+				strFrInterfaceisnotofaknownvaluesotheUserPrincipalNamecouldnotbechanged = strText1 & StringTable.lny() & strText2 & StringTable.pmc() & LocalizedStrings.strFrUserPrincipalName & StringTable.ppq()
 			End If
 		End Get
 	End Property
 	Public ReadOnly Property strFrInterfaceEmailAddressalreadyexistsindomain(ByVal strText1 As String, ByVal strText2 As String) As String
 		Get
 			If Helpers.AppHelper.IsDutchInterface = True Then
-				strFrInterfaceEmailAddressalreadyexistsindomain = CStr(StringTable.ppk()) & strText1 & CStr(StringTable.ppl()) & strText2 & CStr(StringTable.ozh())
+				strFrInterfaceEmailAddressalreadyexistsindomain = StringTable.ppk() & strText1 & StringTable.ppl() & strText2 & StringTable.ozh()
 			Else
-				strFrInterfaceEmailAddressalreadyexistsindomain = CStr(StringTable.ppm()) & strText1 & CStr(StringTable.ppn()) & strText2 & CStr(StringTable.ozh())
+				strFrInterfaceEmailAddressalreadyexistsindomain = StringTable.ppm() & strText1 & StringTable.ppn() & strText2 & StringTable.ozh()
 			End If
 		End Get
 	End Property
@@ -141,18 +141,18 @@ Partial Module InterfaceStrings
 			If Helpers.AppHelper.IsDutchInterface = True Then
 				' strText1 fills both name slots, so the same object appears twice. The middle
 				' fragment ppe or ppg is shared with the mailbox message below.
-				strFrInterfaceAnExchangeEmailAddressforcouldnotbecreatedbecausealreadyhasanExchangeEmailAddress = CStr(StringTable.pow()) & strText1 & CStr(StringTable.ppe()) & strText1 & CStr(StringTable.ppi())
+				strFrInterfaceAnExchangeEmailAddressforcouldnotbecreatedbecausealreadyhasanExchangeEmailAddress = StringTable.pow() & strText1 & StringTable.ppe() & strText1 & StringTable.ppi()
 			Else
-				strFrInterfaceAnExchangeEmailAddressforcouldnotbecreatedbecausealreadyhasanExchangeEmailAddress = CStr(StringTable.poz()) & strText1 & CStr(StringTable.ppg()) & strText1 & CStr(StringTable.ppj())
+				strFrInterfaceAnExchangeEmailAddressforcouldnotbecreatedbecausealreadyhasanExchangeEmailAddress = StringTable.poz() & strText1 & StringTable.ppg() & strText1 & StringTable.ppj()
 			End If
 		End Get
 	End Property
 	Public ReadOnly Property strFrInterfaceAmailboxforcouldnotbecreatedbecausealreadyhasaMailbox(ByVal strText1 As String, ByVal strText2 As String) As String
 		Get
 			If Helpers.AppHelper.IsDutchInterface = True Then
-				strFrInterfaceAmailboxforcouldnotbecreatedbecausealreadyhasaMailbox = CStr(StringTable.ppc()) & strText1 & CStr(StringTable.ppe()) & strText1 & CStr(StringTable.ppf())
+				strFrInterfaceAmailboxforcouldnotbecreatedbecausealreadyhasaMailbox = StringTable.ppc() & strText1 & StringTable.ppe() & strText1 & StringTable.ppf()
 			Else
-				strFrInterfaceAmailboxforcouldnotbecreatedbecausealreadyhasaMailbox = CStr(StringTable.ppd()) & strText1 & CStr(StringTable.ppg()) & strText1 & CStr(StringTable.pph())
+				strFrInterfaceAmailboxforcouldnotbecreatedbecausealreadyhasaMailbox = StringTable.ppd() & strText1 & StringTable.ppg() & strText1 & StringTable.pph()
 			End If
 		End Get
 	End Property
@@ -161,18 +161,18 @@ Partial Module InterfaceStrings
 			If Helpers.AppHelper.IsDutchInterface = True Then
 				' This message shares pox/poy in Dutch and ppa/ppb in English with the Exchange
 				' address message below. Only the opening fragment tells the two apart.
-				strFrInterfaceAmailboxforcouldnotbecreatedbecausethevalueforthepropertyisnotpresent = CStr(StringTable.ppc()) & strText1 & CStr(StringTable.pox()) & strText2 & CStr(StringTable.poy())
+				strFrInterfaceAmailboxforcouldnotbecreatedbecausethevalueforthepropertyisnotpresent = StringTable.ppc() & strText1 & StringTable.pox() & strText2 & StringTable.poy()
 			Else
-				strFrInterfaceAmailboxforcouldnotbecreatedbecausethevalueforthepropertyisnotpresent = CStr(StringTable.ppd()) & strText1 & CStr(StringTable.ppa()) & strText2 & CStr(StringTable.ppb())
+				strFrInterfaceAmailboxforcouldnotbecreatedbecausethevalueforthepropertyisnotpresent = StringTable.ppd() & strText1 & StringTable.ppa() & strText2 & StringTable.ppb()
 			End If
 		End Get
 	End Property
 	Public ReadOnly Property strFrInterfaceAnExchangeEmailAddressforcouldnotbecreatedbecausethevalueforthepropertyisnotpresent(ByVal strText1 As String, ByVal strText2 As String) As String
 		Get
 			If Helpers.AppHelper.IsDutchInterface = True Then
-				strFrInterfaceAnExchangeEmailAddressforcouldnotbecreatedbecausethevalueforthepropertyisnotpresent = CStr(StringTable.pow()) & strText1 & CStr(StringTable.pox()) & strText2 & CStr(StringTable.poy())
+				strFrInterfaceAnExchangeEmailAddressforcouldnotbecreatedbecausethevalueforthepropertyisnotpresent = StringTable.pow() & strText1 & StringTable.pox() & strText2 & StringTable.poy()
 			Else
-				strFrInterfaceAnExchangeEmailAddressforcouldnotbecreatedbecausethevalueforthepropertyisnotpresent = CStr(StringTable.poz()) & strText1 & CStr(StringTable.ppa()) & strText2 & CStr(StringTable.ppb())
+				strFrInterfaceAnExchangeEmailAddressforcouldnotbecreatedbecausethevalueforthepropertyisnotpresent = StringTable.poz() & strText1 & StringTable.ppa() & strText2 & StringTable.ppb()
 			End If
 		End Get
 	End Property
@@ -181,18 +181,18 @@ Partial Module InterfaceStrings
 			If Helpers.AppHelper.IsDutchInterface = True Then
 				' The two languages differ only in the closing fragment, pou or pov. The opening
 				' and the separator are shared.
-				strFrInterfacealreadyexistsinyourActivedirectory = CStr(StringTable.kin()) & strText1 & CStr(StringTable.lny()) & strText2 & CStr(StringTable.pou())
+				strFrInterfacealreadyexistsinyourActivedirectory = StringTable.kin() & strText1 & StringTable.lny() & strText2 & StringTable.pou()
 			Else
-				strFrInterfacealreadyexistsinyourActivedirectory = CStr(StringTable.kin()) & strText1 & CStr(StringTable.lny()) & strText2 & CStr(StringTable.pov())
+				strFrInterfacealreadyexistsinyourActivedirectory = StringTable.kin() & strText1 & StringTable.lny() & strText2 & StringTable.pov()
 			End If
 		End Get
 	End Property
 	Public ReadOnly Property strFrInterfacewasnotfoundinLDAPpath(ByVal strText1 As String, ByVal strText2 As String) As String
 		Get
 			If Helpers.AppHelper.IsDutchInterface = True Then
-				strFrInterfacewasnotfoundinLDAPpath = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pos()) & strText2 & CStr(StringTable.ozh())
+				strFrInterfacewasnotfoundinLDAPpath = StringTable.kin() & strText1 & StringTable.pos() & strText2 & StringTable.ozh()
 			Else
-				strFrInterfacewasnotfoundinLDAPpath = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pot()) & strText2 & CStr(StringTable.ozh())
+				strFrInterfacewasnotfoundinLDAPpath = StringTable.kin() & strText1 & StringTable.pot() & strText2 & StringTable.ozh()
 			End If
 		End Get
 	End Property
@@ -201,9 +201,9 @@ Partial Module InterfaceStrings
 			If Helpers.AppHelper.IsDutchInterface = True Then
 				' strText1 is used twice: once as the account that could not be enabled, and once
 				' inside the advice to reset its password.
-				strFrInterfacecouldnotbeenabledTryresettingthepasswordofbeforeenablingthisuseraccount = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pom()) & LocalizedStrings.strFrPassword & CStr(StringTable.pce()) & strText1 & CStr(StringTable.pon()) & PopularObjectTypes.strFrPopularObjTypeUser & CStr(StringTable.poo())
+				strFrInterfacecouldnotbeenabledTryresettingthepasswordofbeforeenablingthisuseraccount = StringTable.kin() & strText1 & StringTable.pom() & LocalizedStrings.strFrPassword & StringTable.pce() & strText1 & StringTable.pon() & PopularObjectTypes.strFrPopularObjTypeUser & StringTable.poo()
 			Else
-				strFrInterfacecouldnotbeenabledTryresettingthepasswordofbeforeenablingthisuseraccount = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pop()) & LocalizedStrings.strFrPassword & CStr(StringTable.pcg()) & strText1 & CStr(StringTable.poq()) & PopularObjectTypes.strFrPopularObjTypeUser & CStr(StringTable.por())
+				strFrInterfacecouldnotbeenabledTryresettingthepasswordofbeforeenablingthisuseraccount = StringTable.kin() & strText1 & StringTable.pop() & LocalizedStrings.strFrPassword & StringTable.pcg() & strText1 & StringTable.poq() & PopularObjectTypes.strFrPopularObjTypeUser & StringTable.por()
 			End If
 		End Get
 	End Property
@@ -212,9 +212,9 @@ Partial Module InterfaceStrings
 			If Helpers.AppHelper.IsDutchInterface = True Then
 				' This starts directly with strText1 and strText2 joined by lny, with no opening
 				' fragment, as the UPN message above does.
-				strFrInterfaceRenametheexistingObjectbeforerestoring = strText1 & CStr(StringTable.lny()) & strText2 & CStr(StringTable.poi()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.poj())
+				strFrInterfaceRenametheexistingObjectbeforerestoring = strText1 & StringTable.lny() & strText2 & StringTable.poi() & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.poj()
 			Else
-				strFrInterfaceRenametheexistingObjectbeforerestoring = strText1 & CStr(StringTable.lny()) & strText2 & CStr(StringTable.pok()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.pol())
+				strFrInterfaceRenametheexistingObjectbeforerestoring = strText1 & StringTable.lny() & strText2 & StringTable.pok() & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.pol()
 			End If
 		End Get
 	End Property
@@ -223,27 +223,27 @@ Partial Module InterfaceStrings
 			If Helpers.AppHelper.IsDutchInterface = True Then
 				' The add and remove messages share pme in Dutch but use separate fragments in
 				' English, poh and pog, so editing pme changes both Dutch messages.
-				strFrInterfacecouldnotbeaddedasmemberto = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pme()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.pmm()) & strText2 & CStr(StringTable.ozh())
+				strFrInterfacecouldnotbeaddedasmemberto = StringTable.kin() & strText1 & StringTable.pme() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.pmm() & strText2 & StringTable.ozh()
 			Else
-				strFrInterfacecouldnotbeaddedasmemberto = CStr(StringTable.kin()) & strText1 & CStr(StringTable.poh()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.pmj()) & strText2 & CStr(StringTable.ozh())
+				strFrInterfacecouldnotbeaddedasmemberto = StringTable.kin() & strText1 & StringTable.poh() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.pmj() & strText2 & StringTable.ozh()
 			End If
 		End Get
 	End Property
 	Public ReadOnly Property strFrInterfacecouldnotberemovedasmemberfrom(ByVal strText1 As String, ByVal strText2 As String) As String
 		Get
 			If Helpers.AppHelper.IsDutchInterface = True Then
-				strFrInterfacecouldnotberemovedasmemberfrom = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pme()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.pof()) & strText2 & CStr(StringTable.ozh())
+				strFrInterfacecouldnotberemovedasmemberfrom = StringTable.kin() & strText1 & StringTable.pme() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.pof() & strText2 & StringTable.ozh()
 			Else
-				strFrInterfacecouldnotberemovedasmemberfrom = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pog()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.pen()) & strText2 & CStr(StringTable.ozh())
+				strFrInterfacecouldnotberemovedasmemberfrom = StringTable.kin() & strText1 & StringTable.pog() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.pen() & strText2 & StringTable.ozh()
 			End If
 		End Get
 	End Property
 	Public ReadOnly Property strFrInterfacewasnotfoundindomain(ByVal strText1 As String, ByVal strText2 As String) As String
 		Get
 			If Helpers.AppHelper.IsDutchInterface = True Then
-				strFrInterfacewasnotfoundindomain = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pod()) & strText2 & CStr(StringTable.kfy())
+				strFrInterfacewasnotfoundindomain = StringTable.kin() & strText1 & StringTable.pod() & strText2 & StringTable.kfy()
 			Else
-				strFrInterfacewasnotfoundindomain = CStr(StringTable.kin()) & strText1 & CStr(StringTable.poe()) & strText2 & CStr(StringTable.kfy())
+				strFrInterfacewasnotfoundindomain = StringTable.kin() & strText1 & StringTable.poe() & strText2 & StringTable.kfy()
 			End If
 		End Get
 	End Property
@@ -252,9 +252,9 @@ Partial Module InterfaceStrings
 			If Helpers.AppHelper.IsDutchInterface = True Then
 				' Dutch closes with pob while English closes with kfy. kfy is the fragment the
 				' single-domain message above uses in both languages.
-				strFrInterfacewasnotfoundinanydomain = CStr(StringTable.kin()) & strText1 & CStr(StringTable.poa()) & strText2 & CStr(StringTable.pob())
+				strFrInterfacewasnotfoundinanydomain = StringTable.kin() & strText1 & StringTable.poa() & strText2 & StringTable.pob()
 			Else
-				strFrInterfacewasnotfoundinanydomain = CStr(StringTable.kin()) & strText1 & CStr(StringTable.poc()) & strText2 & CStr(StringTable.kfy())
+				strFrInterfacewasnotfoundinanydomain = StringTable.kin() & strText1 & StringTable.poc() & strText2 & StringTable.kfy()
 			End If
 		End Get
 	End Property
@@ -263,18 +263,18 @@ Partial Module InterfaceStrings
 			If Helpers.AppHelper.IsDutchInterface = True Then
 				' This builds on the IsNoGroup text below. It uses the same opening fragments,
 				' then adds the Members type name before the closing kji.
-				strFrInterfaceIsNotAGroup = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pnx()) & PopularObjectTypes.strFrPopularObjTypeGroup & CStr(StringTable.pny()) & ObjectTypeStrings.strFrPopularObjTypeMembers & CStr(StringTable.kji())
+				strFrInterfaceIsNotAGroup = StringTable.kin() & strText1 & StringTable.pnx() & PopularObjectTypes.strFrPopularObjTypeGroup & StringTable.pny() & ObjectTypeStrings.strFrPopularObjTypeMembers & StringTable.kji()
 			Else
-				strFrInterfaceIsNotAGroup = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pna()) & PopularObjectTypes.strFrPopularObjTypeGroup & CStr(StringTable.pnz()) & ObjectTypeStrings.strFrPopularObjTypeMembers & CStr(StringTable.kji())
+				strFrInterfaceIsNotAGroup = StringTable.kin() & strText1 & StringTable.pna() & PopularObjectTypes.strFrPopularObjTypeGroup & StringTable.pnz() & ObjectTypeStrings.strFrPopularObjTypeMembers & StringTable.kji()
 			End If
 		End Get
 	End Property
 	Public ReadOnly Property strFrInterfaceIsNoGroup(ByVal strText1 As String) As String
 		Get
 			If Helpers.AppHelper.IsDutchInterface = True Then
-				strFrInterfaceIsNoGroup = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pnx()) & PopularObjectTypes.strFrPopularObjTypeGroup & CStr(StringTable.kji())
+				strFrInterfaceIsNoGroup = StringTable.kin() & strText1 & StringTable.pnx() & PopularObjectTypes.strFrPopularObjTypeGroup & StringTable.kji()
 			Else
-				strFrInterfaceIsNoGroup = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pna()) & PopularObjectTypes.strFrPopularObjTypeGroup & CStr(StringTable.kji())
+				strFrInterfaceIsNoGroup = StringTable.kin() & strText1 & StringTable.pna() & PopularObjectTypes.strFrPopularObjTypeGroup & StringTable.kji()
 			End If
 		End Get
 	End Property
@@ -285,9 +285,9 @@ Partial Module InterfaceStrings
 	Public ReadOnly Property strFrInterfaceCouldnotforcemessage(ByVal strText1 As String, ByVal strText2 As String) As String
 		Get
 			If Helpers.AppHelper.IsDutchInterface = True Then
-				strFrInterfaceCouldnotforcemessage = CStr(StringTable.pnt()) & strText1 & CStr(StringTable.pnu()) & strText2
+				strFrInterfaceCouldnotforcemessage = StringTable.pnt() & strText1 & StringTable.pnu() & strText2
 			Else
-				strFrInterfaceCouldnotforcemessage = CStr(StringTable.pnv()) & strText1 & CStr(StringTable.pnw()) & strText2
+				strFrInterfaceCouldnotforcemessage = StringTable.pnv() & strText1 & StringTable.pnw() & strText2
 			End If
 		End Get
 	End Property
@@ -296,9 +296,9 @@ Partial Module InterfaceStrings
 			If Helpers.AppHelper.IsDutchInterface = True Then
 				' The three arguments are inserted in order. The ozn or ozr fragment before
 				' strText3 is shared with the removal message below, so editing it changes both.
-				strFrInterfacecouldnotbeaddedtoon = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pjn()) & strText2 & CStr(StringTable.ozn()) & strText3 & CStr(StringTable.ozh())
+				strFrInterfacecouldnotbeaddedtoon = StringTable.kin() & strText1 & StringTable.pjn() & strText2 & StringTable.ozn() & strText3 & StringTable.ozh()
 			Else
-				strFrInterfacecouldnotbeaddedtoon = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pjr()) & strText2 & CStr(StringTable.ozr()) & strText3 & CStr(StringTable.ozh())
+				strFrInterfacecouldnotbeaddedtoon = StringTable.kin() & strText1 & StringTable.pjr() & strText2 & StringTable.ozr() & strText3 & StringTable.ozh()
 			End If
 		End Get
 	End Property
@@ -307,9 +307,9 @@ Partial Module InterfaceStrings
 			If Helpers.AppHelper.IsDutchInterface = True Then
 				' This differs from the add message above only in the fragment after strText1, pnr
 				' or pns.
-				strFrInterfacecouldnotberemovedfromon = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pnr()) & strText2 & CStr(StringTable.ozn()) & strText3 & CStr(StringTable.ozh())
+				strFrInterfacecouldnotberemovedfromon = StringTable.kin() & strText1 & StringTable.pnr() & strText2 & StringTable.ozn() & strText3 & StringTable.ozh()
 			Else
-				strFrInterfacecouldnotberemovedfromon = CStr(StringTable.kin()) & strText1 & CStr(StringTable.pns()) & strText2 & CStr(StringTable.ozr()) & strText3 & CStr(StringTable.ozh())
+				strFrInterfacecouldnotberemovedfromon = StringTable.kin() & strText1 & StringTable.pns() & strText2 & StringTable.ozr() & strText3 & StringTable.ozh()
 			End If
 		End Get
 	End Property
@@ -320,27 +320,27 @@ Partial Module InterfaceStrings
 	Public ReadOnly Property strFrInterfaceOnrowhasmorethan20characters(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String) As String
 		Get
 			If Helpers.AppHelper.IsDutchInterface = True Then
-				strFrInterfaceOnrowhasmorethan20characters = CStr(StringTable.pgz()) & strText1 & CStr(StringTable.llt()) & strText2 & CStr(StringTable.lny()) & strText3 & CStr(StringTable.pnp())
+				strFrInterfaceOnrowhasmorethan20characters = StringTable.pgz() & strText1 & StringTable.llt() & strText2 & StringTable.lny() & strText3 & StringTable.pnp()
 			Else
-				strFrInterfaceOnrowhasmorethan20characters = CStr(StringTable.phb()) & strText1 & CStr(StringTable.llt()) & strText2 & CStr(StringTable.lny()) & strText3 & CStr(StringTable.pnq())
+				strFrInterfaceOnrowhasmorethan20characters = StringTable.phb() & strText1 & StringTable.llt() & strText2 & StringTable.lny() & strText3 & StringTable.pnq()
 			End If
 		End Get
 	End Property
 	Public ReadOnly Property strFrInterfaceOnrowhasmorethan16characters(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String) As String
 		Get
 			If Helpers.AppHelper.IsDutchInterface = True Then
-				strFrInterfaceOnrowhasmorethan16characters = CStr(StringTable.pgz()) & strText1 & CStr(StringTable.llt()) & strText2 & CStr(StringTable.lny()) & strText3 & CStr(StringTable.pnn())
+				strFrInterfaceOnrowhasmorethan16characters = StringTable.pgz() & strText1 & StringTable.llt() & strText2 & StringTable.lny() & strText3 & StringTable.pnn()
 			Else
-				strFrInterfaceOnrowhasmorethan16characters = CStr(StringTable.phb()) & strText1 & CStr(StringTable.llt()) & strText2 & CStr(StringTable.lny()) & strText3 & CStr(StringTable.pno())
+				strFrInterfaceOnrowhasmorethan16characters = StringTable.phb() & strText1 & StringTable.llt() & strText2 & StringTable.lny() & strText3 & StringTable.pno()
 			End If
 		End Get
 	End Property
 	Public ReadOnly Property strFrInterfaceOnrowhasmorethan83characters(ByVal strText1 As String, ByVal strText2 As String, ByVal strText3 As String) As String
 		Get
 			If Helpers.AppHelper.IsDutchInterface = True Then
-				strFrInterfaceOnrowhasmorethan83characters = CStr(StringTable.pgz()) & strText1 & CStr(StringTable.llt()) & strText2 & CStr(StringTable.lny()) & strText3 & CStr(StringTable.pnl())
+				strFrInterfaceOnrowhasmorethan83characters = StringTable.pgz() & strText1 & StringTable.llt() & strText2 & StringTable.lny() & strText3 & StringTable.pnl()
 			Else
-				strFrInterfaceOnrowhasmorethan83characters = CStr(StringTable.phb()) & strText1 & CStr(StringTable.llt()) & strText2 & CStr(StringTable.lny()) & strText3 & CStr(StringTable.pnm())
+				strFrInterfaceOnrowhasmorethan83characters = StringTable.phb() & strText1 & StringTable.llt() & strText2 & StringTable.lny() & strText3 & StringTable.pnm()
 			End If
 		End Get
 	End Property

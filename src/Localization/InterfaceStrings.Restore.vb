@@ -15,10 +15,10 @@ Partial Module InterfaceStrings
             ' written without changing the code of both branches.
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.qux()) & strText2 & CStr(StringTable.ozh())
+                Return StringTable.kin() & strText1 & StringTable.qux() & strText2 & StringTable.ozh()
             Else
                 'English
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.quy()) & strText2 & CStr(StringTable.ozh())
+                Return StringTable.kin() & strText1 & StringTable.quy() & strText2 & StringTable.ozh()
             End If
         End Get
     End Property
@@ -31,10 +31,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.pqw()) & strText2 & CStr(StringTable.ozh())
+                Return StringTable.kin() & strText1 & StringTable.pqw() & strText2 & StringTable.ozh()
             Else
                 'English
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.pqx()) & strText2 & CStr(StringTable.ozh())
+                Return StringTable.kin() & strText1 & StringTable.pqx() & strText2 & StringTable.ozh()
             End If
         End Get
     End Property
@@ -50,10 +50,10 @@ Partial Module InterfaceStrings
             ' still built, with an empty gap where that value belongs.
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.quv()) & strText1 & CStr(StringTable.ozn()) & strText2 & CStr(StringTable.qus()) & strText3 & CStr(StringTable.qut())
+                Return StringTable.quv() & strText1 & StringTable.ozn() & strText2 & StringTable.qus() & strText3 & StringTable.qut()
             Else
                 'English
-                Return CStr(StringTable.quw()) & strText1 & CStr(StringTable.ozr()) & strText2 & CStr(StringTable.plv()) & strText3 & CStr(StringTable.kfy())
+                Return StringTable.quw() & strText1 & StringTable.ozr() & strText2 & StringTable.plv() & strText3 & StringTable.kfy()
             End If
         End Get
     End Property
@@ -67,10 +67,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qur()) & strText1 & CStr(StringTable.ozw()) & strText2 & CStr(StringTable.ozn()) & strText3 & CStr(StringTable.qus()) & strText4 & CStr(StringTable.qut())
+                Return StringTable.qur() & strText1 & StringTable.ozw() & strText2 & StringTable.ozn() & strText3 & StringTable.qus() & strText4 & StringTable.qut()
             Else
                 'English
-                Return CStr(StringTable.quu()) & strText1 & CStr(StringTable.ozy()) & strText2 & CStr(StringTable.ozr()) & strText3 & CStr(StringTable.plv()) & strText4 & CStr(StringTable.kfy())
+                Return StringTable.quu() & strText1 & StringTable.ozy() & strText2 & StringTable.ozr() & strText3 & StringTable.plv() & strText4 & StringTable.kfy()
             End If
         End Get
     End Property
@@ -83,10 +83,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qdr()) & strText & CStr(StringTable.qup())
+                Return StringTable.qdr() & strText & StringTable.qup()
             Else
                 'English
-                Return CStr(StringTable.qds()) & strText & CStr(StringTable.quq())
+                Return StringTable.qds() & strText & StringTable.quq()
             End If
         End Get
     End Property
@@ -99,10 +99,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.quo()) & strText & CStr(StringTable.kfy())
+                Return StringTable.quo() & strText & StringTable.kfy()
             Else
                 'English
-                Return CStr(StringTable.qum()) & strText & CStr(StringTable.kfy())
+                Return StringTable.qum() & strText & StringTable.kfy()
             End If
         End Get
     End Property
@@ -115,10 +115,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.quk()) & strText & CStr(StringTable.qul())
+                Return StringTable.quk() & strText & StringTable.qul()
             Else
                 'English
-                Return CStr(StringTable.qum()) & strText & CStr(StringTable.qun())
+                Return StringTable.qum() & strText & StringTable.qun()
             End If
         End Get
     End Property
@@ -133,10 +133,10 @@ Partial Module InterfaceStrings
             ' The Dutch text closes with pht, while the English one closes with the shared ozh.
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.kin()) & strText & CStr(StringTable.qui()) & ObjectTypeStrings.strFrPopularObjTypeProfileGroup & CStr(StringTable.lny()) & Helpers.AppHelper.AppUser.ProfileGroup.ProfileName & CStr(StringTable.pht())
+                Return StringTable.kin() & strText & StringTable.qui() & ObjectTypeStrings.strFrPopularObjTypeProfileGroup & StringTable.lny() & Helpers.AppHelper.AppUser.ProfileGroup.ProfileName & StringTable.pht()
             Else
                 'English
-                Return CStr(StringTable.kin()) & strText & CStr(StringTable.quj()) & ObjectTypeStrings.strFrPopularObjTypeProfileGroup & CStr(StringTable.lny()) & Helpers.AppHelper.AppUser.ProfileGroup.ProfileName & CStr(StringTable.ozh())
+                Return StringTable.kin() & strText & StringTable.quj() & ObjectTypeStrings.strFrPopularObjTypeProfileGroup & StringTable.lny() & Helpers.AppHelper.AppUser.ProfileGroup.ProfileName & StringTable.ozh()
             End If
         End Get
     End Property
@@ -149,10 +149,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.kin()) & strText & CStr(StringTable.qdh()) & strComputer & CStr(StringTable.kfy())
+                Return StringTable.kin() & strText & StringTable.qdh() & strComputer & StringTable.kfy()
             Else
                 'English
-                Return CStr(StringTable.kin()) & strText & CStr(StringTable.qdi()) & strComputer & CStr(StringTable.kfy())
+                Return StringTable.kin() & strText & StringTable.qdi() & strComputer & StringTable.kfy()
             End If
         End Get
     End Property
@@ -165,10 +165,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.kin()) & strText & CStr(StringTable.ozw()) & strProcessID & CStr(StringTable.qdh()) & strComputer & CStr(StringTable.kfy())
+                Return StringTable.kin() & strText & StringTable.ozw() & strProcessID & StringTable.qdh() & strComputer & StringTable.kfy()
             Else
                 'English
-                Return CStr(StringTable.kin()) & strText & CStr(StringTable.ozy()) & strProcessID & CStr(StringTable.qdi()) & strComputer & CStr(StringTable.kfy())
+                Return StringTable.kin() & strText & StringTable.ozy() & strProcessID & StringTable.qdi() & strComputer & StringTable.kfy()
             End If
         End Get
     End Property
@@ -181,10 +181,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qug())
+                Return StringTable.qug()
             Else
                 'English
-                Return CStr(StringTable.quh())
+                Return StringTable.quh()
             End If
         End Get
     End Property
@@ -197,10 +197,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.quc()) & strText & CStr(StringTable.qud())
+                Return StringTable.quc() & strText & StringTable.qud()
             Else
                 'English
-                Return CStr(StringTable.que()) & strText & CStr(StringTable.quf())
+                Return StringTable.que() & strText & StringTable.quf()
             End If
         End Get
     End Property
@@ -213,10 +213,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return "" & ObjectTypeStrings.strFrPopularObjTypeForeignSecurityPrincipals & CStr(StringTable.qua())
+                Return "" & ObjectTypeStrings.strFrPopularObjTypeForeignSecurityPrincipals & StringTable.qua()
             Else
                 'English
-                Return "" & ObjectTypeStrings.strFrPopularObjTypeForeignSecurityPrincipals & CStr(StringTable.qub())
+                Return "" & ObjectTypeStrings.strFrPopularObjTypeForeignSecurityPrincipals & StringTable.qub()
             End If
         End Get
     End Property
@@ -225,10 +225,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qty())
+                Return StringTable.qty()
             Else
                 'English
-                Return CStr(StringTable.qtz())
+                Return StringTable.qtz()
             End If
         End Get
     End Property
@@ -242,10 +242,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qrn()) & ObjectStateFlags.hgq & CStr(StringTable.qtv()) & ObjectTypeStrings.strFrPopularObjTypeDelObjects & CStr(StringTable.qtw())
+                Return StringTable.qrn() & ObjectStateFlags.hgq & StringTable.qtv() & ObjectTypeStrings.strFrPopularObjTypeDelObjects & StringTable.qtw()
             Else
                 'English
-                Return CStr(StringTable.qrp()) & ObjectStateFlags.hgq & CStr(StringTable.pva()) & ObjectTypeStrings.strFrPopularObjTypeDelObjects & CStr(StringTable.qtx())
+                Return StringTable.qrp() & ObjectStateFlags.hgq & StringTable.pva() & ObjectTypeStrings.strFrPopularObjTypeDelObjects & StringTable.qtx()
             End If
         End Get
     End Property
@@ -254,10 +254,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qtt())
+                Return StringTable.qtt()
             Else
                 'English
-                Return CStr(StringTable.qtu())
+                Return StringTable.qtu()
             End If
         End Get
     End Property
@@ -266,10 +266,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qtr())
+                Return StringTable.qtr()
             Else
                 'English
-                Return CStr(StringTable.qts())
+                Return StringTable.qts()
             End If
         End Get
     End Property
@@ -283,10 +283,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.pgt()) & LocalizedStrings.strFrPassword & CStr(StringTable.pce()) & strText & CStr(StringTable.qtl()) & ObjectTypeStrings.strFrPopularObjTypePasswords & CStr(StringTable.qtm()) & ObjectTypeStrings.strFrPopularObjTypeEventviewer & CStr(StringTable.qtn())
+                Return StringTable.pgt() & LocalizedStrings.strFrPassword & StringTable.pce() & strText & StringTable.qtl() & ObjectTypeStrings.strFrPopularObjTypePasswords & StringTable.qtm() & ObjectTypeStrings.strFrPopularObjTypeEventviewer & StringTable.qtn()
             Else
                 'English
-                Return CStr(StringTable.pgv()) & LocalizedStrings.strFrPassword & CStr(StringTable.pcg()) & strText & CStr(StringTable.qto()) & ObjectTypeStrings.strFrPopularObjTypePasswords & CStr(StringTable.qtp()) & ObjectTypeStrings.strFrPopularObjTypeEventviewer & CStr(StringTable.qtq())
+                Return StringTable.pgv() & LocalizedStrings.strFrPassword & StringTable.pcg() & strText & StringTable.qto() & ObjectTypeStrings.strFrPopularObjTypePasswords & StringTable.qtp() & ObjectTypeStrings.strFrPopularObjTypeEventviewer & StringTable.qtq()
             End If
         End Get
     End Property
@@ -299,10 +299,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.kin()) & strText & CStr(StringTable.qtj())
+                Return StringTable.kin() & strText & StringTable.qtj()
             Else
                 'English
-                Return CStr(StringTable.kin()) & strText & CStr(StringTable.qtk())
+                Return StringTable.kin() & strText & StringTable.qtk()
             End If
         End Get
     End Property
@@ -311,10 +311,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.kin()) & strText & CStr(StringTable.qth())
+                Return StringTable.kin() & strText & StringTable.qth()
             Else
                 'English
-                Return CStr(StringTable.kin()) & strText & CStr(StringTable.qti())
+                Return StringTable.kin() & strText & StringTable.qti()
             End If
         End Get
     End Property
@@ -327,10 +327,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.ozn()) & strText2 & CStr(StringTable.qtf())
+                Return StringTable.kin() & strText1 & StringTable.ozn() & strText2 & StringTable.qtf()
             Else
                 'English
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.ozr()) & strText2 & CStr(StringTable.qtg())
+                Return StringTable.kin() & strText1 & StringTable.ozr() & strText2 & StringTable.qtg()
             End If
         End Get
     End Property
@@ -343,10 +343,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.qtc()) & strText2 & CStr(StringTable.qtd())
+                Return StringTable.kin() & strText1 & StringTable.qtc() & strText2 & StringTable.qtd()
             Else
                 'English
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.qte()) & strText2 & CStr(StringTable.kfy())
+                Return StringTable.kin() & strText1 & StringTable.qte() & strText2 & StringTable.kfy()
             End If
         End Get
     End Property
@@ -355,10 +355,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.ozn()) & strText2 & CStr(StringTable.qta())
+                Return StringTable.kin() & strText1 & StringTable.ozn() & strText2 & StringTable.qta()
             Else
                 'English
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.ozr()) & strText2 & CStr(StringTable.qtb())
+                Return StringTable.kin() & strText1 & StringTable.ozr() & strText2 & StringTable.qtb()
             End If
         End Get
     End Property
@@ -367,10 +367,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.ozn()) & strText2 & CStr(StringTable.qsy())
+                Return StringTable.kin() & strText1 & StringTable.ozn() & strText2 & StringTable.qsy()
             Else
                 'English
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.ozr()) & strText2 & CStr(StringTable.qsz())
+                Return StringTable.kin() & strText1 & StringTable.ozr() & strText2 & StringTable.qsz()
             End If
         End Get
     End Property
@@ -383,10 +383,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.qss()) & strText2 & CStr(StringTable.qst()) & ObjectTypeStrings.strFrPopularObjTypeObjects & CStr(StringTable.qsu())
+                Return StringTable.kin() & strText1 & StringTable.qss() & strText2 & StringTable.qst() & ObjectTypeStrings.strFrPopularObjTypeObjects & StringTable.qsu()
             Else
                 'English
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.qsv()) & strText2 & CStr(StringTable.qsw()) & ObjectTypeStrings.strFrPopularObjTypeObjects & CStr(StringTable.qsx())
+                Return StringTable.kin() & strText1 & StringTable.qsv() & strText2 & StringTable.qsw() & ObjectTypeStrings.strFrPopularObjTypeObjects & StringTable.qsx()
             End If
         End Get
     End Property
@@ -399,10 +399,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return " " & LocalizedStrings.strFrEvent & CStr(StringTable.qsl()) & ObjectTypeStrings.strFrPopularObjTypeEventviewer & CStr(StringTable.qsm()) & ObjectTypeStrings.strFrPopularObjTypeFile & CStr(StringTable.qsn())
+                Return " " & LocalizedStrings.strFrEvent & StringTable.qsl() & ObjectTypeStrings.strFrPopularObjTypeEventviewer & StringTable.qsm() & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.qsn()
             Else
                 'English
-                Return CStr(StringTable.qso()) & LocalizedStrings.strFrEvent & CStr(StringTable.qsp()) & ObjectTypeStrings.strFrPopularObjTypeEventviewer & CStr(StringTable.qsq()) & ObjectTypeStrings.strFrPopularObjTypeFile & CStr(StringTable.qsr())
+                Return StringTable.qso() & LocalizedStrings.strFrEvent & StringTable.qsp() & ObjectTypeStrings.strFrPopularObjTypeEventviewer & StringTable.qsq() & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.qsr()
             End If
         End Get
     End Property
@@ -415,10 +415,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qsj()) & LocalizedStrings.strFrGroupType & CStr(StringTable.kji())
+                Return StringTable.qsj() & LocalizedStrings.strFrGroupType & StringTable.kji()
             Else
                 'English
-                Return CStr(StringTable.qsk()) & LocalizedStrings.strFrGroupType & CStr(StringTable.kji())
+                Return StringTable.qsk() & LocalizedStrings.strFrGroupType & StringTable.kji()
             End If
         End Get
     End Property
@@ -431,10 +431,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qsg()) & ObjectTypeStrings.strFrPopularObjTypeDomainLocalGroup & CStr(StringTable.qsh()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.kji())
+                Return StringTable.qsg() & ObjectTypeStrings.strFrPopularObjTypeDomainLocalGroup & StringTable.qsh() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.kji()
             Else
                 'English
-                Return CStr(StringTable.qsi()) & ObjectTypeStrings.strFrPopularObjTypeDomainLocalGroup & CStr(StringTable.pwr()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.kji())
+                Return StringTable.qsi() & ObjectTypeStrings.strFrPopularObjTypeDomainLocalGroup & StringTable.pwr() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.kji()
             End If
         End Get
     End Property
@@ -447,10 +447,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qsg()) & ObjectTypeStrings.strFrPopularObjTypeUniversalGroup & CStr(StringTable.pwr()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.kji())
+                Return StringTable.qsg() & ObjectTypeStrings.strFrPopularObjTypeUniversalGroup & StringTable.pwr() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.kji()
             Else
                 'English
-                Return CStr(StringTable.qsi()) & ObjectTypeStrings.strFrPopularObjTypeUniversalGroup & CStr(StringTable.pwr()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.kji())
+                Return StringTable.qsi() & ObjectTypeStrings.strFrPopularObjTypeUniversalGroup & StringTable.pwr() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.kji()
             End If
         End Get
     End Property
@@ -463,10 +463,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qsg()) & PopularObjectTypes.strFrPopularObjTypeForeignSecurityPrincipal & CStr(StringTable.qsh()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.kji())
+                Return StringTable.qsg() & PopularObjectTypes.strFrPopularObjTypeForeignSecurityPrincipal & StringTable.qsh() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.kji()
             Else
                 'English
-                Return CStr(StringTable.qsi()) & PopularObjectTypes.strFrPopularObjTypeForeignSecurityPrincipal & CStr(StringTable.pwr()) & ObjectTypeStrings.strFrPopularObjTypeMember & CStr(StringTable.kji())
+                Return StringTable.qsi() & PopularObjectTypes.strFrPopularObjTypeForeignSecurityPrincipal & StringTable.pwr() & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.kji()
             End If
         End Get
     End Property
@@ -479,10 +479,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qsd()) & LocalizedStrings.strFrAdMemberOf & CStr(StringTable.qei()) & ObjectTypeStrings.strFrPopularObjTypeUniversalGroup & CStr(StringTable.kji())
+                Return StringTable.qsd() & LocalizedStrings.strFrAdMemberOf & StringTable.qei() & ObjectTypeStrings.strFrPopularObjTypeUniversalGroup & StringTable.kji()
             Else
                 'English
-                Return CStr(StringTable.qsd()) & LocalizedStrings.strFrAdMemberOf & CStr(StringTable.ReadTextSlice1838Len6()) & ObjectTypeStrings.strFrPopularObjTypeUniversalGroup & CStr(StringTable.kji())
+                Return StringTable.qsd() & LocalizedStrings.strFrAdMemberOf & StringTable.ReadTextSlice1838Len6() & ObjectTypeStrings.strFrPopularObjTypeUniversalGroup & StringTable.kji()
             End If
         End Get
     End Property
@@ -495,10 +495,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qsd()) & LocalizedStrings.strFrAdMemberOf & CStr(StringTable.qei()) & ObjectTypeStrings.strFrPopularObjTypeGlobalGroup & CStr(StringTable.kji())
+                Return StringTable.qsd() & LocalizedStrings.strFrAdMemberOf & StringTable.qei() & ObjectTypeStrings.strFrPopularObjTypeGlobalGroup & StringTable.kji()
             Else
                 'English
-                Return CStr(StringTable.qsd()) & LocalizedStrings.strFrAdMemberOf & CStr(StringTable.ReadTextSlice1838Len6()) & ObjectTypeStrings.strFrPopularObjTypeGlobalGroup & CStr(StringTable.kji())
+                Return StringTable.qsd() & LocalizedStrings.strFrAdMemberOf & StringTable.ReadTextSlice1838Len6() & ObjectTypeStrings.strFrPopularObjTypeGlobalGroup & StringTable.kji()
             End If
         End Get
     End Property
@@ -511,10 +511,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qsd()) & LocalizedStrings.strFrAdMemberOf & CStr(StringTable.qei()) & PopularObjectTypes.strFrPopularObjTypeGroup & CStr(StringTable.qse())
+                Return StringTable.qsd() & LocalizedStrings.strFrAdMemberOf & StringTable.qei() & PopularObjectTypes.strFrPopularObjTypeGroup & StringTable.qse()
             Else
                 'English
-                Return CStr(StringTable.qsd()) & LocalizedStrings.strFrAdMemberOf & CStr(StringTable.ReadTextSlice1838Len6()) & PopularObjectTypes.strFrPopularObjTypeGroup & CStr(StringTable.qsf())
+                Return StringTable.qsd() & LocalizedStrings.strFrAdMemberOf & StringTable.ReadTextSlice1838Len6() & PopularObjectTypes.strFrPopularObjTypeGroup & StringTable.qsf()
             End If
         End Get
     End Property
@@ -523,10 +523,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qsb())
+                Return StringTable.qsb()
             Else
                 'English
-                Return CStr(StringTable.qsc())
+                Return StringTable.qsc()
             End If
         End Get
     End Property
@@ -539,10 +539,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qrz())
+                Return StringTable.qrz()
             Else
                 'English
-                Return CStr(StringTable.qsa())
+                Return StringTable.qsa()
             End If
         End Get
     End Property
@@ -551,10 +551,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qrx())
+                Return StringTable.qrx()
             Else
                 'English
-                Return CStr(StringTable.qry())
+                Return StringTable.qry()
             End If
         End Get
     End Property
@@ -563,10 +563,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qrv())
+                Return StringTable.qrv()
             Else
                 'English
-                Return CStr(StringTable.qrw())
+                Return StringTable.qrw()
             End If
         End Get
     End Property
@@ -575,10 +575,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qrt())
+                Return StringTable.qrt()
             Else
                 'English
-                Return CStr(StringTable.qru())
+                Return StringTable.qru()
             End If
         End Get
     End Property
@@ -587,10 +587,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qrr())
+                Return StringTable.qrr()
             Else
                 'English
-                Return CStr(StringTable.qrs())
+                Return StringTable.qrs()
             End If
         End Get
     End Property
@@ -603,10 +603,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qrn()) & ObjectStateFlags.hgq & CStr(StringTable.qro())
+                Return StringTable.qrn() & ObjectStateFlags.hgq & StringTable.qro()
             Else
                 'English
-                Return CStr(StringTable.qrp()) & ObjectStateFlags.hgq & CStr(StringTable.qrq())
+                Return StringTable.qrp() & ObjectStateFlags.hgq & StringTable.qrq()
             End If
         End Get
     End Property
@@ -619,10 +619,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qrl()) & ObjectTypeStrings.strFrPopularObjTypeProfileGroup & CStr(StringTable.lny()) & Helpers.AppHelper.AppUser.ProfileGroup.ProfileName & CStr(StringTable.qdk())
+                Return StringTable.qrl() & ObjectTypeStrings.strFrPopularObjTypeProfileGroup & StringTable.lny() & Helpers.AppHelper.AppUser.ProfileGroup.ProfileName & StringTable.qdk()
             Else
                 'English
-                Return CStr(StringTable.qrm()) & ObjectTypeStrings.strFrPopularObjTypeProfileGroup & CStr(StringTable.lny()) & Helpers.AppHelper.AppUser.ProfileGroup.ProfileName & CStr(StringTable.ozh())
+                Return StringTable.qrm() & ObjectTypeStrings.strFrPopularObjTypeProfileGroup & StringTable.lny() & Helpers.AppHelper.AppUser.ProfileGroup.ProfileName & StringTable.ozh()
             End If
         End Get
     End Property
@@ -634,10 +634,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.qrj()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.kji())
+                Return StringTable.kin() & strText1 & StringTable.qrj() & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.kji()
             Else
                 'English
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.qrk()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.kji())
+                Return StringTable.kin() & strText1 & StringTable.qrk() & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.kji()
             End If
         End Get
     End Property
@@ -646,10 +646,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.qrh())
+                Return StringTable.kin() & strText1 & StringTable.qrh()
             Else
                 'English
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.qri())
+                Return StringTable.kin() & strText1 & StringTable.qri()
             End If
         End Get
     End Property
@@ -658,10 +658,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.qrf())
+                Return StringTable.kin() & strText1 & StringTable.qrf()
             Else
                 'English
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.qrg())
+                Return StringTable.kin() & strText1 & StringTable.qrg()
             End If
         End Get
     End Property
@@ -674,10 +674,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.psa()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.qrd())
+                Return StringTable.kin() & strText1 & StringTable.psa() & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.qrd()
             Else
                 'English
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.pms()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.qre())
+                Return StringTable.kin() & strText1 & StringTable.pms() & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.qre()
             End If
         End Get
     End Property
@@ -690,10 +690,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.qra()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.qrb()) & PopularObjectTypes.strFrPopularObjTypeUser & CStr(StringTable.kji())
+                Return StringTable.kin() & strText1 & StringTable.qra() & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.qrb() & PopularObjectTypes.strFrPopularObjTypeUser & StringTable.kji()
             Else
                 'English
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.qrc()) & ObjectTypeStrings.strFrPopularObjTypeObject & CStr(StringTable.qrb()) & PopularObjectTypes.strFrPopularObjTypeUser & CStr(StringTable.kji())
+                Return StringTable.kin() & strText1 & StringTable.qrc() & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.qrb() & PopularObjectTypes.strFrPopularObjTypeUser & StringTable.kji()
             End If
         End Get
     End Property
@@ -702,10 +702,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qqy())
+                Return StringTable.qqy()
             Else
                 'English
-                Return CStr(StringTable.qqz())
+                Return StringTable.qqz()
             End If
         End Get
     End Property
@@ -718,10 +718,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.qkz())
+                Return StringTable.kin() & strText1 & StringTable.qkz()
             Else
                 'English
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.qqx())
+                Return StringTable.kin() & strText1 & StringTable.qqx()
             End If
         End Get
     End Property
@@ -730,10 +730,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.qqv())
+                Return StringTable.kin() & strText1 & StringTable.qqv()
             Else
                 'English
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.qqw())
+                Return StringTable.kin() & strText1 & StringTable.qqw()
             End If
         End Get
     End Property
@@ -742,10 +742,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.qqt())
+                Return StringTable.kin() & strText1 & StringTable.qqt()
             Else
                 'English
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.qqu())
+                Return StringTable.kin() & strText1 & StringTable.qqu()
             End If
         End Get
     End Property
@@ -754,10 +754,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qqr())
+                Return StringTable.qqr()
             Else
                 'English
-                Return CStr(StringTable.qqs())
+                Return StringTable.qqs()
             End If
         End Get
     End Property
@@ -770,10 +770,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qqp())
+                Return StringTable.qqp()
             Else
                 'English
-                Return CStr(StringTable.qqq())
+                Return StringTable.qqq()
             End If
         End Get
     End Property
@@ -782,10 +782,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qqn())
+                Return StringTable.qqn()
             Else
                 'English
-                Return CStr(StringTable.qqo())
+                Return StringTable.qqo()
             End If
         End Get
     End Property
@@ -794,10 +794,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qql())
+                Return StringTable.qql()
             Else
                 'English
-                Return CStr(StringTable.qqm())
+                Return StringTable.qqm()
             End If
         End Get
     End Property
@@ -806,10 +806,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qqj())
+                Return StringTable.qqj()
             Else
                 'English
-                Return CStr(StringTable.qqk())
+                Return StringTable.qqk()
             End If
         End Get
     End Property
@@ -818,10 +818,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.qqh())
+                Return StringTable.kin() & strText1 & StringTable.qqh()
             Else
                 'English
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.qqi())
+                Return StringTable.kin() & strText1 & StringTable.qqi()
             End If
         End Get
     End Property
@@ -830,10 +830,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qqf())
+                Return StringTable.qqf()
             Else
                 'English
-                Return CStr(StringTable.qqg())
+                Return StringTable.qqg()
             End If
         End Get
     End Property
@@ -846,10 +846,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qqd())
+                Return StringTable.qqd()
             Else
                 'English
-                Return CStr(StringTable.qqe())
+                Return StringTable.qqe()
             End If
         End Get
     End Property
@@ -858,10 +858,10 @@ Partial Module InterfaceStrings
         Get
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Nederlands
-                Return CStr(StringTable.qqb())
+                Return StringTable.qqb()
             Else
                 'English
-                Return CStr(StringTable.qqc())
+                Return StringTable.qqc()
             End If
         End Get
     End Property

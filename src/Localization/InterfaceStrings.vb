@@ -16,7 +16,7 @@ Partial Module InterfaceStrings
             ' No Dutch branch exists here, so this message reads the same in both interface
             ' languages. The fourth argument is placed first, ahead of the first three, so callers
             ' must pass values in parameter order, not in the order they appear in the text.
-            Return CStr(StringTable.rbn()) & strText4 & CStr(StringTable.rbo()) & strText1 & CStr(StringTable.qmp()) & strText2 & CStr(StringTable.qmq()) & strText3
+            Return StringTable.rbn() & strText4 & StringTable.rbo() & strText1 & StringTable.qmp() & strText2 & StringTable.qmq() & strText3
         End Get
     End Property
 
@@ -34,11 +34,11 @@ Partial Module InterfaceStrings
                 ' The four inserted values are separated by pdd, pac and pdf. The pac and pdf pair
                 ' also separates the same positions in the share-create, access-denied and delete
                 ' messages, so editing either fragment changes all of those messages at once.
-                Return CStr(StringTable.rbj()) & strText1 & CStr(StringTable.pdd()) & strText2 & CStr(StringTable.pac()) & strText3 & CStr(StringTable.pdf()) & strText4 & CStr(StringTable.rbk())
+                Return StringTable.rbj() & strText1 & StringTable.pdd() & strText2 & StringTable.pac() & strText3 & StringTable.pdf() & strText4 & StringTable.rbk()
             End If
             ' The English counterparts pdg, pag and pdi mirror the Dutch separators. The pag and
             ' pdi pair is shared with the other share messages in the same way pac and pdf are.
-            Return CStr(StringTable.rbl()) & strText1 & CStr(StringTable.pdg()) & strText2 & CStr(StringTable.pag()) & strText3 & CStr(StringTable.pdi()) & strText4 & CStr(StringTable.rbm())
+            Return StringTable.rbl() & strText1 & StringTable.pdg() & strText2 & StringTable.pag() & strText3 & StringTable.pdi() & strText4 & StringTable.rbm()
         End Get
     End Property
 
@@ -48,9 +48,9 @@ Partial Module InterfaceStrings
             If Helpers.AppHelper.IsDutchInterface Then
                 ' The message opens with the localized share type word, followed by lny, which the
                 ' folder messages also use right after the folder type word.
-                Return PopularObjectTypes.strFrPopularObjTypeShare & CStr(StringTable.lny()) & strText1 & CStr(StringTable.pac()) & strText2 & CStr(StringTable.pdf()) & strText3 & CStr(StringTable.rbh())
+                Return PopularObjectTypes.strFrPopularObjTypeShare & StringTable.lny() & strText1 & StringTable.pac() & strText2 & StringTable.pdf() & strText3 & StringTable.rbh()
             End If
-            Return PopularObjectTypes.strFrPopularObjTypeShare & CStr(StringTable.lny()) & strText1 & CStr(StringTable.pag()) & strText2 & CStr(StringTable.pdi()) & strText3 & CStr(StringTable.rbi())
+            Return PopularObjectTypes.strFrPopularObjTypeShare & StringTable.lny() & strText1 & StringTable.pag() & strText2 & StringTable.pdi() & strText3 & StringTable.rbi()
         End Get
     End Property
 
@@ -67,9 +67,9 @@ Partial Module InterfaceStrings
                 ' Both languages insert the same values in the same order: account name, text1,
                 ' text2, share, text3, folder, then text4 to text6. Only the joining fragments
                 ' differ, so a new argument has to be added to both branches at the same position.
-                Return LocalizedStrings.strFrSamAccountName & CStr(StringTable.lny()) & strText1 & CStr(StringTable.rbd()) & strText2 & CStr(StringTable.rbe()) & PopularObjectTypes.strFrPopularObjTypeShare & CStr(StringTable.lny()) & strText3 & CStr(StringTable.pab()) & PopularObjectTypes.strFrPopularObjTypeFolder & CStr(StringTable.lny()) & strText4 & CStr(StringTable.pac()) & strText5 & CStr(StringTable.pdf()) & strText6 & CStr(StringTable.qlg())
+                Return LocalizedStrings.strFrSamAccountName & StringTable.lny() & strText1 & StringTable.rbd() & strText2 & StringTable.rbe() & PopularObjectTypes.strFrPopularObjTypeShare & StringTable.lny() & strText3 & StringTable.pab() & PopularObjectTypes.strFrPopularObjTypeFolder & StringTable.lny() & strText4 & StringTable.pac() & strText5 & StringTable.pdf() & strText6 & StringTable.qlg()
             End If
-            Return LocalizedStrings.strFrSamAccountName & CStr(StringTable.lny()) & strText1 & CStr(StringTable.rbf()) & strText2 & CStr(StringTable.rbg()) & PopularObjectTypes.strFrPopularObjTypeShare & CStr(StringTable.lny()) & strText3 & CStr(StringTable.pae()) & PopularObjectTypes.strFrPopularObjTypeFolder & CStr(StringTable.lny()) & strText4 & CStr(StringTable.pag()) & strText5 & CStr(StringTable.pdi()) & strText6 & CStr(StringTable.qlh())
+            Return LocalizedStrings.strFrSamAccountName & StringTable.lny() & strText1 & StringTable.rbf() & strText2 & StringTable.rbg() & PopularObjectTypes.strFrPopularObjTypeShare & StringTable.lny() & strText3 & StringTable.pae() & PopularObjectTypes.strFrPopularObjTypeFolder & StringTable.lny() & strText4 & StringTable.pag() & strText5 & StringTable.pdi() & strText6 & StringTable.qlh()
         End Get
     End Property
 
@@ -80,9 +80,9 @@ Partial Module InterfaceStrings
                 ' The leading fragment raj is the same in both languages and also opens the
                 ' Exists, CouldNotBeAdjusted and CouldNotBeDeleted messages. Changing it alters
                 ' all four.
-                Return CStr(StringTable.raj()) & strText1 & CStr(StringTable.pac()) & strText2 & CStr(StringTable.pdf()) & strText3 & CStr(StringTable.rbb())
+                Return StringTable.raj() & strText1 & StringTable.pac() & strText2 & StringTable.pdf() & strText3 & StringTable.rbb()
             End If
-            Return CStr(StringTable.raj()) & strText1 & CStr(StringTable.pag()) & strText2 & CStr(StringTable.pdi()) & strText3 & CStr(StringTable.rbc())
+            Return StringTable.raj() & strText1 & StringTable.pag() & strText2 & StringTable.pdi() & strText3 & StringTable.rbc()
         End Get
     End Property
 
@@ -93,9 +93,9 @@ Partial Module InterfaceStrings
                 ' Here raw and rax take the place of the pac and pag separators used by the
                 ' access-denied message. The pdf and pdi separators before strText3 are still
                 ' shared.
-                Return CStr(StringTable.raj()) & strText1 & CStr(StringTable.raw()) & strText2 & CStr(StringTable.pdf()) & strText3 & CStr(StringTable.raz())
+                Return StringTable.raj() & strText1 & StringTable.raw() & strText2 & StringTable.pdf() & strText3 & StringTable.raz()
             End If
-            Return CStr(StringTable.raj()) & strText1 & CStr(StringTable.rax()) & strText2 & CStr(StringTable.pdi()) & strText3 & CStr(StringTable.rba())
+            Return StringTable.raj() & strText1 & StringTable.rax() & strText2 & StringTable.pdi() & strText3 & StringTable.rba()
         End Get
     End Property
 
@@ -103,18 +103,18 @@ Partial Module InterfaceStrings
                                                                     ByVal strText3 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.raj()) & strText1 & CStr(StringTable.raw()) & strText2 & CStr(StringTable.pdf()) & strText3 & CStr(StringTable.ppp())
+                Return StringTable.raj() & strText1 & StringTable.raw() & strText2 & StringTable.pdf() & strText3 & StringTable.ppp()
             End If
-            Return CStr(StringTable.raj()) & strText1 & CStr(StringTable.rax()) & strText2 & CStr(StringTable.pdi()) & strText3 & CStr(StringTable.ray())
+            Return StringTable.raj() & strText1 & StringTable.rax() & strText2 & StringTable.pdi() & strText3 & StringTable.ray()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesNoPermissionsSet As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.rau())
+                Return StringTable.rau()
             End If
-            Return CStr(StringTable.rav())
+            Return StringTable.rav()
         End Get
     End Property
 
@@ -125,9 +125,9 @@ Partial Module InterfaceStrings
                 ' but the English branch has no such insert. The English fragment rat must
                 ' therefore hold the whole tail by itself, and the two branches cannot be kept in
                 ' step by swapping fragments one for one.
-                Return PopularObjectTypes.strFrPopularObjTypeFolder & CStr(StringTable.lny()) & strText & CStr(StringTable.ras()) & ObjectTypeStrings.strFrPopularObjTypeFolders & CStr(StringTable.kji())
+                Return PopularObjectTypes.strFrPopularObjTypeFolder & StringTable.lny() & strText & StringTable.ras() & ObjectTypeStrings.strFrPopularObjTypeFolders & StringTable.kji()
             End If
-            Return PopularObjectTypes.strFrPopularObjTypeFolder & CStr(StringTable.lny()) & strText & CStr(StringTable.rat())
+            Return PopularObjectTypes.strFrPopularObjTypeFolder & StringTable.lny() & strText & StringTable.rat()
         End Get
     End Property
 
@@ -137,9 +137,9 @@ Partial Module InterfaceStrings
                 ' As in the sub-folders message above, only the Dutch branch inserts the plural
                 ' folder word. The English branch has one fragment fewer in front of strText, so
                 ' the pieces of the two languages do not line up position by position.
-                Return CStr(StringTable.rao()) & ObjectTypeStrings.strFrPopularObjTypeFolders & CStr(StringTable.pce()) & strText & CStr(StringTable.rap())
+                Return StringTable.rao() & ObjectTypeStrings.strFrPopularObjTypeFolders & StringTable.pce() & strText & StringTable.rap()
             End If
-            Return CStr(StringTable.raq()) & strText & CStr(StringTable.rar())
+            Return StringTable.raq() & strText & StringTable.rar()
         End Get
     End Property
 
@@ -152,48 +152,48 @@ Partial Module InterfaceStrings
                 ' The fifth argument is appended last with no closing fragment, so it ends the
                 ' message exactly as passed. If it is Nothing, the & operator treats it as an
                 ' empty string and the message ends right after the ral or ran fragment.
-                Return CStr(StringTable.raj()) & strText1 & CStr(StringTable.rak()) & strText2 & CStr(StringTable.pac()) & strText3 & CStr(StringTable.pdf()) & strText4 & CStr(StringTable.ral()) & strText5
+                Return StringTable.raj() & strText1 & StringTable.rak() & strText2 & StringTable.pac() & strText3 & StringTable.pdf() & strText4 & StringTable.ral() & strText5
             End If
-            Return CStr(StringTable.raj()) & strText1 & CStr(StringTable.ram()) & strText2 & CStr(StringTable.pag()) & strText3 & CStr(StringTable.pdi()) & strText4 & CStr(StringTable.ran()) & strText5
+            Return StringTable.raj() & strText1 & StringTable.ram() & strText2 & StringTable.pag() & strText3 & StringTable.pdi() & strText4 & StringTable.ran() & strText5
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesYoucanopenonlyoneRemoteControlSession As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.rah())
+                Return StringTable.rah()
             End If
-            Return CStr(StringTable.rai())
+            Return StringTable.rai()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesYouarenotallowedtostartasession(ByVal strText As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.rae()) & strText & CStr(StringTable.raf())
+                Return StringTable.rae() & strText & StringTable.raf()
             End If
             ' The English closing fragment ReadTextSlice220798Len8 is also used to close many
             ' other English messages in this module. In the desktop-location, e-mail and several
             ' other messages it closes the Dutch text as well, so editing it affects all of them.
-            Return CStr(StringTable.rag()) & strText & CStr(StringTable.ReadTextSlice220798Len8())
+            Return StringTable.rag() & strText & StringTable.ReadTextSlice220798Len8()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesNoUserNoRemoteDesktop(ByVal strText As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.rab()) & strText & CStr(StringTable.rac())
+                Return StringTable.rab() & strText & StringTable.rac()
             End If
-            Return CStr(StringTable.rad()) & strText & CStr(StringTable.ReadTextSlice220798Len8())
+            Return StringTable.rad() & strText & StringTable.ReadTextSlice220798Len8()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesRDPWaitForConfirmation As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qzz())
+                Return StringTable.qzz()
             End If
-            Return CStr(StringTable.raa())
+            Return StringTable.raa()
         End Get
     End Property
 
@@ -202,29 +202,29 @@ Partial Module InterfaceStrings
             If Helpers.AppHelper.IsDutchInterface Then
                 ' The same closing fragment kfy ends both language versions of this message and of
                 ' the connected-to-domain message.
-                Return CStr(StringTable.qzx()) & strText & CStr(StringTable.kfy())
+                Return StringTable.qzx() & strText & StringTable.kfy()
             End If
-            Return CStr(StringTable.qzy()) & strText & CStr(StringTable.kfy())
+            Return StringTable.qzy() & strText & StringTable.kfy()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesClientrejectedSession As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qzv())
+                Return StringTable.qzv()
             End If
-            Return CStr(StringTable.qzw())
+            Return StringTable.qzw()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesClientIsLocked(ByVal strText As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qzs()) & strText & CStr(StringTable.qzt())
+                Return StringTable.qzs() & strText & StringTable.qzt()
             End If
             ' Only the closing fragment differs between the two languages. The opening qzs is
             ' shared.
-            Return CStr(StringTable.qzs()) & strText & CStr(StringTable.qzu())
+            Return StringTable.qzs() & strText & StringTable.qzu()
         End Get
     End Property
 
@@ -233,72 +233,72 @@ Partial Module InterfaceStrings
             If Helpers.AppHelper.IsDutchInterface Then
                 ' The caller's text comes first, with no leading fragment. An empty argument
                 ' therefore produces a message that starts directly with the qzq or qzr text.
-                Return strText & CStr(StringTable.qzq())
+                Return strText & StringTable.qzq()
             End If
-            Return strText & CStr(StringTable.qzr())
+            Return strText & StringTable.qzr()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesRetrievingUserInfo As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qzo())
+                Return StringTable.qzo()
             End If
-            Return CStr(StringTable.qzp())
+            Return StringTable.qzp()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesTransFerringClient As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qzm())
+                Return StringTable.qzm()
             End If
-            Return CStr(StringTable.qzn())
+            Return StringTable.qzn()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesCreatingStartupIcon As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qzk())
+                Return StringTable.qzk()
             End If
-            Return CStr(StringTable.qzl())
+            Return StringTable.qzl()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesCreatingIcon As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qzi())
+                Return StringTable.qzi()
             End If
-            Return CStr(StringTable.qzj())
+            Return StringTable.qzj()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesSendingInfoMessage As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qzg())
+                Return StringTable.qzg()
             End If
-            Return CStr(StringTable.qzh())
+            Return StringTable.qzh()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesRemoteControlClientisalreadyinstalled As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qze())
+                Return StringTable.qze()
             End If
-            Return CStr(StringTable.qzf())
+            Return StringTable.qzf()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesUnabletoinstalltheRemoteControlservice As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qzc())
+                Return StringTable.qzc()
             End If
-            Return CStr(StringTable.qzd())
+            Return StringTable.qzd()
         End Get
     End Property
 
@@ -309,126 +309,126 @@ Partial Module InterfaceStrings
     Public ReadOnly Property strFrInterfacesUnabletoinstalltheRemoteControlserviceshort As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qzc())
+                Return StringTable.qzc()
             End If
-            Return CStr(StringTable.qzd())
+            Return StringTable.qzd()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesUnabletopushRemoteControlprocess As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qza())
+                Return StringTable.qza()
             End If
-            Return CStr(StringTable.qzb())
+            Return StringTable.qzb()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesRemoteControlServiceisnotinstalled As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qyy())
+                Return StringTable.qyy()
             End If
-            Return CStr(StringTable.qyz())
+            Return StringTable.qyz()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesServiceStartModetemporarilytomanual As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qyw())
+                Return StringTable.qyw()
             End If
-            Return CStr(StringTable.qyx())
+            Return StringTable.qyx()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesServiceStartModeistemporarilysettomanual As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qyu())
+                Return StringTable.qyu()
             End If
-            Return CStr(StringTable.qyv())
+            Return StringTable.qyv()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacescouldnotbedeterminediftheserviceisinstalled As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qys())
+                Return StringTable.qys()
             End If
-            Return CStr(StringTable.qyt())
+            Return StringTable.qyt()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesUnabletostartaRemoteControlSession As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qyq())
+                Return StringTable.qyq()
             End If
-            Return CStr(StringTable.qyr())
+            Return StringTable.qyr()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacestheserviceisnotinstalled As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qyo())
+                Return StringTable.qyo()
             End If
-            Return CStr(StringTable.qyp())
+            Return StringTable.qyp()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacestheserviceisnotinstalledshort As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qym())
+                Return StringTable.qym()
             End If
-            Return CStr(StringTable.qyn())
+            Return StringTable.qyn()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacestheserviceisalreadyadjusted As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qyk())
+                Return StringTable.qyk()
             End If
-            Return CStr(StringTable.qyl())
+            Return StringTable.qyl()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacestheserviceisdisabledandnottomanual As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qyi())
+                Return StringTable.qyi()
             End If
-            Return CStr(StringTable.qyj())
+            Return StringTable.qyj()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacestheservicecouldnotbestarted As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qyg())
+                Return StringTable.qyg()
             End If
-            Return CStr(StringTable.qyh())
+            Return StringTable.qyh()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesUnabletotemporarilystarttheservice As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qye())
+                Return StringTable.qye()
             End If
-            Return CStr(StringTable.qyf())
+            Return StringTable.qyf()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacestemporarilystartedtheservice As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qyc())
+                Return StringTable.qyc()
             End If
-            Return CStr(StringTable.qyd())
+            Return StringTable.qyd()
         End Get
     End Property
 
@@ -438,9 +438,9 @@ Partial Module InterfaceStrings
             If Helpers.AppHelper.IsDutchInterface Then
                 ' The fragments llt and kjj are shared by both languages and by the RDP-user
                 ' variant below. Only the opening fragment and the nzg or nzh separator differ.
-                Return CStr(StringTable.qya()) & strText1 & CStr(StringTable.llt()) & strText2 & CStr(StringTable.nzg()) & strText3 & CStr(StringTable.kjj())
+                Return StringTable.qya() & strText1 & StringTable.llt() & strText2 & StringTable.nzg() & strText3 & StringTable.kjj()
             End If
-            Return CStr(StringTable.qyb()) & strText1 & CStr(StringTable.llt()) & strText2 & CStr(StringTable.nzh()) & strText3 & CStr(StringTable.kjj())
+            Return StringTable.qyb() & strText1 & StringTable.llt() & strText2 & StringTable.nzh() & strText3 & StringTable.kjj()
         End Get
     End Property
 
@@ -448,36 +448,36 @@ Partial Module InterfaceStrings
                                                                      ByVal strText2 As String, ByVal strText3 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qxy()) & strText1 & CStr(StringTable.llt()) & strText2 & CStr(StringTable.nzg()) & strText3 & CStr(StringTable.kjj())
+                Return StringTable.qxy() & strText1 & StringTable.llt() & strText2 & StringTable.nzg() & strText3 & StringTable.kjj()
             End If
-            Return CStr(StringTable.qxz()) & strText1 & CStr(StringTable.llt()) & strText2 & CStr(StringTable.nzh()) & strText3 & CStr(StringTable.kjj())
+            Return StringTable.qxz() & strText1 & StringTable.llt() & strText2 & StringTable.nzh() & strText3 & StringTable.kjj()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesRetrievingSystemDirectory As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qxw())
+                Return StringTable.qxw()
             End If
-            Return CStr(StringTable.qxx())
+            Return StringTable.qxx()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesRetrievingDesktopLocation(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qxu()) & strText1 & CStr(StringTable.ReadTextSlice220798Len8())
+                Return StringTable.qxu() & strText1 & StringTable.ReadTextSlice220798Len8()
             End If
-            Return CStr(StringTable.qxv()) & strText1 & CStr(StringTable.ReadTextSlice220798Len8())
+            Return StringTable.qxv() & strText1 & StringTable.ReadTextSlice220798Len8()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesNoRemoteDesktopuser(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qxq()) & strText1 & CStr(StringTable.qxr())
+                Return StringTable.qxq() & strText1 & StringTable.qxr()
             End If
-            Return CStr(StringTable.qxs()) & strText1 & CStr(StringTable.qxt())
+            Return StringTable.qxs() & strText1 & StringTable.qxt()
         End Get
     End Property
 
@@ -488,18 +488,18 @@ Partial Module InterfaceStrings
                 ' The opening fragment kin is shared by both languages. It is also used as a
                 ' leading piece in several other messages and as the closing piece of the
                 ' remote-control subject text.
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.qxn()) & strText2 & CStr(StringTable.qxo())
+                Return StringTable.kin() & strText1 & StringTable.qxn() & strText2 & StringTable.qxo()
             End If
-            Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.qxp()) & strText2 & CStr(StringTable.ReadTextSlice220798Len8())
+            Return StringTable.kin() & strText1 & StringTable.qxp() & strText2 & StringTable.ReadTextSlice220798Len8()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesIsRoaminProfile(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.qxl())
+                Return StringTable.kin() & strText1 & StringTable.qxl()
             End If
-            Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.qxm())
+            Return StringTable.kin() & strText1 & StringTable.qxm()
         End Get
     End Property
 
@@ -507,63 +507,63 @@ Partial Module InterfaceStrings
     Public ReadOnly Property strFrInterfacesUnabletoretrieveSystemDirectory(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qxi()) & strText1 & CStr(StringTable.qxj())
+                Return StringTable.qxi() & strText1 & StringTable.qxj()
             End If
-            Return CStr(StringTable.qxk()) & strText1 & CStr(StringTable.ReadTextSlice220798Len8())
+            Return StringTable.qxk() & strText1 & StringTable.ReadTextSlice220798Len8()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesUnabletoretrieveDesktopLocation(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qxf()) & strText1 & CStr(StringTable.qxg())
+                Return StringTable.qxf() & strText1 & StringTable.qxg()
             End If
-            Return CStr(StringTable.qxh()) & strText1 & CStr(StringTable.ReadTextSlice220798Len8())
+            Return StringTable.qxh() & strText1 & StringTable.ReadTextSlice220798Len8()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesClientCouldNotBePushed(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qxa()) & strText1 & CStr(StringTable.qxd())
+                Return StringTable.qxa() & strText1 & StringTable.qxd()
             End If
-            Return CStr(StringTable.qxc()) & strText1 & CStr(StringTable.qxe())
+            Return StringTable.qxc() & strText1 & StringTable.qxe()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesClientCouldNotBePushedShort(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qxa()) & strText1 & CStr(StringTable.qxb())
+                Return StringTable.qxa() & strText1 & StringTable.qxb()
             End If
-            Return CStr(StringTable.qxc()) & strText1 & CStr(StringTable.ReadTextSlice220798Len8())
+            Return StringTable.qxc() & strText1 & StringTable.ReadTextSlice220798Len8()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesIconMailedAsZipFile(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qww()) & strText1 & CStr(StringTable.qwx())
+                Return StringTable.qww() & strText1 & StringTable.qwx()
             End If
-            Return CStr(StringTable.qwy()) & strText1 & CStr(StringTable.qwz())
+            Return StringTable.qwy() & strText1 & StringTable.qwz()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesIconZippedAndReady As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qwu())
+                Return StringTable.qwu()
             End If
-            Return CStr(StringTable.qwv())
+            Return StringTable.qwv()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesProfileLocated(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qwq()) & strText1 & CStr(StringTable.qwr())
+                Return StringTable.qwq() & strText1 & StringTable.qwr()
             End If
-            Return CStr(StringTable.qws()) & strText1 & CStr(StringTable.qwt())
+            Return StringTable.qws() & strText1 & StringTable.qwt()
         End Get
     End Property
 
@@ -572,18 +572,18 @@ Partial Module InterfaceStrings
             If Helpers.AppHelper.IsDutchInterface Then
                 ' Here kin closes the subject line, while in other messages the same fragment
                 ' opens the text. Any change to it shows up at both positions.
-                Return CStr(StringTable.qwo()) & strText1 & CStr(StringTable.kin())
+                Return StringTable.qwo() & strText1 & StringTable.kin()
             End If
-            Return CStr(StringTable.qwp()) & strText1 & CStr(StringTable.kin())
+            Return StringTable.qwp() & strText1 & StringTable.kin()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesIconBody As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qwm())
+                Return StringTable.qwm()
             End If
-            Return CStr(StringTable.qwn())
+            Return StringTable.qwn()
         End Get
     End Property
 
@@ -591,56 +591,56 @@ Partial Module InterfaceStrings
                                                   ByVal strText2 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qwj()) & strText1 & CStr(StringTable.pcz()) & strText2 & CStr(StringTable.qwk())
+                Return StringTable.qwj() & strText1 & StringTable.pcz() & strText2 & StringTable.qwk()
             End If
             ' The English closing fragment qvy is also the English ending of the notifying-message
             ' error, so the two messages always end identically.
-            Return CStr(StringTable.qwl()) & strText1 & CStr(StringTable.pdb()) & strText2 & CStr(StringTable.qvy())
+            Return StringTable.qwl() & strText1 & StringTable.pdb() & strText2 & StringTable.qvy()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesIconNotCreated As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qwh())
+                Return StringTable.qwh()
             End If
-            Return CStr(StringTable.qwi())
+            Return StringTable.qwi()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesUnableToZipIcon As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qwf())
+                Return StringTable.qwf()
             End If
-            Return CStr(StringTable.qwg())
+            Return StringTable.qwg()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesEmailNotSend(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qwd()) & strText1 & CStr(StringTable.ReadTextSlice220798Len8())
+                Return StringTable.qwd() & strText1 & StringTable.ReadTextSlice220798Len8()
             End If
-            Return CStr(StringTable.qwe()) & strText1 & CStr(StringTable.ReadTextSlice220798Len8())
+            Return StringTable.qwe() & strText1 & StringTable.ReadTextSlice220798Len8()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesDoubleClickToStartSession(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qvz()) & strText1 & CStr(StringTable.qwa())
+                Return StringTable.qvz() & strText1 & StringTable.qwa()
             End If
-            Return CStr(StringTable.qwb()) & strText1 & CStr(StringTable.qwc())
+            Return StringTable.qwb() & strText1 & StringTable.qwc()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfacesNotifyingMessageCouldNotBeSent(ByVal strText1 As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qvv()) & strText1 & CStr(StringTable.qvw())
+                Return StringTable.qvv() & strText1 & StringTable.qvw()
             End If
-            Return CStr(StringTable.qvx()) & strText1 & CStr(StringTable.qvy())
+            Return StringTable.qvx() & strText1 & StringTable.qvy()
         End Get
     End Property
 
@@ -649,54 +649,54 @@ Partial Module InterfaceStrings
             If Helpers.AppHelper.IsDutchInterface Then
                 ' The caller's name comes first, followed by the localized plural object-type word
                 ' in the middle of the sentence.
-                Return strText1 & CStr(StringTable.qvr()) & ObjectTypeStrings.strFrPopularObjTypeObjects & CStr(StringTable.qvs())
+                Return strText1 & StringTable.qvr() & ObjectTypeStrings.strFrPopularObjTypeObjects & StringTable.qvs()
             End If
-            Return strText1 & CStr(StringTable.qvt()) & ObjectTypeStrings.strFrPopularObjTypeObjects & CStr(StringTable.qvu())
+            Return strText1 & StringTable.qvt() & ObjectTypeStrings.strFrPopularObjTypeObjects & StringTable.qvu()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfaceApplicationDataloadedsuccessfully As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qvp())
+                Return StringTable.qvp()
             End If
-            Return CStr(StringTable.qvq())
+            Return StringTable.qvq()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfaceUnabletoloadApplicationData As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qvn())
+                Return StringTable.qvn()
             End If
-            Return CStr(StringTable.qvo())
+            Return StringTable.qvo()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfaceSTARTINGAPPLICATION As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qvl())
+                Return StringTable.qvl()
             End If
-            Return CStr(StringTable.qvm())
+            Return StringTable.qvm()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfaceApplicationinitializedsuccessfully As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qvj())
+                Return StringTable.qvj()
             End If
-            Return CStr(StringTable.qvk())
+            Return StringTable.qvk()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfaceLicenseCodeisinstalled As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qvh())
+                Return StringTable.qvh()
             End If
-            Return CStr(StringTable.qvi())
+            Return StringTable.qvi()
         End Get
     End Property
 
@@ -706,27 +706,27 @@ Partial Module InterfaceStrings
                 ' The Dutch closing fragment qvf is shared with the DomainOf variant below, and
                 ' the English closing ptu is shared the same way. Only the opening fragments tell
                 ' the two messages apart.
-                Return CStr(StringTable.phw()) & strText & CStr(StringTable.qvf())
+                Return StringTable.phw() & strText & StringTable.qvf()
             End If
-            Return CStr(StringTable.phz()) & strText & CStr(StringTable.ptu())
+            Return StringTable.phz() & strText & StringTable.ptu()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfaceDomainOfcouldnotbecontacted(ByVal strText As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qve()) & strText & CStr(StringTable.qvf())
+                Return StringTable.qve() & strText & StringTable.qvf()
             End If
-            Return CStr(StringTable.qvg()) & strText & CStr(StringTable.ptu())
+            Return StringTable.qvg() & strText & StringTable.ptu()
         End Get
     End Property
 
     Public ReadOnly Property strFrInterfaceConnectedtodomain(ByVal strText As String) As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.qvc()) & strText & CStr(StringTable.kfy())
+                Return StringTable.qvc() & strText & StringTable.kfy()
             End If
-            Return CStr(StringTable.qvd()) & strText & CStr(StringTable.kfy())
+            Return StringTable.qvd() & strText & StringTable.kfy()
         End Get
     End Property
 
@@ -738,9 +738,9 @@ Partial Module InterfaceStrings
                 ' branches insert them in the same order: password word, strText1, strText2,
                 ' passwords word, event viewer word. The separators around each value differ per
                 ' language.
-                Return CStr(StringTable.pgt()) & LocalizedStrings.strFrPassword & CStr(StringTable.pce()) & strText1 & CStr(StringTable.ozn()) & strText2 & CStr(StringTable.qtl()) & ObjectTypeStrings.strFrPopularObjTypePasswords & CStr(StringTable.qtm()) & ObjectTypeStrings.strFrPopularObjTypeEventviewer & CStr(StringTable.qtn())
+                Return StringTable.pgt() & LocalizedStrings.strFrPassword & StringTable.pce() & strText1 & StringTable.ozn() & strText2 & StringTable.qtl() & ObjectTypeStrings.strFrPopularObjTypePasswords & StringTable.qtm() & ObjectTypeStrings.strFrPopularObjTypeEventviewer & StringTable.qtn()
             End If
-            Return CStr(StringTable.pgv()) & LocalizedStrings.strFrPassword & CStr(StringTable.pcg()) & strText1 & CStr(StringTable.ozr()) & strText2 & CStr(StringTable.qto()) & ObjectTypeStrings.strFrPopularObjTypePasswords & CStr(StringTable.qvb()) & ObjectTypeStrings.strFrPopularObjTypeEventviewer & CStr(StringTable.qtq())
+            Return StringTable.pgv() & LocalizedStrings.strFrPassword & StringTable.pcg() & strText1 & StringTable.ozr() & strText2 & StringTable.qto() & ObjectTypeStrings.strFrPopularObjTypePasswords & StringTable.qvb() & ObjectTypeStrings.strFrPopularObjTypeEventviewer & StringTable.qtq()
         End Get
     End Property
 
@@ -750,9 +750,9 @@ Partial Module InterfaceStrings
             If Helpers.AppHelper.IsDutchInterface Then
                 ' The closing fragment ozh is identical in both languages. The deleted-object type
                 ' word always sits between the two caller texts.
-                Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.quz()) & PopularObjectTypes.strFrPopularObjTypeDelObject & CStr(StringTable.pyy()) & strText2 & CStr(StringTable.ozh())
+                Return StringTable.kin() & strText1 & StringTable.quz() & PopularObjectTypes.strFrPopularObjTypeDelObject & StringTable.pyy() & strText2 & StringTable.ozh()
             End If
-            Return CStr(StringTable.kin()) & strText1 & CStr(StringTable.qva()) & PopularObjectTypes.strFrPopularObjTypeDelObject & CStr(StringTable.pza()) & strText2 & CStr(StringTable.ozh())
+            Return StringTable.kin() & strText1 & StringTable.qva() & PopularObjectTypes.strFrPopularObjTypeDelObject & StringTable.pza() & strText2 & StringTable.ozh()
         End Get
     End Property
 

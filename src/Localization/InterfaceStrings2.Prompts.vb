@@ -268,9 +268,9 @@ Partial Module InterfaceStrings2
                 ' to one language's wording is not carried into the other.
                 Return "U bent " & LocalizedStrings.strFrAdMemberOf & " geen enkele " & ObjectTypeStrings.strFrPopularObjTypeProfileGroup & " " & PopularObjectTypes.strFrPopularObjTypeGroup & "."
             Else
-                ' The StringTable value is converted with CStr and joined between the member-of
+                ' The StringTable value is joined between the member-of
                 ' text and the profile-group name. No spaces are added around it here.
-                Return "You are " & LocalizedStrings.strFrAdMemberOf & CStr(StringTable.ReadTextSlice1838Len6()) & ObjectTypeStrings.strFrPopularObjTypeProfileGroup & " " & PopularObjectTypes.strFrPopularObjTypeGroup & "."
+                Return "You are " & LocalizedStrings.strFrAdMemberOf & StringTable.ReadTextSlice1838Len6() & ObjectTypeStrings.strFrPopularObjTypeProfileGroup & " " & PopularObjectTypes.strFrPopularObjTypeGroup & "."
             End If
         End Get
     End Property
@@ -292,7 +292,7 @@ Partial Module InterfaceStrings2
             Else
                 ' The StringTable joining words are used twice in this sentence, in the same
                 ' places where the Dutch text writes " geen enkele ".
-                Return "There are not enough " & ObjectStateFlags.AppName & " licenses available for you to use.  You are " & LocalizedStrings.strFrAdMemberOf & CStr(StringTable.ReadTextSlice1838Len6()) & ObjectTypeStrings.strFrPopularObjTypeProfileGroup & " " & PopularObjectTypes.strFrPopularObjTypeGroup & " with free licenses.  Contact your administrator if you are " & LocalizedStrings.strFrAdMemberOf & CStr(StringTable.ReadTextSlice1838Len6()) & ObjectTypeStrings.strFrPopularObjTypeProfileGroup & " " & PopularObjectTypes.strFrPopularObjTypeGroup & "."
+                Return "There are not enough " & ObjectStateFlags.AppName & " licenses available for you to use.  You are " & LocalizedStrings.strFrAdMemberOf & StringTable.ReadTextSlice1838Len6() & ObjectTypeStrings.strFrPopularObjTypeProfileGroup & " " & PopularObjectTypes.strFrPopularObjTypeGroup & " with free licenses.  Contact your administrator if you are " & LocalizedStrings.strFrAdMemberOf & StringTable.ReadTextSlice1838Len6() & ObjectTypeStrings.strFrPopularObjTypeProfileGroup & " " & PopularObjectTypes.strFrPopularObjTypeGroup & "."
             End If
         End Get
     End Property

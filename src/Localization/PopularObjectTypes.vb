@@ -11,9 +11,9 @@ Module PopularObjectTypes
             ' The Dutch entry is used only when IsDutchAD is True. Any other state of the flag
             ' yields the English entry.
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.txr())
+                Return StringTable.txr()
             Else
-                Return CStr(StringTable.txs())
+                Return StringTable.txs()
             End If
         End Get
     End Property
@@ -21,9 +21,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeForeignSecurityPrincipal() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.txp())
+                Return StringTable.txp()
             Else
-                Return CStr(StringTable.txq())
+                Return StringTable.txq()
             End If
         End Get
     End Property
@@ -31,9 +31,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeShare() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.txo())
+                Return StringTable.txo()
             Else
-                Return CStr(StringTable.DecodeText430Len10())
+                Return StringTable.DecodeText430Len10()
             End If
         End Get
     End Property
@@ -41,9 +41,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeShares() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.txm())
+                Return StringTable.txm()
             Else
-                Return CStr(StringTable.txn())
+                Return StringTable.txn()
             End If
         End Get
     End Property
@@ -55,9 +55,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeEvent() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.txl())
+                Return StringTable.txl()
             Else
-                Return CStr(StringTable.txl())
+                Return StringTable.txl()
             End If
         End Get
     End Property
@@ -65,9 +65,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeShadow() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.txj())
+                Return StringTable.txj()
             Else
-                Return CStr(StringTable.txk())
+                Return StringTable.txk()
             End If
         End Get
     End Property
@@ -79,9 +79,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeDynamicDistributionList() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.ttn())
+                Return StringTable.ttn()
             Else
-                Return CStr(StringTable.tto())
+                Return StringTable.tto()
             End If
         End Get
     End Property
@@ -89,9 +89,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeLocalUser() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.txh())
+                Return StringTable.txh()
             Else
-                Return CStr(StringTable.txi())
+                Return StringTable.txi()
             End If
         End Get
     End Property
@@ -99,9 +99,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeLocalGroup() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.txf())
+                Return StringTable.txf()
             Else
-                Return CStr(StringTable.txg())
+                Return StringTable.txg()
             End If
         End Get
     End Property
@@ -113,9 +113,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeUser() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.ttq())
+                Return StringTable.ttq()
             Else
-                Return CStr(StringTable.ttr())
+                Return StringTable.ttr()
             End If
         End Get
     End Property
@@ -123,9 +123,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeOU() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.txd())
+                Return StringTable.txd()
             Else
-                Return CStr(StringTable.txe())
+                Return StringTable.txe()
             End If
         End Get
     End Property
@@ -133,9 +133,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeGroup() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.txb())
+                Return StringTable.txb()
             Else
-                Return CStr(StringTable.txc())
+                Return StringTable.txc()
             End If
         End Get
     End Property
@@ -143,9 +143,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeDelObject() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.twz())
+                Return StringTable.twz()
             Else
-                Return CStr(StringTable.txa())
+                Return StringTable.txa()
             End If
         End Get
     End Property
@@ -157,9 +157,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeContainer() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.twy())
+                Return StringTable.twy()
             Else
-                Return CStr(StringTable.twy())
+                Return StringTable.twy()
             End If
         End Get
     End Property
@@ -170,9 +170,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeContact() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.twx())
+                Return StringTable.twx()
             Else
-                Return CStr(StringTable.twx())
+                Return StringTable.twx()
             End If
         End Get
     End Property
@@ -184,9 +184,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypePrintQueue() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.ttp())
+                Return StringTable.ttp()
             Else
-                Return CStr(StringTable.ttp())
+                Return StringTable.ttp()
             End If
         End Get
     End Property
@@ -198,9 +198,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeComputer() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.mbw())
+                Return StringTable.mbw()
             Else
-                Return CStr(StringTable.mbw())
+                Return StringTable.mbw()
             End If
         End Get
     End Property
@@ -208,9 +208,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeAttributeSchema() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.twv())
+                Return StringTable.twv()
             Else
-                Return CStr(StringTable.tww())
+                Return StringTable.tww()
             End If
         End Get
     End Property
@@ -218,9 +218,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeClassSchema() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.twt())
+                Return StringTable.twt()
             Else
-                Return CStr(StringTable.twu())
+                Return StringTable.twu()
             End If
         End Get
     End Property
@@ -232,9 +232,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeFolder() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tws())
+                Return StringTable.tws()
             Else
-                Return CStr(StringTable.tws())
+                Return StringTable.tws()
             End If
         End Get
     End Property
@@ -242,9 +242,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeDomainDns() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.twq())
+                Return StringTable.twq()
             Else
-                Return CStr(StringTable.twr())
+                Return StringTable.twr()
             End If
         End Get
     End Property
@@ -256,9 +256,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeRpcContainer() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.twp())
+                Return StringTable.twp()
             Else
-                Return CStr(StringTable.twp())
+                Return StringTable.twp()
             End If
         End Get
     End Property
@@ -266,9 +266,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeSamServer() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.two())
+                Return StringTable.two()
             Else
-                Return CStr(StringTable.two())
+                Return StringTable.two()
             End If
         End Get
     End Property
@@ -276,9 +276,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeExchSystemObjectContainer() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.twn())
+                Return StringTable.twn()
             Else
-                Return CStr(StringTable.twn())
+                Return StringTable.twn()
             End If
         End Get
     End Property
@@ -286,9 +286,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeRidManager() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.twm())
+                Return StringTable.twm()
             Else
-                Return CStr(StringTable.twm())
+                Return StringTable.twm()
             End If
         End Get
     End Property
@@ -296,9 +296,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeDomainPolicy() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.twc())
+                Return StringTable.twc()
             Else
-                Return CStr(StringTable.twd())
+                Return StringTable.twd()
             End If
         End Get
     End Property
@@ -306,9 +306,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeBuiltinDomain() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.twl())
+                Return StringTable.twl()
             Else
-                Return CStr(StringTable.twl())
+                Return StringTable.twl()
             End If
         End Get
     End Property
@@ -316,9 +316,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeLostAndFound() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.twj())
+                Return StringTable.twj()
             Else
-                Return CStr(StringTable.twk())
+                Return StringTable.twk()
             End If
         End Get
     End Property
@@ -330,9 +330,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeDfsConfiguration() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.twi())
+                Return StringTable.twi()
             Else
-                Return CStr(StringTable.twi())
+                Return StringTable.twi()
             End If
         End Get
     End Property
@@ -340,9 +340,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeTrustedDomain() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.twg())
+                Return StringTable.twg()
             Else
-                Return CStr(StringTable.twh())
+                Return StringTable.twh()
             End If
         End Get
     End Property
@@ -350,9 +350,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeInfrastructureUpdate() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.twf())
+                Return StringTable.twf()
             Else
-                Return CStr(StringTable.twf())
+                Return StringTable.twf()
             End If
         End Get
     End Property
@@ -360,9 +360,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeClassStore() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.twe())
+                Return StringTable.twe()
             Else
-                Return CStr(StringTable.twe())
+                Return StringTable.twe()
             End If
         End Get
     End Property
@@ -370,9 +370,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypenTFRSSettings() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.twc())
+                Return StringTable.twc()
             Else
-                Return CStr(StringTable.twd())
+                Return StringTable.twd()
             End If
         End Get
     End Property
@@ -380,9 +380,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypefTDfs() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.twb())
+                Return StringTable.twb()
             Else
-                Return CStr(StringTable.twb())
+                Return StringTable.twb()
             End If
         End Get
     End Property
@@ -390,9 +390,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypenTFRSReplicaSet() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.twa())
+                Return StringTable.twa()
             Else
-                Return CStr(StringTable.twa())
+                Return StringTable.twa()
             End If
         End Get
     End Property
@@ -400,9 +400,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypelinkTrackObjectMoveTable() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tvz())
+                Return StringTable.tvz()
             Else
-                Return CStr(StringTable.tvz())
+                Return StringTable.tvz()
             End If
         End Get
     End Property
@@ -410,9 +410,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeipsecFilter() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tvy())
+                Return StringTable.tvy()
             Else
-                Return CStr(StringTable.tvy())
+                Return StringTable.tvy()
             End If
         End Get
     End Property
@@ -420,9 +420,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeipsecNegotiationPolicy() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tvx())
+                Return StringTable.tvx()
             Else
-                Return CStr(StringTable.tvx())
+                Return StringTable.tvx()
             End If
         End Get
     End Property
@@ -430,9 +430,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeipsecISAKMPPolicy() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tvw())
+                Return StringTable.tvw()
             Else
-                Return CStr(StringTable.tvw())
+                Return StringTable.tvw()
             End If
         End Get
     End Property
@@ -440,9 +440,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeipsecNFA() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tvv())
+                Return StringTable.tvv()
             Else
-                Return CStr(StringTable.tvv())
+                Return StringTable.tvv()
             End If
         End Get
     End Property
@@ -450,9 +450,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeipsecPolicy() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tvu())
+                Return StringTable.tvu()
             Else
-                Return CStr(StringTable.tvu())
+                Return StringTable.tvu()
             End If
         End Get
     End Property
@@ -460,9 +460,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypegroupPolicyContainer() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tvs())
+                Return StringTable.tvs()
             Else
-                Return CStr(StringTable.tvt())
+                Return StringTable.tvt()
             End If
         End Get
     End Property
@@ -470,9 +470,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypenTFRSMember() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tvq())
+                Return StringTable.tvq()
             Else
-                Return CStr(StringTable.tvr())
+                Return StringTable.tvr()
             End If
         End Get
     End Property
@@ -483,9 +483,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypednsNode() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tvp())
+                Return StringTable.tvp()
             Else
-                Return CStr(StringTable.tvp())
+                Return StringTable.tvp()
             End If
         End Get
     End Property
@@ -493,9 +493,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypednsZone() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tvo())
+                Return StringTable.tvo()
             Else
-                Return CStr(StringTable.tvo())
+                Return StringTable.tvo()
             End If
         End Get
     End Property
@@ -507,9 +507,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypenTDSConnection() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.DecodeText10562Len18())
+                Return StringTable.DecodeText10562Len18()
             Else
-                Return CStr(StringTable.tvn())
+                Return StringTable.tvn()
             End If
         End Get
     End Property
@@ -517,9 +517,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeLinkTrackVolumeTable() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tvm())
+                Return StringTable.tvm()
             Else
-                Return CStr(StringTable.tvm())
+                Return StringTable.tvm()
             End If
         End Get
     End Property
@@ -531,9 +531,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeSecret() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.mem())
+                Return StringTable.mem()
             Else
-                Return CStr(StringTable.mem())
+                Return StringTable.mem()
             End If
         End Get
     End Property
@@ -545,9 +545,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeFileLinkTracking() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tvl())
+                Return StringTable.tvl()
             Else
-                Return CStr(StringTable.men())
+                Return StringTable.men()
             End If
         End Get
     End Property
@@ -555,9 +555,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeDriveLetter() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tvj())
+                Return StringTable.tvj()
             Else
-                Return CStr(StringTable.tvk())
+                Return StringTable.tvk()
             End If
         End Get
     End Property
@@ -569,9 +569,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeUnknown() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tvh())
+                Return StringTable.tvh()
             Else
-                Return CStr(StringTable.tvi())
+                Return StringTable.tvi()
             End If
         End Get
     End Property
@@ -583,9 +583,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypemsDSQuotaContainer() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tvg())
+                Return StringTable.tvg()
             Else
-                Return CStr(StringTable.tvg())
+                Return StringTable.tvg()
             End If
         End Get
     End Property
@@ -593,9 +593,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeserviceConnectionPoint() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tve())
+                Return StringTable.tve()
             Else
-                Return CStr(StringTable.tvf())
+                Return StringTable.tvf()
             End If
         End Get
     End Property
@@ -603,9 +603,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeDFSRGlobalSettings() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tvd())
+                Return StringTable.tvd()
             Else
-                Return CStr(StringTable.tvd())
+                Return StringTable.tvd()
             End If
         End Get
     End Property
@@ -613,9 +613,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeExchSystemMailbox() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tvb())
+                Return StringTable.tvb()
             Else
-                Return CStr(StringTable.tvc())
+                Return StringTable.tvc()
             End If
         End Get
     End Property
@@ -623,9 +623,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeFilter() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tbz())
+                Return StringTable.tbz()
             Else
-                Return CStr(StringTable.tbz())
+                Return StringTable.tbz()
             End If
         End Get
     End Property
@@ -633,9 +633,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeExchadminGroup() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tuz())
+                Return StringTable.tuz()
             Else
-                Return CStr(StringTable.tva())
+                Return StringTable.tva()
             End If
         End Get
     End Property
@@ -643,9 +643,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeRight() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tux())
+                Return StringTable.tux()
             Else
-                Return CStr(StringTable.tuy())
+                Return StringTable.tuy()
             End If
         End Get
     End Property
@@ -653,9 +653,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeHomeMta() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tuw())
+                Return StringTable.tuw()
             Else
-                Return CStr(StringTable.tuw())
+                Return StringTable.tuw()
             End If
         End Get
     End Property
@@ -663,9 +663,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeOutPutBox() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tuv())
+                Return StringTable.tuv()
             Else
-                Return CStr(StringTable.tuv())
+                Return StringTable.tuv()
             End If
         End Get
     End Property
@@ -673,9 +673,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeTestRunEntry() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tuu())
+                Return StringTable.tuu()
             Else
-                Return CStr(StringTable.tuu())
+                Return StringTable.tuu()
             End If
         End Get
     End Property
@@ -683,9 +683,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeBook() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tus())
+                Return StringTable.tus()
             Else
-                Return CStr(StringTable.tut())
+                Return StringTable.tut()
             End If
         End Get
     End Property
@@ -693,9 +693,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeHelp() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.nuk())
+                Return StringTable.nuk()
             Else
-                Return CStr(StringTable.nuk())
+                Return StringTable.nuk()
             End If
         End Get
     End Property
@@ -703,9 +703,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeTutorial() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tuq())
+                Return StringTable.tuq()
             Else
-                Return CStr(StringTable.tur())
+                Return StringTable.tur()
             End If
         End Get
     End Property
@@ -713,9 +713,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeFunction() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tuo())
+                Return StringTable.tuo()
             Else
-                Return CStr(StringTable.tup())
+                Return StringTable.tup()
             End If
         End Get
     End Property
@@ -723,9 +723,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeExchOrganizationContainer() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tum())
+                Return StringTable.tum()
             Else
-                Return CStr(StringTable.tun())
+                Return StringTable.tun()
             End If
         End Get
     End Property
@@ -733,9 +733,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeExchRecipientPolicy() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tuk())
+                Return StringTable.tuk()
             Else
-                Return CStr(StringTable.tul())
+                Return StringTable.tul()
             End If
         End Get
     End Property
@@ -743,9 +743,9 @@ Module PopularObjectTypes
     Public ReadOnly Property strFrPopularObjTypeaddressBookContainer() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tui())
+                Return StringTable.tui()
             Else
-                Return CStr(StringTable.tuj())
+                Return StringTable.tuj()
             End If
         End Get
     End Property
@@ -765,9 +765,9 @@ Module AdNames
     Public ReadOnly Property strFrAdNaming() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tuh())
+                Return StringTable.tuh()
             Else
-                Return CStr(StringTable.ReadText130478Len12())
+                Return StringTable.ReadText130478Len12()
             End If
         End Get
     End Property
@@ -777,9 +777,9 @@ Module AdNames
     Public ReadOnly Property strFrAdSID() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tug())
+                Return StringTable.tug()
             Else
-                Return CStr(StringTable.tug())
+                Return StringTable.tug()
             End If
         End Get
     End Property
@@ -789,9 +789,9 @@ Module AdNames
     Public ReadOnly Property strFrAdAccessToken() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.DecodeText41058Len24())
+                Return StringTable.DecodeText41058Len24()
             Else
-                Return CStr(StringTable.DecodeText41058Len24())
+                Return StringTable.DecodeText41058Len24()
             End If
         End Get
     End Property
@@ -801,36 +801,36 @@ Module AdNames
     Public ReadOnly Property strFrAdType() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.GetSlice4506Len8())
+                Return StringTable.GetSlice4506Len8()
             Else
-                Return CStr(StringTable.GetSlice4506Len8())
+                Return StringTable.GetSlice4506Len8()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrADAdLocation() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tue())
+                Return StringTable.tue()
             Else
-                Return CStr(StringTable.tuf())
+                Return StringTable.tuf()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrAdGenerated() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tuc())
+                Return StringTable.tuc()
             Else
-                Return CStr(StringTable.tud())
+                Return StringTable.tud()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrAdMembership() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tua())
+                Return StringTable.tua()
             Else
-                Return CStr(StringTable.tub())
+                Return StringTable.tub()
             End If
         End Get
     End Property
@@ -840,27 +840,27 @@ Module AdNames
     Public ReadOnly Property strFrAdManager() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.ttz())
+                Return StringTable.ttz()
             Else
-                Return CStr(StringTable.ttz())
+                Return StringTable.ttz()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrAdDomainForest() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.ttx())
+                Return StringTable.ttx()
             Else
-                Return CStr(StringTable.tty())
+                Return StringTable.tty()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrAdProfileHome() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.ttv())
+                Return StringTable.ttv()
             Else
-                Return CStr(StringTable.ttw())
+                Return StringTable.ttw()
             End If
         End Get
     End Property
@@ -870,18 +870,18 @@ Module AdNames
     Public ReadOnly Property strFrAdPolicy() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.ttu())
+                Return StringTable.ttu()
             Else
-                Return CStr(StringTable.ttu())
+                Return StringTable.ttu()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrAdOffice() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.tts())
+                Return StringTable.tts()
             Else
-                Return CStr(StringTable.ttt())
+                Return StringTable.ttt()
             End If
         End Get
     End Property
@@ -892,9 +892,9 @@ Module AdNames
     Public ReadOnly Property strFrAdUser() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.ttq())
+                Return StringTable.ttq()
             Else
-                Return CStr(StringTable.ttr())
+                Return StringTable.ttr()
             End If
         End Get
     End Property
@@ -904,9 +904,9 @@ Module AdNames
     Public ReadOnly Property strFrAdComputer() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.mbw())
+                Return StringTable.mbw()
             Else
-                Return CStr(StringTable.mbw())
+                Return StringTable.mbw()
             End If
         End Get
     End Property
@@ -917,9 +917,9 @@ Module AdNames
     Public ReadOnly Property strFrAdPrinter() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.ttp())
+                Return StringTable.ttp()
             Else
-                Return CStr(StringTable.ttp())
+                Return StringTable.ttp()
             End If
         End Get
     End Property
@@ -929,9 +929,9 @@ Module AdNames
     Public ReadOnly Property strFrAdDynamicDistributionList() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.ttn())
+                Return StringTable.ttn()
             Else
-                Return CStr(StringTable.tto())
+                Return StringTable.tto()
             End If
         End Get
     End Property
@@ -941,9 +941,9 @@ Module AdNames
     Public ReadOnly Property strFrAdExchange() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.obo())
+                Return StringTable.obo()
             Else
-                Return CStr(StringTable.obo())
+                Return StringTable.obo()
             End If
         End Get
     End Property
@@ -953,9 +953,9 @@ Module AdNames
     Public ReadOnly Property strFrAdMiscellaneous() As String
         Get
             If Helpers.AppHelper.IsDutchAD Then
-                Return CStr(StringTable.ttl())
+                Return StringTable.ttl()
             Else
-                Return CStr(StringTable.ttm())
+                Return StringTable.ttm()
             End If
         End Get
     End Property
@@ -980,9 +980,9 @@ Module ExplanationSymbols
     Public ReadOnly Property strFrExplanationaccoladeleft() As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadText239498Len38())
+                Return StringTable.ReadText239498Len38()
             Else
-                Return CStr(StringTable.ReadText202832Len34())
+                Return StringTable.ReadText202832Len34()
             End If
         End Get
     End Property
@@ -990,9 +990,9 @@ Module ExplanationSymbols
     Public ReadOnly Property strFrExplanationaccoladeright() As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadText237606Len40())
+                Return StringTable.ReadText237606Len40()
             Else
-                Return CStr(StringTable.ReadText236756Len36())
+                Return StringTable.ReadText236756Len36()
             End If
         End Get
     End Property
@@ -1004,9 +1004,9 @@ Module ExplanationSymbols
     Public ReadOnly Property strFrExplanationasterix() As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadText167216Len22())
+                Return StringTable.ReadText167216Len22()
             Else
-                Return CStr(StringTable.ReadText167216Len22())
+                Return StringTable.ReadText167216Len22()
             End If
         End Get
     End Property
@@ -1014,9 +1014,9 @@ Module ExplanationSymbols
     Public ReadOnly Property strFrExplanationbracketleft() As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadText235556Len36())
+                Return StringTable.ReadText235556Len36()
             Else
-                Return CStr(StringTable.ReadText235022Len32())
+                Return StringTable.ReadText235022Len32()
             End If
         End Get
     End Property
@@ -1024,9 +1024,9 @@ Module ExplanationSymbols
     Public ReadOnly Property strFrExplanationbracketright() As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadText234356Len38())
+                Return StringTable.ReadText234356Len38()
             Else
-                Return CStr(StringTable.ReadText198638Len34())
+                Return StringTable.ReadText198638Len34()
             End If
         End Get
     End Property
@@ -1038,9 +1038,9 @@ Module ExplanationSymbols
     Public ReadOnly Property strFrExplanationcomma() As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadText127010Len18())
+                Return StringTable.ReadText127010Len18()
             Else
-                Return CStr(StringTable.ReadText127010Len18())
+                Return StringTable.ReadText127010Len18()
             End If
         End Get
     End Property
@@ -1052,9 +1052,9 @@ Module ExplanationSymbols
     Public ReadOnly Property strFrExplanationdoublepoint() As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadText126606Len32())
+                Return StringTable.ReadText126606Len32()
             Else
-                Return CStr(StringTable.ReadText232338Len32())
+                Return StringTable.ReadText232338Len32()
             End If
         End Get
     End Property
@@ -1066,9 +1066,9 @@ Module ExplanationSymbols
     Public ReadOnly Property strFrExplanationhyphenleft() As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadText162502Len34())
+                Return StringTable.ReadText162502Len34()
             Else
-                Return CStr(StringTable.ReadText231132Len30())
+                Return StringTable.ReadText231132Len30()
             End If
         End Get
     End Property
@@ -1076,9 +1076,9 @@ Module ExplanationSymbols
     Public ReadOnly Property strFrExplanationhyphenright() As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadText123064Len36())
+                Return StringTable.ReadText123064Len36()
             Else
-                Return CStr(StringTable.ReadText229556Len32())
+                Return StringTable.ReadText229556Len32()
             End If
         End Get
     End Property
@@ -1086,9 +1086,9 @@ Module ExplanationSymbols
     Public ReadOnly Property strFrExplanationpercent() As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadText158732Len22())
+                Return StringTable.ReadText158732Len22()
             Else
-                Return CStr(StringTable.ReadText228570Len22())
+                Return StringTable.ReadText228570Len22()
             End If
         End Get
     End Property
@@ -1099,9 +1099,9 @@ Module ExplanationSymbols
     Public ReadOnly Property strFrExplanationplus() As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadText305634Len16())
+                Return StringTable.ReadText305634Len16()
             Else
-                Return CStr(StringTable.ReadText305634Len16())
+                Return StringTable.ReadText305634Len16()
             End If
         End Get
     End Property
@@ -1109,9 +1109,9 @@ Module ExplanationSymbols
     Public ReadOnly Property strFrExplanationpoint() As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadText227936Len16())
+                Return StringTable.ReadText227936Len16()
             Else
-                Return CStr(StringTable.ReadText227282Len18())
+                Return StringTable.ReadText227282Len18()
             End If
         End Get
     End Property
@@ -1119,9 +1119,9 @@ Module ExplanationSymbols
     Public ReadOnly Property strFrExplanationsemicolon() As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadText226970Len28())
+                Return StringTable.ReadText226970Len28()
             Else
-                Return CStr(StringTable.ReadText226378Len28())
+                Return StringTable.ReadText226378Len28()
             End If
         End Get
     End Property
@@ -1133,9 +1133,9 @@ Module ExplanationSymbols
     Public ReadOnly Property strFrExplanationspace() As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadText225770Len20())
+                Return StringTable.ReadText225770Len20()
             Else
-                Return CStr(StringTable.ReadText225432Len18())
+                Return StringTable.ReadText225432Len18()
             End If
         End Get
     End Property
@@ -1146,9 +1146,9 @@ Module ExplanationSymbols
     Public ReadOnly Property strFrExplanationstripe() As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadText225166Len20())
+                Return StringTable.ReadText225166Len20()
             Else
-                Return CStr(StringTable.ReadText188480Len20())
+                Return StringTable.ReadText188480Len20()
             End If
         End Get
     End Property
@@ -1160,9 +1160,9 @@ Module ExplanationSymbols
     Public ReadOnly Property strFrExplanationunderscore() As String
         Get
             If Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadText224582Len38())
+                Return StringTable.ReadText224582Len38()
             Else
-                Return CStr(StringTable.ReadText223980Len28())
+                Return StringTable.ReadText223980Len28()
             End If
         End Get
     End Property

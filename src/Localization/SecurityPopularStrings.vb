@@ -15,9 +15,9 @@ Friend Module SecurityPopularStrings
             ' IsDutchInterface is read on every Get, so a language switch shows up on the next
             ' read. A caller that kept an earlier result keeps the language it was built in.
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.CreateDeleteAllPrefix()) & strText1 & CStr(StringTable.ObjectsSuffix())
+                Return StringTable.CreateDeleteAllPrefix() & strText1 & StringTable.ObjectsSuffix()
             Else
-                Return CStr(StringTable.CreateDeleteAllPrefix()) & strText1 & CStr(StringTable.ObjectsSuffix())
+                Return StringTable.CreateDeleteAllPrefix() & strText1 & StringTable.ObjectsSuffix()
             End If
         End Get
     End Property
@@ -29,9 +29,9 @@ Friend Module SecurityPopularStrings
     Public ReadOnly Property strFrSecurityPopularCreateObjects(ByVal strText1 As String) As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.DecodeText1466Len14()) & strText1 & CStr(StringTable.ObjectsSuffix())
+                Return StringTable.DecodeText1466Len14() & strText1 & StringTable.ObjectsSuffix()
             Else
-                Return CStr(StringTable.DecodeText1466Len14()) & strText1 & CStr(StringTable.ObjectsSuffix())
+                Return StringTable.DecodeText1466Len14() & strText1 & StringTable.ObjectsSuffix()
             End If
         End Get
     End Property
@@ -42,9 +42,9 @@ Friend Module SecurityPopularStrings
     Public ReadOnly Property strFrSecurityPopularDeleteObjects(ByVal strText1 As String) As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.DeletePrefix()) & strText1 & CStr(StringTable.ObjectsSuffix())
+                Return StringTable.DeletePrefix() & strText1 & StringTable.ObjectsSuffix()
             Else
-                Return CStr(StringTable.DeletePrefix()) & strText1 & CStr(StringTable.ObjectsSuffix())
+                Return StringTable.DeletePrefix() & strText1 & StringTable.ObjectsSuffix()
             End If
         End Get
     End Property
@@ -55,9 +55,9 @@ Friend Module SecurityPopularStrings
     Public ReadOnly Property strFrSecurityPopularReadWrite(ByVal strText1 As String) As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadWritePrefix()) & strText1
+                Return StringTable.ReadWritePrefix() & strText1
             Else
-                Return CStr(StringTable.ReadWritePrefix()) & strText1
+                Return StringTable.ReadWritePrefix() & strText1
             End If
         End Get
     End Property
@@ -69,18 +69,18 @@ Friend Module SecurityPopularStrings
     Public ReadOnly Property strFrSecurityPopularRead(ByVal strText1 As String) As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadPrefix()) & strText1
+                Return StringTable.ReadPrefix() & strText1
             Else
-                Return CStr(StringTable.ReadPrefix()) & strText1
+                Return StringTable.ReadPrefix() & strText1
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularWrite(ByVal strText1 As String) As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.WritePrefix()) & strText1
+                Return StringTable.WritePrefix() & strText1
             Else
-                Return CStr(StringTable.WritePrefix()) & strText1
+                Return StringTable.WritePrefix() & strText1
             End If
         End Get
     End Property
@@ -91,9 +91,9 @@ Friend Module SecurityPopularStrings
     Public ReadOnly Property strFrSecurityPopularCreate(ByVal strText1 As String) As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.DecodeText1466Len14()) & strText1
+                Return StringTable.DecodeText1466Len14() & strText1
             Else
-                Return CStr(StringTable.DecodeText1466Len14()) & strText1
+                Return StringTable.DecodeText1466Len14() & strText1
             End If
         End Get
     End Property
@@ -104,9 +104,9 @@ Friend Module SecurityPopularStrings
     Public ReadOnly Property strFrSecurityPopularDelete(ByVal strText1 As String) As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.DeletePrefix()) & strText1
+                Return StringTable.DeletePrefix() & strText1
             Else
-                Return CStr(StringTable.DeletePrefix()) & strText1
+                Return StringTable.DeletePrefix() & strText1
             End If
         End Get
     End Property
@@ -117,9 +117,9 @@ Friend Module SecurityPopularStrings
     Public ReadOnly Property strFrSecurityPopularFullControl As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.FullControlText())
+                Return StringTable.FullControlText()
             Else
-                Return CStr(StringTable.FullControlText())
+                Return StringTable.FullControlText()
             End If
         End Get
     End Property
@@ -130,9 +130,9 @@ Friend Module SecurityPopularStrings
     Public ReadOnly Property strFrSecurityPopularDisplayNameObjects(ByVal strText1 As String) As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return strText1 & CStr(StringTable.DisplayNameObjectsSuffix())
+                Return strText1 & StringTable.DisplayNameObjectsSuffix()
             Else
-                Return strText1 & CStr(StringTable.DisplayNameObjectsSuffix())
+                Return strText1 & StringTable.DisplayNameObjectsSuffix()
             End If
         End Get
     End Property
@@ -142,18 +142,18 @@ Friend Module SecurityPopularStrings
     Public ReadOnly Property strFrSecurityPopularModify As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.GetSlice16832Len12())
+                Return StringTable.GetSlice16832Len12()
             Else
-                Return CStr(StringTable.GetSlice16832Len12())
+                Return StringTable.GetSlice16832Len12()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularWriteAll As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.WriteAllText())
+                Return StringTable.WriteAllText()
             Else
-                Return CStr(StringTable.WriteAllText())
+                Return StringTable.WriteAllText()
             End If
         End Get
     End Property
@@ -164,9 +164,9 @@ Friend Module SecurityPopularStrings
     Public ReadOnly Property strFrSecurityPopularChange As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ChangeTextDutch())
+                Return StringTable.ChangeTextDutch()
             Else
-                Return CStr(StringTable.ChangeText())
+                Return StringTable.ChangeText()
             End If
         End Get
     End Property
@@ -177,81 +177,81 @@ Friend Module SecurityPopularStrings
     Public ReadOnly Property strFrSecurityPopularRead As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadTextDutch())
+                Return StringTable.ReadTextDutch()
             Else
-                Return CStr(StringTable.GetSlice89200Len8())
+                Return StringTable.GetSlice89200Len8()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularGeneric As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.GenericText())
+                Return StringTable.GenericText()
             Else
-                Return CStr(StringTable.GenericText())
+                Return StringTable.GenericText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularClass As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ClassText())
+                Return StringTable.ClassText()
             Else
-                Return CStr(StringTable.ClassText())
+                Return StringTable.ClassText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularExtended As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ExtendedText())
+                Return StringTable.ExtendedText()
             Else
-                Return CStr(StringTable.ExtendedText())
+                Return StringTable.ExtendedText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularProperty As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.PropertyText())
+                Return StringTable.PropertyText()
             Else
-                Return CStr(StringTable.PropertyText())
+                Return StringTable.PropertyText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularGenericRight As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.GenericRightText())
+                Return StringTable.GenericRightText()
             Else
-                Return CStr(StringTable.GenericRightText())
+                Return StringTable.GenericRightText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularClassRight As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ClassRightText())
+                Return StringTable.ClassRightText()
             Else
-                Return CStr(StringTable.ClassRightText())
+                Return StringTable.ClassRightText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularExtendedRight As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ExtendedRightText())
+                Return StringTable.ExtendedRightText()
             Else
-                Return CStr(StringTable.ExtendedRightText())
+                Return StringTable.ExtendedRightText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularPropertyRight As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.PropertyRightText())
+                Return StringTable.PropertyRightText()
             Else
-                Return CStr(StringTable.PropertyRightText())
+                Return StringTable.PropertyRightText()
             End If
         End Get
     End Property
@@ -262,108 +262,108 @@ Friend Module SecurityPopularStrings
     Public ReadOnly Property strFrSecurityPopularListFolder As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ListFolderText())
+                Return StringTable.ListFolderText()
             Else
-                Return CStr(StringTable.ListFolderText())
+                Return StringTable.ListFolderText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularWriteData As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.WriteDataText())
+                Return StringTable.WriteDataText()
             Else
-                Return CStr(StringTable.WriteDataText())
+                Return StringTable.WriteDataText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularCreateFiles As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.CreateFilesText())
+                Return StringTable.CreateFilesText()
             Else
-                Return CStr(StringTable.CreateFilesText())
+                Return StringTable.CreateFilesText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularAppendData As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.AppendDataText())
+                Return StringTable.AppendDataText()
             Else
-                Return CStr(StringTable.AppendDataText())
+                Return StringTable.AppendDataText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularCreateFolders As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.CreateFoldersText())
+                Return StringTable.CreateFoldersText()
             Else
-                Return CStr(StringTable.CreateFoldersText())
+                Return StringTable.CreateFoldersText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularReadExtendedAttributes As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadExtendedAttributesText())
+                Return StringTable.ReadExtendedAttributesText()
             Else
-                Return CStr(StringTable.ReadExtendedAttributesText())
+                Return StringTable.ReadExtendedAttributesText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularWriteExtendedAttributes As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.WriteExtendedAttributesText())
+                Return StringTable.WriteExtendedAttributesText()
             Else
-                Return CStr(StringTable.WriteExtendedAttributesText())
+                Return StringTable.WriteExtendedAttributesText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularExecuteFile As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ExecuteFileText())
+                Return StringTable.ExecuteFileText()
             Else
-                Return CStr(StringTable.ExecuteFileText())
+                Return StringTable.ExecuteFileText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularTraverseFolder As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.TraverseFolderText())
+                Return StringTable.TraverseFolderText()
             Else
-                Return CStr(StringTable.TraverseFolderText())
+                Return StringTable.TraverseFolderText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularDeleteSubfoldersandFiles As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.DeleteSubfoldersAndFilesText())
+                Return StringTable.DeleteSubfoldersAndFilesText()
             Else
-                Return CStr(StringTable.DeleteSubfoldersAndFilesText())
+                Return StringTable.DeleteSubfoldersAndFilesText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularReadAttributes As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadAttributesText())
+                Return StringTable.ReadAttributesText()
             Else
-                Return CStr(StringTable.ReadAttributesText())
+                Return StringTable.ReadAttributesText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularWriteAttributes As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.WriteAttributesText())
+                Return StringTable.WriteAttributesText()
             Else
-                Return CStr(StringTable.WriteAttributesText())
+                Return StringTable.WriteAttributesText()
             End If
         End Get
     End Property
@@ -374,36 +374,36 @@ Friend Module SecurityPopularStrings
     Public ReadOnly Property strFrSecurityPopularDelete As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.DeleteText())
+                Return StringTable.DeleteText()
             Else
-                Return CStr(StringTable.DeleteText())
+                Return StringTable.DeleteText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularReadPermissions As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadPermissionsText())
+                Return StringTable.ReadPermissionsText()
             Else
-                Return CStr(StringTable.ReadPermissionsText())
+                Return StringTable.ReadPermissionsText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularChangePermissions As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ChangePermissionsText())
+                Return StringTable.ChangePermissionsText()
             Else
-                Return CStr(StringTable.ChangePermissionsText())
+                Return StringTable.ChangePermissionsText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularTakeOwnership As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.TakeOwnershipText())
+                Return StringTable.TakeOwnershipText()
             Else
-                Return CStr(StringTable.TakeOwnershipText())
+                Return StringTable.TakeOwnershipText()
             End If
         End Get
     End Property
@@ -414,9 +414,9 @@ Friend Module SecurityPopularStrings
     Public ReadOnly Property strFrSecurityPopularSynchronize As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.GetSlice83046Len22())
+                Return StringTable.GetSlice83046Len22()
             Else
-                Return CStr(StringTable.GetSlice83046Len22())
+                Return StringTable.GetSlice83046Len22()
             End If
         End Get
     End Property
@@ -427,135 +427,135 @@ Friend Module SecurityPopularStrings
     Public ReadOnly Property strFrSecurityPopularReadData As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadDataText())
+                Return StringTable.ReadDataText()
             Else
-                Return CStr(StringTable.ReadDataText())
+                Return StringTable.ReadDataText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularReadAll As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadAllRightText())
+                Return StringTable.ReadAllRightText()
             Else
-                Return CStr(StringTable.ReadAllRightText())
+                Return StringTable.ReadAllRightText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularReadControl As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadControlText())
+                Return StringTable.ReadControlText()
             Else
-                Return CStr(StringTable.ReadControlText())
+                Return StringTable.ReadControlText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularListContents As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ListContentsText())
+                Return StringTable.ListContentsText()
             Else
-                Return CStr(StringTable.ListContentsText())
+                Return StringTable.ListContentsText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularReadAllProperties As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadAllPropertiesText())
+                Return StringTable.ReadAllPropertiesText()
             Else
-                Return CStr(StringTable.ReadAllPropertiesText())
+                Return StringTable.ReadAllPropertiesText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularWriteAllProperties As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.WriteAllPropertiesText())
+                Return StringTable.WriteAllPropertiesText()
             Else
-                Return CStr(StringTable.WriteAllPropertiesText())
+                Return StringTable.WriteAllPropertiesText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularDeleteSubtree As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.DeleteSubtreeText())
+                Return StringTable.DeleteSubtreeText()
             Else
-                Return CStr(StringTable.DeleteSubtreeText())
+                Return StringTable.DeleteSubtreeText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularModifyPermissions As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ModifyPermissionsText())
+                Return StringTable.ModifyPermissionsText()
             Else
-                Return CStr(StringTable.ModifyPermissionsText())
+                Return StringTable.ModifyPermissionsText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularModifyOwner As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ModifyOwnerText())
+                Return StringTable.ModifyOwnerText()
             Else
-                Return CStr(StringTable.ModifyOwnerText())
+                Return StringTable.ModifyOwnerText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularAllValidatedWrites As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.AllValidatedWritesText())
+                Return StringTable.AllValidatedWritesText()
             Else
-                Return CStr(StringTable.AllValidatedWritesText())
+                Return StringTable.AllValidatedWritesText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularAllExtendedRights As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.AllExtendedRightsText())
+                Return StringTable.AllExtendedRightsText()
             Else
-                Return CStr(StringTable.AllExtendedRightsText())
+                Return StringTable.AllExtendedRightsText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularCreateAllChildObjects As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.CreateAllChildObjectsText())
+                Return StringTable.CreateAllChildObjectsText()
             Else
-                Return CStr(StringTable.CreateAllChildObjectsText())
+                Return StringTable.CreateAllChildObjectsText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularDeleteAllChildObjects As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.DeleteAllChildObjectsText())
+                Return StringTable.DeleteAllChildObjectsText()
             Else
-                Return CStr(StringTable.DeleteAllChildObjectsText())
+                Return StringTable.DeleteAllChildObjectsText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularListObject As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ListObjectText())
+                Return StringTable.ListObjectText()
             Else
-                Return CStr(StringTable.ListObjectText())
+                Return StringTable.ListObjectText()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrSecurityPopularAccessSystemSecurity As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.AccessSystemSecurityText())
+                Return StringTable.AccessSystemSecurityText()
             Else
-                Return CStr(StringTable.AccessSystemSecurityText())
+                Return StringTable.AccessSystemSecurityText()
             End If
         End Get
     End Property
@@ -569,9 +569,9 @@ Friend Module InterfaceStrings3
     Public ReadOnly Property strFrInterfaceTherighttocreateordeletechildren As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.CreateOrDeleteChildrenNl())
+                Return StringTable.CreateOrDeleteChildrenNl()
             Else
-                Return CStr(StringTable.CreateOrDeleteChildrenEn())
+                Return StringTable.CreateOrDeleteChildrenEn()
             End If
         End Get
     End Property
@@ -582,81 +582,81 @@ Friend Module InterfaceStrings3
     Public ReadOnly Property strFrInterfaceTherighttoreadpermissionsonthisobjectread As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadPermissionsReadNl())
+                Return StringTable.ReadPermissionsReadNl()
             Else
-                Return CStr(StringTable.ReadPermissionsReadEn())
+                Return StringTable.ReadPermissionsReadEn()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrInterfaceTherighttoreadpermissionsonthisobjectwrite As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadPermissionsWriteNl())
+                Return StringTable.ReadPermissionsWriteNl()
             Else
-                Return CStr(StringTable.ReadPermissionsWriteEn())
+                Return StringTable.ReadPermissionsWriteEn()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrInterfaceTherighttoreadpermissionsonandlistthecontent As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadPermissionsListNl())
+                Return StringTable.ReadPermissionsListNl()
             Else
-                Return CStr(StringTable.ReadPermissionsListEn())
+                Return StringTable.ReadPermissionsListEn()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrInterfaceTherighttolistchildrenofthisobjectObjectVisibility As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ListChildrenNl())
+                Return StringTable.ListChildrenNl()
             Else
-                Return CStr(StringTable.ListChildrenEn())
+                Return StringTable.ListChildrenEn()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrInterfaceTherighttoreadpropertiesoftheobject As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadPropertiesNl())
+                Return StringTable.ReadPropertiesNl()
             Else
-                Return CStr(StringTable.ReadPropertiesEn())
+                Return StringTable.ReadPropertiesEn()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrInterfaceTherighttowritepropertiesoftheobject As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.WritePropertiesNl())
+                Return StringTable.WritePropertiesNl()
             Else
-                Return CStr(StringTable.WritePropertiesEn())
+                Return StringTable.WritePropertiesEn()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrInterfaceTherighttodeletetheobject As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.DeleteObjectNl())
+                Return StringTable.DeleteObjectNl()
             Else
-                Return CStr(StringTable.DeleteObjectEn())
+                Return StringTable.DeleteObjectEn()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrInterfaceTherighttodeleteallchildrenofthisobjectregardless As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.DeleteTreeNl())
+                Return StringTable.DeleteTreeNl()
             Else
-                Return CStr(StringTable.DeleteTreeEn())
+                Return StringTable.DeleteTreeEn()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrInterfaceTherighttoreaddatafromthesecuritydescriptor As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadSecurityDescriptorNl())
+                Return StringTable.ReadSecurityDescriptorNl()
             Else
-                Return CStr(StringTable.ReadSecurityDescriptorEn())
+                Return StringTable.ReadSecurityDescriptorEn()
             End If
         End Get
     End Property
@@ -666,81 +666,81 @@ Friend Module InterfaceStrings3
     Public ReadOnly Property strFrInterfaceTherighttomodifytheDACLintheobjectsecuritydescriptor As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ModifyDaclNl())
+                Return StringTable.ModifyDaclNl()
             Else
-                Return CStr(StringTable.ModifyDaclEn())
+                Return StringTable.ModifyDaclEn()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrInterfaceTherighttoassumeownershipoftheobjectTheusermustbe As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.AssumeOwnershipNl())
+                Return StringTable.AssumeOwnershipNl()
             Else
-                Return CStr(StringTable.AssumeOwnershipEn())
+                Return StringTable.AssumeOwnershipEn()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrInterfaceTherighttoperformanoperationthatiscontrolledbyavalidated As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ValidatedWriteNl())
+                Return StringTable.ValidatedWriteNl()
             Else
-                Return CStr(StringTable.ValidatedWriteEn())
+                Return StringTable.ValidatedWriteEn()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrInterfaceAcustomizedcontrolaccessright As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ControlAccessRightNl())
+                Return StringTable.ControlAccessRightNl()
             Else
-                Return CStr(StringTable.ControlAccessRightEn())
+                Return StringTable.ControlAccessRightEn()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrInterfaceTherighttocreatechildrenoftheobject As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.CreateChildrenNl())
+                Return StringTable.CreateChildrenNl()
             Else
-                Return CStr(StringTable.CreateChildrenEn())
+                Return StringTable.CreateChildrenEn()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrInterfaceTherighttodeletechildrenoftheobject As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.DeleteChildrenNl())
+                Return StringTable.DeleteChildrenNl()
             Else
-                Return CStr(StringTable.DeleteChildrenEn())
+                Return StringTable.DeleteChildrenEn()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrInterfaceTherighttolistaparticularobjectObjectVisibility As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ListObjectNl())
+                Return StringTable.ListObjectNl()
             Else
-                Return CStr(StringTable.ListObjectEn())
+                Return StringTable.ListObjectEn()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrInterfaceTherighttousetheobjectforsynchronizationThisrightenablesathread As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.SynchronizeObjectNl())
+                Return StringTable.SynchronizeObjectNl()
             Else
-                Return CStr(StringTable.SynchronizeObjectEn())
+                Return StringTable.SynchronizeObjectEn()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrInterfaceTherighttogetorsettheSACLintheobjectsecuritydescriptor As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.AccessSaclNl())
+                Return StringTable.AccessSaclNl()
             Else
-                Return CStr(StringTable.AccessSaclEn())
+                Return StringTable.AccessSaclEn()
             End If
         End Get
     End Property
@@ -753,12 +753,12 @@ Friend Module InterfaceStrings3
                 ' branch inserts the folder name before the file name. Each language's fragments
                 ' are therefore cut to fit its own order, and a fragment moved to the other branch
                 ' would land next to the wrong name.
-                Return CStr(StringTable.FullControlNl1()) & ObjectTypeStrings.strFrPopularObjTypeFile & CStr(StringTable.DecodeText1626Len8()) & PopularObjectTypes.strFrPopularObjTypeFolder & CStr(StringTable.FullControlNl2()) & ObjectTypeStrings.strFrPopularObjTypeFile & CStr(StringTable.FullControlNl3())
+                Return StringTable.FullControlNl1() & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.DecodeText1626Len8() & PopularObjectTypes.strFrPopularObjTypeFolder & StringTable.FullControlNl2() & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.FullControlNl3()
             Else
                 ' Seven pieces are joined with no separator. Any spacing around the inserted names
                 ' has to sit inside the fragments. The singular file name is inserted twice, once
                 ' after the folder name and once before the last fragment.
-                Return CStr(StringTable.FullControlEn1()) & PopularObjectTypes.strFrPopularObjTypeFolder & CStr(StringTable.GetSlice858Len8()) & ObjectTypeStrings.strFrPopularObjTypeFile & CStr(StringTable.FullControlEn2()) & ObjectTypeStrings.strFrPopularObjTypeFile & CStr(StringTable.FullControlEn3())
+                Return StringTable.FullControlEn1() & PopularObjectTypes.strFrPopularObjTypeFolder & StringTable.GetSlice858Len8() & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.FullControlEn2() & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.FullControlEn3()
             End If
         End Get
     End Property
@@ -767,23 +767,23 @@ Friend Module InterfaceStrings3
             If True = Helpers.AppHelper.IsDutchInterface Then
                 ' Dutch puts the plural file name before the plural folder name. The English
                 ' branch below reverses that order, so its fragments cannot be swapped with these.
-                Return CStr(StringTable.ReadAndExecuteNl1()) & ObjectTypeStrings.strFrPopularObjTypeFiles & CStr(StringTable.ConnectorNl()) & ObjectTypeStrings.strFrPopularObjTypeFolders & CStr(StringTable.ReadAndExecuteNl2())
+                Return StringTable.ReadAndExecuteNl1() & ObjectTypeStrings.strFrPopularObjTypeFiles & StringTable.ConnectorNl() & ObjectTypeStrings.strFrPopularObjTypeFolders & StringTable.ReadAndExecuteNl2()
             Else
                 ' This uses the same English opening fragment as
                 ' strFrInterfaceSpecifiestherighttoopenandcopyfoldersorfilesasreadonly. Editing
                 ' ReadAndExecuteEn1 changes both descriptions.
-                Return CStr(StringTable.ReadAndExecuteEn1()) & ObjectTypeStrings.strFrPopularObjTypeFolders & CStr(StringTable.GetSlice858Len8()) & ObjectTypeStrings.strFrPopularObjTypeFiles & CStr(StringTable.ReadAndExecuteEn2())
+                Return StringTable.ReadAndExecuteEn1() & ObjectTypeStrings.strFrPopularObjTypeFolders & StringTable.GetSlice858Len8() & ObjectTypeStrings.strFrPopularObjTypeFiles & StringTable.ReadAndExecuteEn2()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrInterfaceSpecifiestherighttocreatefoldersandfilesandtoaddorremovedata As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadAndExecuteNl1()) & ObjectTypeStrings.strFrPopularObjTypeFiles & CStr(StringTable.ConnectorNl()) & ObjectTypeStrings.strFrPopularObjTypeFolders & CStr(StringTable.WriteNl2()) & ObjectTypeStrings.strFrPopularObjTypeFiles & CStr(StringTable.WriteNl3())
+                Return StringTable.ReadAndExecuteNl1() & ObjectTypeStrings.strFrPopularObjTypeFiles & StringTable.ConnectorNl() & ObjectTypeStrings.strFrPopularObjTypeFolders & StringTable.WriteNl2() & ObjectTypeStrings.strFrPopularObjTypeFiles & StringTable.WriteNl3()
             Else
                 ' Three names are inserted: plural folders, then plural files twice. The three
                 ' fixed fragments hold all the surrounding text.
-                Return CStr(StringTable.WriteEn1()) & ObjectTypeStrings.strFrPopularObjTypeFolders & CStr(StringTable.ConnectorEn()) & ObjectTypeStrings.strFrPopularObjTypeFiles & CStr(StringTable.WriteEn2()) & ObjectTypeStrings.strFrPopularObjTypeFiles & CStr(StringTable.WriteEn3())
+                Return StringTable.WriteEn1() & ObjectTypeStrings.strFrPopularObjTypeFolders & StringTable.ConnectorEn() & ObjectTypeStrings.strFrPopularObjTypeFiles & StringTable.WriteEn2() & ObjectTypeStrings.strFrPopularObjTypeFiles & StringTable.WriteEn3()
             End If
         End Get
     End Property
@@ -792,9 +792,9 @@ Friend Module InterfaceStrings3
             If True = Helpers.AppHelper.IsDutchInterface Then
                 ' Both branches insert folders, files and files in the same order. Only the fixed
                 ' fragments differ between the languages.
-                Return CStr(StringTable.ModifyNl1()) & ObjectTypeStrings.strFrPopularObjTypeFolders & CStr(StringTable.ConnectorNl()) & ObjectTypeStrings.strFrPopularObjTypeFiles & CStr(StringTable.ModifyNl2()) & ObjectTypeStrings.strFrPopularObjTypeFiles & CStr(StringTable.ModifyNl3())
+                Return StringTable.ModifyNl1() & ObjectTypeStrings.strFrPopularObjTypeFolders & StringTable.ConnectorNl() & ObjectTypeStrings.strFrPopularObjTypeFiles & StringTable.ModifyNl2() & ObjectTypeStrings.strFrPopularObjTypeFiles & StringTable.ModifyNl3()
             Else
-                Return CStr(StringTable.ModifyEn1()) & ObjectTypeStrings.strFrPopularObjTypeFolders & CStr(StringTable.ConnectorEn()) & ObjectTypeStrings.strFrPopularObjTypeFiles & CStr(StringTable.ModifyEn2()) & ObjectTypeStrings.strFrPopularObjTypeFiles & CStr(StringTable.ModifyEn3())
+                Return StringTable.ModifyEn1() & ObjectTypeStrings.strFrPopularObjTypeFolders & StringTable.ConnectorEn() & ObjectTypeStrings.strFrPopularObjTypeFiles & StringTable.ModifyEn2() & ObjectTypeStrings.strFrPopularObjTypeFiles & StringTable.ModifyEn3()
             End If
         End Get
     End Property
@@ -803,11 +803,11 @@ Friend Module InterfaceStrings3
             If True = Helpers.AppHelper.IsDutchInterface Then
                 ' Like the Modify description, both branches here insert folders, files, files in
                 ' that order. That keeps the fragment positions aligned across languages.
-                Return CStr(StringTable.ReadNl1()) & ObjectTypeStrings.strFrPopularObjTypeFolders & CStr(StringTable.ConnectorNl()) & ObjectTypeStrings.strFrPopularObjTypeFiles & CStr(StringTable.ReadNl2()) & ObjectTypeStrings.strFrPopularObjTypeFiles & CStr(StringTable.ReadNl3())
+                Return StringTable.ReadNl1() & ObjectTypeStrings.strFrPopularObjTypeFolders & StringTable.ConnectorNl() & ObjectTypeStrings.strFrPopularObjTypeFiles & StringTable.ReadNl2() & ObjectTypeStrings.strFrPopularObjTypeFiles & StringTable.ReadNl3()
             Else
                 ' ReadAndExecuteEn1 and GetSlice858Len8 are also used by other English
                 ' descriptions in this module. Changing them affects those texts too.
-                Return CStr(StringTable.ReadAndExecuteEn1()) & ObjectTypeStrings.strFrPopularObjTypeFolders & CStr(StringTable.GetSlice858Len8()) & ObjectTypeStrings.strFrPopularObjTypeFiles & CStr(StringTable.ReadEn2()) & ObjectTypeStrings.strFrPopularObjTypeFiles & CStr(StringTable.ReadEn3())
+                Return StringTable.ReadAndExecuteEn1() & ObjectTypeStrings.strFrPopularObjTypeFolders & StringTable.GetSlice858Len8() & ObjectTypeStrings.strFrPopularObjTypeFiles & StringTable.ReadEn2() & ObjectTypeStrings.strFrPopularObjTypeFiles & StringTable.ReadEn3()
             End If
         End Get
     End Property
@@ -817,11 +817,11 @@ Friend Module InterfaceStrings3
             If True = Helpers.AppHelper.IsDutchInterface Then
                 ' FileOrFolderNl1 opens this Dutch text and also the open-and-write and
                 ' create-file Dutch texts. A change to it shows up in all three.
-                Return CStr(StringTable.FileOrFolderNl1()) & ObjectTypeStrings.strFrPopularObjTypeFile & CStr(StringTable.DecodeText1626Len8()) & PopularObjectTypes.strFrPopularObjTypeFolder & CStr(StringTable.OpenAndCopyNl2())
+                Return StringTable.FileOrFolderNl1() & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.DecodeText1626Len8() & PopularObjectTypes.strFrPopularObjTypeFolder & StringTable.OpenAndCopyNl2()
             Else
                 ' Singular names are used here: one file and one folder. The plural descriptions
                 ' above use strFrPopularObjTypeFiles and strFrPopularObjTypeFolders instead.
-                Return CStr(StringTable.OpenAndCopyEn1()) & ObjectTypeStrings.strFrPopularObjTypeFile & CStr(StringTable.GetSlice858Len8()) & PopularObjectTypes.strFrPopularObjTypeFolder & CStr(StringTable.OpenAndCopyEn2())
+                Return StringTable.OpenAndCopyEn1() & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.GetSlice858Len8() & PopularObjectTypes.strFrPopularObjTypeFolder & StringTable.OpenAndCopyEn2()
             End If
         End Get
     End Property
@@ -832,9 +832,9 @@ Friend Module InterfaceStrings3
     Public ReadOnly Property strFrInterfaceSpecifiestherighttoreadthecontentsofadirectory As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadContentsNl())
+                Return StringTable.ReadContentsNl()
             Else
-                Return CStr(StringTable.ReadContentsEn())
+                Return StringTable.ReadContentsEn()
             End If
         End Get
     End Property
@@ -843,9 +843,9 @@ Friend Module InterfaceStrings3
             If True = Helpers.AppHelper.IsDutchInterface Then
                 ' Same Dutch shape as the open-and-copy text: opening fragment, file name,
                 ' connector, folder name, closing fragment. Only the closing fragment differs.
-                Return CStr(StringTable.FileOrFolderNl1()) & ObjectTypeStrings.strFrPopularObjTypeFile & CStr(StringTable.DecodeText1626Len8()) & PopularObjectTypes.strFrPopularObjTypeFolder & CStr(StringTable.OpenAndWriteNl2())
+                Return StringTable.FileOrFolderNl1() & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.DecodeText1626Len8() & PopularObjectTypes.strFrPopularObjTypeFolder & StringTable.OpenAndWriteNl2()
             Else
-                Return CStr(StringTable.OpenAndWriteEn1()) & ObjectTypeStrings.strFrPopularObjTypeFile & CStr(StringTable.GetSlice858Len8()) & PopularObjectTypes.strFrPopularObjTypeFolder & CStr(StringTable.OpenAndWriteEn2())
+                Return StringTable.OpenAndWriteEn1() & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.GetSlice858Len8() & PopularObjectTypes.strFrPopularObjTypeFolder & StringTable.OpenAndWriteEn2()
             End If
         End Get
     End Property
@@ -855,65 +855,65 @@ Friend Module InterfaceStrings3
                 ' Dutch inserts the file name twice before the folder name, and the English branch
                 ' does the same. Any spacing between the repeated names comes from CreateFileNl2
                 ' and DecodeText1626Len8.
-                Return CStr(StringTable.FileOrFolderNl1()) & ObjectTypeStrings.strFrPopularObjTypeFile & CStr(StringTable.CreateFileNl2()) & ObjectTypeStrings.strFrPopularObjTypeFile & CStr(StringTable.DecodeText1626Len8()) & PopularObjectTypes.strFrPopularObjTypeFolder & CStr(StringTable.CreateFileNl3())
+                Return StringTable.FileOrFolderNl1() & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.CreateFileNl2() & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.DecodeText1626Len8() & PopularObjectTypes.strFrPopularObjTypeFolder & StringTable.CreateFileNl3()
             Else
                 ' The file name appears twice in this sentence. The first insertion is followed by
                 ' CreateFileEn2 and the second by the shared English connector.
-                Return CStr(StringTable.CreateFileEn1()) & ObjectTypeStrings.strFrPopularObjTypeFile & CStr(StringTable.CreateFileEn2()) & ObjectTypeStrings.strFrPopularObjTypeFile & CStr(StringTable.GetSlice858Len8()) & PopularObjectTypes.strFrPopularObjTypeFolder & CStr(StringTable.CreateFileEn3())
+                Return StringTable.CreateFileEn1() & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.CreateFileEn2() & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.GetSlice858Len8() & PopularObjectTypes.strFrPopularObjTypeFolder & StringTable.CreateFileEn3()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrInterfaceSpecifiestherighttoappenddatatotheendofafile As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.AppendDataNl())
+                Return StringTable.AppendDataNl()
             Else
-                Return CStr(StringTable.AppendDataEn())
+                Return StringTable.AppendDataEn()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrInterfaceSpecifiestherighttocreateafolderThisrightrequirestheSynchronizevalueNote As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.CreateFolderNl())
+                Return StringTable.CreateFolderNl()
             Else
-                Return CStr(StringTable.CreateFolderEn())
+                Return StringTable.CreateFolderEn()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrInterfaceSpecifiestherighttoopenandcopyextendedfilesystemattributes As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadExtendedAttributesNl())
+                Return StringTable.ReadExtendedAttributesNl()
             Else
-                Return CStr(StringTable.ReadExtendedAttributesEn())
+                Return StringTable.ReadExtendedAttributesEn()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrInterfaceSpecifiestherighttoopenandwriteextendedfilesystem As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.WriteExtendedAttributesNl())
+                Return StringTable.WriteExtendedAttributesNl()
             Else
-                Return CStr(StringTable.WriteExtendedAttributesEn())
+                Return StringTable.WriteExtendedAttributesEn()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrInterfaceSpecifiestherighttorunanapplicationfile As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ExecuteFileNl())
+                Return StringTable.ExecuteFileNl()
             Else
-                Return CStr(StringTable.ExecuteFileEn())
+                Return StringTable.ExecuteFileEn()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrInterfaceSpecifiestherighttolistthecontentsofafolder As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ListDirectoryNl())
+                Return StringTable.ListDirectoryNl()
             Else
-                Return CStr(StringTable.ListDirectoryEn())
+                Return StringTable.ListDirectoryEn()
             End If
         End Get
     End Property
@@ -922,63 +922,63 @@ Friend Module InterfaceStrings3
             If True = Helpers.AppHelper.IsDutchInterface Then
                 ' Only the plural file name is inserted. Every other word in this description
                 ' comes from the two fixed fragments of each language.
-                Return CStr(StringTable.DeleteSubdirectoriesNl1()) & ObjectTypeStrings.strFrPopularObjTypeFiles & CStr(StringTable.DeleteSubdirectoriesNl2())
+                Return StringTable.DeleteSubdirectoriesNl1() & ObjectTypeStrings.strFrPopularObjTypeFiles & StringTable.DeleteSubdirectoriesNl2()
             Else
-                Return CStr(StringTable.DeleteSubdirectoriesEn1()) & ObjectTypeStrings.strFrPopularObjTypeFiles & CStr(StringTable.DeleteSubdirectoriesEn2())
+                Return StringTable.DeleteSubdirectoriesEn1() & ObjectTypeStrings.strFrPopularObjTypeFiles & StringTable.DeleteSubdirectoriesEn2()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrInterfaceSpecifiestherighttoopenandcopyfilesystemattributes As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadAttributesNl())
+                Return StringTable.ReadAttributesNl()
             Else
-                Return CStr(StringTable.ReadAttributesEn())
+                Return StringTable.ReadAttributesEn()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrInterfaceSpecifiestherighttoopenandwritefilesystemattributestoafolder As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.WriteAttributesNl())
+                Return StringTable.WriteAttributesNl()
             Else
-                Return CStr(StringTable.WriteAttributesEn())
+                Return StringTable.WriteAttributesEn()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrInterfaceSpecifiestherighttodeleteafolderorfile As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.DeleteNl())
+                Return StringTable.DeleteNl()
             Else
-                Return CStr(StringTable.DeleteEn())
+                Return StringTable.DeleteEn()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrInterfaceSpecifiestherighttoopenandcopyaccessandauditrules As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ReadPermissionsNl())
+                Return StringTable.ReadPermissionsNl()
             Else
-                Return CStr(StringTable.ReadPermissionsEn())
+                Return StringTable.ReadPermissionsEn()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrInterfaceSpecifiestherighttochangethesecurityandauditrules As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.ChangePermissionsNl())
+                Return StringTable.ChangePermissionsNl()
             Else
-                Return CStr(StringTable.ChangePermissionsEn())
+                Return StringTable.ChangePermissionsEn()
             End If
         End Get
     End Property
     Public ReadOnly Property strFrInterfaceSpecifiestherighttochangetheownerofafolderorfile As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.TakeOwnershipNl())
+                Return StringTable.TakeOwnershipNl()
             Else
-                Return CStr(StringTable.TakeOwnershipEn())
+                Return StringTable.TakeOwnershipEn()
             End If
         End Get
     End Property
@@ -988,9 +988,9 @@ Friend Module InterfaceStrings3
     Public ReadOnly Property strFrInterfaceSpecifieswhethertheapplicationcanwaitforafilehandle As String
         Get
             If True = Helpers.AppHelper.IsDutchInterface Then
-                Return CStr(StringTable.SynchronizeNl())
+                Return StringTable.SynchronizeNl()
             Else
-                Return CStr(StringTable.SynchronizeEn())
+                Return StringTable.SynchronizeEn()
             End If
         End Get
     End Property

@@ -14,18 +14,18 @@ Namespace Localization
     ''' </summary>
     Friend Module UiStrings
         ''' <summary>
-        ''' Single stored fragment per language. If the stored member is Nothing, CStr passes
-        ''' Nothing on, so a caller can get Nothing here rather than an empty string.
+        ''' Single stored fragment per language. If the stored member is Nothing, Nothing is
+        ''' passed on, so a caller can get Nothing here rather than an empty string.
         ''' </summary>
         Public ReadOnly Property strFrInterfaceSettingDisableChangeApplication As String
             Get
                 ' The interface settings key on IsDutchInterface, not IsDutchMenus. Any value
                 ' other than True takes the English branch.
                 If True = Helpers.AppHelper.IsDutchInterface Then
-                    Return CStr(StringTable.NlDisableChangeApplicationText)
+                    Return StringTable.NlDisableChangeApplicationText
 
                 Else
-                    Return CStr(StringTable.EnDisableChangeApplicationText)
+                    Return StringTable.EnDisableChangeApplicationText
 
                 End If
 
@@ -35,10 +35,10 @@ Namespace Localization
         Public ReadOnly Property strFrInterfaceSettingGivenDomain As String
             Get
                 If True = Helpers.AppHelper.IsDutchInterface Then
-                    Return CStr(StringTable.NlGivenDomainText)
+                    Return StringTable.NlGivenDomainText
 
                 Else
-                    Return CStr(StringTable.ReadTextSlice232256Len24)
+                    Return StringTable.ReadTextSlice232256Len24
 
                 End If
 
@@ -48,10 +48,10 @@ Namespace Localization
         Public ReadOnly Property strFrInterfaceSettingGivenLDAPpath As String
             Get
                 If True = Helpers.AppHelper.IsDutchInterface Then
-                    Return CStr(StringTable.NlGivenLdapPathText)
+                    Return StringTable.NlGivenLdapPathText
 
                 Else
-                    Return CStr(StringTable.ReadTextSlice61502Len30)
+                    Return StringTable.ReadTextSlice61502Len30
 
                 End If
 
@@ -61,10 +61,10 @@ Namespace Localization
         Public ReadOnly Property strFrInterfaceSettingDisableProfileCreation As String
             Get
                 If True = Helpers.AppHelper.IsDutchInterface Then
-                    Return CStr(StringTable.NlDisableProfileCreationText)
+                    Return StringTable.NlDisableProfileCreationText
 
                 Else
-                    Return CStr(StringTable.ReadTextSlice59792Len48)
+                    Return StringTable.ReadTextSlice59792Len48
 
                 End If
 
@@ -81,10 +81,10 @@ Namespace Localization
                     ' The & operator treats a Nothing operand as empty. A missing type name
                     ' therefore yields the bare lead fragment instead of an error, and the result
                     ' is never Nothing.
-                    Return CStr(StringTable.NlDisableChangeActiveDirectoryText) & ObjectStateFlags.strFrPopularObjTypeDomain
+                    Return StringTable.NlDisableChangeActiveDirectoryText & ObjectStateFlags.strFrPopularObjTypeDomain
 
                 Else
-                    Return CStr(StringTable.EnDisableChangeActiveDirectoryText) & ObjectStateFlags.strFrPopularObjTypeDomain
+                    Return StringTable.EnDisableChangeActiveDirectoryText & ObjectStateFlags.strFrPopularObjTypeDomain
 
                 End If
 
@@ -99,10 +99,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableSwitchEventViewer As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.NlDisableSwitchEventViewerText) & ObjectTypeStrings.strFrPopularObjTypeEventviewer & ""
+                    Return StringTable.NlDisableSwitchEventViewerText & ObjectTypeStrings.strFrPopularObjTypeEventviewer & ""
 
                 Else
-                    Return CStr(StringTable.EnDisableSwitchEventViewerText) & ObjectTypeStrings.strFrPopularObjTypeEventviewer & ""
+                    Return StringTable.EnDisableSwitchEventViewerText & ObjectTypeStrings.strFrPopularObjTypeEventviewer & ""
 
                 End If
 
@@ -112,10 +112,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableOpenhEventViewer As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.NlDisableOpenEventViewerText) & ObjectTypeStrings.strFrPopularObjTypeEventviewer & ""
+                    Return StringTable.NlDisableOpenEventViewerText & ObjectTypeStrings.strFrPopularObjTypeEventviewer & ""
 
                 Else
-                    Return CStr(StringTable.EnDisableOpenEventViewerText) & ObjectTypeStrings.strFrPopularObjTypeEventviewer & ""
+                    Return StringTable.EnDisableOpenEventViewerText & ObjectTypeStrings.strFrPopularObjTypeEventviewer & ""
 
                 End If
 
@@ -125,10 +125,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableClearEventViewer As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.NlDisableClearEventViewerText) & ObjectTypeStrings.strFrPopularObjTypeEventviewer & ""
+                    Return StringTable.NlDisableClearEventViewerText & ObjectTypeStrings.strFrPopularObjTypeEventviewer & ""
 
                 Else
-                    Return CStr(StringTable.EnDisableClearEventViewerText) & ObjectTypeStrings.strFrPopularObjTypeEventviewer & ""
+                    Return StringTable.EnDisableClearEventViewerText & ObjectTypeStrings.strFrPopularObjTypeEventviewer & ""
 
                 End If
 
@@ -138,10 +138,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableDeleteEventViewer As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.NlDisableDeleteEventViewerText) & ObjectTypeStrings.strFrPopularObjTypeEventviewer & ""
+                    Return StringTable.NlDisableDeleteEventViewerText & ObjectTypeStrings.strFrPopularObjTypeEventviewer & ""
 
                 Else
-                    Return CStr(StringTable.EnDisableDeleteEventViewerText) & ObjectTypeStrings.strFrPopularObjTypeEventviewer & ""
+                    Return StringTable.EnDisableDeleteEventViewerText & ObjectTypeStrings.strFrPopularObjTypeEventviewer & ""
 
                 End If
 
@@ -156,10 +156,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableMergeEventViewers As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.NlDisableMergeEventViewersText) & ObjectTypeStrings.strFrPopularObjTypeEventviewers & CStr(StringTable.NlMergeEventViewersSuffixText)
+                    Return StringTable.NlDisableMergeEventViewersText & ObjectTypeStrings.strFrPopularObjTypeEventviewers & StringTable.NlMergeEventViewersSuffixText
 
                 Else
-                    Return CStr(StringTable.EnDisableMergeEventViewersText) & ObjectTypeStrings.strFrPopularObjTypeEventviewers & ""
+                    Return StringTable.EnDisableMergeEventViewersText & ObjectTypeStrings.strFrPopularObjTypeEventviewers & ""
 
                 End If
 
@@ -169,10 +169,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableFindinEventViewer As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.NlDisableFindInEventViewerText) & ObjectTypeStrings.strFrPopularObjTypeEventviewer
+                    Return StringTable.NlDisableFindInEventViewerText & ObjectTypeStrings.strFrPopularObjTypeEventviewer
 
                 Else
-                    Return CStr(StringTable.EnDisableFindInEventViewerText) & ObjectTypeStrings.strFrPopularObjTypeEventviewer
+                    Return StringTable.EnDisableFindInEventViewerText & ObjectTypeStrings.strFrPopularObjTypeEventviewer
                 End If
 
             End Get
@@ -184,10 +184,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableRollBack As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.NlDisableRollBackText)
+                    Return StringTable.NlDisableRollBackText
 
                 Else
-                    Return CStr(StringTable.ReadTextSlice45950Len34)
+                    Return StringTable.ReadTextSlice45950Len34
 
                 End If
 
@@ -197,10 +197,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableBulkImport As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.NlDisableBulkImportText)
+                    Return StringTable.NlDisableBulkImportText
 
                 Else
-                    Return CStr(StringTable.ReadTextSlice44642Len38)
+                    Return StringTable.ReadTextSlice44642Len38
 
                 End If
 
@@ -210,10 +210,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableBulkModify As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.NlDisableBulkModifyText)
+                    Return StringTable.NlDisableBulkModifyText
 
                 Else
-                    Return CStr(StringTable.ReadTextSlice42940Len38)
+                    Return StringTable.ReadTextSlice42940Len38
 
                 End If
 
@@ -223,10 +223,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableAccessToken As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.NlDisableAccessTokenText)
+                    Return StringTable.NlDisableAccessTokenText
 
                 Else
-                    Return CStr(StringTable.EnDisableAccessTokenText)
+                    Return StringTable.EnDisableAccessTokenText
 
                 End If
 
@@ -236,10 +236,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableExchange As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText39662Len28)
+                    Return StringTable.DecodeText39662Len28
 
                 Else
-                    Return CStr(StringTable.ReadTextSlice39290Len32)
+                    Return StringTable.ReadTextSlice39290Len32
 
                 End If
 
@@ -249,10 +249,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableForceLogoff As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText38660Len50)
+                    Return StringTable.DecodeText38660Len50
 
                 Else
-                    Return CStr(StringTable.ReadTextSlice37596Len54)
+                    Return StringTable.ReadTextSlice37596Len54
 
                 End If
 
@@ -262,10 +262,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableForceShutdown As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText36784Len44)
+                    Return StringTable.DecodeText36784Len44
 
                 Else
-                    Return CStr(StringTable.ReadTextSlice35900Len58)
+                    Return StringTable.ReadTextSlice35900Len58
 
                 End If
 
@@ -275,10 +275,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableForceRestart As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText34254Len46)
+                    Return StringTable.DecodeText34254Len46
 
                 Else
-                    Return CStr(StringTable.ReadTextSlice33230Len56)
+                    Return StringTable.ReadTextSlice33230Len56
 
                 End If
 
@@ -295,10 +295,10 @@ Namespace Localization
                 If True = Helpers.AppHelper.IsDutchMenus Then
                     ' DecodeText31460Len28 leads all six Dutch create captions, so an edit to it
                     ' reaches every one of them.
-                    Return CStr(StringTable.DecodeText31460Len28) & PopularObjectTypes.strFrPopularObjTypeUser
+                    Return StringTable.DecodeText31460Len28 & PopularObjectTypes.strFrPopularObjTypeUser
 
                 Else
-                    Return CStr(StringTable.ReadTextSlice30930Len38)
+                    Return StringTable.ReadTextSlice30930Len38
 
                 End If
 
@@ -308,10 +308,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableCreateComputer As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText31460Len28) & PopularObjectTypes.strFrPopularObjTypeComputer
+                    Return StringTable.DecodeText31460Len28 & PopularObjectTypes.strFrPopularObjTypeComputer
 
                 Else
-                    Return CStr(StringTable.ReadTextSlice30006Len46)
+                    Return StringTable.ReadTextSlice30006Len46
 
                 End If
 
@@ -321,10 +321,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableCreateGroup As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText31460Len28) & PopularObjectTypes.strFrPopularObjTypeGroup
+                    Return StringTable.DecodeText31460Len28 & PopularObjectTypes.strFrPopularObjTypeGroup
 
                 Else
-                    Return CStr(StringTable.ReadTextSlice29066Len40)
+                    Return StringTable.ReadTextSlice29066Len40
 
                 End If
 
@@ -334,10 +334,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableCreateContact As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText31460Len28) & PopularObjectTypes.strFrPopularObjTypeContact
+                    Return StringTable.DecodeText31460Len28 & PopularObjectTypes.strFrPopularObjTypeContact
 
                 Else
-                    Return CStr(StringTable.ReadTextSlice28362Len44)
+                    Return StringTable.ReadTextSlice28362Len44
 
                 End If
 
@@ -347,10 +347,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableCreateDynDisList As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText31460Len28) & PopularObjectTypes.strFrPopularObjTypeDynamicDistributionList
+                    Return StringTable.DecodeText31460Len28 & PopularObjectTypes.strFrPopularObjTypeDynamicDistributionList
 
                 Else
-                    Return CStr(StringTable.ReadTextSlice27432Len80)
+                    Return StringTable.ReadTextSlice27432Len80
 
                 End If
 
@@ -360,10 +360,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableCreateOU As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText31460Len28) & PopularObjectTypes.strFrPopularObjTypeOU
+                    Return StringTable.DecodeText31460Len28 & PopularObjectTypes.strFrPopularObjTypeOU
 
                 Else
-                    Return CStr(StringTable.ReadTextSlice25740Len68)
+                    Return StringTable.ReadTextSlice25740Len68
 
                 End If
 
@@ -373,10 +373,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableViewSecurity As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText24624Len52)
+                    Return StringTable.DecodeText24624Len52
 
                 Else
-                    Return CStr(StringTable.ReadTextSlice23246Len42)
+                    Return StringTable.ReadTextSlice23246Len42
 
                 End If
 
@@ -386,10 +386,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableChangeSecurity As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText22020Len56)
+                    Return StringTable.DecodeText22020Len56
 
                 Else
-                    Return CStr(StringTable.DecodeText20750Len46)
+                    Return StringTable.DecodeText20750Len46
 
                 End If
 
@@ -399,10 +399,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableSecurityEffectiveRights As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText191502Len66)
+                    Return StringTable.DecodeText191502Len66
 
                 Else
-                    Return CStr(StringTable.ReadTextSlice18926Len56)
+                    Return StringTable.ReadTextSlice18926Len56
 
                 End If
 
@@ -417,10 +417,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableScanCurrentUser As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText15620Len38) & PopularObjectTypes.strFrPopularObjTypeComputer & CStr(StringTable.DecodeText16666Len24) & PopularObjectTypes.strFrPopularObjTypeUser & CStr(StringTable.DecodeText48208Len24)
+                    Return StringTable.DecodeText15620Len38 & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.DecodeText16666Len24 & PopularObjectTypes.strFrPopularObjTypeUser & StringTable.DecodeText48208Len24
 
                 Else
-                    Return CStr(StringTable.DecodeText14386Len42) & PopularObjectTypes.strFrPopularObjTypeComputer & CStr(StringTable.ReadTextSlice1838Len6) & PopularObjectTypes.strFrPopularObjTypeUser & CStr(StringTable.DecodeText39338Len32)
+                    Return StringTable.DecodeText14386Len42 & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.ReadTextSlice1838Len6 & PopularObjectTypes.strFrPopularObjTypeUser & StringTable.DecodeText39338Len32
 
                 End If
 
@@ -434,10 +434,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableScanCurrentUsers As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText15620Len78) & ObjectTypeStrings.strFrPopularObjTypeUsers & CStr(StringTable.DecodeText4898Len10) & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
+                    Return StringTable.DecodeText15620Len78 & ObjectTypeStrings.strFrPopularObjTypeUsers & StringTable.DecodeText4898Len10 & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
 
                 Else
-                    Return CStr(StringTable.DecodeText14386Len82) & ObjectTypeStrings.strFrPopularObjTypeUsers & CStr(StringTable.DecodeText1626Len8) & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
+                    Return StringTable.DecodeText14386Len82 & ObjectTypeStrings.strFrPopularObjTypeUsers & StringTable.DecodeText1626Len8 & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
 
                 End If
 
@@ -454,10 +454,10 @@ Namespace Localization
                 If True = Helpers.AppHelper.IsDutchMenus Then
                     ' This is the only scan caption with a closing fragment after the computer
                     ' name, and it has one in both languages.
-                    Return CStr(StringTable.DecodeText11852Len32) & PopularObjectTypes.strFrPopularObjTypeComputer & CStr(StringTable.NlScanInformationSuffixText)
+                    Return StringTable.DecodeText11852Len32 & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.NlScanInformationSuffixText
 
                 Else
-                    Return CStr(StringTable.DecodeText10580Len34) & PopularObjectTypes.strFrPopularObjTypeComputer & CStr(StringTable.ReadTextSlice21494Len24)
+                    Return StringTable.DecodeText10580Len34 & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.ReadTextSlice21494Len24
 
                 End If
 
@@ -467,10 +467,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableScanforLocalGroup As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText11852Len32) & PopularObjectTypes.strFrPopularObjTypeLocalGroup & ""
+                    Return StringTable.DecodeText11852Len32 & PopularObjectTypes.strFrPopularObjTypeLocalGroup & ""
 
                 Else
-                    Return CStr(StringTable.DecodeText10580Len34) & PopularObjectTypes.strFrPopularObjTypeLocalGroup & ""
+                    Return StringTable.DecodeText10580Len34 & PopularObjectTypes.strFrPopularObjTypeLocalGroup & ""
 
                 End If
 
@@ -480,10 +480,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableScanforLocalUser As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText11852Len32) & PopularObjectTypes.strFrPopularObjTypeLocalUser & ""
+                    Return StringTable.DecodeText11852Len32 & PopularObjectTypes.strFrPopularObjTypeLocalUser & ""
 
                 Else
-                    Return CStr(StringTable.DecodeText10580Len34) & PopularObjectTypes.strFrPopularObjTypeLocalUser & ""
+                    Return StringTable.DecodeText10580Len34 & PopularObjectTypes.strFrPopularObjTypeLocalUser & ""
 
                 End If
 
@@ -497,10 +497,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableScanforService As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText11852Len32) & WmiObjectTypes.strFrPopularObjTypeService & ""
+                    Return StringTable.DecodeText11852Len32 & WmiObjectTypes.strFrPopularObjTypeService & ""
 
                 Else
-                    Return CStr(StringTable.DecodeText10580Len34) & WmiObjectTypes.strFrPopularObjTypeService & ""
+                    Return StringTable.DecodeText10580Len34 & WmiObjectTypes.strFrPopularObjTypeService & ""
 
                 End If
 
@@ -510,10 +510,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableScanforProcess As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText11852Len32) & WmiObjectTypes.strFrPopularObjTypeProcess & ""
+                    Return StringTable.DecodeText11852Len32 & WmiObjectTypes.strFrPopularObjTypeProcess & ""
 
                 Else
-                    Return CStr(StringTable.DecodeText10580Len34) & WmiObjectTypes.strFrPopularObjTypeProcess & ""
+                    Return StringTable.DecodeText10580Len34 & WmiObjectTypes.strFrPopularObjTypeProcess & ""
 
                 End If
 
@@ -528,10 +528,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableScanforObsoleteHomeDirectories As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText11852Len32) & ObjectTypeStrings.strFrPopularObjTypeHomeDirectories & CStr(StringTable.NlObsoleteSuffixText)
+                    Return StringTable.DecodeText11852Len32 & ObjectTypeStrings.strFrPopularObjTypeHomeDirectories & StringTable.NlObsoleteSuffixText
 
                 Else
-                    Return CStr(StringTable.DecodeText10580Len52) & ObjectTypeStrings.strFrPopularObjTypeHomeDirectories
+                    Return StringTable.DecodeText10580Len52 & ObjectTypeStrings.strFrPopularObjTypeHomeDirectories
 
                 End If
 
@@ -541,10 +541,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableScanforObsoleteProfileDirectories As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText11852Len32) & ObjectTypeStrings.strFrPopularObjTypeProfileDirectories & CStr(StringTable.NlObsoleteSuffixText)
+                    Return StringTable.DecodeText11852Len32 & ObjectTypeStrings.strFrPopularObjTypeProfileDirectories & StringTable.NlObsoleteSuffixText
 
                 Else
-                    Return CStr(StringTable.DecodeText10580Len52) & ObjectTypeStrings.strFrPopularObjTypeProfileDirectories
+                    Return StringTable.DecodeText10580Len52 & ObjectTypeStrings.strFrPopularObjTypeProfileDirectories
 
                 End If
 
@@ -559,10 +559,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableAddaPrintertoaUserofaComputer As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText9496Len30) & PopularObjectTypes.strFrPopularObjTypePrintQueue & CStr(StringTable.NlPrinterToUserJoinText) & PopularObjectTypes.strFrPopularObjTypeUser & CStr(StringTable.NlUserOfComputerJoinText) & PopularObjectTypes.strFrPopularObjTypeComputer & ""
+                    Return StringTable.DecodeText9496Len30 & PopularObjectTypes.strFrPopularObjTypePrintQueue & StringTable.NlPrinterToUserJoinText & PopularObjectTypes.strFrPopularObjTypeUser & StringTable.NlUserOfComputerJoinText & PopularObjectTypes.strFrPopularObjTypeComputer & ""
 
                 Else
-                    Return CStr(StringTable.DecodeText181678Len28) & PopularObjectTypes.strFrPopularObjTypePrintQueue & CStr(StringTable.EnPrinterToUserJoinText) & PopularObjectTypes.strFrPopularObjTypeUser & CStr(StringTable.EnUserOfComputerJoinText) & PopularObjectTypes.strFrPopularObjTypeComputer & ""
+                    Return StringTable.DecodeText181678Len28 & PopularObjectTypes.strFrPopularObjTypePrintQueue & StringTable.EnPrinterToUserJoinText & PopularObjectTypes.strFrPopularObjTypeUser & StringTable.EnUserOfComputerJoinText & PopularObjectTypes.strFrPopularObjTypeComputer & ""
 
                 End If
 
@@ -577,10 +577,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableToRemoteFileSystem As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText6950Len54) & ObjectTypeStrings.strFrPopularObjTypeFile & CStr(StringTable.NlRemoteFileSystemSuffixText)
+                    Return StringTable.DecodeText6950Len54 & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.NlRemoteFileSystemSuffixText
 
                 Else
-                    Return CStr(StringTable.DecodeText5216Len52) & ObjectTypeStrings.strFrPopularObjTypeFile & CStr(StringTable.EnRemoteFileSystemSuffixText)
+                    Return StringTable.DecodeText5216Len52 & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.EnRemoteFileSystemSuffixText
 
                 End If
 
@@ -594,10 +594,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableToRemoteUsersandGroups As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText3548Len56) & ObjectTypeStrings.strFrPopularObjTypeUsers & CStr(StringTable.NlAndJoinText) & ObjectTypeStrings.strFrPopularObjTypeGroups & ""
+                    Return StringTable.DecodeText3548Len56 & ObjectTypeStrings.strFrPopularObjTypeUsers & StringTable.NlAndJoinText & ObjectTypeStrings.strFrPopularObjTypeGroups & ""
 
                 Else
-                    Return CStr(StringTable.DecodeText5216Len52) & ObjectTypeStrings.strFrPopularObjTypeUsers & CStr(StringTable.EnAndJoinText) & ObjectTypeStrings.strFrPopularObjTypeGroups & ""
+                    Return StringTable.DecodeText5216Len52 & ObjectTypeStrings.strFrPopularObjTypeUsers & StringTable.EnAndJoinText & ObjectTypeStrings.strFrPopularObjTypeGroups & ""
 
                 End If
 
@@ -607,10 +607,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableToRemoteUsersandPrinters As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText3548Len56) & ObjectTypeStrings.strFrPopularObjTypeUsers & CStr(StringTable.NlAndJoinText) & ObjectTypeStrings.strFrPopularObjTypePrintQueues & ""
+                    Return StringTable.DecodeText3548Len56 & ObjectTypeStrings.strFrPopularObjTypeUsers & StringTable.NlAndJoinText & ObjectTypeStrings.strFrPopularObjTypePrintQueues & ""
 
                 Else
-                    Return CStr(StringTable.DecodeText5216Len52) & ObjectTypeStrings.strFrPopularObjTypeUsers & CStr(StringTable.EnAndJoinText) & ObjectTypeStrings.strFrPopularObjTypePrintQueues & ""
+                    Return StringTable.DecodeText5216Len52 & ObjectTypeStrings.strFrPopularObjTypeUsers & StringTable.EnAndJoinText & ObjectTypeStrings.strFrPopularObjTypePrintQueues & ""
 
                 End If
 
@@ -620,10 +620,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableToRemoteServices As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText3548Len56) & WmiObjectTypes.strFrPopularObjTypeServices & ""
+                    Return StringTable.DecodeText3548Len56 & WmiObjectTypes.strFrPopularObjTypeServices & ""
 
                 Else
-                    Return CStr(StringTable.DecodeText5216Len52) & WmiObjectTypes.strFrPopularObjTypeServices & ""
+                    Return StringTable.DecodeText5216Len52 & WmiObjectTypes.strFrPopularObjTypeServices & ""
 
                 End If
 
@@ -633,10 +633,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableToRemoteBaseServices As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText3548Len56) & WmiObjectTypes.strFrPopularObjTypeBaseServices & ""
+                    Return StringTable.DecodeText3548Len56 & WmiObjectTypes.strFrPopularObjTypeBaseServices & ""
 
                 Else
-                    Return CStr(StringTable.DecodeText5216Len52) & WmiObjectTypes.strFrPopularObjTypeBaseServices & ""
+                    Return StringTable.DecodeText5216Len52 & WmiObjectTypes.strFrPopularObjTypeBaseServices & ""
 
                 End If
 
@@ -646,10 +646,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableToRemoteProcesses As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText3548Len56) & WmiObjectTypes.strFrPopularObjTypeProcesses & ""
+                    Return StringTable.DecodeText3548Len56 & WmiObjectTypes.strFrPopularObjTypeProcesses & ""
 
                 Else
-                    Return CStr(StringTable.DecodeText5216Len52) & WmiObjectTypes.strFrPopularObjTypeProcesses & ""
+                    Return StringTable.DecodeText5216Len52 & WmiObjectTypes.strFrPopularObjTypeProcesses & ""
 
                 End If
 
@@ -659,10 +659,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisablePingComputers As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText2698Len22) & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
+                    Return StringTable.DecodeText2698Len22 & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
 
                 Else
-                    Return CStr(StringTable.DecodeText2162Len26) & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
+                    Return StringTable.DecodeText2162Len26 & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
 
                 End If
 
@@ -672,10 +672,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableSendMessage As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText1362Len54)
+                    Return StringTable.DecodeText1362Len54
 
                 Else
-                    Return CStr(StringTable.DecodeText346Len56)
+                    Return StringTable.DecodeText346Len56
 
                 End If
 
@@ -685,10 +685,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableFindInACLsonFileServer As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText335254Len66)
+                    Return StringTable.DecodeText335254Len66
 
                 Else
-                    Return CStr(StringTable.DecodeText334480Len70)
+                    Return StringTable.DecodeText334480Len70
 
                 End If
 
@@ -704,10 +704,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableRetrieveDeletedObject As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText333636Len36) & PopularObjectTypes.strFrPopularObjTypeDelObject & CStr(StringTable.NlOrDeletedJoinText) & ObjectTypeStrings.strFrPopularObjTypeDelObjects & ""
+                    Return StringTable.DecodeText333636Len36 & PopularObjectTypes.strFrPopularObjTypeDelObject & StringTable.NlOrDeletedJoinText & ObjectTypeStrings.strFrPopularObjTypeDelObjects & ""
 
                 Else
-                    Return CStr(StringTable.DecodeText286294Len34) & PopularObjectTypes.strFrPopularObjTypeDelObject & CStr(StringTable.EnDeletedObjectSuffixText)
+                    Return StringTable.DecodeText286294Len34 & PopularObjectTypes.strFrPopularObjTypeDelObject & StringTable.EnDeletedObjectSuffixText
 
                 End If
 
@@ -717,10 +717,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableFindAndReplace As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText332422Len42)
+                    Return StringTable.DecodeText332422Len42
 
                 Else
-                    Return CStr(StringTable.DecodeText331274Len48)
+                    Return StringTable.DecodeText331274Len48
 
                 End If
 
@@ -730,10 +730,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableConvertGroupType As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText168038Len54)
+                    Return StringTable.DecodeText168038Len54
 
                 Else
-                    Return CStr(StringTable.DecodeText329522Len52)
+                    Return StringTable.DecodeText329522Len52
 
                 End If
 
@@ -743,10 +743,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableConvertToProfile As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText328690Len58)
+                    Return StringTable.DecodeText328690Len58
 
                 Else
-                    Return CStr(StringTable.DecodeText327450Len52)
+                    Return StringTable.DecodeText327450Len52
 
                 End If
 
@@ -757,10 +757,10 @@ Namespace Localization
             Get
 
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText326260Len52) & ObjectTypeStrings.strFrPopularObjTypeMembers
+                    Return StringTable.DecodeText326260Len52 & ObjectTypeStrings.strFrPopularObjTypeMembers
 
                 Else
-                    Return CStr(StringTable.DecodeText325578Len52) & ObjectTypeStrings.strFrPopularObjTypeMembers
+                    Return StringTable.DecodeText325578Len52 & ObjectTypeStrings.strFrPopularObjTypeMembers
 
                 End If
 
@@ -770,10 +770,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableADDelete As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText162052Len50)
+                    Return StringTable.DecodeText162052Len50
 
                 Else
-                    Return CStr(StringTable.DecodeText323574Len46)
+                    Return StringTable.DecodeText323574Len46
 
                 End If
 
@@ -783,10 +783,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableADMove As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText322760Len50)
+                    Return StringTable.DecodeText322760Len50
 
                 Else
-                    Return CStr(StringTable.DecodeText322130Len38)
+                    Return StringTable.DecodeText322130Len38
 
                 End If
 
@@ -796,10 +796,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableADEnaDis As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText321376Len54)
+                    Return StringTable.DecodeText321376Len54
 
                 Else
-                    Return CStr(StringTable.DecodeText320266Len66)
+                    Return StringTable.DecodeText320266Len66
 
                 End If
 
@@ -814,10 +814,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableADResetPassword As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText284206Len20) & LocalizedStrings.strFrPassword & CStr(StringTable.NlPasswordSuffixText)
+                    Return StringTable.DecodeText284206Len20 & LocalizedStrings.strFrPassword & StringTable.NlPasswordSuffixText
 
                 Else
-                    Return CStr(StringTable.DecodeText154316Len28) & LocalizedStrings.strFrPassword & ""
+                    Return StringTable.DecodeText154316Len28 & LocalizedStrings.strFrPassword & ""
 
                 End If
 
@@ -827,10 +827,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableDesktopControl As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText318006Len62)
+                    Return StringTable.DecodeText318006Len62
 
                 Else
-                    Return CStr(StringTable.DecodeText316060Len60)
+                    Return StringTable.DecodeText316060Len60
 
                 End If
 
@@ -840,10 +840,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableRDPpushAsIcon As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText315094Len98)
+                    Return StringTable.DecodeText315094Len98
 
                 Else
-                    Return CStr(StringTable.DecodeText313462Len98)
+                    Return StringTable.DecodeText313462Len98
 
                 End If
 
@@ -853,10 +853,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableInstallRDPservice As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText311588Len80)
+                    Return StringTable.DecodeText311588Len80
 
                 Else
-                    Return CStr(StringTable.DecodeText310012Len76)
+                    Return StringTable.DecodeText310012Len76
 
                 End If
 
@@ -866,10 +866,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableChangeRDPservice As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText308390Len76)
+                    Return StringTable.DecodeText308390Len76
 
                 Else
-                    Return CStr(StringTable.DecodeText306884Len74)
+                    Return StringTable.DecodeText306884Len74
 
                 End If
 
@@ -879,10 +879,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableRemoveRDPService As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText305210Len80)
+                    Return StringTable.DecodeText305210Len80
 
                 Else
-                    Return CStr(StringTable.DecodeText303288Len74)
+                    Return StringTable.DecodeText303288Len74
 
                 End If
 
@@ -892,10 +892,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableBulkInstallRDPService As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText302080Len82)
+                    Return StringTable.DecodeText302080Len82
 
                 Else
-                    Return CStr(StringTable.DecodeText300696Len82)
+                    Return StringTable.DecodeText300696Len82
 
                 End If
 
@@ -905,10 +905,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableBulkChangeRDPService As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText299186Len86)
+                    Return StringTable.DecodeText299186Len86
 
                 Else
-                    Return CStr(StringTable.DecodeText297720Len84)
+                    Return StringTable.DecodeText297720Len84
 
                 End If
 
@@ -918,10 +918,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableBulkRemovalRDPService As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText296146Len90)
+                    Return StringTable.DecodeText296146Len90
 
                 Else
-                    Return CStr(StringTable.DecodeText294650Len84)
+                    Return StringTable.DecodeText294650Len84
 
                 End If
 
@@ -931,10 +931,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableSchemaAllClasses As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText292680Len52)
+                    Return StringTable.DecodeText292680Len52
 
                 Else
-                    Return CStr(StringTable.DecodeText291480Len56)
+                    Return StringTable.DecodeText291480Len56
 
                 End If
 
@@ -944,10 +944,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableSchemaAllExtendedRights As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText125758Len76)
+                    Return StringTable.DecodeText125758Len76
 
                 Else
-                    Return CStr(StringTable.DecodeText289292Len72)
+                    Return StringTable.DecodeText289292Len72
 
                 End If
 
@@ -957,10 +957,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableSchemaAllAttributes As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText287466Len58)
+                    Return StringTable.DecodeText287466Len58
 
                 Else
-                    Return CStr(StringTable.DecodeText286294Len62)
+                    Return StringTable.DecodeText286294Len62
 
                 End If
 
@@ -970,10 +970,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableSetAttribute As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText114384Len38)
+                    Return StringTable.DecodeText114384Len38
 
                 Else
-                    Return CStr(StringTable.DecodeText284856Len42)
+                    Return StringTable.DecodeText284856Len42
 
                 End If
 
@@ -988,10 +988,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableSetLocalAdministratorPassword As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText284206Len62) & LocalizedStrings.strFrPassword & CStr(StringTable.NlPasswordSuffixText)
+                    Return StringTable.DecodeText284206Len62 & LocalizedStrings.strFrPassword & StringTable.NlPasswordSuffixText
 
                 Else
-                    Return CStr(StringTable.DecodeText280558Len64) & LocalizedStrings.strFrPassword & ""
+                    Return StringTable.DecodeText280558Len64 & LocalizedStrings.strFrPassword & ""
 
                 End If
 
@@ -1001,10 +1001,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableSetLocalAdministratorName As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText281966Len70)
+                    Return StringTable.DecodeText281966Len70
 
                 Else
-                    Return CStr(StringTable.DecodeText280558Len72)
+                    Return StringTable.DecodeText280558Len72
 
                 End If
 
@@ -1018,10 +1018,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableDrawMemberships As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText113378Len46) & ObjectTypeStrings.strFrPopularObjTypeMemberships
+                    Return StringTable.DecodeText113378Len46 & ObjectTypeStrings.strFrPopularObjTypeMemberships
 
                 Else
-                    Return CStr(StringTable.DecodeText277508Len46) & ObjectTypeStrings.strFrPopularObjTypeMemberships
+                    Return StringTable.DecodeText277508Len46 & ObjectTypeStrings.strFrPopularObjTypeMemberships
 
                 End If
 
@@ -1031,10 +1031,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableDrawMembers As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText113378Len46) & ObjectTypeStrings.strFrPopularObjTypeMembers
+                    Return StringTable.DecodeText113378Len46 & ObjectTypeStrings.strFrPopularObjTypeMembers
 
                 Else
-                    Return CStr(StringTable.DecodeText277508Len46) & ObjectTypeStrings.strFrPopularObjTypeMembers
+                    Return StringTable.DecodeText277508Len46 & ObjectTypeStrings.strFrPopularObjTypeMembers
 
                 End If
 
@@ -1048,10 +1048,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableDrawMembersIncFDomains As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText113378Len46) & ObjectTypeStrings.strFrPopularObjTypeMembers & CStr(StringTable.NlIncludingForeignDomainsJoinText) & ObjectTypeStrings.strFrPopularObjTypeMembers
+                    Return StringTable.DecodeText113378Len46 & ObjectTypeStrings.strFrPopularObjTypeMembers & StringTable.NlIncludingForeignDomainsJoinText & ObjectTypeStrings.strFrPopularObjTypeMembers
 
                 Else
-                    Return CStr(StringTable.DecodeText277508Len46) & ObjectTypeStrings.strFrPopularObjTypeMembers & CStr(StringTable.EnIncludingForeignDomainsJoinText) & ObjectTypeStrings.strFrPopularObjTypeMembers
+                    Return StringTable.DecodeText277508Len46 & ObjectTypeStrings.strFrPopularObjTypeMembers & StringTable.EnIncludingForeignDomainsJoinText & ObjectTypeStrings.strFrPopularObjTypeMembers
 
                 End If
 
@@ -1065,10 +1065,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableLoadFileSystemRightsfromXMLfile As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText272034Len22) & ObjectTypeStrings.strFrPopularObjTypeFile & CStr(StringTable.NlRightsFromXmlSuffixText)
+                    Return StringTable.DecodeText272034Len22 & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.NlRightsFromXmlSuffixText
 
                 Else
-                    Return CStr(StringTable.DecodeText107930Len26) & ObjectTypeStrings.strFrPopularObjTypeFile & CStr(StringTable.EnRightsFromXmlSuffixText)
+                    Return StringTable.DecodeText107930Len26 & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.EnRightsFromXmlSuffixText
 
                 End If
 
@@ -1078,10 +1078,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableLoadActiveDirectoryRightsfromXMLfile As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText272034Len96)
+                    Return StringTable.DecodeText272034Len96
 
                 Else
-                    Return CStr(StringTable.DecodeText269734Len100)
+                    Return StringTable.DecodeText269734Len100
 
                 End If
 
@@ -1097,10 +1097,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableHomeShareProps As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText1362Len12) & LocalizedStrings.strFrHomeDirectory & CStr(StringTable.ShareJoinText) & PopularObjectTypes.strFrPopularObjTypeShare & CStr(StringTable.NlPropertiesSuffixText)
+                    Return StringTable.DecodeText1362Len12 & LocalizedStrings.strFrHomeDirectory & StringTable.ShareJoinText & PopularObjectTypes.strFrPopularObjTypeShare & StringTable.NlPropertiesSuffixText
 
                 Else
-                    Return CStr(StringTable.DecodeText346Len16) & LocalizedStrings.strFrHomeDirectory & CStr(StringTable.ShareJoinText) & PopularObjectTypes.strFrPopularObjTypeShare & CStr(StringTable.EnPropertiesSuffixText)
+                    Return StringTable.DecodeText346Len16 & LocalizedStrings.strFrHomeDirectory & StringTable.ShareJoinText & PopularObjectTypes.strFrPopularObjTypeShare & StringTable.EnPropertiesSuffixText
 
                 End If
 
@@ -1115,10 +1115,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableFolderSharing As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText267566Len40) & ObjectTypeStrings.strFrPopularObjTypeFolders
+                    Return StringTable.DecodeText267566Len40 & ObjectTypeStrings.strFrPopularObjTypeFolders
 
                 Else
-                    Return CStr(StringTable.DecodeText346Len16) & PopularObjectTypes.strFrPopularObjTypeFolder & CStr(StringTable.DecodeText261654Len16)
+                    Return StringTable.DecodeText346Len16 & PopularObjectTypes.strFrPopularObjTypeFolder & StringTable.DecodeText261654Len16
 
                 End If
 
@@ -1128,10 +1128,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableProfileShareProps As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText1362Len12) & LocalizedStrings.strFrProfilepath & CStr(StringTable.ShareJoinText) & PopularObjectTypes.strFrPopularObjTypeShare & CStr(StringTable.NlPropertiesSuffixText)
+                    Return StringTable.DecodeText1362Len12 & LocalizedStrings.strFrProfilepath & StringTable.ShareJoinText & PopularObjectTypes.strFrPopularObjTypeShare & StringTable.NlPropertiesSuffixText
 
                 Else
-                    Return CStr(StringTable.DecodeText346Len16) & LocalizedStrings.strFrProfilepath & CStr(StringTable.ShareJoinText) & PopularObjectTypes.strFrPopularObjTypeShare & CStr(StringTable.EnPropertiesSuffixText)
+                    Return StringTable.DecodeText346Len16 & LocalizedStrings.strFrProfilepath & StringTable.ShareJoinText & PopularObjectTypes.strFrPopularObjTypeShare & StringTable.EnPropertiesSuffixText
 
                 End If
 
@@ -1141,10 +1141,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableListonAttribute As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText266258Len58)
+                    Return StringTable.DecodeText266258Len58
 
                 Else
-                    Return CStr(StringTable.DecodeText265372Len50)
+                    Return StringTable.DecodeText265372Len50
 
                 End If
 
@@ -1160,10 +1160,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableListAllServers As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText83950Len52) & ObjectTypeStrings.strFrPopularObjTypeServers & ""
+                    Return StringTable.DecodeText83950Len52 & ObjectTypeStrings.strFrPopularObjTypeServers & ""
 
                 Else
-                    Return CStr(StringTable.DecodeText263542Len34) & ObjectTypeStrings.strFrPopularObjTypeServers & ""
+                    Return StringTable.DecodeText263542Len34 & ObjectTypeStrings.strFrPopularObjTypeServers & ""
 
                 End If
 
@@ -1173,10 +1173,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableListAllPolicies As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText83950Len52) & ObjectTypeStrings.strFrPopularObjTypePolicies & ""
+                    Return StringTable.DecodeText83950Len52 & ObjectTypeStrings.strFrPopularObjTypePolicies & ""
 
                 Else
-                    Return CStr(StringTable.DecodeText263542Len34) & ObjectTypeStrings.strFrPopularObjTypePolicies & ""
+                    Return StringTable.DecodeText263542Len34 & ObjectTypeStrings.strFrPopularObjTypePolicies & ""
 
                 End If
 
@@ -1186,10 +1186,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableListAllPrinters As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText83950Len52) & ObjectTypeStrings.strFrPopularObjTypePrintQueues & ""
+                    Return StringTable.DecodeText83950Len52 & ObjectTypeStrings.strFrPopularObjTypePrintQueues & ""
 
                 Else
-                    Return CStr(StringTable.DecodeText263542Len34) & ObjectTypeStrings.strFrPopularObjTypePrintQueues & ""
+                    Return StringTable.DecodeText263542Len34 & ObjectTypeStrings.strFrPopularObjTypePrintQueues & ""
 
                 End If
 
@@ -1199,10 +1199,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableListAllUsers As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText83950Len52) & ObjectTypeStrings.strFrPopularObjTypeUsers & ""
+                    Return StringTable.DecodeText83950Len52 & ObjectTypeStrings.strFrPopularObjTypeUsers & ""
 
                 Else
-                    Return CStr(StringTable.DecodeText263542Len34) & ObjectTypeStrings.strFrPopularObjTypeUsers & ""
+                    Return StringTable.DecodeText263542Len34 & ObjectTypeStrings.strFrPopularObjTypeUsers & ""
 
                 End If
 
@@ -1212,10 +1212,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableListAllComputers As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText83950Len52) & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
+                    Return StringTable.DecodeText83950Len52 & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
 
                 Else
-                    Return CStr(StringTable.DecodeText263542Len34) & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
+                    Return StringTable.DecodeText263542Len34 & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
 
                 End If
 
@@ -1225,10 +1225,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableListAllGroups As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText83950Len52) & ObjectTypeStrings.strFrPopularObjTypeGroups & ""
+                    Return StringTable.DecodeText83950Len52 & ObjectTypeStrings.strFrPopularObjTypeGroups & ""
 
                 Else
-                    Return CStr(StringTable.DecodeText263542Len34) & ObjectTypeStrings.strFrPopularObjTypeGroups & ""
+                    Return StringTable.DecodeText263542Len34 & ObjectTypeStrings.strFrPopularObjTypeGroups & ""
 
                 End If
 
@@ -1238,10 +1238,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableListAllDynamicDistributionLists As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText83950Len52) & ObjectTypeStrings.strFrPopularObjTypeDynamicDistributionLists & ""
+                    Return StringTable.DecodeText83950Len52 & ObjectTypeStrings.strFrPopularObjTypeDynamicDistributionLists & ""
 
                 Else
-                    Return CStr(StringTable.DecodeText263542Len34) & ObjectTypeStrings.strFrPopularObjTypeDynamicDistributionLists & ""
+                    Return StringTable.DecodeText263542Len34 & ObjectTypeStrings.strFrPopularObjTypeDynamicDistributionLists & ""
 
                 End If
 
@@ -1251,10 +1251,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableListAllContacts As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText83950Len52) & ObjectTypeStrings.strFrPopularObjTypeContacts & ""
+                    Return StringTable.DecodeText83950Len52 & ObjectTypeStrings.strFrPopularObjTypeContacts & ""
 
                 Else
-                    Return CStr(StringTable.DecodeText263542Len34) & ObjectTypeStrings.strFrPopularObjTypeContacts & ""
+                    Return StringTable.DecodeText263542Len34 & ObjectTypeStrings.strFrPopularObjTypeContacts & ""
 
                 End If
 
@@ -1264,10 +1264,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableListAllOrganizationalUnits As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText83950Len52) & ObjectTypeStrings.strFrPopularObjTypeOUs & ""
+                    Return StringTable.DecodeText83950Len52 & ObjectTypeStrings.strFrPopularObjTypeOUs & ""
 
                 Else
-                    Return CStr(StringTable.DecodeText263542Len34) & ObjectTypeStrings.strFrPopularObjTypeOUs & ""
+                    Return StringTable.DecodeText263542Len34 & ObjectTypeStrings.strFrPopularObjTypeOUs & ""
 
                 End If
 
@@ -1282,10 +1282,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableListHomeDirectoryProps As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText83950Len42) & LocalizedStrings.strFrHomeDirectory & CStr(StringTable.NlPropertiesSuffixText)
+                    Return StringTable.DecodeText83950Len42 & LocalizedStrings.strFrHomeDirectory & StringTable.NlPropertiesSuffixText
 
                 Else
-                    Return CStr(StringTable.DecodeText261996Len28) & LocalizedStrings.strFrHomeDirectory & CStr(StringTable.EnPropertiesSuffixText)
+                    Return StringTable.DecodeText261996Len28 & LocalizedStrings.strFrHomeDirectory & StringTable.EnPropertiesSuffixText
 
                 End If
 
@@ -1295,10 +1295,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableListProfileProps As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText83950Len42) & LocalizedStrings.strFrProfilepath & CStr(StringTable.NlPropertiesSuffixText)
+                    Return StringTable.DecodeText83950Len42 & LocalizedStrings.strFrProfilepath & StringTable.NlPropertiesSuffixText
 
                 Else
-                    Return CStr(StringTable.DecodeText261996Len28) & LocalizedStrings.strFrProfilepath & CStr(StringTable.EnPropertiesSuffixText)
+                    Return StringTable.DecodeText261996Len28 & LocalizedStrings.strFrProfilepath & StringTable.EnPropertiesSuffixText
 
                 End If
 
@@ -1312,10 +1312,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableListLastUserLogons As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText261340Len64) & PopularObjectTypes.strFrPopularObjTypeUser & CStr(StringTable.LogonsSuffixText)
+                    Return StringTable.DecodeText261340Len64 & PopularObjectTypes.strFrPopularObjTypeUser & StringTable.LogonsSuffixText
 
                 Else
-                    Return CStr(StringTable.DecodeText260158Len36) & PopularObjectTypes.strFrPopularObjTypeUser & CStr(StringTable.LogonsSuffixText)
+                    Return StringTable.DecodeText260158Len36 & PopularObjectTypes.strFrPopularObjTypeUser & StringTable.LogonsSuffixText
 
                 End If
 
@@ -1325,10 +1325,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableListLastComputerLogons As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText261340Len64) & PopularObjectTypes.strFrPopularObjTypeComputer & CStr(StringTable.LogonsSuffixText)
+                    Return StringTable.DecodeText261340Len64 & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.LogonsSuffixText
 
                 Else
-                    Return CStr(StringTable.DecodeText260158Len36) & PopularObjectTypes.strFrPopularObjTypeComputer & CStr(StringTable.LogonsSuffixText)
+                    Return StringTable.DecodeText260158Len36 & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.LogonsSuffixText
 
                 End If
 
@@ -1342,10 +1342,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableListActiveUsers As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText83950Len68) & ObjectTypeStrings.strFrPopularObjTypeUsers & ""
+                    Return StringTable.DecodeText83950Len68 & ObjectTypeStrings.strFrPopularObjTypeUsers & ""
 
                 Else
-                    Return CStr(StringTable.DecodeText258658Len40) & ObjectTypeStrings.strFrPopularObjTypeUsers & ""
+                    Return StringTable.DecodeText258658Len40 & ObjectTypeStrings.strFrPopularObjTypeUsers & ""
 
                 End If
 
@@ -1355,10 +1355,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableListActiveComputers As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText83950Len68) & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
+                    Return StringTable.DecodeText83950Len68 & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
 
                 Else
-                    Return CStr(StringTable.DecodeText258658Len40) & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
+                    Return StringTable.DecodeText258658Len40 & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
 
                 End If
 
@@ -1368,10 +1368,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableListDisabledUsers As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText257930Len82) & ObjectTypeStrings.strFrPopularObjTypeUsers & ""
+                    Return StringTable.DecodeText257930Len82 & ObjectTypeStrings.strFrPopularObjTypeUsers & ""
 
                 Else
-                    Return CStr(StringTable.DecodeText256334Len44) & ObjectTypeStrings.strFrPopularObjTypeUsers & ""
+                    Return StringTable.DecodeText256334Len44 & ObjectTypeStrings.strFrPopularObjTypeUsers & ""
 
                 End If
 
@@ -1381,10 +1381,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableListDisabledComputers As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText257930Len82) & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
+                    Return StringTable.DecodeText257930Len82 & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
 
                 Else
-                    Return CStr(StringTable.DecodeText256334Len44) & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
+                    Return StringTable.DecodeText256334Len44 & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
 
                 End If
 
@@ -1398,10 +1398,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableListObsoleteUsers As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText83950Len52) & ObjectTypeStrings.strFrPopularObjTypeUsers & CStr(StringTable.NlObsoleteSuffixText)
+                    Return StringTable.DecodeText83950Len52 & ObjectTypeStrings.strFrPopularObjTypeUsers & StringTable.NlObsoleteSuffixText
 
                 Else
-                    Return CStr(StringTable.DecodeText255656Len44) & ObjectTypeStrings.strFrPopularObjTypeUsers & ""
+                    Return StringTable.DecodeText255656Len44 & ObjectTypeStrings.strFrPopularObjTypeUsers & ""
 
                 End If
 
@@ -1411,10 +1411,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableListObsoleteComputers As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText83950Len52) & ObjectTypeStrings.strFrPopularObjTypeComputers & CStr(StringTable.NlObsoleteSuffixText)
+                    Return StringTable.DecodeText83950Len52 & ObjectTypeStrings.strFrPopularObjTypeComputers & StringTable.NlObsoleteSuffixText
 
                 Else
-                    Return CStr(StringTable.DecodeText255656Len44) & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
+                    Return StringTable.DecodeText255656Len44 & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
 
                 End If
 
@@ -1424,10 +1424,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableListEmptyGroups As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText254954Len62) & ObjectTypeStrings.strFrPopularObjTypeGroups & ""
+                    Return StringTable.DecodeText254954Len62 & ObjectTypeStrings.strFrPopularObjTypeGroups & ""
 
                 Else
-                    Return CStr(StringTable.DecodeText253934Len38) & ObjectTypeStrings.strFrPopularObjTypeGroups & ""
+                    Return StringTable.DecodeText253934Len38 & ObjectTypeStrings.strFrPopularObjTypeGroups & ""
 
                 End If
 
@@ -1442,10 +1442,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableListGroupsonMemberCount As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText83950Len42) & ObjectTypeStrings.strFrPopularObjTypeGroups & CStr(StringTable.NlOnJoinText) & ObjectTypeStrings.strFrPopularObjTypeMembers & CStr(StringTable.NlCountSuffixText)
+                    Return StringTable.DecodeText83950Len42 & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.NlOnJoinText & ObjectTypeStrings.strFrPopularObjTypeMembers & StringTable.NlCountSuffixText
 
                 Else
-                    Return CStr(StringTable.DecodeText82332Len26) & ObjectTypeStrings.strFrPopularObjTypeGroups & CStr(StringTable.EnOnJoinText) & ObjectTypeStrings.strFrPopularObjTypeMembers & CStr(StringTable.EnCountSuffixText)
+                    Return StringTable.DecodeText82332Len26 & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.EnOnJoinText & ObjectTypeStrings.strFrPopularObjTypeMembers & StringTable.EnCountSuffixText
 
                 End If
 
@@ -1459,10 +1459,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableEffectiveMembership As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText191502Len52) & PopularObjectTypes.strFrPopularObjTypeGroup & CStr(StringTable.ShareJoinText) & ObjectTypeStrings.strFrPopularObjTypeMemberships & ""
+                    Return StringTable.DecodeText191502Len52 & PopularObjectTypes.strFrPopularObjTypeGroup & StringTable.ShareJoinText & ObjectTypeStrings.strFrPopularObjTypeMemberships & ""
 
                 Else
-                    Return CStr(StringTable.DecodeText18926Len44) & PopularObjectTypes.strFrPopularObjTypeGroup & CStr(StringTable.ShareJoinText) & ObjectTypeStrings.strFrPopularObjTypeMemberships & ""
+                    Return StringTable.DecodeText18926Len44 & PopularObjectTypes.strFrPopularObjTypeGroup & StringTable.ShareJoinText & ObjectTypeStrings.strFrPopularObjTypeMemberships & ""
 
                 End If
 
@@ -1472,10 +1472,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableSavetoFile As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText250542Len44)
+                    Return StringTable.DecodeText250542Len44
 
                 Else
-                    Return CStr(StringTable.DecodeText249648Len40)
+                    Return StringTable.DecodeText249648Len40
 
                 End If
 
@@ -1485,10 +1485,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisableSaveOutputboxtoFile As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText249000Len64)
+                    Return StringTable.DecodeText249000Len64
 
                 Else
-                    Return CStr(StringTable.DecodeText247696Len60)
+                    Return StringTable.DecodeText247696Len60
 
                 End If
 
@@ -1498,10 +1498,10 @@ Namespace Localization
         Public ReadOnly Property strFrMenuSettingDisablePrint As String
             Get
                 If True = Helpers.AppHelper.IsDutchMenus Then
-                    Return CStr(StringTable.DecodeText246282Len48)
+                    Return StringTable.DecodeText246282Len48
 
                 Else
-                    Return CStr(StringTable.DecodeText72704Len46)
+                    Return StringTable.DecodeText72704Len46
 
                 End If
 
