@@ -9,11 +9,9 @@ Module MenuText
 
     Public ReadOnly Property strFrMenuChangeRDPService() As String
         Get
-            Dim menuFlag As Boolean = True
-            ' menuFlag is always True, so this test takes the Dutch branch only when IsDutchMenus
-            ' equals True; any other value falls through to English. Every property below repeats
-            ' the same test, so they all switch together.
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            ' The Dutch branch is taken only when IsDutchMenus is True. Every property below
+            ' repeats the same test, so they all switch together.
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DecodeText4694Len60
             Else
                 Return StringTable.DecodeText183968Len76
@@ -22,8 +20,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuShare() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DecodeText8314Len8
             Else
                 Return StringTable.DecodeText430Len10
@@ -32,8 +29,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSharethisFolder() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' The empty literals add no text. The & operator already turns a Nothing piece
                 ' into "", so a missing share name yields a shorter caption rather than Nothing or
                 ' an exception.
@@ -45,8 +41,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuShareSubfolders() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Only the leading piece differs between languages. The subfolder type name is
                 ' shared, so changing it alters both captions.
                 Return StringTable.DecodeText8314Len10 & ObjectTypeStrings.strFrPopularObjTypeSubFolders & ""
@@ -57,8 +52,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuDeleteSharesonSubfolders() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DecodeText1518Len40 & ObjectTypeStrings.strFrPopularObjTypeSubFolders & ""
             Else
                 Return StringTable.DecodeText170060Len34 & ObjectTypeStrings.strFrPopularObjTypeSubFolders & ""
@@ -67,8 +61,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuAccessToken() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Both branches return the same piece, so this caption does not change with the
                 ' language setting.
                 Return StringTable.DecodeText41058Len24
@@ -79,8 +72,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuAddtothesegroupstheMembersof() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' The five pieces are joined with no separator in between, so any spacing around
                 ' the two type names must be inside the StringTable pieces. The fixed pieces
                 ' differ per language, while the groups and members names are shared.
@@ -92,8 +84,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuAddtheMembersofthesegroupsto() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Dutch joins the members and groups names with ConnectorOfNl, while English puts
                 ' a fixed piece of its own between them.
                 Return StringTable.DecodeText209720Len16 & ObjectTypeStrings.strFrPopularObjTypeMembers & StringTable.ConnectorOfNl & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.DecodeText207784Len22
@@ -104,8 +95,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuAddtothisgrouptheMembersof() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' The Dutch pieces are the same as in strFrMenuAddtothesegroupstheMembersof, but
                 ' the group name comes from PopularObjectTypes. English starts with a different
                 ' fixed piece.
@@ -117,8 +107,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuAddtheMembersofthisgroupto() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Both languages use their ConnectorOf piece between the members name and the
                 ' group name.
                 Return StringTable.DecodeText209720Len16 & ObjectTypeStrings.strFrPopularObjTypeMembers & StringTable.ConnectorOfNl & PopularObjectTypes.strFrPopularObjTypeGroup & StringTable.DecodeText207784Len22
@@ -129,8 +118,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuLoadShares() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' The English caption is one fixed piece, so only the Dutch caption follows
                 ' changes to the folders type name.
                 Return StringTable.DecodeText179222Len28 & ObjectTypeStrings.strFrPopularObjTypeFolders & ""
@@ -141,8 +129,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuScanCurrentUser() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Each language puts its own connector between the computer and user names.
                 ' ReadTextSlice1838Len6 is the English connector here and in
                 ' strFrMenuForCurrentUser.
@@ -154,8 +141,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuForCurrentUser() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' This differs from strFrMenuScanCurrentUser only in the leading piece; everything
                 ' after it is identical, so edit the two together.
                 Return StringTable.DecodeText174702Len16 & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.DecodeText16666Len24 & PopularObjectTypes.strFrPopularObjTypeUser & StringTable.DecodeText48208Len24
@@ -166,8 +152,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuScanCurrentUsers() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' This is the plural form of strFrMenuScanCurrentUser, but the order is reversed.
                 ' The users name comes before the computers name here, whereas the singular
                 ' caption puts computer before user.
@@ -179,8 +164,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuForCurrentUsers() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' This differs from strFrMenuScanCurrentUsers only in the leading piece.
                 Return StringTable.DecodeText174702Len56 & ObjectTypeStrings.strFrPopularObjTypeUsers & StringTable.DecodeText4898Len10 & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
             Else
@@ -190,8 +174,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuGetEffectiveMembers() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' GetEffectivePrefixNl and GetEffectivePrefixEn open every "get effective" caption
                 ' in this file, so editing either changes all of them.
                 Return StringTable.GetEffectivePrefixNl & ObjectTypeStrings.strFrPopularObjTypeMembers & ""
@@ -202,8 +185,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuGetEffectiveMembersincludingForeignDomainMembers() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' The members name appears twice in both languages, once after the prefix and once
                 ' after the foreign-domain piece.
                 Return StringTable.GetEffectivePrefixNl & ObjectTypeStrings.strFrPopularObjTypeMembers & StringTable.IncludingForeignDomainNl & ObjectTypeStrings.strFrPopularObjTypeMembers & ""
@@ -214,8 +196,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuMakethisforeignsecurityprincipalMemberOfthesamegroupsas() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' This is the shape of every "member of the same groups as" caption: prefix,
                 ' object type name, WordSeparator, strFrAdMemberOf, the same-groups piece, the
                 ' groups name, then the trailing "as" piece. English picks MakeThisPrefixEn for
@@ -229,8 +210,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuMakeanotherobjectMemberOfthesamegroupsasthisforeignsecurityprincipal() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' This is the mirror form. The other object's type comes first and this caption's
                 ' own object type comes last, followed by MenuDialogSuffix in both languages.
                 ' English chooses AsThisEn or AsTheseEn by the object count in the property name.
@@ -242,8 +222,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuConnect() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DecodeText10562Len18
             Else
                 Return StringTable.DecodeText4754Len14
@@ -252,8 +231,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuView() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DecodeText24636Len16
             Else
                 Return StringTable.DecodeText23262Len8
@@ -262,8 +240,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuScan() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DecodeText322852Len14
             Else
                 Return StringTable.DecodeText10596Len8
@@ -272,8 +249,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuDraw() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DecodeText167956Len14
             Else
                 Return StringTable.DecodeText1014Len8
@@ -282,8 +258,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuCompare() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DecodeText167562Len18
             Else
                 Return StringTable.DecodeText145240Len14
@@ -292,8 +267,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSecurity() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DecodeText17120Len22
             Else
                 Return StringTable.DecodeText11676Len16
@@ -302,8 +276,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSave() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DecodeText173976Len14
             Else
                 Return StringTable.DecodeText13732Len8
@@ -312,8 +285,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuLoad() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DecodeText166744Len10
             Else
                 Return StringTable.DecodeText31496Len8
@@ -322,8 +294,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuOptions() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DecodeText4040Len12
             Else
                 Return StringTable.DecodeText2338Len14
@@ -332,8 +303,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuList() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DecodeText166386Len14
             Else
                 Return StringTable.DecodeText14682Len8
@@ -342,8 +312,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuBack() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DecodeText14528Len10
             Else
                 Return StringTable.DecodeText78Len8
@@ -352,8 +321,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuForward() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DecodeText165692Len14
             Else
                 Return StringTable.DecodeText62964Len14
@@ -362,8 +330,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuHelpTopics() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DecodeText165290Len32
             Else
                 Return StringTable.DecodeText318794Len22
@@ -372,8 +339,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuCropToSize() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DecodeText164600Len26
             Else
                 Return StringTable.DecodeText163758Len24
@@ -382,8 +348,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuFullScreen() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DecodeText163064Len30
             Else
                 Return StringTable.DecodeText162536Len22
@@ -392,8 +357,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuUploadFiles() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DecodeText162102Len40
             Else
                 Return StringTable.DecodeText160580Len28
@@ -402,8 +366,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuAddRemoveColumns() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DecodeText68376Len54
             Else
                 Return StringTable.DecodeText61928Len36
@@ -412,8 +375,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuCreateUser() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Dutch places the type name between MakeVerbNl and CreateSuffixNl, while English
                 ' has only a leading piece. Every strFrMenuCreate… property below follows this
                 ' shape, so editing one of these pieces changes all of them.
@@ -425,8 +387,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuCreateGroup() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.MakeVerbNl & PopularObjectTypes.strFrPopularObjTypeGroup & StringTable.CreateSuffixNl
             Else
                 Return StringTable.DecodeText1466Len14 & PopularObjectTypes.strFrPopularObjTypeGroup & ""
@@ -435,8 +396,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuCreateContact() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.MakeVerbNl & PopularObjectTypes.strFrPopularObjTypeContact & StringTable.CreateSuffixNl
             Else
                 Return StringTable.DecodeText1466Len14 & PopularObjectTypes.strFrPopularObjTypeContact & ""
@@ -445,8 +405,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuCreateDynamicDistributionList() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.MakeVerbNl & PopularObjectTypes.strFrPopularObjTypeDynamicDistributionList & StringTable.CreateSuffixNl
             Else
                 Return StringTable.DecodeText1466Len14 & PopularObjectTypes.strFrPopularObjTypeDynamicDistributionList & ""
@@ -455,8 +414,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuCreateComputer() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.MakeVerbNl & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.CreateSuffixNl
             Else
                 Return StringTable.DecodeText1466Len14 & PopularObjectTypes.strFrPopularObjTypeComputer & ""
@@ -465,8 +423,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuCreateOrganizationalUnit() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.MakeVerbNl & PopularObjectTypes.strFrPopularObjTypeOU & StringTable.CreateSuffixNl
             Else
                 Return StringTable.DecodeText1466Len14 & PopularObjectTypes.strFrPopularObjTypeOU & ""
@@ -475,8 +432,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuCreateProfile() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' The profile captions put ObjectStateFlags.hgq and a WordSeparator before the
                 ' profile group name. strFrMenuProfile, strFrMenuListAllProfiles and
                 ' strFrMenuToProfile share this same middle part.
@@ -488,8 +444,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuRollBack() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DecodeText156258Len20
             Else
                 Return StringTable.DecodeText53424Len16
@@ -498,8 +453,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuUndoRollBack() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DecodeText156246Len32
             Else
                 Return StringTable.DecodeText311542Len26
@@ -508,8 +462,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuChangeDomain() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DecodeText155690Len38
             Else
                 Return StringTable.DecodeText310172Len26
@@ -518,8 +471,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuFind() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DecodeText34740Len8
             Else
                 Return StringTable.DecodeText2678Len8
@@ -528,8 +480,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuFindSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DecodeText34740Len10
             Else
                 Return StringTable.DecodeText3170Len10
@@ -538,8 +489,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuApplicationSettings() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ApplicationSettingsNl
             Else
                 Return StringTable.ApplicationSettingsEn
@@ -548,8 +498,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuVideoTutorials() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.VideoTutorialsNl
             Else
                 Return StringTable.VideoTutorialsEn
@@ -558,8 +507,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSaveListViewtoTXT() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.SaveListViewToTxtNl
             Else
                 Return StringTable.SaveListViewToTxtEn
@@ -568,8 +516,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSaveDrawBoxasBitmap() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.SaveDrawBoxAsBitmapNl
             Else
                 Return StringTable.SaveDrawBoxAsBitmapEn
@@ -578,8 +525,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSaveListViewtoXLS() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.SaveListViewToXlsNl
             Else
                 Return StringTable.SaveListViewToXlsEn
@@ -588,8 +534,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSaveListViewasBitmap() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.SaveListViewAsBitmapNl
             Else
                 Return StringTable.SaveListViewAsBitmapEn
@@ -598,8 +543,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSaveTreeViewasBitmap() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.SaveTreeViewAsBitmapNl
             Else
                 Return StringTable.SaveTreeViewAsBitmapEn
@@ -608,8 +552,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuPrint() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Both branches return PrintText, so the language setting has no effect here. The
                 ' other properties whose two branches name the same piece behave the same way.
                 Return StringTable.PrintText
@@ -620,8 +563,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuPrintListView() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.PrintListViewText
             Else
                 Return StringTable.PrintListViewText
@@ -630,8 +572,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuPrintDrawBox() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.PrintDrawBoxNl
             Else
                 Return StringTable.PrintDrawBoxEn
@@ -640,8 +581,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuPrintTreeView() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.PrintTreeViewText
             Else
                 Return StringTable.PrintTreeViewText
@@ -650,8 +590,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuEventViewer() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return "" & ObjectTypeStrings.strFrPopularObjTypeEventviewer & ""
             Else
                 Return "" & ObjectTypeStrings.strFrPopularObjTypeEventviewer & ""
@@ -660,8 +599,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuOpenEventViewer() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' OpenPrefix is the same in both languages, so the two branches produce identical
                 ' text.
                 Return StringTable.OpenPrefix & ObjectTypeStrings.strFrPopularObjTypeEventviewer & ""
@@ -672,8 +610,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuClearEventViewer() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ClearPrefixNl & ObjectTypeStrings.strFrPopularObjTypeEventviewer & ""
             Else
                 Return StringTable.ClearPrefixEn & ObjectTypeStrings.strFrPopularObjTypeEventviewer & ""
@@ -682,8 +619,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuDeleteEventViewer() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DeletePrefixNl & ObjectTypeStrings.strFrPopularObjTypeEventviewer & ""
             Else
                 Return StringTable.DeletePrefixEn & ObjectTypeStrings.strFrPopularObjTypeEventviewer & ""
@@ -692,8 +628,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuMergeEventViewers() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Dutch places the event viewers name between JoinVerbNl and MergeSuffixNl, while
                 ' English uses a single leading piece.
                 Return StringTable.JoinVerbNl & ObjectTypeStrings.strFrPopularObjTypeEventviewers & StringTable.MergeSuffixNl
@@ -704,8 +639,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListonAttribute() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListOnAttributeNl
             Else
                 Return StringTable.ListOnAttributeEn
@@ -714,8 +648,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListAllProfiles() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' ListAllPrefixNl and ListAllPrefixEn are shared by every strFrMenuListAll…
                 ' caption. The Dutch obsolete-user and obsolete-computer captions use them too, so
                 ' an edit here reaches all of these.
@@ -727,8 +660,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListAllPolicies() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListAllPrefixNl & ObjectTypeStrings.strFrPopularObjTypePolicies & ""
             Else
                 Return StringTable.ListAllPrefixEn & ObjectTypeStrings.strFrPopularObjTypePolicies & ""
@@ -737,8 +669,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListAllServers() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListAllPrefixNl & ObjectTypeStrings.strFrPopularObjTypeServers & ""
             Else
                 Return StringTable.ListAllPrefixEn & ObjectTypeStrings.strFrPopularObjTypeServers & ""
@@ -747,8 +678,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListAllPrinters() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListAllPrefixNl & ObjectTypeStrings.strFrPopularObjTypePrintQueues & ""
             Else
                 Return StringTable.ListAllPrefixEn & ObjectTypeStrings.strFrPopularObjTypePrintQueues & ""
@@ -757,8 +687,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListAllUsers() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListAllPrefixNl & ObjectTypeStrings.strFrPopularObjTypeUsers & ""
             Else
                 Return StringTable.ListAllPrefixEn & ObjectTypeStrings.strFrPopularObjTypeUsers & ""
@@ -767,8 +696,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListAllComputers() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListAllPrefixNl & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
             Else
                 Return StringTable.ListAllPrefixEn & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
@@ -777,8 +705,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListAllGroups() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListAllPrefixNl & ObjectTypeStrings.strFrPopularObjTypeGroups & ""
             Else
                 Return StringTable.ListAllPrefixEn & ObjectTypeStrings.strFrPopularObjTypeGroups & ""
@@ -787,8 +714,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListAllDynamicDistributionLists() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListAllPrefixNl & ObjectTypeStrings.strFrPopularObjTypeDynamicDistributionLists & ""
             Else
                 Return StringTable.ListAllPrefixEn & ObjectTypeStrings.strFrPopularObjTypeDynamicDistributionLists & ""
@@ -797,8 +723,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListAllContacts() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListAllPrefixNl & ObjectTypeStrings.strFrPopularObjTypeContacts & ""
             Else
                 Return StringTable.ListAllPrefixEn & ObjectTypeStrings.strFrPopularObjTypeContacts & ""
@@ -807,8 +732,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListAllOrganizationalUnits() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListAllPrefixNl & ObjectTypeStrings.strFrPopularObjTypeOUs & ""
             Else
                 Return StringTable.ListAllPrefixEn & ObjectTypeStrings.strFrPopularObjTypeOUs & ""
@@ -817,8 +741,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListLastUserLogons() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' LogonsSuffix is the same in both languages; only the leading piece follows the
                 ' setting.
                 Return StringTable.ListLastPrefixNl & PopularObjectTypes.strFrPopularObjTypeUser & StringTable.LogonsSuffix
@@ -829,8 +752,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListHomeDirectoryProps() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListPrefixNl & LocalizedStrings.strFrHomeDirectory & StringTable.PropertiesSuffixNl
             Else
                 Return StringTable.ListPrefixEn & LocalizedStrings.strFrHomeDirectory & StringTable.PropertiesSuffixEn
@@ -839,8 +761,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListHomeDirectoryPropsSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' This differs from strFrMenuListHomeDirectoryProps only in its suffix, which
                 ' comes from the Space forms of the properties pieces.
                 Return StringTable.ListPrefixNl & LocalizedStrings.strFrHomeDirectory & StringTable.PropertiesSpaceSuffixNl
@@ -851,8 +772,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListProfileProps() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListPrefixNl & LocalizedStrings.strFrProfilepath & StringTable.PropertiesSuffixNl
             Else
                 Return StringTable.ListPrefixEn & LocalizedStrings.strFrProfilepath & StringTable.PropertiesSuffixEn
@@ -861,8 +781,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListProfilePropsSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListPrefixNl & LocalizedStrings.strFrProfilepath & StringTable.PropertiesSpaceSuffixNl
             Else
                 Return StringTable.ListPrefixEn & LocalizedStrings.strFrProfilepath & StringTable.PropertiesSpaceSuffixEn
@@ -871,8 +790,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListLastComputerLogons() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListLastPrefixNl & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.LogonsSuffix
             Else
                 Return StringTable.ListLastPrefixEn & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.LogonsSuffix
@@ -881,8 +799,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListActiveUsers() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListActivePrefixNl & ObjectTypeStrings.strFrPopularObjTypeUsers & ""
             Else
                 Return StringTable.ListActivePrefixEn & ObjectTypeStrings.strFrPopularObjTypeUsers & ""
@@ -891,8 +808,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListActiveComputers() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListActivePrefixNl & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
             Else
                 Return StringTable.ListActivePrefixEn & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
@@ -901,8 +817,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuPrintPreviewListView() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.PrintPreviewListViewNl
             Else
                 Return StringTable.PrintPreviewListViewEn
@@ -911,8 +826,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuPrintDrawBoxView() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.PrintDrawBoxViewNl
             Else
                 Return StringTable.PrintDrawBoxViewEn
@@ -921,8 +835,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuPrintPreviewTreeView() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.PrintPreviewTreeViewNl
             Else
                 Return StringTable.PrintPreviewTreeViewEn
@@ -931,8 +844,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListDisabledUsers() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListDisabledPrefixNl & ObjectTypeStrings.strFrPopularObjTypeUsers & ""
             Else
                 Return StringTable.ListDisabledPrefixEn & ObjectTypeStrings.strFrPopularObjTypeUsers & ""
@@ -941,8 +853,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListDisabledComputers() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListDisabledPrefixNl & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
             Else
                 Return StringTable.ListDisabledPrefixEn & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
@@ -951,8 +862,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListObsoleteUsers() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Dutch reuses the list-all prefix and appends ObsoleteSuffixNl after the users
                 ' name. English uses the dedicated ListObsoletePrefixEn and appends nothing. The
                 ' only piece the two languages share is the type name.
@@ -964,8 +874,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListObsoleteComputers() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListAllPrefixNl & ObjectTypeStrings.strFrPopularObjTypeComputers & StringTable.ObsoleteSuffixNl
             Else
                 Return StringTable.ListObsoletePrefixEn & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
@@ -974,8 +883,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListEmptyGroups() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListEmptyPrefixNl & ObjectTypeStrings.strFrPopularObjTypeGroups & ""
             Else
                 Return StringTable.ListEmptyPrefixEn & ObjectTypeStrings.strFrPopularObjTypeGroups & ""
@@ -984,8 +892,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListGroupsonMemberCount() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Dutch starts with the general ListPrefixNl and English with ListGroupsPrefixEn.
                 ' Both then place the groups and members names around their On connector.
                 Return StringTable.ListPrefixNl & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.OnConnectorNl & ObjectTypeStrings.strFrPopularObjTypeMembers & StringTable.MemberCountSuffixNl
@@ -996,8 +903,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuAddaPrintertoaUserofaComputer() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Both languages use six pieces: the printer, user and computer names, linked by
                 ' the ToAUser and OfAComputer connectors.
                 Return StringTable.AddPrefixNl & PopularObjectTypes.strFrPopularObjTypePrintQueue & StringTable.ToAUserNl & PopularObjectTypes.strFrPopularObjTypeUser & StringTable.OfAComputerNl & PopularObjectTypes.strFrPopularObjTypeComputer & ""
@@ -1008,8 +914,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuDesktopControl() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DesktopControlNl
             Else
                 Return StringTable.DesktopControlEn
@@ -1018,8 +923,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuActiveDirectory() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ActiveDirectoryText
             Else
                 Return StringTable.ActiveDirectoryText
@@ -1028,8 +932,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuControlDesktop() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ControlDesktopNl
             Else
                 Return StringTable.ControlDesktopEn
@@ -1038,8 +941,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuDistributeControlDesktop() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DistributeControlDesktopNl
             Else
                 Return StringTable.DistributeControlDesktopEn
@@ -1048,8 +950,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuChangeDistributedRDPService() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ChangeDistributedRdpServiceNl
             Else
                 Return StringTable.ChangeDistributedRdpServiceEn
@@ -1058,8 +959,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuRemoveDistributedRDPService() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.RemoveDistributedRdpServiceNl
             Else
                 Return StringTable.RemoveDistributedRdpServiceEn
@@ -1068,8 +968,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuRemoteControl() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.RemoteControlText
             Else
                 Return StringTable.RemoteControlText
@@ -1078,8 +977,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuToRemoteFileSystem() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Dutch uses ToRemoteFilePrefixNl, a separate piece from the ToRemotePrefixNl used
                 ' by the other remote captions. English uses ToRemotePrefixEn for all of them.
                 Return StringTable.ToRemoteFilePrefixNl & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.SystemSuffixNl
@@ -1090,8 +988,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuToRemoteUsersandGroups() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' AndConnector joins the users and groups names. The non-remote
                 ' strFrMenuToUsersandGroups uses the same connector after ToPrefix.
                 Return StringTable.ToRemotePrefixNl & ObjectTypeStrings.strFrPopularObjTypeUsers & StringTable.AndConnectorNl & ObjectTypeStrings.strFrPopularObjTypeGroups & ""
@@ -1102,8 +999,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuToRemoteUsersandPrinters() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ToRemotePrefixNl & ObjectTypeStrings.strFrPopularObjTypeUsers & StringTable.AndConnectorNl & ObjectTypeStrings.strFrPopularObjTypePrintQueues & ""
             Else
                 Return StringTable.ToRemotePrefixEn & ObjectTypeStrings.strFrPopularObjTypeUsers & StringTable.AndConnectorEn & ObjectTypeStrings.strFrPopularObjTypePrintQueues & ""
@@ -1112,8 +1008,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuToRemoteServices() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' The services, base services and processes names come from WmiObjectTypes rather
                 ' than ObjectTypeStrings.
                 Return StringTable.ToRemotePrefixNl & WmiObjectTypes.strFrPopularObjTypeServices & ""
@@ -1124,8 +1019,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuToRemoteBaseServices() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ToRemotePrefixNl & WmiObjectTypes.strFrPopularObjTypeBaseServices & ""
             Else
                 Return StringTable.ToRemotePrefixEn & WmiObjectTypes.strFrPopularObjTypeBaseServices & ""
@@ -1134,8 +1028,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuToRemoteProcesses() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ToRemotePrefixNl & WmiObjectTypes.strFrPopularObjTypeProcesses & ""
             Else
                 Return StringTable.ToRemotePrefixEn & WmiObjectTypes.strFrPopularObjTypeProcesses & ""
@@ -1144,8 +1037,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuPingComputers() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' PingPrefix is shared by both languages, so both branches return the same text.
                 Return StringTable.PingPrefix & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
             Else
@@ -1155,8 +1047,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuPingComputer() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.PingPrefix & PopularObjectTypes.strFrPopularObjTypeComputer & ""
             Else
                 Return StringTable.PingPrefix & PopularObjectTypes.strFrPopularObjTypeComputer & ""
@@ -1165,8 +1056,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuForceShutdowns() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Dutch wraps the computers name in ShutdownPrefixNl and ShutdownSuffixNl, while
                 ' English uses ForcePrefixEn and ShutdownSuffixEn. The restart and logoff captions
                 ' below split the same way.
@@ -1178,8 +1068,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuForceShutdown() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ShutdownPrefixNl & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.ShutdownSuffixNl
             Else
                 Return StringTable.ForcePrefixEn & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.ShutdownSuffixEn
@@ -1188,8 +1077,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuForceRestarts() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' The Dutch restart captions have no suffix, while the English ones end with
                 ' RestartSuffixEn.
                 Return StringTable.RestartPrefixNl & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
@@ -1200,8 +1088,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuForceRestart() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.RestartPrefixNl & PopularObjectTypes.strFrPopularObjTypeComputer & ""
             Else
                 Return StringTable.ForcePrefixEn & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.RestartSuffixEn
@@ -1210,8 +1097,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuForceLogoffs() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.LogoffPrefixNl & ObjectTypeStrings.strFrPopularObjTypeComputers & StringTable.LogoffSuffixNl
             Else
                 Return StringTable.ForcePrefixEn & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.LogoffSuffixEn
@@ -1220,8 +1106,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuForceLogoff() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.LogoffPrefixNl & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.LogoffSuffixNl
             Else
                 Return StringTable.ForcePrefixEn & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.LogoffSuffixEn
@@ -1230,8 +1115,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSendMessage() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.SendMessageNl
             Else
                 Return StringTable.SendMessageEn
@@ -1240,8 +1124,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuBulk() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.BulkText
             Else
                 Return StringTable.BulkText
@@ -1250,8 +1133,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuBulkModifyUsers() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' BulkModifyPrefix is shared by all five bulk-modify captions; only the type name
                 ' changes.
                 Return StringTable.BulkModifyPrefixNl & ObjectTypeStrings.strFrPopularObjTypeUsers & ""
@@ -1262,8 +1144,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuBulkModifyComputers() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.BulkModifyPrefixNl & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
             Else
                 Return StringTable.BulkModifyPrefixEn & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
@@ -1272,8 +1153,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuBulkModifyGroups() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.BulkModifyPrefixNl & ObjectTypeStrings.strFrPopularObjTypeGroups & ""
             Else
                 Return StringTable.BulkModifyPrefixEn & ObjectTypeStrings.strFrPopularObjTypeGroups & ""
@@ -1282,8 +1162,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuBulkModifyContacts() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.BulkModifyPrefixNl & ObjectTypeStrings.strFrPopularObjTypeContacts & ""
             Else
                 Return StringTable.BulkModifyPrefixEn & ObjectTypeStrings.strFrPopularObjTypeContacts & ""
@@ -1292,8 +1171,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuBulkModifyOrganizationalUnits() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.BulkModifyPrefixNl & ObjectTypeStrings.strFrPopularObjTypeOUs & ""
             Else
                 Return StringTable.BulkModifyPrefixEn & ObjectTypeStrings.strFrPopularObjTypeOUs & ""
@@ -1302,8 +1180,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuBulkImportUsers() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' BulkImportPrefix is shared by all five bulk-import captions; only the type name
                 ' changes.
                 Return StringTable.BulkImportPrefixNl & ObjectTypeStrings.strFrPopularObjTypeUsers & ""
@@ -1314,8 +1191,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuBulkImportComputers() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.BulkImportPrefixNl & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
             Else
                 Return StringTable.BulkImportPrefixEn & ObjectTypeStrings.strFrPopularObjTypeComputers & ""
@@ -1324,8 +1200,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuBulkImportGroups() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.BulkImportPrefixNl & ObjectTypeStrings.strFrPopularObjTypeGroups & ""
             Else
                 Return StringTable.BulkImportPrefixEn & ObjectTypeStrings.strFrPopularObjTypeGroups & ""
@@ -1334,8 +1209,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuBulkImportContacts() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.BulkImportPrefixNl & ObjectTypeStrings.strFrPopularObjTypeContacts & ""
             Else
                 Return StringTable.BulkImportPrefixEn & ObjectTypeStrings.strFrPopularObjTypeContacts & ""
@@ -1344,8 +1218,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuBulkImportOrganizationalUnits() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.BulkImportPrefixNl & ObjectTypeStrings.strFrPopularObjTypeOUs & ""
             Else
                 Return StringTable.BulkImportPrefixEn & ObjectTypeStrings.strFrPopularObjTypeOUs & ""
@@ -1354,8 +1227,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuForInformation() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ForPrefixNl & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.InformationSuffixNl
             Else
                 ' English ends with ReadTextSlice21494Len24, the same ending
@@ -1366,8 +1238,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuScanInformation() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ScanForPrefixNl & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.InformationSuffixNl
             Else
                 Return StringTable.ScanForPrefixEn & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.ReadTextSlice21494Len24
@@ -1376,8 +1247,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuScanforLocalGroup() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ScanForPrefixNl & PopularObjectTypes.strFrPopularObjTypeLocalGroup & ""
             Else
                 Return StringTable.ScanForPrefixEn & PopularObjectTypes.strFrPopularObjTypeLocalGroup & ""
@@ -1386,8 +1256,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuScanforLocalUser() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ScanForPrefixNl & PopularObjectTypes.strFrPopularObjTypeLocalUser & ""
             Else
                 Return StringTable.ScanForPrefixEn & PopularObjectTypes.strFrPopularObjTypeLocalUser & ""
@@ -1396,8 +1265,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuScanforService() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ScanForPrefixNl & WmiObjectTypes.strFrPopularObjTypeService & ""
             Else
                 Return StringTable.ScanForPrefixEn & WmiObjectTypes.strFrPopularObjTypeService & ""
@@ -1406,8 +1274,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuScanforProcess() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ScanForPrefixNl & WmiObjectTypes.strFrPopularObjTypeProcess & ""
             Else
                 Return StringTable.ScanForPrefixEn & WmiObjectTypes.strFrPopularObjTypeProcess & ""
@@ -1416,8 +1283,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuScanforObsoleteHomeDirectoriesSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Dutch appends ObsoleteSpaceSuffixNl. English moves the obsolete wording into
                 ' ScanForObsoletePrefixEn and ends with WordSeparator.
                 Return StringTable.ScanForPrefixNl & ObjectTypeStrings.strFrPopularObjTypeHomeDirectories & StringTable.ObsoleteSpaceSuffixNl
@@ -1428,8 +1294,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuScanforObsoleteProfileDirectoriesSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ScanForPrefixNl & ObjectTypeStrings.strFrPopularObjTypeProfileDirectories & StringTable.ObsoleteSpaceSuffixNl
             Else
                 Return StringTable.ScanForObsoletePrefixEn & ObjectTypeStrings.strFrPopularObjTypeProfileDirectories & StringTable.WordSeparator
@@ -1438,8 +1303,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuChangeSecurity() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ChangeSecurityNl
             Else
                 Return StringTable.ChangeSecurityEn
@@ -1448,8 +1312,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuOneleveldeep() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.OneLevelDeepNl
             Else
                 Return StringTable.OneLevelDeepEn
@@ -1458,8 +1321,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuOnlythisfolder() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.OnlyThisPrefixNl & PopularObjectTypes.strFrPopularObjTypeFolder & ""
             Else
                 Return StringTable.OnlyThisPrefixEn & PopularObjectTypes.strFrPopularObjTypeFolder & ""
@@ -1468,8 +1330,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuLoadOrganizationalUnittoBulkFunctionforModification() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.LoadPrefixNl & PopularObjectTypes.strFrPopularObjTypeOU & StringTable.ToBulkSingleSuffixNl
             Else
                 ' Dutch ends with ToBulkSingleSuffixNl, whereas every other Load…toBulk caption
@@ -1480,8 +1341,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuGotoRow() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.GoToRowNl
             Else
                 Return StringTable.GoToRowEn
@@ -1490,8 +1350,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuGetEffectiveRights() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.GetEffectiveRightsNl
             Else
                 Return StringTable.GetEffectiveRightsEn
@@ -1500,8 +1359,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuRollBackThisEntry() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.RollBackThisEntryNl
             Else
                 Return StringTable.RollBackThisEntryEn
@@ -1510,8 +1368,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuTwolevelsdeep() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.TwoLevelsDeepNl
             Else
                 Return StringTable.TwoLevelsDeepEn
@@ -1520,8 +1377,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuThreelevelsdeep() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ThreeLevelsDeepNl
             Else
                 Return StringTable.ThreeLevelsDeepEn
@@ -1530,8 +1386,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuFourlevelsdeep() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.FourLevelsDeepNl
             Else
                 Return StringTable.FourLevelsDeepEn
@@ -1540,8 +1395,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuFivelevelsdeep() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.FiveLevelsDeepNl
             Else
                 Return StringTable.FiveLevelsDeepEn
@@ -1550,8 +1404,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuExcludefromFilterFS() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ExcludeFromFilterFsNl
             Else
                 Return StringTable.ExcludeFromFilterFsEn
@@ -1560,8 +1413,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuExcludefromFilterAD() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ExcludeFromFilterAdNl
             Else
                 Return StringTable.ExcludeFromFilterAdEn
@@ -1570,8 +1422,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuIncludeinFilterFS() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.IncludeInFilterFsNl
             Else
                 Return StringTable.IncludeInFilterFsEn
@@ -1580,8 +1431,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuIncludeinFilterAD() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.IncludeInFilterAdNl
             Else
                 Return StringTable.IncludeInFilterAdEn
@@ -1590,8 +1440,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuResetFs() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ResetFsNl
             Else
                 Return StringTable.ResetFsEn
@@ -1600,8 +1449,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuResetAD() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ResetAdNl
             Else
                 Return StringTable.ResetPrefixEn
@@ -1610,8 +1458,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuDelete() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DeleteNl
             Else
                 Return StringTable.DeleteWordEn
@@ -1620,8 +1467,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuDeleteSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DeletePrefixNl
             Else
                 Return StringTable.DeletePrefixEn
@@ -1630,8 +1476,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuMove() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.MoveNl
             Else
                 Return StringTable.MoveEn
@@ -1640,8 +1485,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuOpeninnewWindow() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.OpenInNewWindowNl
             Else
                 Return StringTable.OpenInNewWindowEn
@@ -1650,8 +1494,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuOpeninnewWindowSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.OpenInNewWindowSpaceNl
             Else
                 Return StringTable.OpenInNewWindowSpaceEn
@@ -1660,8 +1503,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuOpeninnewWindowDoubleSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.OpenInNewWindowDoubleSpaceNl
             Else
                 Return StringTable.OpenInNewWindowDoubleSpaceEn
@@ -1670,8 +1512,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuConnecttoAnotherDomain() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ConnectToAnotherDomainNl
             Else
                 Return StringTable.ConnectToAnotherDomainEn
@@ -1680,8 +1521,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuResetPassword() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Dutch adds PasswordSuffixNl after the password label; English ends with the
                 ' label itself.
                 Return StringTable.ResetPrefixNl & LocalizedStrings.strFrPassword & StringTable.PasswordSuffixNl
@@ -1692,8 +1532,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuAdProperties() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.AdPropertiesNl
             Else
                 Return StringTable.AdPropertiesEn
@@ -1702,8 +1541,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuLineProperties() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.LinePropertiesNl
             Else
                 Return StringTable.LinePropertiesEn
@@ -1712,8 +1550,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuDeleteMembership() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DeletePrefixNl & ObjectTypeStrings.strFrPopularObjTypeMembership
             Else
                 Return StringTable.DeletePrefixEn & ObjectTypeStrings.strFrPopularObjTypeMembership
@@ -1722,8 +1559,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuDeleteMemberships() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DeletePrefixNl & ObjectTypeStrings.strFrPopularObjTypeMemberships
             Else
                 Return StringTable.DeletePrefixEn & ObjectTypeStrings.strFrPopularObjTypeMemberships
@@ -1732,8 +1568,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSamProperties() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.SamPropertiesNl
             Else
                 Return StringTable.SamPropertiesEn
@@ -1742,8 +1577,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuDirProperties() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DirPropertiesNl
             Else
                 Return StringTable.DirPropertiesEn
@@ -1752,8 +1586,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuProfileProperties() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ProfilePropertiesNl
             Else
                 Return StringTable.ProfilePropertiesEn
@@ -1762,8 +1595,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuOpeninWindowsExplorer() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.OpenInWindowsExplorerNl
             Else
                 Return StringTable.OpenInWindowsExplorerEn
@@ -1772,8 +1604,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuOpenRemoteDesktop() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.OpenRemoteDesktopNl
             Else
                 Return StringTable.OpenRemoteDesktopEn
@@ -1782,8 +1613,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuOpenRemoteDesktopSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.OpenRemoteDesktopSpaceNl
             Else
                 Return StringTable.OpenRemoteDesktopSpaceEn
@@ -1792,8 +1622,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuEditMode() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.EditModeNl
             Else
                 Return StringTable.EditModeEn
@@ -1802,8 +1631,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuAddHelpNode() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.AddHelpNodeNl
             Else
                 Return StringTable.AddHelpNodeEn
@@ -1812,8 +1640,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuDeleteHelpNode() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DeleteHelpNodeNl
             Else
                 Return StringTable.DeleteHelpNodeEn
@@ -1822,8 +1649,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuEditHelpNode() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.EditHelpNodeNl
             Else
                 Return StringTable.EditHelpNodeEn
@@ -1832,8 +1658,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuCopyHelpNode() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.CopyHelpNodeNl
             Else
                 Return StringTable.CopyHelpNodeEn
@@ -1842,8 +1667,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuPasteHelpNode() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.PasteHelpNodeNl
             Else
                 Return StringTable.PasteHelpNodeEn
@@ -1852,8 +1676,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSaveHelpSettings() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.SaveHelpSettingsNl
             Else
                 Return StringTable.SaveHelpSettingsEn
@@ -1862,8 +1685,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuAddTutorialNode() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.AddTutorialNodeNl
             Else
                 Return StringTable.AddTutorialNodeEn
@@ -1872,8 +1694,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuDeleteTutorialNode() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DeleteTutorialNodeNl
             Else
                 Return StringTable.DeleteTutorialNodeEn
@@ -1882,8 +1703,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuEditTutorialNode() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.EditTutorialNodeNl
             Else
                 Return StringTable.EditTutorialNodeEn
@@ -1892,8 +1712,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuCopyTutorialNode() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.CopyTutorialNodeNl
             Else
                 Return StringTable.CopyTutorialNodeEn
@@ -1902,8 +1721,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuPasteTutorialNode() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.PasteTutorialNodeNl
             Else
                 Return StringTable.PasteTutorialNodeEn
@@ -1912,8 +1730,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSaveTutorialSettings() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.SaveTutorialSettingsNl
             Else
                 Return StringTable.SaveTutorialSettingsEn
@@ -1922,8 +1739,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuNew() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.NewNl
             Else
                 Return StringTable.NewEn
@@ -1932,8 +1748,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuExchange() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ExchangeText
             Else
                 Return StringTable.ExchangeText
@@ -1942,8 +1757,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuOpen() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.OpenText
             Else
                 Return StringTable.OpenText
@@ -1952,8 +1766,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuDeleteMailbox() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DeleteMailboxNl
             Else
                 Return StringTable.DeleteMailboxEn
@@ -1962,8 +1775,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuCreateMailbox() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.CreateMailboxNl
             Else
                 Return StringTable.CreateMailboxEn
@@ -1972,8 +1784,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuDeleteMailAddresses() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DeleteMailAddressesNl
             Else
                 Return StringTable.DeleteMailAddressesEn
@@ -1982,8 +1793,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuEstablishMail() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.EstablishMailNl
             Else
                 Return StringTable.EstablishMailEn
@@ -1992,8 +1802,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuInsertColumntotheRight() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.InsertColumnRightNl
             Else
                 Return StringTable.InsertColumnRightEn
@@ -2002,8 +1811,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuInsertColumntotheLeft() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.InsertColumnLeftNl
             Else
                 Return StringTable.InsertColumnLeftEn
@@ -2012,8 +1820,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuRemoveentireColumn() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.RemoveEntireColumnNl
             Else
                 Return StringTable.RemoveEntireColumnEn
@@ -2022,8 +1829,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuAddvaluetoemptyCells() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.AddValueToEmptyCellsNl
             Else
                 Return StringTable.AddValueToEmptyCellsEn
@@ -2032,8 +1838,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuAddvaluetoentireColumn() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.AddValueToEntireColumnNl
             Else
                 Return StringTable.AddValueToEntireColumnEn
@@ -2042,8 +1847,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuReplaceinallCells() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ReplaceInAllCellsNl
             Else
                 Return StringTable.ReplaceInAllCellsEn
@@ -2052,8 +1856,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuPrefixtoentireColumn() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.PrefixToEntireColumnNl
             Else
                 Return StringTable.PrefixToEntireColumnEn
@@ -2062,8 +1865,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSuffixtoentireColumn() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.SuffixToEntireColumnNl
             Else
                 Return StringTable.SuffixToEntireColumnEn
@@ -2072,8 +1874,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuCopyentireColumn() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.CopyEntireColumnNl
             Else
                 Return StringTable.CopyEntireColumnEn
@@ -2082,8 +1883,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuPasteentireColumn() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.PasteEntireColumnNl
             Else
                 Return StringTable.PasteEntireColumnEn
@@ -2092,8 +1892,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSaveentireColumnasstring() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.SaveEntireColumnAsStringNl
             Else
                 Return StringTable.SaveEntireColumnAsStringEn
@@ -2102,8 +1901,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuEnableSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.EnableSpaceNl
             Else
                 Return StringTable.EnableSpaceEn
@@ -2112,8 +1910,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuEnable() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.EnableNl
             Else
                 Return StringTable.EnableEn
@@ -2122,8 +1919,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuDisableSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DisableSpaceNl
             Else
                 Return StringTable.DisableSpaceEn
@@ -2132,8 +1928,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuDisable() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DisableNl
             Else
                 Return StringTable.DisableEn
@@ -2142,8 +1937,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuUser() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Both branches return just the user type name. With no language-specific piece,
                 ' the caption follows only that name, and a Nothing name gives "". The five
                 ' properties after this one are built the same way.
@@ -2155,8 +1949,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuGroup() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return "" & PopularObjectTypes.strFrPopularObjTypeGroup & ""
             Else
                 Return "" & PopularObjectTypes.strFrPopularObjTypeGroup & ""
@@ -2165,8 +1958,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuDynamicDistributionList() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return "" & PopularObjectTypes.strFrPopularObjTypeDynamicDistributionList & ""
             Else
                 Return "" & PopularObjectTypes.strFrPopularObjTypeDynamicDistributionList & ""
@@ -2175,8 +1967,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuComputer() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return "" & PopularObjectTypes.strFrPopularObjTypeComputer & ""
             Else
                 Return "" & PopularObjectTypes.strFrPopularObjTypeComputer & ""
@@ -2185,8 +1976,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuContact() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return "" & PopularObjectTypes.strFrPopularObjTypeContact & ""
             Else
                 Return "" & PopularObjectTypes.strFrPopularObjTypeContact & ""
@@ -2195,8 +1985,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuOrganizationalUnit() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return "" & PopularObjectTypes.strFrPopularObjTypeOU & ""
             Else
                 Return "" & PopularObjectTypes.strFrPopularObjTypeOU & ""
@@ -2205,8 +1994,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuProfile() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Both branches are identical and contain no language-specific piece.
                 Return ObjectStateFlags.hgq & StringTable.WordSeparator & ObjectTypeStrings.strFrPopularObjTypeProfileGroup & ""
             Else
@@ -2216,8 +2004,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuForObsoleteHomeDirectories() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ForPrefixNl & ObjectTypeStrings.strFrPopularObjTypeHomeDirectories & StringTable.ObsoleteSuffixNl
             Else
                 ' English folds the obsolete wording into ForObsoletePrefixEn, while Dutch keeps
@@ -2228,8 +2015,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuForObsoleteProfileDirectories() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ForPrefixNl & ObjectTypeStrings.strFrPopularObjTypeProfileDirectories & StringTable.ObsoleteSuffixNl
             Else
                 Return StringTable.ForObsoletePrefixEn & ObjectTypeStrings.strFrPopularObjTypeProfileDirectories & ""
@@ -2238,8 +2024,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuFindandReplace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.FindAndReplaceNl
             Else
                 Return StringTable.FindAndReplaceEn
@@ -2248,8 +2033,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSchema() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.SchemaText
             Else
                 Return StringTable.SchemaText
@@ -2258,8 +2042,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuAllClasses() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.AllClassesNl
             Else
                 Return StringTable.AllClassesEn
@@ -2268,8 +2051,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuAllExtendedRights() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.AllExtendedRightsNl
             Else
                 Return StringTable.AllExtendedRightsEn
@@ -2278,8 +2060,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuAllAttributes() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.AllAttributesNl
             Else
                 Return StringTable.AllAttributesEn
@@ -2288,8 +2069,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuConvert() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ConvertNl
             Else
                 Return StringTable.ConvertEn
@@ -2298,8 +2078,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuGroupType() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return "" & LocalizedStrings.strFrGroupType & ""
             Else
                 Return "" & LocalizedStrings.strFrGroupType & ""
@@ -2308,8 +2087,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuToProfile() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Dutch reuses ForPrefixNl, while English uses ToPrefixEn.
                 Return StringTable.ForPrefixNl & ObjectStateFlags.hgq & StringTable.WordSeparator & ObjectTypeStrings.strFrPopularObjTypeProfileGroup & ""
             Else
@@ -2319,8 +2097,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuProfiles() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return "" & ObjectTypeStrings.strFrPopularObjTypeProfileGroups & ""
             Else
                 Return "" & ObjectTypeStrings.strFrPopularObjTypeProfileGroups & ""
@@ -2329,8 +2106,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuFindinEventViewer() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.FindInPrefixNl & ObjectTypeStrings.strFrPopularObjTypeEventviewer & ""
             Else
                 Return StringTable.FindInPrefixEn & ObjectTypeStrings.strFrPopularObjTypeEventviewer & ""
@@ -2339,8 +2115,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuAddaPrintertoaUserofthisComputer() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' After ToTheUserNl, Dutch links user and computer with ConnectorOfNl instead of
                 ' the OfAComputer piece used in strFrMenuAddaPrintertoaUserofaComputer. English
                 ' keeps ToAUserEn and switches to ConnectorOfEn.
@@ -2352,8 +2127,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuToFileSystem() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Dutch uses ToPrefixNl where strFrMenuToRemoteFileSystem uses
                 ' ToRemoteFilePrefixNl; both end with SystemSuffix.
                 Return StringTable.ToPrefixNl & ObjectTypeStrings.strFrPopularObjTypeFile & StringTable.SystemSuffixNl
@@ -2364,8 +2138,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuToUsersandGroups() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ToPrefixNl & ObjectTypeStrings.strFrPopularObjTypeUsers & StringTable.AndConnectorNl & ObjectTypeStrings.strFrPopularObjTypeGroups & ""
             Else
                 Return StringTable.ToPrefixEn & ObjectTypeStrings.strFrPopularObjTypeUsers & StringTable.AndConnectorEn & ObjectTypeStrings.strFrPopularObjTypeGroups & ""
@@ -2374,8 +2147,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuToUsersandPrinters() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ToPrefixNl & ObjectTypeStrings.strFrPopularObjTypeUsers & StringTable.AndConnectorNl & ObjectTypeStrings.strFrPopularObjTypePrintQueues & ""
             Else
                 Return StringTable.ToPrefixEn & ObjectTypeStrings.strFrPopularObjTypeUsers & StringTable.AndConnectorEn & ObjectTypeStrings.strFrPopularObjTypePrintQueues & ""
@@ -2384,8 +2156,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuToServices() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ToPrefixNl & WmiObjectTypes.strFrPopularObjTypeServices & ""
             Else
                 Return StringTable.ToPrefixEn & WmiObjectTypes.strFrPopularObjTypeServices & ""
@@ -2394,8 +2165,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuToBaseServices() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ToPrefixNl & WmiObjectTypes.strFrPopularObjTypeBaseServices & ""
             Else
                 Return StringTable.ToPrefixEn & WmiObjectTypes.strFrPopularObjTypeBaseServices & ""
@@ -2404,8 +2174,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuToProcesses() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ToPrefixNl & WmiObjectTypes.strFrPopularObjTypeProcesses & ""
             Else
                 Return StringTable.ToPrefixEn & WmiObjectTypes.strFrPopularObjTypeProcesses & ""
@@ -2414,8 +2183,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuMembership() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return "" & ObjectTypeStrings.strFrPopularObjTypeMembership & ""
             Else
                 Return "" & ObjectTypeStrings.strFrPopularObjTypeMembership & ""
@@ -2424,8 +2192,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSharing() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return "" & PopularObjectTypes.strFrPopularObjTypeShares & ""
             Else
                 Return "" & PopularObjectTypes.strFrPopularObjTypeShares & ""
@@ -2434,8 +2201,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuChangeHomeShare() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Dutch ends with CreateSuffixNl, the same suffix used by the Create captions,
                 ' while English has no suffix. strFrMenuChangeProfileShare is built the same way.
                 Return StringTable.ChangeHomeSharePrefixNl & PopularObjectTypes.strFrPopularObjTypeShare & StringTable.CreateSuffixNl
@@ -2446,8 +2212,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuChangeProfileShare() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ChangeProfileSharePrefixNl & PopularObjectTypes.strFrPopularObjTypeShare & StringTable.CreateSuffixNl
             Else
                 Return StringTable.ChangeProfileSharePrefixEn & PopularObjectTypes.strFrPopularObjTypeShare & ""
@@ -2456,8 +2221,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuHomeShareProps() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return "" & LocalizedStrings.strFrHomeDirectory & StringTable.WordSeparator & PopularObjectTypes.strFrPopularObjTypeShare & StringTable.PropertiesSuffixNl
             Else
                 Return "" & LocalizedStrings.strFrHomeDirectory & StringTable.WordSeparator & PopularObjectTypes.strFrPopularObjTypeShare & StringTable.PropertiesSuffixEn
@@ -2466,8 +2230,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuProfileShareProps() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return "" & LocalizedStrings.strFrProfilepath & StringTable.WordSeparator & PopularObjectTypes.strFrPopularObjTypeShare & StringTable.PropertiesSuffixNl
             Else
                 Return "" & LocalizedStrings.strFrProfilepath & StringTable.WordSeparator & PopularObjectTypes.strFrPopularObjTypeShare & StringTable.PropertiesSuffixEn
@@ -2476,8 +2239,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuAddaMember() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' English ends with MenuDialogSuffix, while Dutch ends with AddSuffixNl.
                 Return StringTable.AddPrefixNl & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.AddSuffixNl
             Else
@@ -2487,8 +2249,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuMakeMemberOf() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.MakeVerbNl & LocalizedStrings.strFrAdMemberOf & StringTable.MenuDialogSuffix
             Else
                 Return StringTable.MakeVerbEn & LocalizedStrings.strFrAdMemberOf & StringTable.MenuDialogSuffix
@@ -2497,8 +2258,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuAddtoLocalGroup() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.AddToPrefixNl & PopularObjectTypes.strFrPopularObjTypeLocalGroup & StringTable.AddSuffixNl
             Else
                 Return StringTable.AddToPrefixEn & PopularObjectTypes.strFrPopularObjTypeLocalGroup & StringTable.MenuDialogSuffix
@@ -2507,8 +2267,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuRemovefromLocalGroup() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Both languages end with MenuDialogSuffix here.
                 Return StringTable.RemoveFromPrefixNl & PopularObjectTypes.strFrPopularObjTypeLocalGroup & StringTable.MenuDialogSuffix
             Else
@@ -2518,8 +2277,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuRemoveMember() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Dutch uses DeletePrefixNl and English uses RemovePrefixEn in front of the member
                 ' name.
                 Return StringTable.DeletePrefixNl & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.MenuDialogSuffix
@@ -2530,8 +2288,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuChange() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ChangeNl
             Else
                 Return StringTable.ChangeWordEn
@@ -2540,8 +2297,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSetAttribute() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.SetAttributeNl
             Else
                 Return StringTable.SetAttributeEn
@@ -2550,8 +2306,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuRetrieve() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.RetrieveNl
             Else
                 Return StringTable.RetrieveEn
@@ -2560,8 +2315,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuDeletedObject() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Dutch shows both deleted-object names joined by ObjectsSeparator, while English
                 ' appends DeletedObjectsSuffixEn to strFrPopularObjTypeDelObject.
                 Return "" & PopularObjectTypes.strFrPopularObjTypeDelObject & StringTable.ObjectsSeparator & ObjectTypeStrings.strFrPopularObjTypeDelObjects & ""
@@ -2572,8 +2326,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSetLocalAdministratorPassword() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.SetAdministratorPrefixNl & LocalizedStrings.strFrPassword & StringTable.PasswordSuffixNl
             Else
                 Return StringTable.SetAdministratorPrefixEn & LocalizedStrings.strFrPassword & ""
@@ -2582,8 +2335,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSetLocalAdministratorName() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.SetLocalAdministratorNameNl
             Else
                 Return StringTable.SetLocalAdministratorNameEn
@@ -2592,8 +2344,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuGetEffectiveGroupMemberships() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' This joins the group name and the memberships name with WordSeparator, after the
                 ' shared GetEffective prefix.
                 Return StringTable.GetEffectivePrefixNl & PopularObjectTypes.strFrPopularObjTypeGroup & StringTable.WordSeparator & ObjectTypeStrings.strFrPopularObjTypeMemberships & ""
@@ -2604,8 +2355,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuDrawMemberships() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DrawPrefixNl & ObjectTypeStrings.strFrPopularObjTypeMemberships
             Else
                 Return StringTable.DrawPrefixEn & ObjectTypeStrings.strFrPopularObjTypeMemberships
@@ -2614,8 +2364,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuDrawMembers() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DrawPrefixNl & ObjectTypeStrings.strFrPopularObjTypeMembers
             Else
                 Return StringTable.DrawPrefixEn & ObjectTypeStrings.strFrPopularObjTypeMembers
@@ -2624,8 +2373,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuDrawMembersIncFDomains() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' The members name appears twice here too, around the foreign-domain piece.
                 Return StringTable.DrawPrefixNl & ObjectTypeStrings.strFrPopularObjTypeMembers & StringTable.IncludingForeignDomainNl & ObjectTypeStrings.strFrPopularObjTypeMembers
             Else
@@ -2635,8 +2383,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuDrawMembershipsSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' This is strFrMenuDrawMemberships plus a trailing WordSeparator in both
                 ' languages. The two must keep the same leading pieces to stay matching captions.
                 Return StringTable.DrawPrefixNl & ObjectTypeStrings.strFrPopularObjTypeMemberships & StringTable.WordSeparator
@@ -2647,8 +2394,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuDrawMembersSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DrawPrefixNl & ObjectTypeStrings.strFrPopularObjTypeMembers & StringTable.WordSeparator
             Else
                 Return StringTable.DrawPrefixEn & ObjectTypeStrings.strFrPopularObjTypeMembers & StringTable.WordSeparator
@@ -2657,8 +2403,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuDrawMembersIncFDomainsSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DrawPrefixNl & ObjectTypeStrings.strFrPopularObjTypeMembers & StringTable.IncludingForeignDomainNl & ObjectTypeStrings.strFrPopularObjTypeMembers & StringTable.WordSeparator
             Else
                 Return StringTable.DrawPrefixEn & ObjectTypeStrings.strFrPopularObjTypeMembers & StringTable.IncludingForeignDomainEn & ObjectTypeStrings.strFrPopularObjTypeMembers & StringTable.WordSeparator
@@ -2667,8 +2412,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuCompareEffectiveMembers() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' In both languages the order is prefix, members name, CompareConnector, groups
                 ' name, then a trailing WordSeparator.
                 Return StringTable.ComparePrefixNl & ObjectTypeStrings.strFrPopularObjTypeMembers & StringTable.CompareConnectorNl & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.WordSeparator
@@ -2679,8 +2423,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuFindInACLsonFileServer() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.FindInAclsOnFileServerNl
             Else
                 Return StringTable.FindInAclsOnFileServerEn
@@ -2689,8 +2432,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuGetEffectiveGroupMembershipswithOrigin() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' This equals strFrMenuGetEffectiveGroupMemberships with WithOriginSuffix
                 ' appended. The security and distribution group captions below pair up the same
                 ' way.
@@ -2702,8 +2444,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuGetEffectiveSecurityGroupMemberships() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.GetEffectivePrefixNl & ObjectTypeStrings.strFrPopularObjTypeSecurityGroup & StringTable.WordSeparator & ObjectTypeStrings.strFrPopularObjTypeMemberships & ""
             Else
                 Return StringTable.GetEffectivePrefixEn & ObjectTypeStrings.strFrPopularObjTypeSecurityGroup & StringTable.WordSeparator & ObjectTypeStrings.strFrPopularObjTypeMemberships & ""
@@ -2712,8 +2453,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuGetEffectiveSecurityGroupMembershipswithOrigin() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.GetEffectivePrefixNl & ObjectTypeStrings.strFrPopularObjTypeSecurityGroup & StringTable.WordSeparator & ObjectTypeStrings.strFrPopularObjTypeMemberships & StringTable.WithOriginSuffixNl
             Else
                 Return StringTable.GetEffectivePrefixEn & ObjectTypeStrings.strFrPopularObjTypeSecurityGroup & StringTable.WordSeparator & ObjectTypeStrings.strFrPopularObjTypeMemberships & StringTable.WithOriginSuffixEn
@@ -2722,8 +2462,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuGetEffectiveDistributionGroupMemberships() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.GetEffectivePrefixNl & ObjectTypeStrings.strFrPopularObjTypeDistributionGroup & StringTable.WordSeparator & ObjectTypeStrings.strFrPopularObjTypeMemberships & ""
             Else
                 Return StringTable.GetEffectivePrefixEn & ObjectTypeStrings.strFrPopularObjTypeDistributionGroup & StringTable.WordSeparator & ObjectTypeStrings.strFrPopularObjTypeMemberships & ""
@@ -2732,8 +2471,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuGetEffectiveDistributionGroupMembershipswithOrigin() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.GetEffectivePrefixNl & ObjectTypeStrings.strFrPopularObjTypeDistributionGroup & StringTable.WordSeparator & ObjectTypeStrings.strFrPopularObjTypeMemberships & StringTable.WithOriginSuffixNl
             Else
                 Return StringTable.GetEffectivePrefixEn & ObjectTypeStrings.strFrPopularObjTypeDistributionGroup & StringTable.WordSeparator & ObjectTypeStrings.strFrPopularObjTypeMemberships & StringTable.WithOriginSuffixEn
@@ -2742,8 +2480,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuMakethisgroupMemberOfthesamegroupsas() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.MakeObjectsPrefixNl & PopularObjectTypes.strFrPopularObjTypeGroup & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsNl & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsSuffixNl
             Else
                 Return StringTable.MakeThisPrefixEn & PopularObjectTypes.strFrPopularObjTypeGroup & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsEn & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsSuffixEn
@@ -2752,8 +2489,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuMakeanotherobjectMemberOfthesamegroupsasthisgroup() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.MakeAnotherObjectPrefixNl & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsNl & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsTheseNl & PopularObjectTypes.strFrPopularObjTypeGroup & StringTable.MenuDialogSuffix
             Else
                 Return StringTable.MakeAnotherObjectPrefixEn & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsEn & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsThisEn & PopularObjectTypes.strFrPopularObjTypeGroup & StringTable.MenuDialogSuffix
@@ -2762,8 +2498,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListonAttributeSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListOnAttributeSpaceNl
             Else
                 Return StringTable.ListOnAttributeSpaceEn
@@ -2772,8 +2507,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListAllUsersSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' This keeps the base list-all prefix in both languages and adds only a trailing
                 ' WordSeparator. The four Space list captions after it are built the same way.
                 Return StringTable.ListAllPrefixNl & ObjectTypeStrings.strFrPopularObjTypeUsers & StringTable.WordSeparator
@@ -2784,8 +2518,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListAllComputersSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListAllPrefixNl & ObjectTypeStrings.strFrPopularObjTypeComputers & StringTable.WordSeparator
             Else
                 Return StringTable.ListAllPrefixEn & ObjectTypeStrings.strFrPopularObjTypeComputers & StringTable.WordSeparator
@@ -2794,8 +2527,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListAllGroupsSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListAllPrefixNl & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.WordSeparator
             Else
                 Return StringTable.ListAllPrefixEn & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.WordSeparator
@@ -2804,8 +2536,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListAllContactsSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListAllPrefixNl & ObjectTypeStrings.strFrPopularObjTypeContacts & StringTable.WordSeparator
             Else
                 Return StringTable.ListAllPrefixEn & ObjectTypeStrings.strFrPopularObjTypeContacts & StringTable.WordSeparator
@@ -2814,8 +2545,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListAllOrganizationalUnitsSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListAllPrefixNl & ObjectTypeStrings.strFrPopularObjTypeOUs & StringTable.WordSeparator
             Else
                 Return StringTable.ListAllPrefixEn & ObjectTypeStrings.strFrPopularObjTypeOUs & StringTable.WordSeparator
@@ -2824,8 +2554,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListLastUserLogonsSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Here Dutch changes the prefix as well, to ListLastSpacePrefixNl. English keeps
                 ' the base prefix, so only LogonsSpaceSuffix sets it apart from
                 ' strFrMenuListLastUserLogons.
@@ -2837,8 +2566,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListLastComputerLogonsSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListLastSpacePrefixNl & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.LogonsSpaceSuffix
             Else
                 Return StringTable.ListLastPrefixEn & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.LogonsSpaceSuffix
@@ -2847,8 +2575,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListActiveUsersSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Dutch switches to ListActiveSpacePrefixNl, while English keeps
                 ' ListActivePrefixEn. Both then add a trailing WordSeparator.
                 Return StringTable.ListActiveSpacePrefixNl & ObjectTypeStrings.strFrPopularObjTypeUsers & StringTable.WordSeparator
@@ -2859,8 +2586,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListActiveComputersSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListActiveSpacePrefixNl & ObjectTypeStrings.strFrPopularObjTypeComputers & StringTable.WordSeparator
             Else
                 Return StringTable.ListActivePrefixEn & ObjectTypeStrings.strFrPopularObjTypeComputers & StringTable.WordSeparator
@@ -2869,8 +2595,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListDisabledUsersSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListDisabledPrefixNl & ObjectTypeStrings.strFrPopularObjTypeUsers & StringTable.WordSeparator
             Else
                 Return StringTable.ListDisabledPrefixEn & ObjectTypeStrings.strFrPopularObjTypeUsers & StringTable.WordSeparator
@@ -2879,8 +2604,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListDisabledComputersSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListDisabledPrefixNl & ObjectTypeStrings.strFrPopularObjTypeComputers & StringTable.WordSeparator
             Else
                 Return StringTable.ListDisabledPrefixEn & ObjectTypeStrings.strFrPopularObjTypeComputers & StringTable.WordSeparator
@@ -2889,8 +2613,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListObsoleteUsersSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' The Dutch Space variant swaps in ObsoleteSpaceSuffixNl, while English appends
                 ' WordSeparator to the plain form.
                 Return StringTable.ListAllPrefixNl & ObjectTypeStrings.strFrPopularObjTypeUsers & StringTable.ObsoleteSpaceSuffixNl
@@ -2901,8 +2624,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListObsoleteComputersSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ListAllPrefixNl & ObjectTypeStrings.strFrPopularObjTypeComputers & StringTable.ObsoleteSpaceSuffixNl
             Else
                 Return StringTable.ListObsoletePrefixEn & ObjectTypeStrings.strFrPopularObjTypeComputers & StringTable.WordSeparator
@@ -2911,8 +2633,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListEmptyGroupsSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Dutch switches to ListEmptySpacePrefixNl, while English keeps ListEmptyPrefixEn.
                 ' Both add a trailing WordSeparator.
                 Return StringTable.ListEmptySpacePrefixNl & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.WordSeparator
@@ -2923,8 +2644,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuListGroupsonMemberCountSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Only the suffix differs from strFrMenuListGroupsonMemberCount:
                 ' MemberCountSpaceSuffix replaces MemberCountSuffix.
                 Return StringTable.ListPrefixNl & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.OnConnectorNl & ObjectTypeStrings.strFrPopularObjTypeMembers & StringTable.MemberCountSpaceSuffixNl
@@ -2935,8 +2655,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuForObsoleteHomeDirectoriesSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ForPrefixNl & ObjectTypeStrings.strFrPopularObjTypeHomeDirectories & StringTable.ObsoleteSpaceSuffixNl
             Else
                 Return StringTable.ForObsoletePrefixEn & ObjectTypeStrings.strFrPopularObjTypeHomeDirectories & StringTable.WordSeparator
@@ -2945,8 +2664,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuForObsoleteProfileDirectoriesSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ForPrefixNl & ObjectTypeStrings.strFrPopularObjTypeProfileDirectories & StringTable.ObsoleteSpaceSuffixNl
             Else
                 Return StringTable.ForObsoletePrefixEn & ObjectTypeStrings.strFrPopularObjTypeProfileDirectories & StringTable.WordSeparator
@@ -2955,8 +2673,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuForObsoleteHomeDirectoriesDoubleSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Dutch ends with ObsoleteDoubleSpaceSuffixNl and English with
                 ' DoubleSpaceSuffixEn. With the plain and Space forms, this makes three captions
                 ' built on the same directory type name.
@@ -2968,8 +2685,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuForObsoleteProfileDirectoriesDoubleSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ForPrefixNl & ObjectTypeStrings.strFrPopularObjTypeProfileDirectories & StringTable.ObsoleteDoubleSpaceSuffixNl
             Else
                 Return StringTable.ForObsoletePrefixEn & ObjectTypeStrings.strFrPopularObjTypeProfileDirectories & StringTable.DoubleSpaceSuffixEn
@@ -2978,8 +2694,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuResetPassworddot() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' English ends with MenuDialogSuffix and Dutch with ResetDotSuffixNl. The prefixes
                 ' and password label are shared with strFrMenuResetPassword.
                 Return StringTable.ResetPrefixNl & LocalizedStrings.strFrPassword & StringTable.ResetDotSuffixNl
@@ -2990,8 +2705,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuReRun() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ReRunText
             Else
                 Return StringTable.ReRunText
@@ -3000,8 +2714,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuRestore() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.RestoreNl
             Else
                 Return StringTable.RestoreEn
@@ -3010,8 +2723,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuRemoveNetworkPrinters() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.RemoveNetworkPrefixNl & ObjectTypeStrings.strFrPopularObjTypePrintQueues & ""
             Else
                 Return StringTable.RemoveNetworkPrefixEn & ObjectTypeStrings.strFrPopularObjTypePrintQueues & ""
@@ -3020,8 +2732,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuOpeninWindow() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.OpenInWindowText
             Else
                 Return StringTable.OpenInWindowText
@@ -3030,8 +2741,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuOpeninSeparateWindow() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.OpenInSeparateWindowNl
             Else
                 Return StringTable.OpenInSeparateWindowEn
@@ -3040,8 +2750,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSaveOutputToTXTFile() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.SaveOutputToTxtFileNl
             Else
                 Return StringTable.SaveOutputToTxtFileEn
@@ -3050,8 +2759,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrSavePrintersToTXT() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Each language wraps the print queues name in its Save prefix and a TXT suffix.
                 ' The XLS caption below differs only in the suffix.
                 Return StringTable.SavePrefixNl & ObjectTypeStrings.strFrPopularObjTypePrintQueues & StringTable.ToTxtSuffixNl
@@ -3062,8 +2770,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrSavePrintersToXLS() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.SavePrefixNl & ObjectTypeStrings.strFrPopularObjTypePrintQueues & StringTable.ToXlsSuffixNl
             Else
                 Return StringTable.SavePrefixEn & ObjectTypeStrings.strFrPopularObjTypePrintQueues & StringTable.ToXlsSuffixEn
@@ -3072,8 +2779,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuRollSpaceBack() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.RollSpaceBackNl
             Else
                 Return StringTable.RollSpaceBackEn
@@ -3082,8 +2788,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuAddNetworkPrinter() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.AddNetworkPrefixNl & PopularObjectTypes.strFrPopularObjTypePrintQueue & StringTable.AddNetworkSuffixNl
             Else
                 Return StringTable.AddNetworkPrefixEn & PopularObjectTypes.strFrPopularObjTypePrintQueue & ""
@@ -3092,8 +2797,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuRemoveNetworkPrinter() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.RemoveNetworkPrefixNl & PopularObjectTypes.strFrPopularObjTypePrintQueue & ""
             Else
                 Return StringTable.RemoveNetworkPrefixEn & PopularObjectTypes.strFrPopularObjTypePrintQueue & ""
@@ -3102,8 +2806,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuChangeNetworkPrinter() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ChangeNetworkPrefixNl & PopularObjectTypes.strFrPopularObjTypePrintQueue & ""
             Else
                 Return StringTable.ChangeNetworkPrefixEn & PopularObjectTypes.strFrPopularObjTypePrintQueue & ""
@@ -3112,8 +2815,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuCheckExistence() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.CheckExistenceNl
             Else
                 Return StringTable.CheckExistenceEn
@@ -3122,8 +2824,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuRefresh() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.RefreshNl
             Else
                 Return StringTable.RefreshEn
@@ -3132,8 +2833,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuLoadselectionfromFile() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.LoadSelectionFromFileNl
             Else
                 Return StringTable.LoadSelectionFromFileEn
@@ -3142,8 +2842,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuOpenRemoteSamDatabase() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.OpenRemoteSamDatabaseNl
             Else
                 Return StringTable.OpenRemoteSamDatabaseEn
@@ -3152,8 +2851,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuHistory() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.HistoryNl
             Else
                 Return StringTable.HistoryEn
@@ -3162,8 +2860,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuHistorySpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.HistorySpaceNl
             Else
                 Return StringTable.HistorySpaceEn
@@ -3172,8 +2869,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuFindinCommandLine() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.FindInCommandLineNl
             Else
                 Return StringTable.FindInCommandLineEn
@@ -3182,8 +2878,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuFindinPathToExecutable() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.FindInPrefixNl & WmiLabels.strFrProcessPathtoexecutable & ""
             Else
                 Return StringTable.FindInPrefixEn & WmiLabels.strFrProcessPathtoexecutable & ""
@@ -3192,8 +2887,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuFunctions() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.FunctionsNl
             Else
                 Return StringTable.FunctionsEn
@@ -3202,8 +2896,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuForLocalGroup() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ForPrefixNl & PopularObjectTypes.strFrPopularObjTypeLocalGroup & ""
             Else
                 Return StringTable.ForPrefixEn & PopularObjectTypes.strFrPopularObjTypeLocalGroup & ""
@@ -3212,8 +2905,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuForLocalUser() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ForPrefixNl & PopularObjectTypes.strFrPopularObjTypeLocalUser & ""
             Else
                 Return StringTable.ForPrefixEn & PopularObjectTypes.strFrPopularObjTypeLocalUser & ""
@@ -3222,8 +2914,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuForService() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ForPrefixNl & WmiObjectTypes.strFrPopularObjTypeService & ""
             Else
                 Return StringTable.ForPrefixEn & WmiObjectTypes.strFrPopularObjTypeService & ""
@@ -3232,8 +2923,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuForProcess() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ForPrefixNl & WmiObjectTypes.strFrPopularObjTypeProcess & ""
             Else
                 Return StringTable.ForPrefixEn & WmiObjectTypes.strFrPopularObjTypeProcess & ""
@@ -3242,8 +2932,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSaveDatagridsToTXT() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.SaveDatagridsToTxtNl
             Else
                 Return StringTable.SaveDatagridsToTxtEn
@@ -3252,8 +2941,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSaveTextBoxToTXT() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.SaveTextBoxToTxtNl
             Else
                 Return StringTable.SaveTextBoxToTxtEn
@@ -3262,8 +2950,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSaveRichTextboxToTXT() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.SaveRichTextBoxToTxtNl
             Else
                 Return StringTable.SaveRichTextBoxToTxtEn
@@ -3272,8 +2959,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSaveDatagridsToXLS() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.SaveDatagridsToXlsNl
             Else
                 Return StringTable.SaveDatagridsToXlsEn
@@ -3282,8 +2968,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSaveListViewstoTXT() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.SaveListViewsToTxtNl
             Else
                 Return StringTable.SaveListViewsToTxtEn
@@ -3292,8 +2977,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSaveGridViewtoTXT() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.SaveGridViewToTxtNl
             Else
                 Return StringTable.SaveGridViewToTxtEn
@@ -3302,8 +2986,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuHelp() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.HelpText
             Else
                 Return StringTable.HelpText
@@ -3312,8 +2995,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuFAQs() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.FaqsText
             Else
                 Return StringTable.FaqsText
@@ -3322,8 +3004,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuCheckforUpdate() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.CheckForUpdateNl
             Else
                 Return StringTable.CheckForUpdateEn
@@ -3332,8 +3013,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuTermsofUse() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.TermsOfUseNl
             Else
                 Return StringTable.TermsOfUseEn
@@ -3342,8 +3022,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuLicenseInformation() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.LicenseInformationNl
             Else
                 Return StringTable.LicenseInformationEn
@@ -3352,8 +3031,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuEnterLicense() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.EnterLicenseNl
             Else
                 Return StringTable.EnterLicenseEn
@@ -3362,8 +3040,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuBuyLicenses() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.BuyLicensesNl
             Else
                 Return StringTable.BuyLicensesEn
@@ -3372,8 +3049,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuAbout() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Each language appends ObjectStateFlags.hgq after its own About prefix.
                 Return StringTable.AboutPrefixNl & ObjectStateFlags.hgq
             Else
@@ -3383,8 +3059,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuJoin() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.JoinNl
             Else
                 Return StringTable.JoinEn
@@ -3393,8 +3068,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSettings() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.SettingsNl
             Else
                 Return StringTable.SettingsEn
@@ -3403,8 +3077,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSaveListViewstoXLS() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.SaveListViewsToXlsNl
             Else
                 Return StringTable.SaveListViewsToXlsEn
@@ -3413,8 +3086,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSaveGridViewtoXLS() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.SaveGridViewToXlsNl
             Else
                 Return StringTable.SaveGridViewToXlsEn
@@ -3423,8 +3095,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuAddMember() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Dutch reuses JoinVerbNl, also used by strFrMenuMergeEventViewers, and ends with
                 ' AddMemberSuffixNl. English ends with MenuDialogSuffix.
                 Return StringTable.JoinVerbNl & ObjectTypeStrings.strFrPopularObjTypeMember & StringTable.AddMemberSuffixNl
@@ -3435,8 +3106,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuFindEntry() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.FindEntryNl
             Else
                 Return StringTable.FindEntryEn
@@ -3445,8 +3115,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuFindInDrawing() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.FindInDrawingNl
             Else
                 Return StringTable.FindInDrawingEn
@@ -3455,8 +3124,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuEnableDisableSpace() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.EnableDisableSpaceNl
             Else
                 Return StringTable.EnableDisableSpaceEn
@@ -3465,8 +3133,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuEnableDisable() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.EnableDisableNl
             Else
                 Return StringTable.EnableDisableEn
@@ -3475,8 +3142,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuAdd() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.AddNl
             Else
                 Return StringTable.AddWordEn
@@ -3485,8 +3151,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuDeleteRow() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DeleteRowNl
             Else
                 Return StringTable.DeleteRowEn
@@ -3495,8 +3160,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuDeleteRows() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.DeleteRowsNl
             Else
                 Return StringTable.DeleteRowsEn
@@ -3505,8 +3169,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuNewUser() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.NewPrefixNl & PopularObjectTypes.strFrPopularObjTypeUser & ""
             Else
                 Return StringTable.NewPrefixEn & PopularObjectTypes.strFrPopularObjTypeUser & ""
@@ -3515,8 +3178,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuNewGroup() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.NewPrefixNl & PopularObjectTypes.strFrPopularObjTypeGroup & ""
             Else
                 Return StringTable.NewPrefixEn & PopularObjectTypes.strFrPopularObjTypeGroup & ""
@@ -3525,8 +3187,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuToXML() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ToXmlNl
             Else
                 Return StringTable.ToXmlEn
@@ -3535,8 +3196,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuLoadFileSystemRightsfromXMLfile() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Both languages place the file type name between a Load prefix and a
                 ' rights-from-XML suffix. The Active Directory variant below is a single piece per
                 ' language.
@@ -3548,8 +3208,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuWmiEnterWmiCredentials() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.EnterWmiCredentialsNl
             Else
                 Return StringTable.EnterWmiCredentialsEn
@@ -3558,8 +3217,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuLoadActiveDirectoryRightsfromXMLfile() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.LoadAdRightsFromXmlFileNl
             Else
                 Return StringTable.LoadAdRightsFromXmlFileEn
@@ -3568,8 +3226,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuLoadListviewtoBulkFunctionforModification() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.LoadListViewToBulkNl
             Else
                 Return StringTable.LoadListViewToBulkEn
@@ -3578,8 +3235,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuLoadfromXMLfile() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.LoadFromXmlFileNl
             Else
                 Return StringTable.LoadFromXmlFileEn
@@ -3588,8 +3244,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuLoadMessageFromFile() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.LoadMessageFromFileNl
             Else
                 Return StringTable.LoadMessageFromFileEn
@@ -3598,8 +3253,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuAllDomainAttributes() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.AllDomainAttributesNl
             Else
                 Return StringTable.AllDomainAttributesEn
@@ -3608,8 +3262,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSelectionToRegistryforApplicationStartup() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.SelectionToRegistryNl
             Else
                 Return StringTable.SelectionToRegistryEn
@@ -3618,8 +3271,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSaveuserstoSelectedComputerObjects() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Dutch starts with SaveUsersPrefixNl and English with the general SavePrefixEn.
                 ' In both, WordSeparator joins the computer name to the objects name.
                 Return StringTable.SaveUsersPrefixNl & ObjectTypeStrings.strFrPopularObjTypeUsers & StringTable.ToSelectedConnectorNl & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.WordSeparator & ObjectTypeStrings.strFrPopularObjTypeObjects & ""
@@ -3630,8 +3282,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSelection() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.SelectionNl
             Else
                 Return StringTable.SelectionEn
@@ -3640,8 +3291,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuLoadDrives() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.LoadDrivesNl
             Else
                 Return StringTable.LoadDrivesEn
@@ -3650,8 +3300,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuSavecurrentusertoAttribute() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' The user name sits between SaveCurrentPrefix and ToAttributeSuffix in both
                 ' languages.
                 Return StringTable.SaveCurrentPrefixNl & PopularObjectTypes.strFrPopularObjTypeUser & StringTable.ToAttributeSuffixNl
@@ -3662,8 +3311,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuMakethesecontactsMemberOfthesamegroupsas() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.MakeObjectsPrefixNl & ObjectTypeStrings.strFrPopularObjTypeContacts & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsNl & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsSuffixNl
             Else
                 ' English switches to MakeThesePrefixEn because this caption names several
@@ -3674,8 +3322,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuMakeanotherobjectMemberOfthesamegroupsasthesecontacts() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.MakeAnotherObjectPrefixNl & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsNl & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsTheseNl & ObjectTypeStrings.strFrPopularObjTypeContacts & StringTable.MenuDialogSuffix
             Else
                 Return StringTable.MakeAnotherObjectPrefixEn & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsEn & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsTheseEn & ObjectTypeStrings.strFrPopularObjTypeContacts & StringTable.MenuDialogSuffix
@@ -3684,8 +3331,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuMakethesecomputersMemberOfthesamegroupsas() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.MakeObjectsPrefixNl & ObjectTypeStrings.strFrPopularObjTypeComputers & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsNl & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsSuffixNl
             Else
                 Return StringTable.MakeThesePrefixEn & ObjectTypeStrings.strFrPopularObjTypeComputers & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsEn & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsSuffixEn
@@ -3694,8 +3340,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuMakeanotherobjectMemberOfthesamegroupsasthesecomputers() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.MakeAnotherObjectPrefixNl & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsNl & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsTheseNl & ObjectTypeStrings.strFrPopularObjTypeComputers & StringTable.MenuDialogSuffix
             Else
                 Return StringTable.MakeAnotherObjectPrefixEn & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsEn & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsTheseEn & ObjectTypeStrings.strFrPopularObjTypeComputers & StringTable.MenuDialogSuffix
@@ -3704,8 +3349,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuMaketheseusersMemberOfthesamegroupsas() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.MakeObjectsPrefixNl & ObjectTypeStrings.strFrPopularObjTypeUsers & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsNl & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsSuffixNl
             Else
                 Return StringTable.MakeThesePrefixEn & ObjectTypeStrings.strFrPopularObjTypeUsers & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsEn & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsSuffixEn
@@ -3714,8 +3358,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuMakeanotherobjectMemberOfthesamegroupsastheseusers() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.MakeAnotherObjectPrefixNl & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsNl & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsTheseNl & ObjectTypeStrings.strFrPopularObjTypeUsers & StringTable.MenuDialogSuffix
             Else
                 Return StringTable.MakeAnotherObjectPrefixEn & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsEn & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsTheseEn & ObjectTypeStrings.strFrPopularObjTypeUsers & StringTable.MenuDialogSuffix
@@ -3724,8 +3367,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuLoadComputerstoBulkFunctionforModification() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' All Load…toBulkFunctionforModification captions share LoadPrefix and
                 ' ToBulkSuffix for their language; only the type name in the middle changes.
                 Return StringTable.LoadPrefixNl & ObjectTypeStrings.strFrPopularObjTypeComputers & StringTable.ToBulkSuffixNl
@@ -3736,8 +3378,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuLoadUserstoBulkFunctionforModification() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.LoadPrefixNl & ObjectTypeStrings.strFrPopularObjTypeUsers & StringTable.ToBulkSuffixNl
             Else
                 Return StringTable.LoadPrefixEn & ObjectTypeStrings.strFrPopularObjTypeUsers & StringTable.ToBulkSuffixEn
@@ -3746,8 +3387,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuLoadGroupstoBulkFunctionforModification() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.LoadPrefixNl & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.ToBulkSuffixNl
             Else
                 Return StringTable.LoadPrefixEn & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.ToBulkSuffixEn
@@ -3756,8 +3396,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuLoadObjectstoBulkFunctionforModification() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.LoadPrefixNl & ObjectTypeStrings.strFrPopularObjTypeObjects & StringTable.ToBulkSuffixNl
             Else
                 Return StringTable.LoadPrefixEn & ObjectTypeStrings.strFrPopularObjTypeObjects & StringTable.ToBulkSuffixEn
@@ -3766,8 +3405,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuLoadContactstoBulkFunctionforModification() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.LoadPrefixNl & ObjectTypeStrings.strFrPopularObjTypeContacts & StringTable.ToBulkSuffixNl
             Else
                 Return StringTable.LoadPrefixEn & ObjectTypeStrings.strFrPopularObjTypeContacts & StringTable.ToBulkSuffixEn
@@ -3776,8 +3414,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuLoadOrganizationalUnitstoBulkFunctionforModification() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.LoadPrefixNl & ObjectTypeStrings.strFrPopularObjTypeOUs & StringTable.ToBulkSuffixNl
             Else
                 Return StringTable.LoadPrefixEn & ObjectTypeStrings.strFrPopularObjTypeOUs & StringTable.ToBulkSuffixEn
@@ -3786,8 +3423,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuLoadGrouptoBulkFunctionforModification() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.LoadPrefixNl & PopularObjectTypes.strFrPopularObjTypeGroup & StringTable.ToBulkSuffixNl
             Else
                 Return StringTable.LoadPrefixEn & PopularObjectTypes.strFrPopularObjTypeGroup & StringTable.ToBulkSuffixEn
@@ -3796,8 +3432,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuLoadUsertoBulkFunctionforModification() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.LoadPrefixNl & PopularObjectTypes.strFrPopularObjTypeUser & StringTable.ToBulkSuffixNl
             Else
                 Return StringTable.LoadPrefixEn & PopularObjectTypes.strFrPopularObjTypeUser & StringTable.ToBulkSuffixEn
@@ -3806,8 +3441,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuLoadComputertoBulkFunctionforModification() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.LoadPrefixNl & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.ToBulkSuffixNl
             Else
                 Return StringTable.LoadPrefixEn & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.ToBulkSuffixEn
@@ -3816,8 +3450,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuLoadContacttoBulkFunctionforModification() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.LoadPrefixNl & PopularObjectTypes.strFrPopularObjTypeContact & StringTable.ToBulkSuffixNl
             Else
                 Return StringTable.LoadPrefixEn & PopularObjectTypes.strFrPopularObjTypeContact & StringTable.ToBulkSuffixEn
@@ -3826,8 +3459,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuMakethesegroupsMemberOfthesamegroupsas() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.MakeObjectsPrefixNl & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsNl & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsSuffixNl
             Else
                 Return StringTable.MakeThesePrefixEn & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsEn & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsSuffixEn
@@ -3836,8 +3468,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuMakeanotherobjectMemberOfthesamegroupsasthesegroups() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.MakeAnotherObjectPrefixNl & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsNl & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsTheseNl & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.MenuDialogSuffix
             Else
                 Return StringTable.MakeAnotherObjectPrefixEn & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsEn & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsTheseEn & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.MenuDialogSuffix
@@ -3846,8 +3477,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuMaketheseobjectsMemberOfthesamegroupsas() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.MakeObjectsPrefixNl & ObjectTypeStrings.strFrPopularObjTypeObjects & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsNl & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsSuffixNl
             Else
                 Return StringTable.MakeThesePrefixEn & ObjectTypeStrings.strFrPopularObjTypeObjects & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsEn & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsSuffixEn
@@ -3856,8 +3486,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuMakeanotherobjectMemberOfthesamegroupsastheseobjects() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.MakeAnotherObjectPrefixNl & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsNl & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsTheseNl & ObjectTypeStrings.strFrPopularObjTypeObjects & StringTable.MenuDialogSuffix
             Else
                 Return StringTable.MakeAnotherObjectPrefixEn & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsEn & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsTheseEn & ObjectTypeStrings.strFrPopularObjTypeObjects & StringTable.MenuDialogSuffix
@@ -3866,8 +3495,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuMakethisuserMemberOfthesamegroupsas() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.MakeObjectsPrefixNl & PopularObjectTypes.strFrPopularObjTypeUser & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsNl & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsSuffixNl
             Else
                 Return StringTable.MakeThisPrefixEn & PopularObjectTypes.strFrPopularObjTypeUser & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsEn & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsSuffixEn
@@ -3876,8 +3504,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuMakeanotherobjectMemberOfthesamegroupsasthisuser() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.MakeAnotherObjectPrefixNl & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsNl & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsTheseNl & PopularObjectTypes.strFrPopularObjTypeUser & StringTable.MenuDialogSuffix
             Else
                 Return StringTable.MakeAnotherObjectPrefixEn & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsEn & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsThisEn & PopularObjectTypes.strFrPopularObjTypeUser & StringTable.MenuDialogSuffix
@@ -3886,8 +3513,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuMakethiscomputerMemberOfthesamegroupsas() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.MakeObjectsPrefixNl & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsNl & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsSuffixNl
             Else
                 Return StringTable.MakeThisPrefixEn & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsEn & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsSuffixEn
@@ -3896,8 +3522,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuMakeanotherobjectMemberOfthesamegroupsasthiscomputer() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.MakeAnotherObjectPrefixNl & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsNl & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsTheseNl & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.MenuDialogSuffix
             Else
                 Return StringTable.MakeAnotherObjectPrefixEn & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsEn & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsThisEn & PopularObjectTypes.strFrPopularObjTypeComputer & StringTable.MenuDialogSuffix
@@ -3906,8 +3531,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuMakethiscontactMemberOfthesamegroupsas() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' For a single contact, Dutch starts with MakeThisContactPrefixNl, where the other
                 ' single-object Dutch captions use MakeObjectsPrefixNl.
                 Return StringTable.MakeThisContactPrefixNl & PopularObjectTypes.strFrPopularObjTypeContact & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsNl & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsSuffixNl
@@ -3918,8 +3542,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuMakeanotherobjectMemberOfthesamegroupsasthiscontact() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' Dutch ends this contact caption with AsThisContactNl, while English uses
                 ' AsThisEn, as it does for the other single objects.
                 Return StringTable.MakeAnotherObjectPrefixNl & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsNl & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsThisContactNl & PopularObjectTypes.strFrPopularObjTypeContact & StringTable.MenuDialogSuffix
@@ -3930,8 +3553,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuMaketheseDynamicDistributionListsMemberOfthesamegroupsas() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.MakeObjectsPrefixNl & ObjectTypeStrings.strFrPopularObjTypeDynamicDistributionLists & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsNl & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsSuffixNl
             Else
                 Return StringTable.MakeThesePrefixEn & ObjectTypeStrings.strFrPopularObjTypeDynamicDistributionLists & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsEn & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsSuffixEn
@@ -3940,8 +3562,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuMakeanotherobjectMemberOfthesamegroupsastheseDynamicDistributionLists() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.MakeAnotherObjectPrefixNl & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsNl & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsTheseNl & ObjectTypeStrings.strFrPopularObjTypeDynamicDistributionLists & StringTable.MenuDialogSuffix
             Else
                 Return StringTable.MakeAnotherObjectPrefixEn & ObjectTypeStrings.strFrPopularObjTypeObject & StringTable.WordSeparator & LocalizedStrings.strFrAdMemberOf & StringTable.OfTheSameGroupsEn & ObjectTypeStrings.strFrPopularObjTypeGroups & StringTable.AsTheseEn & ObjectTypeStrings.strFrPopularObjTypeDynamicDistributionLists & StringTable.MenuDialogSuffix
@@ -3950,8 +3571,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuCreateAProfile() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 ' The profile group name follows CreateAPrefix directly. Unlike
                 ' strFrMenuCreateProfile, no ObjectStateFlags.hgq part is added.
                 Return StringTable.CreateAPrefixNl & ObjectTypeStrings.strFrPopularObjTypeProfileGroup & StringTable.CreateSuffixNl
@@ -3962,8 +3582,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuCreate() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.CreateNl
             Else
                 Return StringTable.CreateWordEn
@@ -3977,8 +3596,7 @@ Module MenuText
     ''' </summary>
     Public ReadOnly Property strFrMenusRowToolTipText(ByVal strText1 As String) As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.RowToolTipPrefixNl & strText1
             Else
                 Return StringTable.RowToolTipPrefixEn & strText1
@@ -3987,8 +3605,7 @@ Module MenuText
     End Property
     Public ReadOnly Property strFrMenuShowLog() As String
         Get
-            Dim menuFlag As Boolean = True
-            If menuFlag = Helpers.AppHelper.IsDutchMenus Then
+            If Helpers.AppHelper.IsDutchMenus = True Then
                 Return StringTable.ShowLogNl
             Else
                 Return StringTable.ShowLogEn
