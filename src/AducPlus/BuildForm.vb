@@ -446,7 +446,7 @@ Public Class BuildForm
     End Sub
     Private Sub EnaDisFromScan()
         If Not FormType.IsEnaDisFromScan Then Exit Sub
-        Form.FillEnadisObject()
+        Form.FillEnableDisableObject()
         Form.FormLocalMultiple = New FormLocalMultiple(Form)
         Form.Show()
     End Sub
@@ -1282,7 +1282,7 @@ Public Class BuildForm
         If Not FormType.TypeIsEnterAndSameMemOf Then Exit Sub
 
         DisAbleMotherGrayButVisible()
-        Form.FillSamememOf()
+        Form.FillSameMemberOf()
         Form.FormMembershipCopy = New FormMembershipCopy(Form)
         Form.Show()
         Form.Refresh()

@@ -324,16 +324,16 @@ Partial Public Class FormSecond
         ' The scroll bar shows only while the form is smaller than MaximumSize. With no maximum
         ' set (0) the test is false and the bar is hidden.
         If (Me.Width < Me.MaximumSize.Width) Then
-            myPanel1.Hvisib(True)
+            myPanel1.ShowHorizontalScrollBar(True)
         Else
-            myPanel1.Hvisib(False)
+            myPanel1.ShowHorizontalScrollBar(False)
         End If
     End Sub
     Private Sub UpdatePanelVertical()
         If (Me.Height < Me.MaximumSize.Height) Then
-            myPanel1.Vvisib(True)
+            myPanel1.ShowVerticalScrollBar(True)
         Else
-            myPanel1.Vvisib(False)
+            myPanel1.ShowVerticalScrollBar(False)
         End If
     End Sub
 

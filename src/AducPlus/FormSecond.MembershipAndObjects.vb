@@ -289,7 +289,7 @@ Partial Public Class FormSecond
         Me.PerformLayout()
     End Sub
 
-    Public Sub FillEnadisObject()
+    Public Sub FillEnableDisableObject()
 
         Me.ClientSize = New System.Drawing.Size(275, 125)
         Me.Text = InterfaceStrings2.strFrInterfaceSpaceEnableDisableObject

@@ -287,7 +287,7 @@ Partial Public Class FormSecond
         ShowFindDialog(strFrInterfaceSpaceAddMember, strFrInterfaceMemberDP)
     End Sub
 
-    Sub FillSamememOf()
+    Sub FillSameMemberOf()
         ShowFindDialog(strFrInterfaceSpaceMakeMemberOfthesameGroupsas, strFrInterfaceObjecttocopyGroupmembershipsfromDP)
     End Sub
 

@@ -74,7 +74,7 @@ Public Class LogHandler
         End If
         Dim tmpout As New WriteOutput
         ' Reports True only if every piece was written.
-        tmpout.WriteToOutputBox(LocalizedStrings2.strFrInterfaceEventMultipleWSritten((Not BoolWriteCatched).ToString))
+        tmpout.WriteToOutputBox(LocalizedStrings2.strFrInterfaceEventMultipleWritten((Not BoolWriteCatched).ToString))
     End Sub
 
     Private Sub CatchTooLong()

@@ -20,12 +20,12 @@ Public Class myPanel : Inherits Panel
                                           ByVal show As Boolean) As Boolean
     End Function
 
-    Public Sub Hvisib(ByVal sIsVisible As Boolean)
+    Public Sub ShowHorizontalScrollBar(ByVal sIsVisible As Boolean)
         ' Reading Me.Handle creates the window handle if it does not exist yet.
         ShowScrollBar(Me.Handle, SB_HORZ, sIsVisible)
     End Sub
 
-    Public Sub Vvisib(ByVal sIsVisible As Boolean)
+    Public Sub ShowVerticalScrollBar(ByVal sIsVisible As Boolean)
         ShowScrollBar(Me.Handle, SB_VERT, sIsVisible)
     End Sub
 

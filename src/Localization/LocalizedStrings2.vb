@@ -12,7 +12,7 @@ Namespace Localization
         ''' closes most other sentences here. The two languages differ only in the opening fragment,
         ''' per against pes.
         ''' </summary>
-        Public ReadOnly Property strFrInterfaceEventMultipleWSritten(ByVal strText1 As String) As String
+        Public ReadOnly Property strFrInterfaceEventMultipleWritten(ByVal strText1 As String) As String
             Get
                 If Helpers.AppHelper.IsDutchInterface Then
                     Return StringTable.per() & ObjectTypeStrings.strFrPopularObjTypeEventviewer & StringTable.lns() & strText1 & StringTable.pep()
@@ -23,7 +23,7 @@ Namespace Localization
             End Get
         End Property
         ''' <summary>
-        ''' Same layout as strFrInterfaceEventMultipleWSritten, with peo and peq as the opening
+        ''' Same layout as strFrInterfaceEventMultipleWritten, with peo and peq as the opening
         ''' fragments in place of per and pes.
         ''' </summary>
         Public ReadOnly Property strFrInterfaceSingleWritten(ByVal strText1 As String) As String
