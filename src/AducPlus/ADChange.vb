@@ -698,7 +698,7 @@ Partial Public Class ADChange
             ' match. Errors that match become a password-strength notice; all others go to
             ' ErrControl.
             Dim strErrMess As String = ex.Message.ToLower(CultureInfo.CurrentCulture)
-            If strErrMess.Contains(SecondaryStrings2.SecondaryUpperF) Then
+            If strErrMess.Contains(SecondaryStrings2.PasswordPolicy) Then
                 Dim tAsk As New MessageAsker(Nothing)
                 tAsk.AskMessageBox(InterfaceStrings.strFrInterfacewachtwoordkonnietwordengezetControleerwachtwoordsterkte(myInfo.Name) _
                                     , InterfaceStrings2.strFrInterfaceInformation)
@@ -2431,7 +2431,7 @@ Partial Public Class ADChange
             Dim strErrMess As String = ex.Message.ToLower(CultureInfo.CurrentCulture)
             ' The message is lowercased before the test, so only a lower-case marker can match.
             ' Matches are reported as a password-strength problem.
-            If strErrMess.Contains(SecondaryStrings2.SecondaryUpperF) Then
+            If strErrMess.Contains(SecondaryStrings2.PasswordPolicy) Then
                 Exits.PasswordStrength(i.Name, i.IsToOutPutBox)
             Else
                 Dim tErr As New ErrControl(ex)

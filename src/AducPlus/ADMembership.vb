@@ -777,7 +777,7 @@ Public Class ADMembership
     Private Function RemoveAccessIsDenied(ByVal strCon As String, _
     ByVal MyList As myListViewItem, _
     ByVal MyItem As myListViewItem) As Boolean
-        If Not strCon.ToString.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.SecondarySlot02) Then Exit Function
+        If Not strCon.ToString.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.AccessIsDenied) Then Exit Function
         If myWorkingSet.ArrRemoved.Count > 1 Then
             [Interface](InterfaceStrings.strFrInterfacecouldnotberemovedfromAccessisdenied(MyList.Text, MyItem.Text), True)
         Else
@@ -787,7 +787,7 @@ Public Class ADMembership
     End Function
     Private Function RemoveObjectNotFound(ByVal strCon As String, _
     ByVal MyList As myListViewItem, ByVal MyItem As myListViewItem) As Boolean
-        If Not strCon.ToString.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.SecondarySlot03) Then Exit Function
+        If Not strCon.ToString.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.NoSuchObjectOnServer) Then Exit Function
         If myWorkingSet.ArrRemoved.Count > 1 Then
             [Interface](InterfaceStrings.strFrInterfacecouldnotberemovedfrom(MyList.Text, MyItem.Text), True)
         Else
@@ -798,7 +798,7 @@ Public Class ADMembership
     Private Function AddAccessIsDenied(ByVal strCon As String, _
     ByVal MyList As myListViewItem, _
     ByVal MyItem As myListViewItem) As Boolean
-        If Not strCon.ToString.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.SecondarySlot02) Then Exit Function
+        If Not strCon.ToString.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.AccessIsDenied) Then Exit Function
         If myWorkingSet.ArrAdded.Count > 1 Then
             [Interface](InterfaceStrings.strFrInterfacecouldnotbeaddedtoAccessisdenied(MyList.Text, MyItem.Text), True)
         Else
@@ -809,7 +809,7 @@ Public Class ADMembership
     Private Function AddObjectNotFound(ByVal strCon As String, _
     ByVal MyList As myListViewItem, _
     ByVal MyItem As myListViewItem) As Boolean
-        If Not strCon.ToString.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.SecondarySlot03) Then Exit Function
+        If Not strCon.ToString.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.NoSuchObjectOnServer) Then Exit Function
         If myWorkingSet.ArrAdded.Count > 1 Then
             [Interface](InterfaceStrings.strFrInterfacecouldnotbeaddedto(MyList.Text, MyItem.Text), True)
         Else

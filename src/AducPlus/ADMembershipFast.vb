@@ -547,19 +547,19 @@ Public Class ADMembershipFast
     End Function
 
     Private Function IsMBREMRestrictedByMaxItems(ByVal sTextBegin As String, ByVal ObjectItem As myListViewItem, ByVal TargetItem As myListViewItem) As Boolean
-        If sTextBegin.ToString.ToLower(System.Globalization.CultureInfo.CurrentCulture).Contains(SecondaryStrings2.SecondarySlot03) Then _
+        If sTextBegin.ToString.ToLower(System.Globalization.CultureInfo.CurrentCulture).Contains(SecondaryStrings2.NoSuchObjectOnServer) Then _
             ErrorMessage(InterfaceStrings.strFrInterfacecouldnotberemovedfrom(ObjectItem.Text, TargetItem.Text)) : Return True
         Return False
     End Function
 
     Private Function IsAddAccessDenied(ByVal sTextBegin As String, ByVal ObjectItem As myListViewItem, ByVal TargetItem As myListViewItem) As Boolean
-        If sTextBegin.ToString.ToLower(System.Globalization.CultureInfo.CurrentCulture).Contains(SecondaryStrings2.SecondarySlot02) Then _
+        If sTextBegin.ToString.ToLower(System.Globalization.CultureInfo.CurrentCulture).Contains(SecondaryStrings2.AccessIsDenied) Then _
             ErrorMessage(InterfaceStrings.strFrInterfacecouldnotbeaddedtoAccessisdenied(ObjectItem.Text, TargetItem.Text)) : Return True
         Return False
     End Function
 
     Private Function AddToListCheckMaxItems(ByVal sTextBegin As String, ByVal ObjectItem As myListViewItem, ByVal TargetItem As myListViewItem) As Boolean
-        If sTextBegin.ToString.ToLower(System.Globalization.CultureInfo.CurrentCulture).Contains(SecondaryStrings2.SecondarySlot03) Then _
+        If sTextBegin.ToString.ToLower(System.Globalization.CultureInfo.CurrentCulture).Contains(SecondaryStrings2.NoSuchObjectOnServer) Then _
             ErrorMessage(InterfaceStrings.strFrInterfacecouldnotbeaddedto(ObjectItem.Text, TargetItem.Text)) : Return True
         Return False
     End Function

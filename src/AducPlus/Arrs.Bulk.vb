@@ -568,24 +568,24 @@ Partial Public Class Arrs
     ''' </summary>
     Shared Function ArrSidHistoryErrorCodes() As ArrayList
         Dim arrReturn As New ArrayList
-        arrReturn.Add(New AddAdErrCodes(SecondaryStrings2.SecondaryUpperG, _
+        arrReturn.Add(New AddAdErrCodes(SecondaryStrings2.SidHistoryAuditing, _
                                             InterfaceStrings.strFrInterfaceTheoperationrequiresthatauditing, True, Labels.Critical))
 
-        arrReturn.Add(New AddAdErrCodes(SecondaryStrings2.SecondaryLowerH, _
+        arrReturn.Add(New AddAdErrCodes(SecondaryStrings2.SidHistoryDomainLocal, _
                InterfaceStrings.strFrInterfaceTheDomainLocalSecuritygroupdoesnotexistindomain, False, Labels.Critical))
 
         ' This code and the next share the same message text, so the message alone does not tell
         ' them apart.
-        arrReturn.Add(New AddAdErrCodes(SecondaryStrings2.SecondaryUpperH, _
+        arrReturn.Add(New AddAdErrCodes(SecondaryStrings2.SidHistoryDsUtils, _
                InterfaceStrings.strFrInterfaceSomesoftwareneeded, False, Labels.Critical))
 
-        arrReturn.Add(New AddAdErrCodes(SecondaryStrings2.SecondaryLowerI, _
+        arrReturn.Add(New AddAdErrCodes(SecondaryStrings2.SidHistoryClonePr, _
                    InterfaceStrings.strFrInterfaceSomesoftwareneeded, False, Labels.Critical))
 
-        arrReturn.Add(New AddAdErrCodes(SecondaryStrings2.SecondaryUpperI, _
+        arrReturn.Add(New AddAdErrCodes(SecondaryStrings2.SidHistorySameType, _
                InterfaceStrings.strFrInterfaceThesourceanddestinationobjectmustbeofthesametype, False, Labels.Critical))
 
-        arrReturn.Add(New AddAdErrCodes(SecondaryStrings2.SecondaryLowerJ, _
+        arrReturn.Add(New AddAdErrCodes(SecondaryStrings2.SidHistoryInsufficientAccess, _
                InterfaceStrings.strFrInterfaceYouhaveinsufficientaccessrightstoperformtheoperation, False, Labels.Critical))
         Return arrReturn
     End Function

@@ -354,10 +354,10 @@ Public Class ConnMessage
     Private Function TestDeniedAccess(ByVal wmiException As String) As Boolean
         ' Either resource text counts as a match. Both sides are lowercased so a case difference
         ' still matches, and Or evaluates both Contains calls even when the first matches.
-        If wmiException.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.SecondarySlot02.ToLower(
+        If wmiException.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.AccessIsDenied.ToLower(
       CultureInfo.CurrentCulture)) _
                         Or wmiException.ToLower(CultureInfo.CurrentCulture).Contains(
-                            SecondaryStrings2.SecondarySlot04.ToLower(CultureInfo.CurrentCulture)) Then
+                            SecondaryStrings2.AccessDenied.ToLower(CultureInfo.CurrentCulture)) Then
             MyMessage = InterfaceStrings.strFrInterfaceDeniedAccesstocomputer(MyConnCheckWmi.ConString)
             Return True
         End If
@@ -417,10 +417,10 @@ Public Class ConnMessage
     ''' <param name="wmiException"></param>
     ''' <returns></returns>
     Private Function TestExchangeDeniedAccess(ByVal wmiException As String) As Boolean
-        If wmiException.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.SecondarySlot02.ToLower(
+        If wmiException.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.AccessIsDenied.ToLower(
       CultureInfo.CurrentCulture)) _
                         Or wmiException.ToLower(CultureInfo.CurrentCulture).Contains(
-                            SecondaryStrings2.SecondarySlot04.ToLower(CultureInfo.CurrentCulture)) Then
+                            SecondaryStrings2.AccessDenied.ToLower(CultureInfo.CurrentCulture)) Then
             MyMessage = InterfaceStrings.strFrInterfaceDeniedAccesstocomputer(MyConnCheckExchangeWmi.ConString)
             Return True
         End If

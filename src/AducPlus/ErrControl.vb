@@ -99,31 +99,31 @@ Public Class ErrControl
     End Sub
 
     ''' <summary>
-    ''' These go to the output pane, not a dialog. Slots 06 and 05 count only together with slot 07,
-    ''' and no match returns False.
+    ''' These go to the output pane, not a dialog. ToThePathPart and AccessPart count only
+    ''' together with IsDeniedPart, and no match returns False.
     ''' </summary>
     Private Function CatchLog() As Boolean
-        If ErrString.Contains(SecondaryStrings2.SecondarySlot10) Then
+        If ErrString.Contains(SecondaryStrings2.CannotOpenLogForSource) Then
             Call New WriteOutput().WriteToOutputBox(InterfaceStrings.strFrInterfaceCannotopenlogforsourceYoumaynothavewriteaccess(Helpers.AppHelper.SettingEventComputer))
             Return True
         End If
-        If ErrString.Contains(SecondaryStrings2.SecondarySlot06) Then
-            If ErrString.Contains(SecondaryStrings2.SecondarySlot07) Then
+        If ErrString.Contains(SecondaryStrings2.ToThePathPart) Then
+            If ErrString.Contains(SecondaryStrings2.IsDeniedPart) Then
                 Call New WriteOutput().WriteToOutputBox(InterfaceStrings.strFrInterfaceAccessToTheFileSystemIsDenied)
                 Return True
             End If
         End If
-        If ErrString.Contains(SecondaryStrings2.SecondarySlot05) Then
-            If ErrString.Contains(SecondaryStrings2.SecondarySlot07) Then
+        If ErrString.Contains(SecondaryStrings2.AccessPart) Then
+            If ErrString.Contains(SecondaryStrings2.IsDeniedPart) Then
                 Call New WriteOutput().WriteToOutputBox(StringResources2.Value025 & MyEx.Message)
                 Return True
             End If
         End If
-        If ErrString.Contains(SecondaryStrings2.SecondarySlot08) Then
+        If ErrString.Contains(SecondaryStrings2.IdentityReferencesNotTranslated) Then
             Call New WriteOutput().WriteToOutputBox(StringResources2.Value025 & MyEx.Message)
             Return True
         End If
-        If ErrString.Contains(SecondaryStrings2.SecondarySlot09) Then
+        If ErrString.Contains(SecondaryStrings2.RpcServerUnavailable) Then
             Call New WriteOutput().WriteToOutputBox(StringResources2.Value025 & MyEx.Message)
             Return True
         End If
@@ -134,27 +134,27 @@ Public Class ErrControl
     ''' text, and no match returns False.
     ''' </summary>
     Private Function CatchPriviliges() As Boolean
-        If ErrString.Contains(SecondaryStrings2.SecondarySlot04) Or ErrString.Contains(SecondaryStrings2.SecondarySlot02) Then
+        If ErrString.Contains(SecondaryStrings2.AccessDenied) Or ErrString.Contains(SecondaryStrings2.AccessIsDenied) Then
             OfferUser(InterfaceStrings.strFrInterfaceYoudonothavesufficientpriviligestoperformthisoperation)
             Return True
         End If
-        If ErrString.Contains(SecondaryStrings2.SecondaryLowerK) Or ErrString.Contains(SecondaryStrings2.SecondaryUpperK) Then
+        If ErrString.Contains(SecondaryStrings2.InsufficientAccess) Or ErrString.Contains(SecondaryStrings2.InsufficientRights) Then
             OfferUser(InterfaceStrings.strFrInterfaceYoudonothavesufficientpriviligestoperformthisoperation)
             Return True
         End If
-        If ErrString.Contains(SecondaryStrings2.SecondaryLowerA) Then
+        If ErrString.Contains(SecondaryStrings2.ConstraintViolation) Then
             OfferUser(InterfaceStrings.strFrInterfaceYoudonothavesufficientpriviligestoperformthisoperation)
             Return True
         End If
-        If ErrString.Contains(SecondaryStrings2.SecondaryUpperA) Then
+        If ErrString.Contains(SecondaryStrings2.EventLogFileIsFull) Then
             OfferUser(InterfaceStrings.strFrInterfaceTheeventlogfileisfullEitherincreaseitssizeoremptyit)
             Return True
         End If
-        If ErrString.Contains(SecondaryStrings2.SecondaryLowerB) Then
+        If ErrString.Contains(SecondaryStrings2.BuiltInPart) Then
             OfferUser(InterfaceStrings.strFrInterfaceThisoperationcannotbeperformedonbuiltinaccounts)
             Return True
         End If
-        If ErrString.Contains(SecondaryStrings2.SecondaryUpperB) Then
+        If ErrString.Contains(SecondaryStrings2.ServerIsNotOperational) Then
             OfferUser(InterfaceStrings.strFrInterfaceTheDomainControllerofyourdomainisnotoperational)
             Return True
         End If
@@ -168,16 +168,16 @@ Public Class ErrControl
         If SendSettings.bgSendError = False Then
             Return True
         End If
-        If ErrString.Contains(SecondaryStrings2.SecondaryLowerC) Then
+        If ErrString.Contains(SecondaryStrings2.ThreadWasBeingAborted) Then
             Return True
         End If
-        If ErrString.Contains(SecondaryStrings2.SecondaryUpperC) Then
+        If ErrString.Contains(SecondaryStrings2.OperationWasCanceled) Then
             Return True
         End If
-        If ErrString.Contains(SecondaryStrings2.SecondaryLowerD) Then
+        If ErrString.Contains(SecondaryStrings2.HandleIsInvalid) Then
             Return True
         End If
-        If ErrString.Contains(SecondaryStrings2.SecondaryUpperD) Then
+        If ErrString.Contains(SecondaryStrings2.DirectoryServiceIsBusy) Then
             Return True
         End If
     End Function

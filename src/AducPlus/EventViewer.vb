@@ -126,7 +126,7 @@ Partial Public Class EventViewer
             ' Only errors whose lowercased message contains this text offer the user a larger log.
             ' If the user accepts, the same write is retried through a recursive call. If the user
             ' declines, the function returns False.
-            If ex.Message.ToLower(System.Globalization.CultureInfo.CurrentCulture).Contains(SecondaryStrings2.SecondaryUpperA) = True Then
+            If ex.Message.ToLower(System.Globalization.CultureInfo.CurrentCulture).Contains(SecondaryStrings2.EventLogFileIsFull) = True Then
                 Dim myAsk As New MessageAsker(Nothing)
                 If myAsk.AskLogIncrease = True Then
                     Return WriteToEventLog(sEntry, sEventType, sIntID)

@@ -308,9 +308,9 @@ Public Class Files
             End If
             sbResult = True
         Catch ex As Exception
-            ' An exception whose lowercased message contains SecondaryLowerE counts as success and
+            ' An exception whose lowercased message contains AlreadyExists counts as success and
             ' is not reported.
-            If ex.Message.ToLower(Globalization.CultureInfo.CurrentCulture).Contains(Localization.SecondaryStrings2.SecondaryLowerE) Then
+            If ex.Message.ToLower(Globalization.CultureInfo.CurrentCulture).Contains(Localization.SecondaryStrings2.AlreadyExists) Then
                 sbResult = True
             Else
                 Dim x As New ErrControl(ex)
@@ -333,9 +333,9 @@ Public Class Files
             Dim msg As New Messaging(strFilePath, String.Empty, Localization.StringTableOne.Text42)
             msg.DoAddMessage()
         Catch ex As Exception
-            ' Exceptions whose lowercased message contains SecondaryLowerE are swallowed without a
+            ' Exceptions whose lowercased message contains AlreadyExists are swallowed without a
             ' report.
-            If Not ex.Message.ToLower(Globalization.CultureInfo.CurrentCulture).Contains(Localization.SecondaryStrings2.SecondaryLowerE) Then
+            If Not ex.Message.ToLower(Globalization.CultureInfo.CurrentCulture).Contains(Localization.SecondaryStrings2.AlreadyExists) Then
                 Dim x As New ErrControl(ex)
                 x.FormErCon()
             End If

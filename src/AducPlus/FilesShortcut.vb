@@ -37,7 +37,7 @@ Public Class FilesShortcut
             Dim objNewShortcut As Object = objWSShell.CreateShortcut(strShortcutLocation & Localization.Separators.PathSeparator & strShortcutNameAndLinkExt)
             objNewShortcut.TargetPath = strTargetFilePath
             objNewShortcut.WindowStyle = 4
-            objNewShortcut.Hotkey = Localization.SecondaryStrings2.SecondaryUpperJ
+            objNewShortcut.Hotkey = Localization.SecondaryStrings2.ShortcutHotkey
             objNewShortcut.WorkingDirectory = strWorkingDirectory
             objNewShortcut.Arguments = strCommandline
             ' The target path is expanded so the icon points to a concrete file.

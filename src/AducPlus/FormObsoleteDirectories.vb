@@ -844,7 +844,7 @@ NextAdd:
     ' owner is Nothing.
     FolderOwner = DirInfo.GetAccessControl().GetOwner(type)
    Catch ex As Exception
-    If ex.Message.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.SecondarySlot08) Then
+    If ex.Message.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.IdentityReferencesNotTranslated) Then
      Dim MyErr As New ErrControl(ex)
      MyErr.FormErCon()
     End If
@@ -860,7 +860,7 @@ NextAdd:
     ' text.
     FolderOwner = Dirinfo.GetAccessControl().GetOwner(type).Value
    Catch ex As Exception
-    If ex.Message.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.SecondarySlot08) Then
+    If ex.Message.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.IdentityReferencesNotTranslated) Then
      Dim MyErr As New ErrControl(ex)
      MyErr.FormErCon()
     End If
@@ -1163,8 +1163,8 @@ NextAdd:
    Catch ex As Exception
     ' Errors are reported only when the message contains both marker texts. Any other failure is
     ' dropped silently, and the total gathered so far in this call is returned.
-    If ex.Message.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.SecondarySlot05) _
-    AndAlso ex.Message.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.SecondarySlot07) Then
+    If ex.Message.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.AccessPart) _
+    AndAlso ex.Message.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.IsDeniedPart) Then
      Dim MyErr As New ErrControl(ex)
      MyErr.FormErCon()
     End If

@@ -726,7 +726,7 @@ Public Class FormRemoteSam
 				Return True
 			End If
 		Catch ex As Exception
-			If ex.Message.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.SecondaryLowerF) Then
+			If ex.Message.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.PasswordDoesNotMeet) Then
 				Dim ob As New MessageAsker(Nothing)
 				ob.AskMessageBox(InterfaceStrings.strFrInterfaceThepassworddoesnotmeetthepasswordpolicyrequirements, InterfaceStrings2.strFrInterfaceInformation)
 			Else
@@ -922,7 +922,7 @@ Public Class FormRemoteSam
 			os.DoAddMessage()
 			Return True
 		Catch ex As Exception
-			If ex.Message.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.SecondaryLowerF) Then
+			If ex.Message.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.PasswordDoesNotMeet) Then
 				Dim ob As New MessageAsker(sInfo.Form)
 				ob.AskMessageBox(InterfaceStrings.strFrInterfaceThepassworddoesnotmeetthepasswordpolicyrequirements, InterfaceStrings2.strFrInterfaceInformation)
 			Else
@@ -1254,7 +1254,7 @@ Public Class FormRemoteSam
 			os.DoAddMessage()
 			Return True
 		Catch ex As Exception
-			If ex.Message.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.SecondaryLowerF) Then
+			If ex.Message.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.PasswordDoesNotMeet) Then
 				Dim ob As New MessageAsker(Nothing)
 				ob.AskMessageBox(InterfaceStrings.strFrInterfaceThepassworddoesnotmeetthepasswordpolicyrequirements, InterfaceStrings2.strFrInterfaceInformation)
 			Else
@@ -1278,8 +1278,8 @@ Public Class FormRemoteSam
 			os.DoAddMessage()
 			Return True
 		Catch ex As Exception
-			If ex.Message.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.SecondaryLowerF) _
-			Or ex.Message.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.SecondaryUpperF) Then
+			If ex.Message.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.PasswordDoesNotMeet) _
+			Or ex.Message.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.PasswordPolicy) Then
 				PasswordRequirementsFailure(ws.IsToOutputbox)
 			Else
 				Dim MyEr As New ErrControl(ex)

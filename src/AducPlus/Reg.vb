@@ -397,11 +397,11 @@ Public Class Reg
     ''' <param name="ex">The occured exception.</param>
     ''' <param name="strComputer">The computer name to be mentioned in the message.</param>
     Private Shared Sub RegSubkeyCreateException(ByVal ex As Exception, ByVal strComputer As String)
-        If ex.Message.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.SecondaryLowerG) Then
+        If ex.Message.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.NetworkPathNotFound) Then
             Dim configuredAskObj As New MessageAsker(Nothing)
             configuredAskObj.AskMessageBox(InterfaceStrings.strFrInterfacewasnotfound(strComputer), InterfaceStrings2.strFrInterfaceError)
 
-        ElseIf ex.Message.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.SecondarySlot02) Then
+        ElseIf ex.Message.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.AccessIsDenied) Then
             Dim configuredAskObj As New MessageAsker(Nothing)
             configuredAskObj.AskMessageBox(InterfaceStrings.strFrInterfaceWriteAccesstotheregistryofisdenied(strComputer), InterfaceStrings2.strFrInterfaceError)
 
@@ -417,9 +417,9 @@ Public Class Reg
     ''' <param name="strComputer">The computer name to be embedded within the error message.</param>
     Private Shared Sub RegPrintErrors(ByVal ex As Exception, ByVal strComputer As String)
         Dim strMsg As String = String.Empty
-        If ex.Message.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.SecondaryLowerG) Then
+        If ex.Message.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.NetworkPathNotFound) Then
             strMsg = InterfaceStrings.strFrInterfaceComputercouldnotbecontacted(strComputer)
-        ElseIf ex.Message.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.SecondarySlot02) Then
+        ElseIf ex.Message.ToLower(CultureInfo.CurrentCulture).Contains(SecondaryStrings2.AccessIsDenied) Then
             strMsg = InterfaceStrings.strFrInterfaceAccessisdeniedRestartthistoolviaRunAswithremoteadministratorrights
         Else
             strMsg = InterfaceStrings.strFrInterfaceERRORloadingOpenRegHive(ex.Message)

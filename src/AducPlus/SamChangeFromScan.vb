@@ -353,8 +353,8 @@ Public Class SamChangeFromScan
         Catch ex As Exception
             ' An exception whose lower-cased message contains either string is reported as a
             ' password-requirements failure. All other exceptions go to the general error handler.
-            If ex.Message.ToLower(Globalization.CultureInfo.CurrentCulture).Contains(SecondaryStrings2.SecondaryLowerF) = True Or _
-               ex.Message.ToLower(Globalization.CultureInfo.CurrentCulture).Contains(SecondaryStrings2.SecondaryUpperF) = True Then
+            If ex.Message.ToLower(Globalization.CultureInfo.CurrentCulture).Contains(SecondaryStrings2.PasswordDoesNotMeet) = True Or _
+               ex.Message.ToLower(Globalization.CultureInfo.CurrentCulture).Contains(SecondaryStrings2.PasswordPolicy) = True Then
                 Exits.PasswordRequirementsFailure(True)
             Else
                 Dim err As New ErrControl(ex) : err.FormErCon()

@@ -84,9 +84,9 @@ Public Class SharedBitMap
     End Sub
     Public Sub OutPutMessage(ByVal sEx As Exception)
 
-        ' Errors whose lowercased message contains SecondaryStrings2.SecondaryUpperE get the
+        ' Errors whose lowercased message contains SecondaryStrings2.UsedByAnotherProcess get the
         ' file-in-use notice. All other errors go to the general error form.
-        If sEx.Message.ToLower(Globalization.CultureInfo.CurrentCulture).Contains(SecondaryStrings2.SecondaryUpperE) = True Then
+        If sEx.Message.ToLower(Globalization.CultureInfo.CurrentCulture).Contains(SecondaryStrings2.UsedByAnotherProcess) = True Then
             Dim ASKFileError As New MessageAsker(myFormSecond)
             ASKFileError.AskMessageBox(InterfaceStrings.strFrInterfaceUnabletosaveDataFileisbeingusedbyanotherprocess, InterfaceStrings2.strFrInterfaceInformation)
             Exit Sub

@@ -33,7 +33,7 @@ Public Class SharedFile
     ''' </summary>
     Public Sub OutPutMessage(ByVal sEx As Exception)
 
-        If sEx.Message.ToLower(System.Globalization.CultureInfo.CurrentCulture).Contains(SecondaryStrings2.SecondaryUpperE) Then
+        If sEx.Message.ToLower(System.Globalization.CultureInfo.CurrentCulture).Contains(SecondaryStrings2.UsedByAnotherProcess) Then
 
             Dim strMessage As String = InterfaceStrings.strFrInterfaceUnabletosaveDataFileisbeingusedbyanotherprocess
             Dim strTitle As String = InterfaceStrings2.strFrInterfaceInformation
