@@ -1346,7 +1346,7 @@ Public Class ExplicitRule
 
             If myNTac Is Nothing Then
 
-                myNTac = SecIdentifier.Translate(Type.GetType(TertiaryStrings2.TertiarySlot01))
+                myNTac = SecIdentifier.Translate(Type.GetType(TertiaryStrings2.NTAccountTypeName))
 
             End If
 
