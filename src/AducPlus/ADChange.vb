@@ -1569,11 +1569,11 @@ Partial Public Class ADChange
             If i.AdjustData.NewValue = Labels.o _
             Or i.AdjustData.NewValue = String.Empty Then
                 i.AdjustData.NewValue = Nothing
-            ElseIf i.AdjustData.NewValue.ToLower(CultureInfo.CurrentCulture).Contains(PrimaryStrings2.PrimarySlot08) Then
+            ElseIf i.AdjustData.NewValue.ToLower(CultureInfo.CurrentCulture).Contains(PrimaryStrings2.UserNameVariable) Then
                 Dim tEntry As New ADEntry(i.Conn.Path)
                 i.AdjustData.NewValue = _
                 i.AdjustData.NewValue.ToLower(CultureInfo.CurrentCulture) _
-                .Replace(PrimaryStrings2.PrimarySlot08, tEntry.RetAttrToString(LocalizedStrings.strFrSamAccountName))
+                .Replace(PrimaryStrings2.UserNameVariable, tEntry.RetAttrToString(LocalizedStrings.strFrSamAccountName))
             End If
 
             If i.AdjustData.NewValue IsNot Nothing _

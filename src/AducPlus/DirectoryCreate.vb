@@ -71,11 +71,11 @@ Public Class DirectoryCreate
     Private Sub CreateDir_FillCheck()
         ' The placeholder match ignores case. When the placeholder is found, the whole path is
         ' lowercased as well as replaced with the SamAccountName.
-        If myWorkingSet.DirData.NewDirPath.ToLower(Globalization.CultureInfo.CurrentCulture).Contains(Localization.PrimaryStrings2.PrimarySlot08) Then _
-            myWorkingSet.DirData.NewDirPath = myWorkingSet.DirData.NewDirPath.ToLower(Globalization.CultureInfo.CurrentCulture).Replace(Localization.PrimaryStrings2.PrimarySlot08, myWorkingSet.ManagedItem.SamAccountName)
+        If myWorkingSet.DirData.NewDirPath.ToLower(Globalization.CultureInfo.CurrentCulture).Contains(Localization.PrimaryStrings2.UserNameVariable) Then _
+            myWorkingSet.DirData.NewDirPath = myWorkingSet.DirData.NewDirPath.ToLower(Globalization.CultureInfo.CurrentCulture).Replace(Localization.PrimaryStrings2.UserNameVariable, myWorkingSet.ManagedItem.SamAccountName)
 
-        If myWorkingSet.DirData.OldDirPath.ToLower(Globalization.CultureInfo.CurrentCulture).Contains(Localization.PrimaryStrings2.PrimarySlot08) Then _
-            myWorkingSet.DirData.OldDirPath = myWorkingSet.DirData.OldDirPath.ToLower(Globalization.CultureInfo.CurrentCulture).Replace(Localization.PrimaryStrings2.PrimarySlot08, myWorkingSet.ManagedItem.SamAccountName)
+        If myWorkingSet.DirData.OldDirPath.ToLower(Globalization.CultureInfo.CurrentCulture).Contains(Localization.PrimaryStrings2.UserNameVariable) Then _
+            myWorkingSet.DirData.OldDirPath = myWorkingSet.DirData.OldDirPath.ToLower(Globalization.CultureInfo.CurrentCulture).Replace(Localization.PrimaryStrings2.UserNameVariable, myWorkingSet.ManagedItem.SamAccountName)
     End Sub
 
     ''' <summary>

@@ -81,26 +81,26 @@ Namespace AducPlus
         End Sub
 
         ''' <summary>
-        ''' An entry that does not name the PrimarySlot07 placeholder is copied to the output
+        ''' An entry that does not name FolderNamePlaceholder is copied to the output
         ''' unchanged. AddNewOnes handles the rest, so each entry is handled by exactly one of the
         ''' two.
         ''' </summary>
         Private Sub AddOldOnes(sEntry As SharePermissionEntry)
-            If sEntry.UserOrGroupName.Contains(PrimaryStrings2.PrimarySlot07) Then
+            If sEntry.UserOrGroupName.Contains(PrimaryStrings2.FolderNamePlaceholder) Then
                 Exit Sub
             End If
             myOutput.Add(sEntry)
         End Sub
 
         Private Sub AddNewOnes(sEntry As SharePermissionEntry)
-            If Not sEntry.UserOrGroupName.Contains(PrimaryStrings2.PrimarySlot07) Then
+            If Not sEntry.UserOrGroupName.Contains(PrimaryStrings2.FolderNamePlaceholder) Then
                 Exit Sub
             End If
             Dim myFoundLitem As myListViewItem
             ' The placeholder becomes the folder name. For example, a folder "user1" turns a name
             ' holding the placeholder into the same name with "user1" in its place. That name is
             ' then looked up in the computer's domain.
-            Dim myADname As String = sEntry.UserOrGroupName.Replace(PrimaryStrings2.PrimarySlot07, myFolderName)
+            Dim myADname As String = sEntry.UserOrGroupName.Replace(PrimaryStrings2.FolderNamePlaceholder, myFolderName)
             Dim myADFind As New ADFind(myComputerItem.AddDomain.LdapDom, StringTableTwo.Message02, LocalizedStrings.strFrSamAccountName, myADname)
             myFoundLitem = myADFind.FindOneRetItem
             MessageNoShareCreated(sEntry, myFoundLitem, myADname)

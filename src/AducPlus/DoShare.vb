@@ -81,22 +81,22 @@ Namespace AducPlus
                 ' Only the exact, all-lower and all-upper spellings of a placeholder are replaced;
                 ' other mixed casings stay. With folder "Sales", the exact form becomes "Sales",
                 ' the lower form "sales" and the upper form "SALES".
-                If myComment.ToLower.Contains(PrimaryStrings2.PrimarySlot08.ToLower) Then
-                    myComment = myComment.Replace(PrimaryStrings2.PrimarySlot08, myFolderName)
-                    myComment = myComment.Replace(PrimaryStrings2.PrimarySlot08.ToLower, myFolderName.ToLower)
-                    myComment = myComment.Replace(PrimaryStrings2.PrimarySlot08.ToUpper, myFolderName.ToUpper)
+                If myComment.ToLower.Contains(PrimaryStrings2.UserNameVariable.ToLower) Then
+                    myComment = myComment.Replace(PrimaryStrings2.UserNameVariable, myFolderName)
+                    myComment = myComment.Replace(PrimaryStrings2.UserNameVariable.ToLower, myFolderName.ToLower)
+                    myComment = myComment.Replace(PrimaryStrings2.UserNameVariable.ToUpper, myFolderName.ToUpper)
                 End If
-                ' PrimarySlot06 and PrimarySlot07 get the same folder-name substitution as
-                ' PrimarySlot08.
-                If myComment.ToLower.Contains(PrimaryStrings2.PrimarySlot06.ToLower) Then
-                    myComment = myComment.Replace(PrimaryStrings2.PrimarySlot06, myFolderName)
-                    myComment = myComment.Replace(PrimaryStrings2.PrimarySlot06.ToLower, myFolderName.ToLower)
-                    myComment = myComment.Replace(PrimaryStrings2.PrimarySlot06.ToUpper, myFolderName.ToUpper)
+                ' ShareCreatedPlaceholder and FolderNamePlaceholder get the same folder-name substitution as
+                ' UserNameVariable.
+                If myComment.ToLower.Contains(PrimaryStrings2.ShareCreatedPlaceholder.ToLower) Then
+                    myComment = myComment.Replace(PrimaryStrings2.ShareCreatedPlaceholder, myFolderName)
+                    myComment = myComment.Replace(PrimaryStrings2.ShareCreatedPlaceholder.ToLower, myFolderName.ToLower)
+                    myComment = myComment.Replace(PrimaryStrings2.ShareCreatedPlaceholder.ToUpper, myFolderName.ToUpper)
                 End If
-                If myComment.ToLower.Contains(PrimaryStrings2.PrimarySlot07.ToLower) Then
-                    myComment = myComment.Replace(PrimaryStrings2.PrimarySlot07, myFolderName)
-                    myComment = myComment.Replace(PrimaryStrings2.PrimarySlot07.ToLower, myFolderName.ToLower)
-                    myComment = myComment.Replace(PrimaryStrings2.PrimarySlot07.ToUpper, myFolderName.ToUpper)
+                If myComment.ToLower.Contains(PrimaryStrings2.FolderNamePlaceholder.ToLower) Then
+                    myComment = myComment.Replace(PrimaryStrings2.FolderNamePlaceholder, myFolderName)
+                    myComment = myComment.Replace(PrimaryStrings2.FolderNamePlaceholder.ToLower, myFolderName.ToLower)
+                    myComment = myComment.Replace(PrimaryStrings2.FolderNamePlaceholder.ToUpper, myFolderName.ToUpper)
                 End If
                 Return myComment
             End Get

@@ -766,22 +766,22 @@ Public Class FormBulk
         End If
     End Sub
     ''' <summary>
-    ''' The PrimarySlot08 placeholder is replaced by the row's SAM account name, or by its AdName
+    ''' The UserNameVariable placeholder is replaced by the row's SAM account name, or by its AdName
     ''' value when that is empty. The whole path is lower-cased in the current culture, not only the
     ''' placeholder.
     ''' </summary>
     Private Sub PrecorrectHomeFolder(ByVal sTextBoxCell As myDataGridViewTextBoxCell)
         If sTextBoxCell.PropData.Identifier <> LocalizedStrings.strFrHomeDirectory Then Exit Sub
-        If Not sTextBoxCell.Value.ToString.ToLower(CultureInfo.CurrentCulture).Contains(PrimaryStrings2.PrimarySlot08) Then Exit Sub
+        If Not sTextBoxCell.Value.ToString.ToLower(CultureInfo.CurrentCulture).Contains(PrimaryStrings2.UserNameVariable) Then Exit Sub
         ' Nothing is replaced unless a column is mapped to AdName or SamAccountName.
         If Not CheckColumn(LocalizedStrings.strFrAdName) Then If Not CheckColumn(LocalizedStrings.strFrSamAccountName) Then Exit Sub
-        sTextBoxCell.Value = sTextBoxCell.Value.ToString.ToLower(CultureInfo.CurrentCulture).Replace(PrimaryStrings2.PrimarySlot08, GetSAM(CType(sTextBoxCell.OwningRow, myDataGridViewRow)))
+        sTextBoxCell.Value = sTextBoxCell.Value.ToString.ToLower(CultureInfo.CurrentCulture).Replace(PrimaryStrings2.UserNameVariable, GetSAM(CType(sTextBoxCell.OwningRow, myDataGridViewRow)))
     End Sub
     Private Sub PrecorrectHomeProfilePath(ByVal sTextBoxCell As myDataGridViewTextBoxCell)
         If sTextBoxCell.PropData.Identifier <> LocalizedStrings.strFrProfilepath Then Exit Sub
-        If Not sTextBoxCell.Value.ToString.ToLower(CultureInfo.CurrentCulture).Contains(PrimaryStrings2.PrimarySlot08) Then Exit Sub
+        If Not sTextBoxCell.Value.ToString.ToLower(CultureInfo.CurrentCulture).Contains(PrimaryStrings2.UserNameVariable) Then Exit Sub
         If Not CheckColumn(LocalizedStrings.strFrAdName) Then If Not CheckColumn(LocalizedStrings.strFrSamAccountName) Then Exit Sub
-        sTextBoxCell.Value = sTextBoxCell.Value.ToString.ToLower(CultureInfo.CurrentCulture).Replace(PrimaryStrings2.PrimarySlot08, GetSAM(CType(sTextBoxCell.OwningRow, myDataGridViewRow)))
+        sTextBoxCell.Value = sTextBoxCell.Value.ToString.ToLower(CultureInfo.CurrentCulture).Replace(PrimaryStrings2.UserNameVariable, GetSAM(CType(sTextBoxCell.OwningRow, myDataGridViewRow)))
     End Sub
     Private Function GetSAM(ByVal sDataGridViewRow As myDataGridViewRow) As String
         Dim strSam As String = GetSamAccountName(sDataGridViewRow)

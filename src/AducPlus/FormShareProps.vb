@@ -803,7 +803,7 @@ Public Class LoadShareOkShareSubs
     ''' present.
     ''' </summary>
     Private Function CarretNotReplaced() As Boolean
-        If Form.myTextbox1.Text.Contains(PrimaryStrings2.PrimarySlot06) Then
+        If Form.myTextbox1.Text.Contains(PrimaryStrings2.ShareCreatedPlaceholder) Then
         Else
             Return True
         End If
@@ -858,7 +858,7 @@ Public Class LoadShareOkShareSub
                 ' The placeholder is replaced by the folder's own name, so one pattern gives each
                 ' sub-folder its own share name. For example, text "Data" followed by the
                 ' placeholder, with folder "Sales", gives "DataSales".
-                mShareName = Form.myTextbox1.Text.Replace(PrimaryStrings2.PrimarySlot06, mDirInfo.Name)
+                mShareName = Form.myTextbox1.Text.Replace(PrimaryStrings2.ShareCreatedPlaceholder, mDirInfo.Name)
             End If
             Return mShareName
         End Get

@@ -527,7 +527,7 @@ Namespace AducPlus
          ' The whole path is lowercased before the placeholder is replaced. UNCpath is therefore
          ' lowercase whenever an account name was given, while the account name keeps its own
          ' case.
-         pUNCpATH1 = pUNCpATH1.ToLower(System.Globalization.CultureInfo.CurrentCulture).Replace(AppGlobals.PrimaryStrings2.PrimarySlot08, pSamAccountname)
+         pUNCpATH1 = pUNCpATH1.ToLower(System.Globalization.CultureInfo.CurrentCulture).Replace(AppGlobals.PrimaryStrings2.UserNameVariable, pSamAccountname)
       End Sub
       Private Sub RemovelastBackSlash()
          ' Only one trailing separator is removed. FolderName also falls back to the element

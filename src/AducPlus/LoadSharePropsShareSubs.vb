@@ -81,11 +81,11 @@ Namespace AducPlus
         End Sub
 
         ''' <summary>
-        ''' The name box holds the PrimarySlot06 placeholder instead of one folder's name. DoShare
+        ''' The name box holds ShareCreatedPlaceholder instead of one folder's name. DoShare
         ''' replaces that placeholder with each folder name in comments.
         ''' </summary>
         Private Sub AddForeignShare()
-            myForm.myTextbox1.Text = PrimaryStrings2.PrimarySlot06
+            myForm.myTextbox1.Text = PrimaryStrings2.ShareCreatedPlaceholder
         End Sub
 
         ''' <summary>

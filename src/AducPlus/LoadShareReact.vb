@@ -140,7 +140,7 @@ Namespace AducPlus
         End Sub
 
         ''' <summary>
-        ''' Adds the PrimarySlot07 placeholder as a user entry. DoPermissions later replaces it with
+        ''' Adds FolderNamePlaceholder as a user entry. DoPermissions later replaces it with
         ''' the folder name and looks that account up.
         ''' </summary>
         Sub AddFolderAsUser()
@@ -148,9 +148,9 @@ Namespace AducPlus
             ' In the multiple home and profile modes, the domain comes from the first inherited
             ' item, so that array must not be empty. Otherwise it comes from the form's computer.
             If myForm.FormType.TypeIsFileSystemAndSharingChangeMultipleHomeShare Or myForm.FormType.TypeIsFileSystemAndSharingChangeMultipleProfileShare Then
-                myLitem = New myListViewItem(PrimaryStrings2.PrimarySlot07, String.Empty, StringTableTwo.Message02, CType(myForm.InheritedarrLitems(0), myListViewItem).AddDomain)
+                myLitem = New myListViewItem(PrimaryStrings2.FolderNamePlaceholder, String.Empty, StringTableTwo.Message02, CType(myForm.InheritedarrLitems(0), myListViewItem).AddDomain)
             Else
-                myLitem = New myListViewItem(PrimaryStrings2.PrimarySlot07, String.Empty, StringTableTwo.Message02, myForm.FormShareProps.ComputerItem.AddDomain)
+                myLitem = New myListViewItem(PrimaryStrings2.FolderNamePlaceholder, String.Empty, StringTableTwo.Message02, myForm.FormShareProps.ComputerItem.AddDomain)
             End If
             ' The check by AD name keeps the placeholder in the list at most once.
             If myForm.myListView1.ItemExistsOnAdName(myLitem) Then

@@ -53,12 +53,12 @@ Public Class SFGetUserDesktopLocation
         Get
             ' With an empty Location, the result still starts with Separator01 followed by the
             ' slot name.
-            Return Me.Location & Separators.Separator01 & PrimaryStrings2.PrimarySlot02
+            Return Me.Location & Separators.Separator01 & PrimaryStrings2.DesktopFolder
         End Get
     End Property
     Public ReadOnly Property RecentLocation() As String
         Get
-            Return Me.Location & Separators.Separator01 & PrimaryStrings2.PrimarySlot04
+            Return Me.Location & Separators.Separator01 & PrimaryStrings2.RecentFolder
         End Get
     End Property
 #End Region
@@ -98,17 +98,17 @@ Public Class SFGetUserDesktopLocation
                 ' The checks run in this order. If no OS flag matches, m_ProfileDir stays Nothing,
                 ' is checked again on each read, and concatenates as an empty string.
                 If Me.m_Computer.IsWinXp Then
-                    Me.m_ProfileDir = PrimaryStrings2.PrimarySlot03
+                    Me.m_ProfileDir = PrimaryStrings2.DocumentsAndSettingsFolder
                 ElseIf Me.m_Computer.IsWinVista Then
-                    Me.m_ProfileDir = PrimaryStrings2.PrimarySlot05
+                    Me.m_ProfileDir = PrimaryStrings2.UsersFolder
                 ElseIf Me.m_Computer.IsWin7 Then
-                    Me.m_ProfileDir = PrimaryStrings2.PrimarySlot05
+                    Me.m_ProfileDir = PrimaryStrings2.UsersFolder
                 ElseIf Me.m_Computer.IsWin2k Then
-                    Me.m_ProfileDir = PrimaryStrings2.PrimarySlot03
+                    Me.m_ProfileDir = PrimaryStrings2.DocumentsAndSettingsFolder
                 ElseIf Me.m_Computer.IsWin2k3 Then
-                    Me.m_ProfileDir = PrimaryStrings2.PrimarySlot03
+                    Me.m_ProfileDir = PrimaryStrings2.DocumentsAndSettingsFolder
                 ElseIf Me.m_Computer.IsWin2k8 Then
-                    Me.m_ProfileDir = PrimaryStrings2.PrimarySlot05
+                    Me.m_ProfileDir = PrimaryStrings2.UsersFolder
                 End If
             End If
             Return Me.m_ProfileDir
