@@ -102,7 +102,7 @@ Public Class ADAttribute
             PopValue()
             ' The first request covers indices 0 to 999. After RefreshCache the property cache
             ' holds only that page, so each PopAllStrInt call reads just the page loaded last.
-            strPropertyCritera = String.Format(Localization.StringTableTwo2.TextCapI, PropData.PropName, 0, intIi - 1)
+            strPropertyCritera = String.Format(Localization.WmiAdsiNames.RangedAttributeFormat, PropData.PropName, 0, intIi - 1)
             mConnToObj.RefreshCache(New String() {strPropertyCritera})
             intCounter = mConnToObj.Properties(PropData.PropName).Count
             ' Fewer than 1000 values means the first page held everything. A count of exactly 1000
@@ -123,7 +123,7 @@ Public Class ADAttribute
                     intProIterator = intJ * intIi
                     intiiEnd = ((intJ + 1) * intIi) - 1
                     Try
-                        strPropertyCritera = String.Format(Localization.StringTableTwo2.TextCapI, PropData.PropName, intProIterator, intiiEnd)
+                        strPropertyCritera = String.Format(Localization.WmiAdsiNames.RangedAttributeFormat, PropData.PropName, intProIterator, intiiEnd)
                         mConnToObj.RefreshCache(New String() {strPropertyCritera})
                     Catch exRange As Exception
                         Exit Sub
@@ -232,7 +232,7 @@ Public Class ADAttribute
             Dim intJ As Integer = 1
             Dim intProIterator As Integer
             PopValueArr()
-            strPropertyCritera = String.Format(Localization.StringTableTwo2.TextCapI, PropData.PropName, 0, intIi - 1)
+            strPropertyCritera = String.Format(Localization.WmiAdsiNames.RangedAttributeFormat, PropData.PropName, 0, intIi - 1)
             mConnToObj.RefreshCache(New String() {strPropertyCritera})
             intCounter = mConnToObj.Properties(PropData.PropName).Count
             If intCounter > 0 AndAlso _
@@ -250,7 +250,7 @@ Public Class ADAttribute
                     intProIterator = intJ * intIi
                     intiiEnd = ((intJ + 1) * intIi) - 1
                     Try
-                        strPropertyCritera = String.Format(Localization.StringTableTwo2.TextCapI, PropData.PropName, intProIterator, intiiEnd)
+                        strPropertyCritera = String.Format(Localization.WmiAdsiNames.RangedAttributeFormat, PropData.PropName, intProIterator, intiiEnd)
                         mConnToObj.RefreshCache(New String() {strPropertyCritera})
                     Catch exRange As Exception
                         Exit Sub

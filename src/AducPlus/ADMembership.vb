@@ -563,7 +563,7 @@ Public Class ADMembership
             If Not blnIsOtherForest(MyItem, myCon) Then Exit Function
             ' Across forests the member is passed by SID, wrapped in the prefix and closing
             ' bracket, instead of by DN.
-            dirMail.Invoke(StringTableTwo2.TextF, StringResources2.Value049 + myCon.SID _
+            dirMail.Invoke(WmiAdsiNames.AddMethod, StringResources2.Value049 + myCon.SID _
                                               + Separators.CloseBracket)
             myWorkingSet.IsChanged = True
             Return True
@@ -643,7 +643,7 @@ Public Class ADMembership
     ByVal myCon As myListViewItem) As Boolean
         Try
             If Not blnIsOtherForest(MyItem, myCon) Then Exit Function
-            dirMail.Invoke(StringTableTwo2.TextCapF, StringResources2.Value049 + myCon.SID _
+            dirMail.Invoke(WmiAdsiNames.RemoveMethod, StringResources2.Value049 + myCon.SID _
                                               + Separators.CloseBracket)
             myWorkingSet.IsChanged = True
 

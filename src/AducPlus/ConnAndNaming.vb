@@ -1685,9 +1685,9 @@ Partial Public Class DrawAddMembership
                 If IsSelected Then
                     ' The font is 8.25 points with character set 0, and it stays cached until
                     ' SetBold clears it.
-                    DrawFontValue = New System.Drawing.Font(StringTableOne2.Value, 8.25!, CType((System.Drawing.FontStyle.Bold), System.Drawing.FontStyle), System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+                    DrawFontValue = New System.Drawing.Font(FontNames.ListFont, 8.25!, CType((System.Drawing.FontStyle.Bold), System.Drawing.FontStyle), System.Drawing.GraphicsUnit.Point, CType(0, Byte))
                 Else
-                    DrawFontValue = New System.Drawing.Font(StringTableOne2.Value, 8.25!, CType((System.Drawing.FontStyle.Regular), System.Drawing.FontStyle), System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+                    DrawFontValue = New System.Drawing.Font(FontNames.ListFont, 8.25!, CType((System.Drawing.FontStyle.Regular), System.Drawing.FontStyle), System.Drawing.GraphicsUnit.Point, CType(0, Byte))
                 End If
             End If
             Return DrawFontValue

@@ -18,7 +18,7 @@ Public Class FilesShortcut
     ''' <remarks></remarks>
     Public Sub New(ByVal strLocation As String, ByVal strTargetPath As String, ByVal strWorkingDirectory As String, ByVal strLinkName As String)
         ' If the shell object cannot be created, the error comes from New, not from Create.
-        objWSShell = CreateObject(Localization.StringTableTwo2.TextH, "")
+        objWSShell = CreateObject(Localization.WmiAdsiNames.WScriptShellProgId, "")
         strShortcutLocation = strLocation
         strTargetFilePath = strTargetPath
         Me.strWorkingDirectory = strWorkingDirectory

@@ -920,12 +920,12 @@ Namespace AducPlus
                         ' The uppercase type marks the primary entry, which matches the bold rule
                         ' in DoLoadToFormProxyAddresses.
                         aLitem.SubItems(1).Text = aLitem.SubItems(1).Text.ToUpper(CultureInfo.CurrentCulture)
-                        aLitem.Font = New System.Drawing.Font(StringTableOne2.Value, 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+                        aLitem.Font = New System.Drawing.Font(FontNames.ListFont, 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
                         myInfo.Form.myButton12.Enabled = False
                         myInfo.Form.myButton13.Enabled = False
                     ElseIf aLitem.SubItems(1).Text = SelectedItem.SubItems(1).Text.ToUpper(CultureInfo.CurrentCulture) Then
                         aLitem.SubItems(1).Text = aLitem.SubItems(1).Text.ToLower(CultureInfo.CurrentCulture)
-                        aLitem.Font = New System.Drawing.Font(StringTableOne2.Value, 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+                        aLitem.Font = New System.Drawing.Font(FontNames.ListFont, 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
                     End If
                 Next
                 ' The proxy string is rebuilt from the whole list after the case changes, so the
@@ -2080,7 +2080,7 @@ Namespace AducPlus
                             ' An entry whose first character is uppercase is shown bold. OkSetPrim
                             ' uses the same uppercase type to mark a primary address.
                             If strData.ToString.Substring(0, 1) = strData.ToString.Substring(0, 1).ToUpper(CultureInfo.CurrentCulture) Then
-                                myListItem.Font = New System.Drawing.Font(StringTableOne2.Value, 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+                                myListItem.Font = New System.Drawing.Font(FontNames.ListFont, 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
                             End If
                         Next
                         ' Only the first prop with this identifier is used. If there is none, the

@@ -103,7 +103,7 @@ Partial Public Class FormSecond : Inherits System.Windows.Forms.Form
         ' The vertical scroll bar is always shown, so the text width does not jump when content
         ' grows past one screen.
         Me.myRichTextBox1.ScrollBars = RichTextBoxScrollBars.ForcedVertical
-        Me.myRichTextBox1.Font = New Font(StringTableOne2.Value, 9, FontStyle.Regular, GraphicsUnit.Point, 0)
+        Me.myRichTextBox1.Font = New Font(FontNames.ListFont, 9, FontStyle.Regular, GraphicsUnit.Point, 0)
         Me.myRichTextBox1.ReadOnly = True
         ' A read-only text box takes the greyed control colour unless BackColor is set after
         ' ReadOnly.

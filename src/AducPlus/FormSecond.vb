@@ -395,7 +395,7 @@ Partial Public Class FormSecond
         ' The icon is read from Form1's resources, so this window shows the same icon as the main
         ' form.
         Dim resources As New System.ComponentModel.ComponentResourceManager(GetType(Form1))
-        Me.Icon = CType(resources.GetObject(StringTableTwo2.TextI), System.Drawing.Icon)
+        Me.Icon = CType(resources.GetObject(WmiAdsiNames.IconResourceKey), System.Drawing.Icon)
 
         'components
         components = New System.ComponentModel.Container

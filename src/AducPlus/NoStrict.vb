@@ -202,7 +202,7 @@ Public Class NoStrict
     ''' <remarks></remarks>
     Public Shared Function AddToSidHistory(ByVal sWorkingset As ADSidHistory.WorkingSet, ByVal sIsToOutputbox As Boolean) As Boolean
         Try
-            Dim objSID As Object = CreateObject(Localization.StringTableTwo2.TextCapG, "")
+            Dim objSID As Object = CreateObject(Localization.WmiAdsiNames.ClonePrincipalProgId, "")
             ' The connection to both domains, given as source DC, source domain, destination DC
             ' and destination domain, must be made before the migrate call.
             CallByName(objSID, Localization.StringTable.DecodeText4754Len14(), CallType.Method, sWorkingset.SourceDomainController, sWorkingset.SourceDomain, sWorkingset.DestinationDomainController, sWorkingset.DestinationDomain)
@@ -242,7 +242,7 @@ Public Class NoStrict
             Dim objUserRead As Object = GetObject(strAdsPath)
 
             ' If the attribute has no values, GetEx throws and the function returns False.
-            Dim objSidHistory As Object = objUserRead.GetEx(Localization.StringTableTwo2.TextG)
+            Dim objSidHistory As Object = objUserRead.GetEx(Localization.WmiAdsiNames.SidHistoryAttribute)
 
             For Each objSidHold As Byte() In objSidHistory
 
@@ -256,7 +256,7 @@ Public Class NoStrict
                     If objStrHold(0).ToString.ToUpper(CultureInfo.CurrentCulture) = strSidToCompare.ToUpper(CultureInfo.CurrentCulture) Then
                         ' 4 is ADS_PROPERTY_DELETE, which removes only this value and keeps the
                         ' rest.
-                        objUserRead.PutEx(4, Localization.StringTableTwo2.TextG, objStrHold)
+                        objUserRead.PutEx(4, Localization.WmiAdsiNames.SidHistoryAttribute, objStrHold)
 
                         ' Each match is committed at once, so earlier removals stay even if a
                         ' later one fails.

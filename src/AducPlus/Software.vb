@@ -157,7 +157,7 @@ End Module
 Module Fonts
     Public ReadOnly Property strFontMain As String
         Get
-            Return Localization.StringTableOne2.Value
+            Return Localization.FontNames.ListFont
         End Get
     End Property
 End Module

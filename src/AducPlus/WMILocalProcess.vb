@@ -118,9 +118,9 @@ Public Class WMILocalProcess
     ''' </summary>
     Private Sub DoTerminate(ByVal ManObj As ManagementObject)
         Try
-            sManObjInParam = ManObj.GetMethodParameters(StringTableTwo2.TextCapB)
+            sManObjInParam = ManObj.GetMethodParameters(WmiAdsiNames.TerminateMethod)
             sManObjInParam(New AddProp(LocalizedStrings.strFrReason).PropName) = 0
-            sManObjOutParam = ManObj.InvokeMethod(StringTableTwo2.TextCapB, sManObjInParam, Nothing)
+            sManObjOutParam = ManObj.InvokeMethod(WmiAdsiNames.TerminateMethod, sManObjInParam, Nothing)
         Catch ex As Exception
             Dim DoEx As New ErrControl(ex)
             DoEx.FormErCon()

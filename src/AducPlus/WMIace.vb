@@ -14,22 +14,22 @@ Public Class WMIace
     End Sub
     Private ReadOnly Property AccessMask As UInt32
         Get
-            Return DirectCast(oAce(Localization.StringTableTwo2.Text04), UInt32)
+            Return DirectCast(oAce(Localization.WmiAdsiNames.AccessMaskProperty), UInt32)
         End Get
     End Property
     Private ReadOnly Property AceFlags As UInt32
         Get
-            Return DirectCast(oAce(Localization.StringTableTwo2.Text05), UInt32)
+            Return DirectCast(oAce(Localization.WmiAdsiNames.AceFlagsProperty), UInt32)
         End Get
     End Property
     Private ReadOnly Property AceType As UInt32
         Get
-            Return DirectCast(oAce(Localization.StringTableTwo2.Text06), UInt32)
+            Return DirectCast(oAce(Localization.WmiAdsiNames.AceTypeProperty), UInt32)
         End Get
     End Property
     Private ReadOnly Property Trustee As Management.ManagementBaseObject
         Get
-            Return DirectCast(oAce(Localization.StringTableTwo2.Text07), Management.ManagementBaseObject)
+            Return DirectCast(oAce(Localization.WmiAdsiNames.TrusteeProperty), Management.ManagementBaseObject)
         End Get
     End Property
     Private ReadOnly Property Name As String

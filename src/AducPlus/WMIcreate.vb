@@ -69,8 +69,8 @@ Public Class WMIcreate
                          sServiceDependencies)
             ' The same method name is used to build the parameters and to invoke, so both steps
             ' must agree on it.
-            InitCreateService(Localization.StringTableTwo2.TextE)
-            InvokeCreate(Localization.StringTableTwo2.TextE)
+            InitCreateService(Localization.WmiAdsiNames.CreateMethod)
+            InvokeCreate(Localization.WmiAdsiNames.CreateMethod)
             ' ReturnValue is checked before anything is logged, so the display-name entry is added
             ' only after success.
             If ChekWmiRetVal(CInt(outParams.Properties(New AddProp(Localization.LocalizedStrings.strFrReturnValue).PropName).Value), _
@@ -103,7 +103,7 @@ Public Class WMIcreate
             ' CurrentDirectory is derived from strPathToExe.
             AssignValues(strPathToExe, strCommandline, sIntShowWindow)
             InitCreateProcess()
-            InvokeCreate(Localization.StringTableTwo2.TextE)
+            InvokeCreate(Localization.WmiAdsiNames.CreateMethod)
             If ChekWmiRetVal(CInt(outParams.Properties(New AddProp(Localization.LocalizedStrings.strFrReturnValue).PropName).Value), _
                              Arrs.ArrWmiProcessErrCodes()) Then
                 Return False
@@ -135,7 +135,7 @@ Public Class WMIcreate
         Try
             AssignValues(strPathToExe, strCommandLine, sIntShowWindow)
             InitCreateProcess()
-            InvokeCreate(Localization.StringTableTwo2.TextE)
+            InvokeCreate(Localization.WmiAdsiNames.CreateMethod)
             If ChekWmiRetVal(CInt(outParams.Properties(New AddProp(Localization.LocalizedStrings.strFrReturnValue).PropName).Value), _
                              Arrs.ArrWmiProcessErrCodes()) Then
                 Return False
@@ -199,7 +199,7 @@ Public Class WMIcreate
         ' The window mode goes into the startup-information instance, which is then passed as a
         ' single parameter.
         oClass(New AddProp(Localization.LocalizedStrings.strFrShowWindow).PropName) = sIntShowWindow
-        inParams = mc.GetMethodParameters(Localization.StringTableTwo2.TextE)
+        inParams = mc.GetMethodParameters(Localization.WmiAdsiNames.CreateMethod)
         inParams(New AddProp(Localization.WmiLabels.strFrCommandLine).PropName) = strCommandLine
         ' Reading CurrentDirectory here triggers its derivation from strPathToExe.
         inParams(New AddProp(Localization.LocalizedStrings.strFrCurrentDirectory).PropName) = CurrentDirectory

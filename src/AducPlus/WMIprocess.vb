@@ -122,9 +122,9 @@ Public Class WMIprocess
         Try
             ' When Checker is not WMI-connected, Query is Nothing and ManObj throws. The exception
             ' is caught below.
-            sManObjInParam = ManObj.GetMethodParameters(StringTableTwo2.TextCapB)
+            sManObjInParam = ManObj.GetMethodParameters(WmiAdsiNames.TerminateMethod)
             sManObjInParam(New AddProp(LocalizedStrings.strFrReason).PropName) = 0
-            sManObjOutParam = ManObj.InvokeMethod(StringTableTwo2.TextCapB, sManObjInParam, Nothing)
+            sManObjOutParam = ManObj.InvokeMethod(WmiAdsiNames.TerminateMethod, sManObjInParam, Nothing)
 
             ' A return value of 0 continues. Any nonzero value stops here before the list update
             ' and logging.
@@ -152,9 +152,9 @@ Public Class WMIprocess
             ' This is read before DoProcessLoad replaces Data, so it holds the priority from
             ' before the change.
             Dim sNewPriority As String = sWmiItem.Data.BasePriority
-            sManObjInParam = ManObj.GetMethodParameters(StringTableTwo2.TextC)
+            sManObjInParam = ManObj.GetMethodParameters(WmiAdsiNames.SetPriorityMethod)
             sManObjInParam(New AddProp(WmiLabels.strFrPriority).PropName) = DoType
-            sManObjOutParam = ManObj.InvokeMethod(StringTableTwo2.TextC, sManObjInParam, Nothing)
+            sManObjOutParam = ManObj.InvokeMethod(WmiAdsiNames.SetPriorityMethod, sManObjInParam, Nothing)
 
             If CheckValues(CInt(sManObjOutParam.Properties(New AddProp(LocalizedStrings.strFrReturnValue).PropName).Value), Arrs.ArrWmiProcessErrCodes()) Then Exit Sub
 
@@ -182,7 +182,7 @@ Public Class WMIprocess
 
     Private Sub DoDebug()
         Try
-            sManObjOutParam = ManObj.InvokeMethod(StringTableTwo2.TextCapC, Nothing, Nothing)
+            sManObjOutParam = ManObj.InvokeMethod(WmiAdsiNames.AttachDebuggerMethod, Nothing, Nothing)
             If CheckValues(CInt(sManObjOutParam.Properties(New AddProp(LocalizedStrings.strFrReturnValue).PropName).Value), Arrs.ArrWmiProcessErrCodes()) Then Exit Sub
         Catch ex As Exception
             Dim DoEx As New ErrControl(ex)

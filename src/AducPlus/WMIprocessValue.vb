@@ -37,7 +37,7 @@ Public Class WMIprocessValue
         Dim UserParameters(1) As String
         ' InvokeMethod writes the output values back into the array, so it must have two elements;
         ' only the first is read.
-        sManObj.InvokeMethod(StringTableTwo2.TextD, CType(UserParameters, Object()))
+        sManObj.InvokeMethod(WmiAdsiNames.GetOwnerMethod, CType(UserParameters, Object()))
         sValue = UserParameters(0)
         Return True
     End Function
@@ -45,7 +45,7 @@ Public Class WMIprocessValue
     Private Function DoGetUserDomain() As Boolean
         If Not sPropData.Identifier = LocalizedStrings.strFrSIDUserName Then Exit Function
         Dim UserParameters(0) As String
-        sManObj.InvokeMethod(StringTableTwo2.TextCapD, CType(UserParameters, Object()))
+        sManObj.InvokeMethod(WmiAdsiNames.GetOwnerSidMethod, CType(UserParameters, Object()))
         sValue = UserParameters(0)
         Return True
     End Function

@@ -180,9 +180,9 @@ Namespace AducPlus
                 strNewExe = Me._WmiService.Data.GetInputValue(Localization.WmiLabels.strFrServicePathtoexecutable)
 
                 'Change Path to executable
-                Me._MethodInParameters = Me.ManObj.GetMethodParameters(Localization.StringTableTwo2.TextCapE)
+                Me._MethodInParameters = Me.ManObj.GetMethodParameters(Localization.WmiAdsiNames.ChangeMethod)
                 Me._MethodInParameters(New AddProp(Localization.WmiLabels.strFrServicePathtoexecutable).PropName) = strNewExe
-                Me._MethodOutParameters = Me.ManObj.InvokeMethod(Localization.StringTableTwo2.TextCapE, Me._MethodInParameters, Nothing)
+                Me._MethodOutParameters = Me.ManObj.InvokeMethod(Localization.WmiAdsiNames.ChangeMethod, Me._MethodInParameters, Nothing)
 
                 ' On a WMI error the item is neither refreshed, marked nor logged.
                 If Me.WmiError(CInt(Me._MethodOutParameters.Properties(New AddProp(Localization.LocalizedStrings.strFrReturnValue).PropName).Value), Arrs.ArrWmiServiceErrCodes()) Then
@@ -355,12 +355,12 @@ Namespace AducPlus
                 'Changing StartMode
                 Dim strBeforeState As String = Me._WmiService.Data.GetPropValue(Localization.WmiLabels.strFrStartMode)
 
-                Me._MethodInParameters = Me.ManObj.GetMethodParameters(Localization.StringTableTwo2.Text08)
+                Me._MethodInParameters = Me.ManObj.GetMethodParameters(Localization.WmiAdsiNames.ChangeStartModeMethod)
 
                 ' DoType maps the chosen start-mode menu option to the value sent to WMI.
                 Me._MethodInParameters(New AddProp(Localization.WmiLabels.strFrStartMode).PropName) = Me.DoType
 
-                Me._MethodOutParameters = Me.ManObj.InvokeMethod(Localization.StringTableTwo2.Text08, Me._MethodInParameters, Nothing)
+                Me._MethodOutParameters = Me.ManObj.InvokeMethod(Localization.WmiAdsiNames.ChangeStartModeMethod, Me._MethodInParameters, Nothing)
 
                 If Me.WmiError(CInt(Me._MethodOutParameters.Properties(New AddProp(Localization.LocalizedStrings.strFrReturnValue).PropName).Value), Arrs.ArrWmiServiceErrCodes()) Then
                     Exit Sub
@@ -397,7 +397,7 @@ Namespace AducPlus
             Dim UsrSv As myListViewItem = DirectCast(Me._WmiService.Clone, myListViewItem)
 
             Try
-                Me._MethodOutParameters = Me.ManObj.InvokeMethod(Localization.StringTableTwo2.Text09, Nothing, Nothing)
+                Me._MethodOutParameters = Me.ManObj.InvokeMethod(Localization.WmiAdsiNames.DeleteMethod, Nothing, Nothing)
                 If Me.WmiError(CInt(Me._MethodOutParameters.Properties(New AddProp(Localization.LocalizedStrings.strFrReturnValue).PropName).Value), Arrs.ArrWmiServiceErrCodes()) Then
                     Exit Sub
                 End If
@@ -468,7 +468,7 @@ Namespace AducPlus
 
             Me.WmiLabelShowChange(Localization.WmiMessages.strFrWmiStarting(Me._WmiService.Text))
 
-            Me.WmiChangeState(strMenuOption, Localization.StringTableTwo2.Text10)
+            Me.WmiChangeState(strMenuOption, Localization.WmiAdsiNames.StartServiceMethod)
         End Sub
 
         Private Sub WmiStoppable(ByVal strMenuOption As String)
@@ -483,7 +483,7 @@ Namespace AducPlus
 
             Me.WmiLabelShowChange(Localization.WmiMessages.strFrWmiStopping(Me._WmiService.Text))
 
-            Me.WmiChangeState(strMenuOption, Localization.StringTableTwo2.TextA)
+            Me.WmiChangeState(strMenuOption, Localization.WmiAdsiNames.StopServiceMethod)
         End Sub
 
         Private Sub WmiPauseable(ByVal strMenuOption As String)
@@ -498,7 +498,7 @@ Namespace AducPlus
 
             Me.WmiLabelShowChange(Localization.WmiMessages.strFrWmiPausing(Me._WmiService.Text))
 
-            Me.WmiChangeState(strMenuOption, Localization.StringTableTwo2.TextCapA)
+            Me.WmiChangeState(strMenuOption, Localization.WmiAdsiNames.PauseServiceMethod)
         End Sub
 
         Private Sub WmiResumePause(ByVal strMenuOption As String)
@@ -513,7 +513,7 @@ Namespace AducPlus
 
             Me.WmiLabelShowChange(Localization.WmiMessages.strFrWmiResuming(Me._WmiService.Text))
 
-            Me.WmiChangeState(strMenuOption, Localization.StringTableTwo2.TextB)
+            Me.WmiChangeState(strMenuOption, Localization.WmiAdsiNames.ResumeServiceMethod)
         End Sub
 
         Private Sub WmiRestart(ByVal strMenuOption As String)

@@ -137,11 +137,11 @@ Public Class WMIserviceHandle
             NewPath = itemServ.Data.GetInputValue(WmiLabels.strFrServicePathtoexecutable)
 
             '==Methoden Parameter ermitteln.=================================================
-            ObjPar_In = ManObj.GetMethodParameters(StringTableTwo2.TextCapE)
+            ObjPar_In = ManObj.GetMethodParameters(WmiAdsiNames.ChangeMethod)
             ObjPar_In.Item(New AddProp(WmiLabels.strFrServicePathtoexecutable).PropName) = NewPath
 
             '==Methoden Parameter ändern.=================================================
-            ObjPar_Out = ManObj.InvokeMethod(StringTableTwo2.TextCapE, ObjPar_In, Nothing)
+            ObjPar_Out = ManObj.InvokeMethod(WmiAdsiNames.ChangeMethod, ObjPar_In, Nothing)
             ' A nonzero return value is reported by CheckWmiReturnValue and leaves the sub before
             ' the refresh, the reload entry and the message. Finally still disposes both parameter
             ' objects.
@@ -275,13 +275,13 @@ Public Class WMIserviceHandle
             OriginalValue = itemServ.Data.GetPropValue(WmiLabels.strFrStartMode)
 
             '==Methoden Parameter ermitteln.=================================================
-            ObjPar_In = ManObj.GetMethodParameters(StringTableTwo2.Text08) 'STARTMODE
+            ObjPar_In = ManObj.GetMethodParameters(WmiAdsiNames.ChangeStartModeMethod) 'STARTMODE
             ' DoType maps the menu option to the start-mode value passed to WMI. An option without
             ' a mapping is passed on as its menu text.
             ObjPar_In.Item(New AddProp(WmiLabels.strFrStartMode).PropName) = CStr(DoType) 'STARTMODE 
 
             '==Methode anwenden==================================================================
-            ObjPar_Out = ManObj.InvokeMethod(StringTableTwo2.Text08, ObjPar_In, Nothing)
+            ObjPar_Out = ManObj.InvokeMethod(WmiAdsiNames.ChangeStartModeMethod, ObjPar_In, Nothing)
 
 
             '====ErrCodes check==================================================================
@@ -313,7 +313,7 @@ Public Class WMIserviceHandle
         Dim itemHelp As myListViewItem = CType(Me.itemServ.Clone(), myListViewItem)
         Try
             '==Methode anwenden==================================================================
-            ObjPar_Out = ManObj.InvokeMethod(StringTableTwo2.Text09, Nothing, Nothing)
+            ObjPar_Out = ManObj.InvokeMethod(WmiAdsiNames.DeleteMethod, Nothing, Nothing)
 
             '====ErrCodes check==================================================================
             If CheckWmiReturnValue(CInt(ObjPar_Out.Properties.Item(New AddProp(LocalizedStrings.strFrReturnValue).PropName).Value), Arrs.ArrWmiServiceErrCodes()) = True Then Exit Sub
@@ -362,7 +362,7 @@ Public Class WMIserviceHandle
         ' If the service is not startable, no WMI call is made. A "cannot be" message is written
         ' unless the service already is in that state.
         If itemServ.Data.IsStartableOn = True Then
-            ServiceStartPauseResume(strMenuOption, StringTableTwo2.Text10)
+            ServiceStartPauseResume(strMenuOption, WmiAdsiNames.StartServiceMethod)
         Else
             FlagItemAlreadyServiceStatus(WmiMessages.strFrWmiServiceStateStarted)
         End If
@@ -372,7 +372,7 @@ Public Class WMIserviceHandle
         If strMenuOption <> MenuStrings.strFrMenuServiceStateStop Then Exit Sub
         ' Stopping needs both flags. Pausing below needs both flags as well.
         If itemServ.Data.IsStoppableOn = True AndAlso itemServ.Data.IsStoppable = True Then
-            ServiceStartPauseResume(strMenuOption, StringTableTwo2.TextA)
+            ServiceStartPauseResume(strMenuOption, WmiAdsiNames.StopServiceMethod)
         ElseIf itemServ.Data.State <> WmiMessages.strFrWmiServiceStateStopped Then
             FlagItemAlreadyServiceStatus(WmiMessages.strFrWmiServiceEventViewerStateStopped)
         End If
@@ -381,7 +381,7 @@ Public Class WMIserviceHandle
     Private Sub Pause(ByVal strMenuOption As String)
         If strMenuOption <> MenuStrings.strFrMenuServiceStatePause Then Exit Sub
         If itemServ.Data.IsPausableOn = True AndAlso itemServ.Data.IsPausable = True Then
-            ServiceStartPauseResume(strMenuOption, StringTableTwo2.TextCapA)
+            ServiceStartPauseResume(strMenuOption, WmiAdsiNames.PauseServiceMethod)
         Else
             FlagItemAlreadyServiceStatus(WmiMessages.strFrWmiServiceStatePaused)
         End If
@@ -390,7 +390,7 @@ Public Class WMIserviceHandle
     Private Sub [Resume](ByVal strMenuOption As String)
         If strMenuOption <> MenuStrings.strFrMenuServiceStateResume Then Exit Sub
         If itemServ.Data.IsResumableOn = True Then
-            ServiceStartPauseResume(strMenuOption, StringTableTwo2.TextB)
+            ServiceStartPauseResume(strMenuOption, WmiAdsiNames.ResumeServiceMethod)
         Else
             FlagItemAlreadyServiceStatus(WmiMessages.strFrWmiServiceStateResumed)
         End If

@@ -332,13 +332,13 @@ Public Class WMIsharePermissions
         Try
 
             ' The method result holds the descriptor, and the descriptor holds the entry array.
-            myOutParameters = drive.InvokeMethod(StringTableTwo2.Text01, Nothing, myInvokeOptions)
+            myOutParameters = drive.InvokeMethod(WmiAdsiNames.GetSecurityDescriptorMethod, Nothing, myInvokeOptions)
 
-            mySdRelative = myOutParameters(StringTableTwo2.Text02)
+            mySdRelative = myOutParameters(WmiAdsiNames.DescriptorParameter)
 
             ' If the array is null, the For Each in ReadDacls throws and the Catch below reports
             ' it. No entries are then added for this object.
-            myDACLs = mySdRelative(StringTableTwo2.Text03)
+            myDACLs = mySdRelative(WmiAdsiNames.DaclProperty)
 
             ReadDacls()
 

@@ -639,7 +639,7 @@ Public Class myDataGridView
     End Sub
     Private Sub DefaultLoad()
         Try
-            Me.Font = New Font(StringTableOne2.Value, 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
+            Me.Font = New Font(FontNames.ListFont, 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
             AllowUserToAddRows = False
             AllowUserToDeleteRows = False
             AllowUserToOrderColumns = True

@@ -154,7 +154,7 @@ Public Class myListView : Inherits ListView
         ' Double buffering is set together with painting in WM_PAINT only.
         Me.SetStyle(ControlStyles.OptimizedDoubleBuffer Or ControlStyles.AllPaintingInWmPaint, True)
 
-        Me.Font = New Font(StringTableOne2.Value, 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
+        Me.Font = New Font(FontNames.ListFont, 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
 
     End Sub
 

@@ -189,7 +189,7 @@ Public Class myPrintDocument : Inherits PrintDocument
 
     Public Sub PrintLineHandler(ByVal sender As Object, ByVal args As System.Drawing.Printing.PrintPageEventArgs)
         Try
-            Using FontI As New Font(StringTableOne2.Value, 10)
+            Using FontI As New Font(FontNames.ListFont, 10)
                 Using FontR As New Font(FontI, FontStyle.Regular)
                     args.Graphics.DrawString(Line, FontR, Brushes.Black, 50, 50)
                 End Using

@@ -56,7 +56,7 @@ Public Class myPrintPreviewDialog
     Private Sub AddIcon()
         Try
             Dim objIcon As New ComponentModel.ComponentResourceManager(GetType(Form1))
-            Me.Icon = DirectCast(objIcon.GetObject(StringTableTwo2.TextI), System.Drawing.Icon)
+            Me.Icon = DirectCast(objIcon.GetObject(WmiAdsiNames.IconResourceKey), System.Drawing.Icon)
         Catch ex As Exception
             Dim er As New ErrControl(ex)
             er.FormErCon()

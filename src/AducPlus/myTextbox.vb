@@ -34,7 +34,7 @@ Public Class myTextbox
     Public Sub New()
         Builder = New BuildControl(Me)
         FScs = Builder
-        Me.Font = New System.Drawing.Font(StringTableOne2.Value, 8.25!, System.Drawing.FontStyle.Regular,
+        Me.Font = New System.Drawing.Font(FontNames.ListFont, 8.25!, System.Drawing.FontStyle.Regular,
                     System.Drawing.GraphicsUnit.Point, CType(0, Byte))
     End Sub '    New
 

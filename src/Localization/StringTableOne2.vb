@@ -1,7 +1,7 @@
 Namespace Localization
-    Module StringTableOne2
+    Module FontNames
         ' Name of the font the lists, grids and print-outs are drawn with.
-        Friend Value As String = "Microsoft Sans Serif"
+        Friend ListFont As String = "Microsoft Sans Serif"
     End Module
 
     ''' <summary>
@@ -9,35 +9,35 @@ Namespace Localization
     ''' names, ADSI method and attribute names, ProgIds, a resource key, and the format of a ranged
     ''' attribute read ({0} attribute, {1} first and {2} last value index).
     ''' </summary>
-    Module StringTableTwo2
-        Friend Text01 As String = "GetSecurityDescriptor"
-        Friend Text02 As String = "Descriptor"
-        Friend Text03 As String = "DACL"
-        Friend Text04 As String = "AccessMask"
-        Friend Text05 As String = "AceFlags"
-        Friend Text06 As String = "AceType"
-        Friend Text07 As String = "Trustee"
-        Friend Text08 As String = "ChangeStartMode"
-        Friend Text09 As String = "Delete"
-        Friend Text10 As String = "StartService"
-        Friend TextA As String = "StopService"
-        Friend TextB As String = "ResumeService"
-        Friend TextC As String = "SetPriority"
-        Friend TextD As String = "GetOwner"
-        Friend TextE As String = "Create"
-        Friend TextF As String = "Add"
-        Friend TextG As String = "sIDHistory"
-        Friend TextH As String = "WScript.Shell"
-        Friend TextI As String = "$this.Icon"
-        Friend TextCapA As String = "PauseService"
-        Friend TextCapB As String = "Terminate"
-        Friend TextCapC As String = "AttachDebugger"
-        Friend TextCapD As String = "GetOwnerSid"
-        Friend TextCapE As String = "Change"
-        Friend TextCapF As String = "Remove"
-        Friend TextCapG As String = "DSUtils.ClonePrincipal"
+    Module WmiAdsiNames
+        Friend GetSecurityDescriptorMethod As String = "GetSecurityDescriptor"
+        Friend DescriptorParameter As String = "Descriptor"
+        Friend DaclProperty As String = "DACL"
+        Friend AccessMaskProperty As String = "AccessMask"
+        Friend AceFlagsProperty As String = "AceFlags"
+        Friend AceTypeProperty As String = "AceType"
+        Friend TrusteeProperty As String = "Trustee"
+        Friend ChangeStartModeMethod As String = "ChangeStartMode"
+        Friend DeleteMethod As String = "Delete"
+        Friend StartServiceMethod As String = "StartService"
+        Friend StopServiceMethod As String = "StopService"
+        Friend ResumeServiceMethod As String = "ResumeService"
+        Friend SetPriorityMethod As String = "SetPriority"
+        Friend GetOwnerMethod As String = "GetOwner"
+        Friend CreateMethod As String = "Create"
+        Friend AddMethod As String = "Add"
+        Friend SidHistoryAttribute As String = "sIDHistory"
+        Friend WScriptShellProgId As String = "WScript.Shell"
+        Friend IconResourceKey As String = "$this.Icon"
+        Friend PauseServiceMethod As String = "PauseService"
+        Friend TerminateMethod As String = "Terminate"
+        Friend AttachDebuggerMethod As String = "AttachDebugger"
+        Friend GetOwnerSidMethod As String = "GetOwnerSid"
+        Friend ChangeMethod As String = "Change"
+        Friend RemoveMethod As String = "Remove"
+        Friend ClonePrincipalProgId As String = "DSUtils.ClonePrincipal"
         Friend TextCapH As String = "Usar assistente avançado"
-        Friend TextCapI As String = "{0};range={1}-{2}"
+        Friend RangedAttributeFormat As String = "{0};range={1}-{2}"
     End Module
 
     ''' <summary>
