@@ -134,7 +134,7 @@ Public Class FormTutorial
    Dim sfdTutorial As New SaveFileDialog
    sfdTutorial.Filter = "XML files (*.xml)|*.xml|All files (*.*)|*.*"
    sfdTutorial.FilterIndex = 1
-   sfdTutorial.Title = InterfaceStrings4.strFrInterfaceSaveFile
+   sfdTutorial.Title = FileDialogStrings.strFrInterfaceSaveFile
    sfdTutorial.CheckPathExists = True
    If sfdTutorial.ShowDialog() <> DialogResult.OK Then Exit Sub
    Helpers.TViewDataProcessingHelper.SaveTreeViewTutorialData(structFTutorial.Form.myTreeView1, sfdTutorial.FileName)

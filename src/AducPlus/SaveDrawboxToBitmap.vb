@@ -105,7 +105,7 @@ Public Class SharedBitMap
                 With myBitMapSaveDialog
                     .Filter = ExtraStringResources.Value001
                     .FilterIndex = 1
-                    .Title = InterfaceStrings4.strFrInterfaceSaveBitmap
+                    .Title = FileDialogStrings.strFrInterfaceSaveBitmap
                     .CheckPathExists = True
 
                 End With

@@ -61,7 +61,7 @@ Public Class SharedFile
                 With Me._txtSaveDialog
                     .Filter = ExtraStringResources.Value002
                     .FilterIndex = 1
-                    .Title = InterfaceStrings4.strFrInterfaceSaveToTXT
+                    .Title = FileDialogStrings.strFrInterfaceSaveToTXT
                     .CheckPathExists = True
                 End With
             End If
@@ -85,7 +85,7 @@ Public Class SharedFile
                 With Me._xlsSaveDialog
                     .Filter = ExtraStringResources.Value003
                     .FilterIndex = 1
-                    .Title = InterfaceStrings4.strFrInterfaceSaveToXLS
+                    .Title = FileDialogStrings.strFrInterfaceSaveToXLS
                     .CheckPathExists = True
                 End With
             End If
@@ -109,7 +109,7 @@ Public Class SharedFile
                 With Me._xmlSaveDialog
                     .Filter = ExtraStringResources.Value004
                     .FilterIndex = 1
-                    .Title = InterfaceStrings4.strFrInterfaceSaveToXML
+                    .Title = FileDialogStrings.strFrInterfaceSaveToXML
                     ' The default name is taken from the form's item text only when the dialog is
                     ' first built. Later changes to that text do not reach it.
                     .FileName = Me._firstForm.InheritedItem.Text + StringResources2.Value079
@@ -165,7 +165,7 @@ Public Class SharedFile
                     ' Uses the same filter resource as XmlSaveDialog, so files saved there can be
                     ' picked here.
                     .Filter = ExtraStringResources.Value004
-                    .Title = InterfaceStrings4.strFrInterfaceOpenXML
+                    .Title = FileDialogStrings.strFrInterfaceOpenXML
                     .Multiselect = False
                 End With
             End If
@@ -188,7 +188,7 @@ Public Class SharedFile
 
                 With Me._txtOpenDialog
                     .Filter = ExtraStringResources.Value002
-                    .Title = InterfaceStrings4.strFrInterfaceOpenTXT
+                    .Title = FileDialogStrings.strFrInterfaceOpenTXT
                     .Multiselect = False
                 End With
             End If

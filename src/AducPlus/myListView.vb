@@ -433,7 +433,7 @@ Public Class myListView : Inherits ListView
                 With sfdmyListView
                     .Filter = ExtraStringResources.Value001
                     .FilterIndex = 1
-                    .Title = InterfaceStrings4.strFrInterfaceSaveFile
+                    .Title = FileDialogStrings.strFrInterfaceSaveFile
                     .CheckPathExists = True
 
                     Dim result As DialogResult = .ShowDialog()

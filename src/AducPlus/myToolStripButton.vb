@@ -115,7 +115,7 @@ Namespace AducPlus
                 With obSaveWin
                     .Filter = Localization.ExtraStringResources.Value001
                     .FilterIndex = 1
-                    .Title = Localization.InterfaceStrings4.strFrInterfaceSaveFile
+                    .Title = Localization.FileDialogStrings.strFrInterfaceSaveFile
                     .CheckPathExists = True
                     Dim r As DialogResult = obSaveWin.ShowDialog
 

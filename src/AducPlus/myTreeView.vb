@@ -187,7 +187,7 @@ Public Class myTreeView : Inherits TreeView
 				With CurrentSaveFileDialog
 					.Filter = Localization.ExtraStringResources.Value001
 					.FilterIndex = 1
-					.Title = Localization.InterfaceStrings4.strFrInterfaceSaveFile
+					.Title = Localization.FileDialogStrings.strFrInterfaceSaveFile
 					.CheckPathExists = True
 					Dim fileD As DialogResult = .ShowDialog()
 					If (fileD = DialogResult.OK) And (Not (.FileName = String.Empty)) Then

@@ -7,7 +7,7 @@ Namespace Localization
     ''' it is read and nothing is cached, so a change of interface language takes effect on the next
     ''' read.
     ''' </summary>
-    Module InterfaceStrings4
+    Module FileDialogStrings
 
 #Region "File Write And Save"
         Public ReadOnly Property strFrInterfaceSaveBitmap() As String
