@@ -733,11 +733,11 @@ Partial Public Class ADChange
 #Region "Checks"
 
     ''' <summary>
-    ''' Opens the entry after replacing StringResources2.Value006 with Value005 in the path, with no
+    ''' Opens the entry after replacing StringResources2.LdapPrefixLower with LdapPrefix in the path, with no
     ''' explicit credentials and UiControls.AuthType.
     ''' </summary>
     Private Shared Function ConnectEntry(ByVal i As String) As DirectoryEntry
-        ConnectEntry = New DirectoryEntry(i.Replace(StringResources2.Value006, StringResources2.Value005), Nothing, Nothing, UiControls.AuthType)
+        ConnectEntry = New DirectoryEntry(i.Replace(StringResources2.LdapPrefixLower, StringResources2.LdapPrefix), Nothing, Nothing, UiControls.AuthType)
     End Function
 
     ''' <summary>
@@ -1076,15 +1076,15 @@ Partial Public Class ADChange
                 ' Separators.iyv and Separators.iyx are replaced in the RDN value only; i.Name
                 ' keeps the typed text.
                 Dim strNewValue As String = i.AdjustData.NewValue
-                strNewValue = strNewValue.Replace(Separators.iyv, StringResources2.Value030)
-                strNewValue = strNewValue.Replace(Separators.iyx, StringResources2.Value031)
+                strNewValue = strNewValue.Replace(Separators.iyv, StringResources2.EscapedComma)
+                strNewValue = strNewValue.Replace(Separators.iyx, StringResources2.EscapedEquals)
 
                 Dim tAttr As New AddProp(LocalizedStrings.strFrCommonName)
                 Dim strType As String = tAttr.PropName
-                ' Message06 objects use StringResources2.Value032 as the RDN attribute; all other
+                ' Message06 objects use StringResources2.OuAttribute as the RDN attribute; all other
                 ' objects use the common-name attribute.
                 If i.ObjCategory = StringTableTwo.Message06 Then
-                    strType = StringResources2.Value032
+                    strType = StringResources2.OuAttribute
                 End If
 
                 i.Conn.Rename(strType & Separators.iyx & strNewValue)
@@ -1149,16 +1149,16 @@ Partial Public Class ADChange
             Dim strAttrNameForDeletedObject As String = (New AddProp(LocalizedStrings.strFrCommonName)).PropName
 
             ' The RDN attribute defaults to the common-name attribute. It switches to
-            ' StringResources2.Value033 only when the tombstone DN, lowercased, starts with that
+            ' StringResources2.TombstoneOuAttribute only when the tombstone DN, lowercased, starts with that
             ' value.
-            If tdistname.ToLower(CultureInfo.CurrentCulture).StartsWith(StringResources2.Value033) Then
-                strAttrNameForDeletedObject = StringResources2.Value033
+            If tdistname.ToLower(CultureInfo.CurrentCulture).StartsWith(StringResources2.TombstoneOuAttribute) Then
+                strAttrNameForDeletedObject = StringResources2.TombstoneOuAttribute
             End If
 
             ' The name is escaped the same way Change_Name escapes it, by replacing Separators.iyv
             ' and Separators.iyx.
             Dim strAttrRdn As String = strName _
-            .Replace(Separators.iyv, StringResources2.Value030).Replace(Separators.iyx, StringResources2.Value031)
+            .Replace(Separators.iyv, StringResources2.EscapedComma).Replace(Separators.iyx, StringResources2.EscapedEquals)
 
             ' New DN = RDN attribute, Separators.iyx, escaped name, Separators.iyv, target parent
             ' DN.
@@ -1168,7 +1168,7 @@ Partial Public Class ADChange
             & Separators.iyv & tNewValue
 
             ' Common-name objects are checked for a SAM name and DN clash across the whole domain,
-            ' searched as a subtree from the domain root. Value033 objects are checked only one
+            ' searched as a subtree from the domain root. TombstoneOuAttribute objects are checked only one
             ' level under the target parent. In both cases the plain name is checked one level
             ' under the search base.
             If strAttrNameForDeletedObject = (New AddProp(LocalizedStrings.strFrCommonName)).PropName Then
@@ -1180,7 +1180,7 @@ Partial Public Class ADChange
                                 , SearchScope.Subtree _
                                 , i.IsToOutPutBox) Then Exit Try
 
-            ElseIf strAttrNameForDeletedObject.ToLower(CultureInfo.CurrentCulture) = StringResources2.Value033 Then
+            ElseIf strAttrNameForDeletedObject.ToLower(CultureInfo.CurrentCulture) = StringResources2.TombstoneOuAttribute Then
                 If Not _
                 CheckCanRestore(New ADDomain().GetAdsPathFromDistName(tNewValue) _
                                 , strName _
@@ -1264,12 +1264,12 @@ Partial Public Class ADChange
             i = WaitForRestoredObject(i, New ADDomain().GetAdsPathFromDistName(tnewDisName))
 
             Dim strNewName As String = String.Empty
-            ' Restored user and computer objects get the StringResources2.Value001 image prefix,
+            ' Restored user and computer objects get the StringResources2.DisabledPrefix image prefix,
             ' the same prefix Change_Disabled adds while an account is disabled.
             If i.ObjCategory = StringTableTwo.Message02 Then
-                strNewName = StringResources2.Value001
+                strNewName = StringResources2.DisabledPrefix
             ElseIf i.ObjCategory = StringTableTwo.Message04 Then
-                strNewName = StringResources2.Value001
+                strNewName = StringResources2.DisabledPrefix
                 Dim tItem As myListViewItem = New ADEntry(New ADDomain().GetAdsPathFromDistName(tnewDisName)).RetItem
                 ' Order matters here. The computer is added to the domain computers group before
                 ' that group is made primary, and only then removed from domain users. A group can
@@ -1329,7 +1329,7 @@ Partial Public Class ADChange
                 , i.AdsPath _
                 , i.IsToOutPutBox) Then Exit Try
 
-                ForeignCont = New DirectoryEntry(i.AdjustData.NewValue.Replace(StringResources2.Value006, StringResources2.Value005), Nothing, Nothing, UiControls.AuthType)
+                ForeignCont = New DirectoryEntry(i.AdjustData.NewValue.Replace(StringResources2.LdapPrefixLower, StringResources2.LdapPrefix), Nothing, Nothing, UiControls.AuthType)
 
                 ' A Message06 object is never moved into a Message10 container. This exits without
                 ' a message.
@@ -1410,14 +1410,14 @@ Partial Public Class ADChange
 
             i.Conn.CommitChanges()
 
-            ' The image key carries the StringResources2.Value001 prefix exactly while the account
+            ' The image key carries the StringResources2.DisabledPrefix exactly while the account
             ' is disabled, and the prefix is added only once.
             If Not tNewValue Then
-                i.ImageKey = i.ImageKey.Replace(StringResources2.Value001, String.Empty)
+                i.ImageKey = i.ImageKey.Replace(StringResources2.DisabledPrefix, String.Empty)
             End If
             If tNewValue AndAlso Not i.ImageKey.
-            ToLower(CultureInfo.CurrentCulture).StartsWith(StringResources2.Value001) Then
-                i.ImageKey = (StringResources2.Value001 & i.ImageKey)
+            ToLower(CultureInfo.CurrentCulture).StartsWith(StringResources2.DisabledPrefix) Then
+                i.ImageKey = (StringResources2.DisabledPrefix & i.ImageKey)
             End If
 
             i.AdjustData.ImageKey = i.ImageKey
@@ -2090,10 +2090,10 @@ Partial Public Class ADChange
             Dim tNewValue As Object
             tNewValue = i.AdjustData.NewValue
 
-            ' Blanks and StringResources2.Value065 clear the attribute, and the log shows
-            ' Value065.
-            If i.AdjustData.NewValue = String.Empty Or i.AdjustData.NewValue = Labels.o Or i.AdjustData.NewValue = StringResources2.Value065 Then
-                i.AdjustData.NewValue = StringResources2.Value065
+            ' Blanks and StringResources2.ZeroText clear the attribute, and the log shows
+            ' ZeroText.
+            If i.AdjustData.NewValue = String.Empty Or i.AdjustData.NewValue = Labels.o Or i.AdjustData.NewValue = StringResources2.ZeroText Then
+                i.AdjustData.NewValue = StringResources2.ZeroText
                 tNewValue = Nothing
             Else
                 ' Days are stored as seconds: 14 days give 14 × 86400 = 1,209,600. Non-numeric
@@ -2160,14 +2160,14 @@ Partial Public Class ADChange
                     Dim k As Integer
                     For k = 0 To tArrAddresses.Count - 1
 
-                        ' In add mode, an address starting with StringResources2.Value034 is
-                        ' refused if any existing value contains Value034 anywhere
+                        ' In add mode, an address starting with StringResources2.PrimarySmtpPrefix is
+                        ' refused if any existing value contains PrimarySmtpPrefix anywhere
                         ' (case-sensitive), so the object keeps a single such entry.
-                        If i.IsAddInsteadOfReplace AndAlso CStr(tArrAddresses(k)).StartsWith(StringResources2.Value034) Then
+                        If i.IsAddInsteadOfReplace AndAlso CStr(tArrAddresses(k)).StartsWith(StringResources2.PrimarySmtpPrefix) Then
                             Dim recordAlreadyExists As Boolean = False
                             Dim strRecordAlreadyExists As String
                             For Each strRecordAlreadyExists In tArr
-                                If strRecordAlreadyExists.Contains(StringResources2.Value034) Then
+                                If strRecordAlreadyExists.Contains(StringResources2.PrimarySmtpPrefix) Then
                                     Dim wrtBox As New WriteOutput()
                                     wrtBox.WriteToOutputBox(InterfaceStrings.strFrInterfacePrimarySMTPAddresscouldnotbeadded(tArrAddresses(k).ToString, i.Name, strRecordAlreadyExists))
                                     recordAlreadyExists = True
@@ -2179,12 +2179,12 @@ Partial Public Class ADChange
                                 i.Conn.Properties(i.AdjustData.PropData.PropName).Add(tArrAddresses(k))
                                 recordsAdded += 1
                             End If
-                        ElseIf i.IsAddInsteadOfReplace AndAlso CStr(tArrAddresses(k)).StartsWith(StringResources2.Value035) Then
+                        ElseIf i.IsAddInsteadOfReplace AndAlso CStr(tArrAddresses(k)).StartsWith(StringResources2.PrimaryX400Prefix) Then
 
                             Dim recordAlreadyExists As Boolean = False
                             Dim strRecordAlreadyExists As String
                             For Each strRecordAlreadyExists In tArr
-                                If strRecordAlreadyExists.Contains(StringResources2.Value035) Then
+                                If strRecordAlreadyExists.Contains(StringResources2.PrimaryX400Prefix) Then
                                     Dim wrtBox As New WriteOutput()
                                     wrtBox.WriteToOutputBox(InterfaceStrings.strFrInterfacePrimaryX400Addresscouldnotbeadded(tArrAddresses(k).ToString, i.Name, strRecordAlreadyExists))
                                     recordAlreadyExists = True
@@ -2196,7 +2196,7 @@ Partial Public Class ADChange
                                 i.Conn.Properties(i.AdjustData.PropData.PropName).Add(tArrAddresses(k))
                                 recordsAdded += 1
                             End If
-                        ElseIf i.IsAddInsteadOfReplace AndAlso CStr(tArrAddresses(k)).StartsWith(StringResources2.Value036) Then
+                        ElseIf i.IsAddInsteadOfReplace AndAlso CStr(tArrAddresses(k)).StartsWith(StringResources2.SecondarySmtpPrefix) Then
                             Dim recordAlreadyExists As Boolean = False
                             Dim strRecordAlreadyExists As String
                             For Each strRecordAlreadyExists In tArr
@@ -2214,7 +2214,7 @@ Partial Public Class ADChange
                                 i.Conn.Properties(i.AdjustData.PropData.PropName).Add(tArrAddresses(k))
                                 recordsAdded += 1
                             End If
-                        ElseIf i.IsAddInsteadOfReplace AndAlso CStr(tArrAddresses(k)).StartsWith(StringResources2.Value037) Then
+                        ElseIf i.IsAddInsteadOfReplace AndAlso CStr(tArrAddresses(k)).StartsWith(StringResources2.SecondaryX400Prefix) Then
                             Dim recordAlreadyExists As Boolean = False
                             Dim strRecordAlreadyExists As String
                             For Each strRecordAlreadyExists In tArr
@@ -2356,29 +2356,29 @@ Partial Public Class ADChange
             Dim bPrimaryFound As Boolean = False
 
             Dim j As Integer
-            ' Every entry starting with StringResources2.Value034 is replaced, not only the first.
+            ' Every entry starting with StringResources2.PrimarySmtpPrefix is replaced, not only the first.
             ' If none exists, one is appended.
             For j = 0 To tArr.Count - 1
-                If tArr(j).ToString.StartsWith(StringResources2.Value034) Then
-                    tArr(j) = StringResources2.Value034 & i.AdjustData.NewValue
+                If tArr(j).ToString.StartsWith(StringResources2.PrimarySmtpPrefix) Then
+                    tArr(j) = StringResources2.PrimarySmtpPrefix & i.AdjustData.NewValue
                     bPrimaryFound = True
                 End If
             Next
 
             If Not bPrimaryFound Then
-                tArr.Add(StringResources2.Value034 & i.AdjustData.NewValue)
+                tArr.Add(StringResources2.PrimarySmtpPrefix & i.AdjustData.NewValue)
             End If
 
             ' For Message05 objects whose old mail value equals the target address without its
-            ' Value034 prefix (ignoring case), the target is moved to the new address first; if
-            ' that fails, nothing else is written. The old address is then kept as a Value036
+            ' PrimarySmtpPrefix (ignoring case), the target is moved to the new address first; if
+            ' that fails, nothing else is written. The old address is then kept as a SecondarySmtpPrefix
             ' entry.
             If i.ObjCategory = StringTableTwo.Message05 Then
                 Dim strTarget As String = i.FSactdirEntry.RetAttrToString(LocalizedStrings.strFrTargetAddress)
                 If i.AdjustData.CachedValue.ToLower(CultureInfo.CurrentCulture) _
-                = strTarget.Replace(StringResources2.Value034, String.Empty).ToLower(CultureInfo.CurrentCulture) _
-                AndAlso Not ChangeTargetAddress(i, StringResources2.Value034 & i.AdjustData.NewValue) Then Exit Try
-                tArr.Add(StringResources2.Value036 & i.AdjustData.CachedValue)
+                = strTarget.Replace(StringResources2.PrimarySmtpPrefix, String.Empty).ToLower(CultureInfo.CurrentCulture) _
+                AndAlso Not ChangeTargetAddress(i, StringResources2.PrimarySmtpPrefix & i.AdjustData.NewValue) Then Exit Try
+                tArr.Add(StringResources2.SecondarySmtpPrefix & i.AdjustData.CachedValue)
             End If
 
             ' ChangeProxyAddresses opens its own connection on a copy of i, so i.Conn stays open
@@ -2798,7 +2798,7 @@ Partial Public Class ADChange
 
             ' Removal goes through the parent path cached by GetAdjust.
             Dim tConTarget As New DirectoryEntry(i.AdjustData.ParentAdsPath _
-                                        .Replace(StringResources2.Value006, StringResources2.Value005) _
+                                        .Replace(StringResources2.LdapPrefixLower, StringResources2.LdapPrefix) _
                                         , Nothing _
                                         , Nothing _
                                         , UiControls.AuthType)
@@ -3144,7 +3144,7 @@ Partial Public Class ADChange
                 AndAlso Not strTemp = LocalizedStrings.strFrExchangeHomeServer Then
 
                     If strTemp = LocalizedStrings.strFrKeepdeleteditemsfordays Then
-                        If Not (strOldValue = StringResources2.Value065 _
+                        If Not (strOldValue = StringResources2.ZeroText _
                         Or strOldValue = String.Empty) Then
                             Dim tMess As New Messaging(tProp.Identifier _
                                                        , i.Name _

@@ -50,7 +50,7 @@ Namespace AducPlus
 		Private Shared Function GetConnection(ByVal Ads_Path As String) As DirectoryEntry
 			Dim Connect As DirectoryEntry = Nothing
 			Try
-				Dim Path As String = Ads_Path.Replace(StringResources2.Value006, StringResources2.Value005)
+				Dim Path As String = Ads_Path.Replace(StringResources2.LdapPrefixLower, StringResources2.LdapPrefix)
 				' No user name or password, so the bind uses the current user's credentials with
 				' UiControls.AuthType.
 				Connect = New DirectoryEntry(Path, Nothing, Nothing, UiControls.AuthType)

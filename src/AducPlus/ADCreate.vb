@@ -154,7 +154,7 @@ Public Class ADCreate
 
             ' Children.Add builds the entry only locally. Nothing reaches the directory until
             ' CommitChanges.
-            sw.ObjChild = sw.Conn.Children.Add(StringResources2.Value004 + EscapeName(sw.Name), sw.ObjCategory)
+            sw.ObjChild = sw.Conn.Children.Add(StringResources2.CnPrefixLower + EscapeName(sw.Name), sw.ObjCategory)
             'set required properties
             sw.ObjChild.Properties(New AddProp(LocalizedStrings.strFrSamAccountName).PropName).Value = sw.SamAccountName
             sw.ObjChild.Properties(New AddProp(LocalizedStrings.strFrUserPrincipalName).PropName).Value = sw.UserPrincipalName
@@ -181,7 +181,7 @@ Public Class ADCreate
             If sw.ObjCategory <> StringTableTwo.Message06 Then Exit Function
 
             ' Units take a different name prefix from every other class created here.
-            sw.ObjChild = sw.Conn.Children.Add(StringResources2.Value019 + EscapeName(sw.Name), sw.ObjCategory)
+            sw.ObjChild = sw.Conn.Children.Add(StringResources2.OuPrefix + EscapeName(sw.Name), sw.ObjCategory)
             'commit
             sw.ObjChild.CommitChanges()
             Return True
@@ -202,7 +202,7 @@ Public Class ADCreate
 
             If sw.ObjCategory <> StringTableTwo.Message04 Then Exit Function
 
-            sw.ObjChild = sw.Conn.Children.Add(StringResources2.Value004 + EscapeName(sw.Name), sw.ObjCategory)
+            sw.ObjChild = sw.Conn.Children.Add(StringResources2.CnPrefixLower + EscapeName(sw.Name), sw.ObjCategory)
             'set MANDATORY properties not within Schema.MandatoryProperties
             'AD calculates them automatically, but ADSI does not
             sw.ObjChild.Properties(New AddProp(LocalizedStrings.strFrSamAccountName).PropName).Value = sw.SamAccountName
@@ -227,7 +227,7 @@ Public Class ADCreate
 
             If sw.ObjCategory <> StringTableTwo.Message03 Then Exit Function
 
-            sw.ObjChild = sw.Conn.Children.Add(StringResources2.Value004 + EscapeName(sw.Name), sw.ObjCategory)
+            sw.ObjChild = sw.Conn.Children.Add(StringResources2.CnPrefixLower + EscapeName(sw.Name), sw.ObjCategory)
             'set MANDATORY properties not within Schema.MandatoryProperties
             'AD calculates them automatically, but ADSI does not
             sw.ObjChild.Properties(New AddProp(LocalizedStrings.strFrSamAccountName).PropName).Value = sw.SamAccountName
@@ -254,7 +254,7 @@ Public Class ADCreate
 
             If sw.ObjCategory <> StringTableTwo.Message08 Then Exit Function
 
-            sw.ObjChild = sw.Conn.Children.Add(StringResources2.Value004 + EscapeName(sw.Name), sw.ObjCategory)
+            sw.ObjChild = sw.Conn.Children.Add(StringResources2.CnPrefixLower + EscapeName(sw.Name), sw.ObjCategory)
             'commit
             sw.ObjChild.CommitChanges()
             Return True
@@ -275,7 +275,7 @@ Public Class ADCreate
 
             If sw.ObjCategory <> StringTableTwo.Message05 Then Exit Function
 
-            sw.ObjChild = sw.Conn.Children.Add(StringResources2.Value004 + EscapeName(sw.Name), sw.ObjCategory)
+            sw.ObjChild = sw.Conn.Children.Add(StringResources2.CnPrefixLower + EscapeName(sw.Name), sw.ObjCategory)
             'commit
             sw.ObjChild.CommitChanges()
             Return True
@@ -296,9 +296,9 @@ Public Class ADCreate
     ''' </summary>
     Private Function EscapeName(ByVal b As String) As String
 
-        b = b.Replace(Separators.iyv, StringResources2.Value030)
+        b = b.Replace(Separators.iyv, StringResources2.EscapedComma)
 
-        b = b.Replace(Separators.iyx, StringResources2.Value031)
+        b = b.Replace(Separators.iyx, StringResources2.EscapedEquals)
 
         Return b
         '------------------------
@@ -363,7 +363,7 @@ Public Class ADCreate
 
         ' The child is renamed to the fixed Labels.p name first. It is then removed from the
         ' container, and the removal is committed on Conn, not on the child.
-        sw.ObjChild.Rename(StringResources2.Value004 + Labels.p)
+        sw.ObjChild.Rename(StringResources2.CnPrefixLower + Labels.p)
         sw.Conn.Children.Remove(sw.ObjChild)
         sw.Conn.CommitChanges()
 
@@ -756,7 +756,7 @@ Public Class ADCreate
     ''' </summary>
     Private Shared Function GetEntry(ByVal b As String) As DirectoryEntry
 
-        Return New DirectoryEntry(b.Replace(StringResources2.Value006, StringResources2.Value005), Nothing, Nothing, UiControls.AuthType)
+        Return New DirectoryEntry(b.Replace(StringResources2.LdapPrefixLower, StringResources2.LdapPrefix), Nothing, Nothing, UiControls.AuthType)
 
         '------------------------
     End Function

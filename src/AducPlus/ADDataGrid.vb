@@ -59,7 +59,7 @@ Public Class ADDataGrid
 	Private Property Conn() As DirectoryServices.DirectoryEntry
 		Get
 			If _conn Is Nothing Then
-				_conn = New DirectoryServices.DirectoryEntry(_adsPath.Replace(StringResources2.Value006, StringResources2.Value005), Nothing, Nothing, UiControls.AuthType)
+				_conn = New DirectoryServices.DirectoryEntry(_adsPath.Replace(StringResources2.LdapPrefixLower, StringResources2.LdapPrefix), Nothing, Nothing, UiControls.AuthType)
 			End If
 			Return _conn
 		End Get

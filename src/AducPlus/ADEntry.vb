@@ -204,7 +204,7 @@ Public Class ADEntry
                 ' The entry is created on first use with Nothing for user and password, so it
                 ' binds with the current credentials and the configured AuthType. Every member
                 ' that reads Conn, including CloseConn, can trigger this bind.
-                objConn = New DirectoryEntry(strPath.Replace(StringResources2.Value006, StringResources2.Value005), Nothing, Nothing, UiControls.AuthType)
+                objConn = New DirectoryEntry(strPath.Replace(StringResources2.LdapPrefixLower, StringResources2.LdapPrefix), Nothing, Nothing, UiControls.AuthType)
             End If
             Return objConn
         End Get
@@ -1289,7 +1289,7 @@ Public Class ADEntry
                     ' The mapping runs only for display reads of Exchange objects. Values that
                     ' match none of these tests are returned as the raw number string.
                     If (str_ExchVersion = String.Empty) OrElse _
-                        (str_ExchVersion = StringResources2.Value065) Then
+                        (str_ExchVersion = StringResources2.ZeroText) Then
                         str_ExchVersion = Labels.ExchVersionTextDefault
 
                     ElseIf str_ExchVersion.StartsWith(Labels.ExchVersionPrefixOne) Then
@@ -1381,8 +1381,8 @@ Public Class ADEntry
             If str_HomeDriveShareMaximumAllowed Is Nothing AndAlso ObjCategory = StringTableTwo.Message02 Then
                 str_HomeDriveShareMaximumAllowed = HomeProps.RetMaximumAllowed
                 ' RetMaximumAllowed must return a numeric string, because CInt throws on anything
-                ' else, including an empty string. -1 is replaced by the Value121 text.
-                If CInt(str_HomeDriveShareMaximumAllowed) = -1 Then str_HomeDriveShareMaximumAllowed = StringResources2.Value121
+                ' else, including an empty string. -1 is replaced by the MaximumAllowedText.
+                If CInt(str_HomeDriveShareMaximumAllowed) = -1 Then str_HomeDriveShareMaximumAllowed = StringResources2.MaximumAllowedText
             End If
             Return str_HomeDriveShareMaximumAllowed
         End Get
@@ -1506,8 +1506,8 @@ Public Class ADEntry
             If str_ProfileShareMaximumAllowed Is Nothing AndAlso ObjCategory = StringTableTwo.Message02 Then
                 str_ProfileShareMaximumAllowed = ProfileProps.RetMaximumAllowed
                 ' Same rule as the home share: a numeric string is required and -1 is replaced by
-                ' Value121.
-                If CInt(str_ProfileShareMaximumAllowed) = -1 Then str_ProfileShareMaximumAllowed = StringResources2.Value121
+                ' MaximumAllowedText.
+                If CInt(str_ProfileShareMaximumAllowed) = -1 Then str_ProfileShareMaximumAllowed = StringResources2.MaximumAllowedText
             End If
             Return str_ProfileShareMaximumAllowed
         End Get

@@ -57,8 +57,8 @@ Public Class ADExtendedRights
         ' Strips the same two markers as ADSchemaRight.Name, so names from both lists compare
         ' alike.
         Dim RetValue As String = Child.Name
-        RetValue = RetValue.Replace(StringResources2.Value003, String.Empty)
-        RetValue = RetValue.Replace(StringResources2.Value004, String.Empty)
+        RetValue = RetValue.Replace(StringResources2.CnPrefix, String.Empty)
+        RetValue = RetValue.Replace(StringResources2.CnPrefixLower, String.Empty)
         Return RetValue
     End Function
 
@@ -73,7 +73,7 @@ Public Class ADExtendedRights
     Private Function GetBinded(ByVal strAdsPath As String) As DirectoryEntry
         Dim x As DirectoryEntry = Nothing
         Try
-            x = New DirectoryEntry(strAdsPath.Replace(StringResources2.Value006, StringResources2.Value005), Nothing, Nothing, UiControls.AuthType)
+            x = New DirectoryEntry(strAdsPath.Replace(StringResources2.LdapPrefixLower, StringResources2.LdapPrefix), Nothing, Nothing, UiControls.AuthType)
         Catch ex As Exception
             Dim e As New ErrControl(ex) : e.FormErCon()
         End Try

@@ -68,7 +68,7 @@ Public Class ADListView
 			If _conn Is Nothing Then
 				' Binds only when no entry was passed in. The path has one substring replaced, and
 				' the entry uses default credentials with UiControls.AuthType.
-				_conn = New DirectoryServices.DirectoryEntry(_adsPath.Replace(StringResources2.Value006, StringResources2.Value005), Nothing, Nothing, UiControls.AuthType)
+				_conn = New DirectoryServices.DirectoryEntry(_adsPath.Replace(StringResources2.LdapPrefixLower, StringResources2.LdapPrefix), Nothing, Nothing, UiControls.AuthType)
 			End If
 			Return _conn
 		End Get

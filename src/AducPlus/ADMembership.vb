@@ -431,7 +431,7 @@ Public Class ADMembership
             If Not myCheck.StayInOnGroupType() Then Exit Function
             If Not myCon.IsGroup Then Exit Function
             If myWorkingSet.IsTestRun Then Exit Function
-            dirUser = New DirectoryServices.DirectoryEntry(myCon.AdsPath.Replace(StringResources2.Value006, StringResources2.Value005), Nothing, Nothing, DirectoryServices.AuthenticationTypes.Secure)
+            dirUser = New DirectoryServices.DirectoryEntry(myCon.AdsPath.Replace(StringResources2.LdapPrefixLower, StringResources2.LdapPrefix), Nothing, Nothing, DirectoryServices.AuthenticationTypes.Secure)
 
             If adder(LocalizedStrings.strFrAdMembers, dirUser, myCon, MyItem) Then
                 JustPurpose(myCon.AdsPath, myCon, LocalizedStrings.strFrAdMembers, myWorkingSet.IsFromRollback)
@@ -451,7 +451,7 @@ Public Class ADMembership
             If blnIsPrimaryGroup(myCon, MyItem) Then Exit Function
             If Not myCon.IsGroup Then Exit Function
             If myWorkingSet.IsTestRun Then Exit Function
-            dirUser = New DirectoryServices.DirectoryEntry(myCon.AdsPath.Replace(StringResources2.Value006, StringResources2.Value005), Nothing, Nothing, DirectoryServices.AuthenticationTypes.Secure)
+            dirUser = New DirectoryServices.DirectoryEntry(myCon.AdsPath.Replace(StringResources2.LdapPrefixLower, StringResources2.LdapPrefix), Nothing, Nothing, DirectoryServices.AuthenticationTypes.Secure)
             If remover(LocalizedStrings.strFrAdMembers, dirUser, myCon, MyItem) Then
                 JustPurpose(myCon.AdsPath, myCon, LocalizedStrings.strFrAdMembers, myWorkingSet.IsFromRollback)
                 remover = True
@@ -510,7 +510,7 @@ Public Class ADMembership
     ''' owns the returned entry and has to close it.
     ''' </summary>
     Private Function GetDirConn(ByVal myCon As myListViewItem) As DirectoryServices.DirectoryEntry
-        Return New DirectoryServices.DirectoryEntry(myCon.AdsPath.Replace(StringResources2.Value006, StringResources2.Value005), Nothing, Nothing, DirectoryServices.AuthenticationTypes.Secure)
+        Return New DirectoryServices.DirectoryEntry(myCon.AdsPath.Replace(StringResources2.LdapPrefixLower, StringResources2.LdapPrefix), Nothing, Nothing, DirectoryServices.AuthenticationTypes.Secure)
     End Function
     ''' <summary>
     ''' Exactly one of the two writers acts: SendIsNew returns at once for another forest, and
@@ -563,7 +563,7 @@ Public Class ADMembership
             If Not blnIsOtherForest(MyItem, myCon) Then Exit Function
             ' Across forests the member is passed by SID, wrapped in the prefix and closing
             ' bracket, instead of by DN.
-            dirMail.Invoke(WmiAdsiNames.AddMethod, StringResources2.Value049 + myCon.SID _
+            dirMail.Invoke(WmiAdsiNames.AddMethod, StringResources2.SidBindPrefix + myCon.SID _
                                               + Separators.CloseBracket)
             myWorkingSet.IsChanged = True
             Return True
@@ -643,7 +643,7 @@ Public Class ADMembership
     ByVal myCon As myListViewItem) As Boolean
         Try
             If Not blnIsOtherForest(MyItem, myCon) Then Exit Function
-            dirMail.Invoke(WmiAdsiNames.RemoveMethod, StringResources2.Value049 + myCon.SID _
+            dirMail.Invoke(WmiAdsiNames.RemoveMethod, StringResources2.SidBindPrefix + myCon.SID _
                                               + Separators.CloseBracket)
             myWorkingSet.IsChanged = True
 

@@ -61,7 +61,7 @@ Public Class ADMembershipFast
 #Region " Bind "
             ' Nothing for user name and password with Secure binds using the credentials of the
             ' current user.
-            ManagedEntry = New DirectoryEntry(ManagedItem.AdsPath.Replace(StringResources2.Value006, StringResources2.Value005), Nothing, Nothing, AuthenticationTypes.Secure)
+            ManagedEntry = New DirectoryEntry(ManagedItem.AdsPath.Replace(StringResources2.LdapPrefixLower, StringResources2.LdapPrefix), Nothing, Nothing, AuthenticationTypes.Secure)
 #End Region 'Bind
 
             'Members, MemberOf
@@ -236,7 +236,7 @@ Public Class ADMembershipFast
             If Not IsOtherForest(OBJItem, AddAdsPath) Then Exit Function
             ' The other-forest path calls a directory method with a SID-based value instead of
             ' writing the distinguished name.
-            AdsPathMemberOf.Invoke(WmiAdsiNames.AddMethod, New Object() {String.Concat(StringResources2.Value049, AddAdsPath.SID, Separators.iyy)})
+            AdsPathMemberOf.Invoke(WmiAdsiNames.AddMethod, New Object() {String.Concat(StringResources2.SidBindPrefix, AddAdsPath.SID, Separators.iyy)})
             ' Records the distinguished name that ArrToAdd holds (the member here, the group on
             ' the MemberOf path) so the rollback pass can remove it again.
             ArrItemsAdded.Add(New ADDomain().GetDistNameFromAdsPath(ErrAdsPath.AdsPath))
@@ -354,7 +354,7 @@ Public Class ADMembershipFast
         Try
             'OTHER FOREST ONLY
             If Not IsOtherForest(OBJItem, RemItem) Then Exit Function
-            AdsPathMemberOf.Invoke(WmiAdsiNames.RemoveMethod, New Object() {String.Concat(StringResources2.Value049, RemItem.SID, Separators.iyy)})
+            AdsPathMemberOf.Invoke(WmiAdsiNames.RemoveMethod, New Object() {String.Concat(StringResources2.SidBindPrefix, RemItem.SID, Separators.iyy)})
             ArrItemsRemoved.Add(New ADDomain().GetDistNameFromAdsPath(ErrItem.AdsPath))
             Return False            'SUCCEEDED!
         Catch ex As Exception

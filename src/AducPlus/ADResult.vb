@@ -191,7 +191,7 @@ Public Class ADResult
     Private Shared Function GetBindeD(ByVal strAdsPath As String) As DirectoryEntry
         Dim x As DirectoryEntry = Nothing
         Try
-            x = New DirectoryEntry(strAdsPath.Replace(StringResources2.Value006, StringResources2.Value005), Nothing, Nothing, UiControls.AuthType)
+            x = New DirectoryEntry(strAdsPath.Replace(StringResources2.LdapPrefixLower, StringResources2.LdapPrefix), Nothing, Nothing, UiControls.AuthType)
         Catch ex As Exception
             Dim e As New ErrControl(ex) : e.FormErCon()
         End Try

@@ -87,7 +87,7 @@ Public Class ADSchemaRights
     Private Function GetBinded(ByVal strAdsPath As String) As DirectoryEntry
         Dim x As DirectoryEntry = Nothing
         Try
-            x = New DirectoryEntry(strAdsPath.Replace(StringResources2.Value006, StringResources2.Value005), Nothing, Nothing, UiControls.AuthType)
+            x = New DirectoryEntry(strAdsPath.Replace(StringResources2.LdapPrefixLower, StringResources2.LdapPrefix), Nothing, Nothing, UiControls.AuthType)
         Catch ex As Exception
             Dim e As New ErrControl(ex) : e.FormErCon()
         End Try
@@ -160,8 +160,8 @@ Public Class ADSchemaRight
         Get
             If strName Is Nothing Then
                 strName = Child.Name
-                strName = strName.Replace(StringResources2.Value003, String.Empty)
-                strName = strName.Replace(StringResources2.Value004, String.Empty)
+                strName = strName.Replace(StringResources2.CnPrefix, String.Empty)
+                strName = strName.Replace(StringResources2.CnPrefixLower, String.Empty)
             End If
             Return strName
         End Get

@@ -77,25 +77,25 @@ Public Class ADTombStone
                 ' These two sequences are parked under placeholders first so the removal and
                 ' marker replacements below cannot touch them; they are put back after the split,
                 ' as Separators.iyv and Separators.iyx.
-                strDisName = strDisName.Replace(StringResources2.Value030, StringResources2.Value042)
-                strDisName = strDisName.Replace(StringResources2.Value031, StringResources2.Value043)
+                strDisName = strDisName.Replace(StringResources2.EscapedComma, StringResources2.CommaMarker)
+                strDisName = strDisName.Replace(StringResources2.EscapedEquals, StringResources2.EqualsMarker)
                 strDisName = strDisName.Replace(Separators.iyv, String.Empty)
-                strDisName = strDisName.Replace(StringResources2.Value004, StringResources2.Value044)
-                strDisName = strDisName.Replace(StringResources2.Value020, StringResources2.Value044)
-                strDisName = strDisName.Replace(StringResources2.Value018, StringResources2.Value044)
-                strDisName = strDisName.Replace(StringResources2.Value003, StringResources2.Value044)
-                strDisName = strDisName.Replace(StringResources2.Value019, StringResources2.Value044)
-                strDisName = strDisName.Replace(StringResources2.Value017, StringResources2.Value044)
+                strDisName = strDisName.Replace(StringResources2.CnPrefixLower, StringResources2.TombstoneSplitMarker)
+                strDisName = strDisName.Replace(StringResources2.OuPrefixLower, StringResources2.TombstoneSplitMarker)
+                strDisName = strDisName.Replace(StringResources2.DcPrefixLower, StringResources2.TombstoneSplitMarker)
+                strDisName = strDisName.Replace(StringResources2.CnPrefix, StringResources2.TombstoneSplitMarker)
+                strDisName = strDisName.Replace(StringResources2.OuPrefix, StringResources2.TombstoneSplitMarker)
+                strDisName = strDisName.Replace(StringResources2.DcPrefix, StringResources2.TombstoneSplitMarker)
 
-                ' Several tokens above were all mapped to the single Value044 marker so one Split
+                ' Several tokens above were all mapped to the single TombstoneSplitMarker so one Split
                 ' can cut on any of them; element 1 is the text between the first and second
                 ' marker. With no marker, arrParts(1) throws and the Catch returns an empty
                 ' string.
-                Dim arrParts() As String = Split(strDisName, StringResources2.Value044)
+                Dim arrParts() As String = Split(strDisName, StringResources2.TombstoneSplitMarker)
                 strDisName = arrParts(1)
 
-                strDisName = strDisName.Replace(StringResources2.Value042, Separators.iyv)
-                strDisName = strDisName.Replace(StringResources2.Value043, Separators.iyx)
+                strDisName = strDisName.Replace(StringResources2.CommaMarker, Separators.iyv)
+                strDisName = strDisName.Replace(StringResources2.EqualsMarker, Separators.iyx)
 
                 Return strDisName
             Catch ex As Exception
@@ -620,7 +620,7 @@ Public Class ADTombStone
             ' Nothing for user and password with Secure binds under the current Windows account.
             ' On failure the error is reported and Nothing is returned, so the constructor builds
             ' its searcher on Nothing.
-            objConn = New DirectoryEntry(strPath.Replace(StringResources2.Value006, StringResources2.Value005), Nothing, Nothing, AuthenticationTypes.Secure)
+            objConn = New DirectoryEntry(strPath.Replace(StringResources2.LdapPrefixLower, StringResources2.LdapPrefix), Nothing, Nothing, AuthenticationTypes.Secure)
         Catch ex As Exception
             Dim ER As New ErrControl(ex) : ER.FormErCon()
         End Try

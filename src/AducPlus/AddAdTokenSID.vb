@@ -198,7 +198,7 @@ Public Class AddAdTokenSID
                 myItem.IsDoNotOpen = True
                 myItem.AddEmpySubItems(sListView)
                 myItem.SetValue(LocalizedStrings.strFrObjectSID, SID)
-                myItem.SetValue(LocalizedStrings.strFrCanonicalName, StringResources2.Value105)
+                myItem.SetValue(LocalizedStrings.strFrCanonicalName, StringResources2.NtAuthorityName)
             Else
                 myItem = New myListViewItem(SID, String.Empty, StringTableTwo.Message58, Nothing)
                 myItem.AddEmpySubItems(sListView)

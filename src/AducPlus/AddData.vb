@@ -862,9 +862,9 @@ Public Class AddData
 			' with Separators.B.
 			Dim sbAdd As New System.Text.StringBuilder
 			sbAdd.Append(GetPropValue(WmiLabels.strFrUserName))
-			sbAdd.Append(StringResources2.Value015)
+			sbAdd.Append(StringResources2.SingleSpace)
 			sbAdd.Append(GetPropValue(WmiLabels.strFrBasePriority))
-			sbAdd.Append(StringResources2.Value087)
+			sbAdd.Append(StringResources2.OlderThanMarker)
 			sbAdd.Append(GetPropValue(WmiLabels.strFrProcessPathtoexecutable))
 			sbAdd.Append(Separators.B)
 			Return sbAdd.ToString()

@@ -88,8 +88,8 @@ Public Class AddDirInfo
 	End Function
 	Private Function IsUserReserved(ByVal sLvi As myListViewItem) As Boolean
 		' Reserved names are compared case-insensitively in the current culture.
-		If sLvi.Text.ToLower(CultureInfo.CurrentCulture) = StringResources2.Value106.ToLower(CultureInfo.CurrentCulture) _
-			OrElse sLvi.Text.ToLower(CultureInfo.CurrentCulture) = StringResources2.Value107.ToLower(CultureInfo.CurrentCulture) _
+		If sLvi.Text.ToLower(CultureInfo.CurrentCulture) = StringResources2.AdministratorAccount.ToLower(CultureInfo.CurrentCulture) _
+			OrElse sLvi.Text.ToLower(CultureInfo.CurrentCulture) = StringResources2.GuestAccount.ToLower(CultureInfo.CurrentCulture) _
 			OrElse sLvi.Text.ToLower(CultureInfo.CurrentCulture) = ConfigTexts.ConfigTextEleven.ToLower(CultureInfo.CurrentCulture) Then
 			Return True
 		End If

@@ -184,12 +184,12 @@ Public Class AddDomain
     Private Sub LoadConfigurationPaths()
         Dim sEntry As DirectoryEntry = Nothing
         Try
-            sEntry = New DirectoryEntry(StringResources2.Value005 & DnsDomain & StringResources2.Value008, Nothing, Nothing, UiControls.AuthType) 'we need to connect to that domain object, not just the DC object which you might get if you just did a connection first, and then a directory entry
+            sEntry = New DirectoryEntry(StringResources2.LdapPrefix & DnsDomain & StringResources2.RootDseSuffix, Nothing, Nothing, UiControls.AuthType) 'we need to connect to that domain object, not just the DC object which you might get if you just did a connection first, and then a directory entry
             ' Reads through the domain object for DnsDomain. If the property holds several values
             ' the last one wins. If it holds none, both paths stay Nothing.
             For Each x In sEntry.Properties(New AddProp(LocalizedStrings.strFrConfigurationNamingContext).PropName) 'there should be just one value into this array
-                mExtendedRightsAdsPath = StringResources2.Value005 & DnsDomain & StringResources2.Value009 & x.ToString
-                mConfigurationAdsPath = StringResources2.Value005 & DnsDomain & Separators.PathSeparator & x.ToString
+                mExtendedRightsAdsPath = StringResources2.LdapPrefix & DnsDomain & StringResources2.ExtendedRightsContainer & x.ToString
+                mConfigurationAdsPath = StringResources2.LdapPrefix & DnsDomain & Separators.PathSeparator & x.ToString
             Next
         Catch ex As Exception
             Dim myEr As New ErrControl(ex) : myEr.FormErCon()
@@ -231,7 +231,7 @@ Public Class AddDomain
     Private Sub LoadRootPaths()
         Dim sEntry As DirectoryEntry = Nothing
         Try
-            sEntry = New DirectoryEntry(StringResources2.Value005 & DnsDomain & StringResources2.Value008, Nothing, Nothing, UiControls.AuthType)
+            sEntry = New DirectoryEntry(StringResources2.LdapPrefix & DnsDomain & StringResources2.RootDseSuffix, Nothing, Nothing, UiControls.AuthType)
             For Each x In sEntry.Properties(New AddProp(LocalizedStrings.strFrRootDomainNamingContext).PropName)
                 ' mRootDSE is assigned before the helper receives Me, and the loaded flag is
                 ' already set. A read of RootDSE from inside the helper therefore gets this value
@@ -264,9 +264,9 @@ Public Class AddDomain
     Private Sub LoadSchemaPath()
         Dim sEntry As DirectoryEntry = Nothing
         Try
-            sEntry = New DirectoryEntry(StringResources2.Value005 & DnsDomain & StringResources2.Value008, Nothing, Nothing, UiControls.AuthType)
+            sEntry = New DirectoryEntry(StringResources2.LdapPrefix & DnsDomain & StringResources2.RootDseSuffix, Nothing, Nothing, UiControls.AuthType)
             For Each x In sEntry.Properties(New AddProp(LocalizedStrings.strFrSchemaNamingContext).PropName)
-                mSchemaAdsPath = StringResources2.Value005 & DnsDomain & Separators.PathSeparator & x.ToString
+                mSchemaAdsPath = StringResources2.LdapPrefix & DnsDomain & Separators.PathSeparator & x.ToString
             Next
         Catch ex As Exception
             Dim myEr As New ErrControl(ex) : myEr.FormErCon()
@@ -344,7 +344,7 @@ Public Class AddDomain
     End Sub
     Private Sub AddAdministrativeGroup(ByVal e As DirectoryEntry, ByVal f As DirectoryEntry)
         Try
-            mAdministrativeOrganizations.Add(New AddExchange(Me, f.Path, e.Path, f.Name.Replace(StringResources2.Value003, String.Empty), e.Name.Replace(StringResources2.Value003, String.Empty))) '0 fwd key Organization Path 1 Fwd key Adknow Group Path 2 Organization Name 3 AdKnow Group name
+            mAdministrativeOrganizations.Add(New AddExchange(Me, f.Path, e.Path, f.Name.Replace(StringResources2.CnPrefix, String.Empty), e.Name.Replace(StringResources2.CnPrefix, String.Empty))) '0 fwd key Organization Path 1 Fwd key Adknow Group Path 2 Organization Name 3 AdKnow Group name
             LoadMailServers(e, f)
             LoadHomeMTAs(e, f)
             LoadMailboxStores(e, f)
@@ -370,7 +370,7 @@ Public Class AddDomain
     End Sub
     Private Sub AddMailServer(ByVal e As DirectoryEntry, ByVal f As DirectoryEntry, ByVal g As DirectoryEntry)
         Try
-            mMailServers.Add(New AddExchange(Me, g.Path, f.Path, g.Name.Replace(StringResources2.Value003, String.Empty), f.Name.Replace(StringResources2.Value003, String.Empty), e.Name.Replace(StringResources2.Value003, String.Empty), GetResponsibleMTAServer(e))) '0 fwd key MailServer Path 1 fwd key AdKnow group Path 2 MailServer 3 AdKnow Group Name 4 Site Name 5 HomeMTA Name
+            mMailServers.Add(New AddExchange(Me, g.Path, f.Path, g.Name.Replace(StringResources2.CnPrefix, String.Empty), f.Name.Replace(StringResources2.CnPrefix, String.Empty), e.Name.Replace(StringResources2.CnPrefix, String.Empty), GetResponsibleMTAServer(e))) '0 fwd key MailServer Path 1 fwd key AdKnow group Path 2 MailServer 3 AdKnow Group Name 4 Site Name 5 HomeMTA Name
         Catch ex As Exception
             Dim myEr As New ErrControl(ex) : myEr.FormErCon()
         Finally
@@ -389,7 +389,7 @@ Public Class AddDomain
     End Sub
     Private Sub AddHomeMTA(ByVal e As DirectoryEntry, ByVal f As DirectoryEntry, ByVal g As DirectoryEntry)
         Try
-            mHomeMTAs.Add(New AddExchange(Me, g.Path, f.Path, g.Name.Replace(StringResources2.Value003, String.Empty), f.Name.Replace(StringResources2.Value003, String.Empty), GetResponsibleMTAServerName(e), (New Global.AducPlus.ADDomain).GetDistNameFromAdsPath(e.Path))) 'Protocols container   0 fwd key myHomeMTA  1 fwd key MailServers container 2 homeMta name 3 MailServers name 4 homeMTA Server 5 HomeMtA Server's dN
+            mHomeMTAs.Add(New AddExchange(Me, g.Path, f.Path, g.Name.Replace(StringResources2.CnPrefix, String.Empty), f.Name.Replace(StringResources2.CnPrefix, String.Empty), GetResponsibleMTAServerName(e), (New Global.AducPlus.ADDomain).GetDistNameFromAdsPath(e.Path))) 'Protocols container   0 fwd key myHomeMTA  1 fwd key MailServers container 2 homeMta name 3 MailServers name 4 homeMTA Server 5 HomeMtA Server's dN
         Catch ex As Exception
             Dim myEr As New ErrControl(ex) : myEr.FormErCon()
         Finally
@@ -409,7 +409,7 @@ Public Class AddDomain
         Try
             ' e.Parent is read here, before the Finally closes e. The arguments reach AddExchange
             ' by position, so keep their order in step with that constructor.
-            mMailboxStores.Add(New AddExchange(Me, g.Path, f.Path, g.Name.Replace(StringResources2.Value003, String.Empty), f.Name.Replace(StringResources2.Value003, String.Empty), GetOwningServerName(e), GetOwningServerMTA(e), (New Global.AducPlus.ADDomain).GetDistNameFromAdsPath(e.Path), (New ADEntry(e.Parent.Path)).RetAttrToString(LocalizedStrings.strFrAdName), e.Name.Replace(StringResources2.Value003, String.Empty), e.Path))
+            mMailboxStores.Add(New AddExchange(Me, g.Path, f.Path, g.Name.Replace(StringResources2.CnPrefix, String.Empty), f.Name.Replace(StringResources2.CnPrefix, String.Empty), GetOwningServerName(e), GetOwningServerMTA(e), (New Global.AducPlus.ADDomain).GetDistNameFromAdsPath(e.Path), (New ADEntry(e.Parent.Path)).RetAttrToString(LocalizedStrings.strFrAdName), e.Name.Replace(StringResources2.CnPrefix, String.Empty), e.Path))
         Catch ex As Exception
             Dim myEr As New ErrControl(ex) : myEr.FormErCon()
         Finally
@@ -462,13 +462,13 @@ Public Class AddDomain
                     'no sense doing anything.
                 Else
                     Me.mPrefix = Me.LdapDom.ToLower(CultureInfo.CurrentCulture)
-                    ' Removes the distinguished name after reapplying the Value041 swap that
+                    ' Removes the distinguished name after reapplying the EscapedSlash swap that
                     ' DistinguishedName undid. What is left is the text of LdapDom outside the
-                    ' naming context, in which Value006 is then replaced by Value005. When
+                    ' naming context, in which LdapPrefixLower is then replaced by LdapPrefix. When
                     ' DistinguishedName is Nothing this returns Nothing, and that result is not
                     ' cached.
-                    Me.mPrefix = Me.mPrefix.Replace(Me.DistinguishedName.Replace(Separators.PathSeparator, StringResources2.Value041).ToLower(CultureInfo.CurrentCulture), String.Empty)
-                    Me.mPrefix = Me.mPrefix.Replace(StringResources2.Value006, StringResources2.Value005)
+                    Me.mPrefix = Me.mPrefix.Replace(Me.DistinguishedName.Replace(Separators.PathSeparator, StringResources2.EscapedSlash).ToLower(CultureInfo.CurrentCulture), String.Empty)
+                    Me.mPrefix = Me.mPrefix.Replace(StringResources2.LdapPrefixLower, StringResources2.LdapPrefix)
                 End If
             End If
             Return Me.mPrefix
@@ -480,11 +480,11 @@ Public Class AddDomain
             If Me.mDistinguishedName Is Nothing Then
                 Me.mDistinguishedName = Me.LdapDom.ToLower(CultureInfo.CurrentCulture)
                 ' On the lowercased LdapDom these steps must run in this order. First remove
-                ' DnsDomain followed by the path separator, then remove Value006, then turn each
-                ' Value041 into a path separator. The result is always lowercase.
+                ' DnsDomain followed by the path separator, then remove LdapPrefixLower, then turn each
+                ' EscapedSlash into a path separator. The result is always lowercase.
                 Me.mDistinguishedName = Me.mDistinguishedName.Replace(Me.DnsDomain.ToLower(CultureInfo.CurrentCulture) & Separators.PathSeparator, String.Empty)
-                Me.mDistinguishedName = Me.mDistinguishedName.Replace(StringResources2.Value006, String.Empty)
-                Me.mDistinguishedName = Me.mDistinguishedName.Replace(StringResources2.Value041, Separators.PathSeparator)
+                Me.mDistinguishedName = Me.mDistinguishedName.Replace(StringResources2.LdapPrefixLower, String.Empty)
+                Me.mDistinguishedName = Me.mDistinguishedName.Replace(StringResources2.EscapedSlash, Separators.PathSeparator)
             End If
             Return Me.mDistinguishedName
         End Get
@@ -659,9 +659,9 @@ Public Class AddServer
     End Property
     Private ReadOnly Property ServerConn() As DirectoryEntry
         Get
-            ' Inserts the host name right after the Value005 prefix, so the bind goes to that
+            ' Inserts the host name right after the LdapPrefix, so the bind goes to that
             ' controller. The host name is read from the list item's own entry.
-            If mServerConn Is Nothing Then mServerConn = (New ADEntry(lItem.AdsPath.Replace(StringResources2.Value005, StringResources2.Value005 & InternalDnsHostName & Separators.PathSeparator))).RetConn
+            If mServerConn Is Nothing Then mServerConn = (New ADEntry(lItem.AdsPath.Replace(StringResources2.LdapPrefix, StringResources2.LdapPrefix & InternalDnsHostName & Separators.PathSeparator))).RetConn
             Return mServerConn
         End Get
     End Property

@@ -161,11 +161,11 @@ ByVal strAdsPathStore As String)
                 ' Built once from the organization, group and server names as they are at first
                 ' read. Later changes to those fields do not update it; assign Nothing to rebuild
                 ' it.
-                mExpansionServerName = StringResources2.Value082 &
+                mExpansionServerName = StringResources2.LegacyDnOrganization &
                     ExchOrganization &
-                    StringResources2.Value083 &
+                    StringResources2.LegacyDnAdminGroup &
                     AdministrativeGroup &
-                    StringResources2.Value085 &
+                    StringResources2.LegacyDnServers &
                     ServerName
             End If
             Return mExpansionServerName
@@ -246,7 +246,7 @@ ByVal strAdsPathStore As String)
             ' overridden on the next read while the version still matches. Is2007 and Is2010
             ' behave the same way.
             If (ExchangeVersion = String.Empty) Or
-                (ExchangeVersion = StringResources2.Value065) Then
+                (ExchangeVersion = StringResources2.ZeroText) Then
                 mIs2003 = True
             End If
             Return mIs2003

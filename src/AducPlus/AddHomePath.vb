@@ -84,14 +84,14 @@ Namespace AducPlus
 
      'Deze is voor de show text
      Private Sub SetPath()
-         If Not FullPath.StartsWith(StringResources2.Value051) Then Exit Sub
+         If Not FullPath.StartsWith(StringResources2.UncPrefix) Then Exit Sub
          Dim ArrSplitFullPath() As String = Split(FullPath, Separators.iyw)
          Dim LastPart As String = Separators.iyw & ArrSplitFullPath(ArrSplitFullPath.Length - 1)
          If FullPath.EndsWith(LastPart, StringComparison.Ordinal) Then m_Path = FullPath.Substring(0, FullPath.Length - LastPart.Length) Else m_Path = FullPath
      End Sub
 
      Private Sub SetComputer()
-         If Not FullPath.StartsWith(StringResources2.Value051) Then Exit Sub
+         If Not FullPath.StartsWith(StringResources2.UncPrefix) Then Exit Sub
          m_Computer = UNCpath.RetServer
      End Sub
 

@@ -23,7 +23,7 @@ Namespace AducPlus
      Public Property LanguageString() As String
          Get
              If m_LanguageString Is Nothing Then
-                 m_LanguageString = StringResources2.Value015 & Labels.m & Helpers.AppHelper.Language.Language & Separators.iyv & Helpers.AppHelper.Language.IsInterface.ToString & Separators.iyv & _
+                 m_LanguageString = StringResources2.SingleSpace & Labels.m & Helpers.AppHelper.Language.Language & Separators.iyv & Helpers.AppHelper.Language.IsInterface.ToString & Separators.iyv & _
                  Helpers.AppHelper.Language.IsMenus.ToString & Separators.iyv & Helpers.AppHelper.Language.IsWmi.ToString & Separators.iyv & Helpers.AppHelper.Language.IsAd.ToString
              End If
              Return m_LanguageString

@@ -141,13 +141,13 @@ Public Class AdjustSam
         If Not MyAdj.IsEnaDis Then
             Return
         End If
-        ' ConfigTextSeven strips the Value001 marker from the icon key and ConfigTextSix prefixes
+        ' ConfigTextSeven strips the DisabledPrefix from the icon key and ConfigTextSix prefixes
         ' it. Any other value leaves the icon as it is. Replace removes every occurrence of the
         ' marker, not only a leading one.
         If MyAdj.PropData.NewValue = Localization.ConfigTexts.ConfigTextSeven Then
-            MyItem.ImageKey = MyItem.ImageKey.Replace(Localization.StringResources2.Value001, String.Empty)
+            MyItem.ImageKey = MyItem.ImageKey.Replace(Localization.StringResources2.DisabledPrefix, String.Empty)
         ElseIf MyAdj.PropData.NewValue = Localization.ConfigTexts.ConfigTextSix Then
-            MyItem.ImageKey = Localization.StringResources2.Value001 & MyItem.ImageKey
+            MyItem.ImageKey = Localization.StringResources2.DisabledPrefix & MyItem.ImageKey
         End If
     End Sub
 

@@ -171,7 +171,7 @@ Namespace AducPlus
             ' The registry entry point is ignored when the user is restricted to a domain or an
             ' LDAP path, so those limits cannot be widened from the registry.
             If Me.apropsProfile.SettingRestrictToDomain = True Or Me.apropsProfile.SettingRestrictToLdapPath = True Then Return
-            Dim v As String = CollectRegValue(regKeyDomain, regValueEntryPoint).Replace(StringResources2.Value014, StringResources2.Value013)
+            Dim v As String = CollectRegValue(regKeyDomain, regValueEntryPoint).Replace(StringResources2.EntryPointLdapPrefixLower, StringResources2.EntryPointLdapPrefix)
             ' An empty string means no override. A registry value that is really empty therefore
             ' cannot clear a setting.
             If v = String.Empty Then Return

@@ -736,7 +736,7 @@ Public Class ConnWMI
                 ' The path is the host placed between two fixed resource strings. The scope is
                 ' cached and never rebuilt, so a later Connect with another string still uses the
                 ' first host.
-                MyScope = New ManagementScope(StringResources2.Value051 _
+                MyScope = New ManagementScope(StringResources2.UncPrefix _
                                               & MyConString _
                                               & QuaternaryStrings.QuaternarySlot02, New ConnOptions().Options)
             End If
@@ -859,7 +859,7 @@ Public Class Naming
     Private ReadOnly Property IsPath() As Boolean
         Get
             ' These flags only ever turn True, which holds because the input never changes.
-            If MyPassedInPathOrNameOrSid.ToLower(CultureInfo.CurrentCulture).Contains(StringResources2.Value023) Then
+            If MyPassedInPathOrNameOrSid.ToLower(CultureInfo.CurrentCulture).Contains(StringResources2.CommaDcPrefixLower) Then
                 MyIsPath = True
             End If
             Return MyIsPath
@@ -871,7 +871,7 @@ Public Class Naming
     Private ReadOnly Property IsAdsPath() As Boolean
         Get
             If Me.IsPath _
-                    AndAlso MyPassedInPathOrNameOrSid.ToLower(CultureInfo.CurrentCulture).StartsWith(StringResources2.Value006) Then
+                    AndAlso MyPassedInPathOrNameOrSid.ToLower(CultureInfo.CurrentCulture).StartsWith(StringResources2.LdapPrefixLower) Then
                 MyIsAdsPath = True
             End If
             Return MyIsAdsPath
@@ -882,10 +882,10 @@ Public Class Naming
     ''' </summary>
     Private ReadOnly Property IsDisName() As Boolean
         Get
-            ' Any path not starting with Value006 counts as a distinguished name, so IsAdsPath and
+            ' Any path not starting with LdapPrefixLower counts as a distinguished name, so IsAdsPath and
             ' IsDisName never hold together.
             If Me.IsPath _
-                    AndAlso Not MyPassedInPathOrNameOrSid.ToLower(CultureInfo.CurrentCulture).StartsWith(StringResources2.Value006) Then
+                    AndAlso Not MyPassedInPathOrNameOrSid.ToLower(CultureInfo.CurrentCulture).StartsWith(StringResources2.LdapPrefixLower) Then
                 MyIsDistName = True
             End If
             Return MyIsDistName
@@ -909,10 +909,10 @@ Public Class Naming
     Private ReadOnly Property IsSid() As Boolean
         Get
             ' Because of the length test, a string of 20 characters or fewer that starts with
-            ' Value007 is treated as a plain name.
+            ' SidPrefix is treated as a plain name.
             If Not Me.IsPath _
                     AndAlso Not Me.IsDomainAndName _
-                    AndAlso MyPassedInPathOrNameOrSid.StartsWith(StringResources2.Value007) _
+                    AndAlso MyPassedInPathOrNameOrSid.StartsWith(StringResources2.SidPrefix) _
                     AndAlso MyPassedInPathOrNameOrSid.Length > 20 Then
                 MyIsSid = True
             End If
@@ -1652,12 +1652,12 @@ Partial Public Class DrawAddMembership
             If Not IsItemText = True Then
                 IsItemText = True
                 ' Only items from a domain other than RootDomain get the upper-case domain name
-                ' and StringResources2.Value029 in front.
+                ' and StringResources2.SingleBackslash in front.
                 If RootDomain.DnsDomain <> lItem.AddDomain.DnsDomain Then
                     ' The prefix is written into lItem.Text itself and IsItemText guards only this
                     ' instance, so another DrawAddMembership over the same item adds the prefix
                     ' again. Anything else that reads that item also sees the prefixed text.
-                    lItem.Text = lItem.AddDomain.DomainName.ToUpper(CultureInfo.CurrentCulture) & StringResources2.Value029 & lItem.Text
+                    lItem.Text = lItem.AddDomain.DomainName.ToUpper(CultureInfo.CurrentCulture) & StringResources2.SingleBackslash & lItem.Text
                 End If
             End If
             Return lItem.Text

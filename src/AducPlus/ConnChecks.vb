@@ -611,7 +611,7 @@ Public Class ConnExchangeWmi
             If Me._Scope Is Nothing = True Then
                 ' The scope is built once from the ConString held at the first read. A later
                 ' Connect with a different string reuses this scope.
-                Me._Scope = New System.Management.ManagementScope(StringResources2.Value051 & ConString & QuaternaryStrings.QuaternarySlot03, New ConnOptions().Options)
+                Me._Scope = New System.Management.ManagementScope(StringResources2.UncPrefix & ConString & QuaternaryStrings.QuaternarySlot03, New ConnOptions().Options)
             End If
             Return Me._Scope
         End Get

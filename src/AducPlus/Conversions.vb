@@ -157,7 +157,7 @@ Namespace AducPlus
                 For Each bPart As Byte In sGuid
                     ' Every byte is preceded by the separator, so the output starts with it. An
                     ' empty array gives an empty string.
-                    strOctetGuid = strOctetGuid & Localization.Separators.Backslash & bPart.ToString(Localization.StringResources2.Value101)
+                    strOctetGuid = strOctetGuid & Localization.Separators.Backslash & bPart.ToString(Localization.StringResources2.HexByteFormat)
                 Next
             Catch ex As System.Exception
                 Dim err As New ErrControl(ex)
@@ -178,7 +178,7 @@ Namespace AducPlus
                 For Each bPart As Byte In sGuid
                     ' As above, the output starts with strDelimiter, and an empty array gives an
                     ' empty string.
-                    strOctetGuid = strOctetGuid & strDelimiter & bPart.ToString(Localization.StringResources2.Value101)
+                    strOctetGuid = strOctetGuid & strDelimiter & bPart.ToString(Localization.StringResources2.HexByteFormat)
                 Next
             Catch ex As System.Exception
                 Dim err As New ErrControl(ex)
@@ -199,7 +199,7 @@ Namespace AducPlus
                 ' order differs from the hyphenated text order.
                 Dim bArrGuid As Byte() = sGuid.ToByteArray()
                 For Each bPart As Byte In bArrGuid
-                    strOctetGuid = strOctetGuid & Localization.Separators.Backslash & bPart.ToString(Localization.StringResources2.Value101)
+                    strOctetGuid = strOctetGuid & Localization.Separators.Backslash & bPart.ToString(Localization.StringResources2.HexByteFormat)
                 Next
             Catch ex As System.Exception
                 Dim err As New ErrControl(ex)
@@ -224,7 +224,7 @@ Namespace AducPlus
                 Dim strArrGuid() As Byte = GuidObject.ToByteArray()
 
                 For Each Part As Byte In strArrGuid
-                    strOctetGuid = strOctetGuid & Localization.Separators.Backslash & Part.ToString(Localization.StringResources2.Value101)
+                    strOctetGuid = strOctetGuid & Localization.Separators.Backslash & Part.ToString(Localization.StringResources2.HexByteFormat)
                 Next
             Catch ex As System.Exception
                 Dim err As New ErrControl(ex)
@@ -351,7 +351,7 @@ Namespace AducPlus
                     ' Each value goes in front of the result, so the output is in reverse order
                     ' and ends with a trailing separator. A non-array input fails the cast and
                     ' returns an empty string.
-                    strOut = objValue.ToString & Localization.StringResources2.Value015 & strOut
+                    strOut = objValue.ToString & Localization.StringResources2.SingleSpace & strOut
                 Next
             Catch ex As System.Exception
                 Dim err As New ErrControl(ex)
@@ -524,15 +524,15 @@ Namespace AducPlus
                     ' Both "C:" and "C:\" map to the drive's root share, with the letter
                     ' uppercased.
                     If strFolderPath.Length = 2 Then
-                        strPDLocalPath = Localization.StringResources2.Value051 & sComputerName & Localization.Separators.Backslash & strFolderPath.Substring(0, 1).ToUpper(System.Globalization.CultureInfo.CurrentCulture) & Localization.Separators.AdminShareSuffix
+                        strPDLocalPath = Localization.StringResources2.UncPrefix & sComputerName & Localization.Separators.Backslash & strFolderPath.Substring(0, 1).ToUpper(System.Globalization.CultureInfo.CurrentCulture) & Localization.Separators.AdminShareSuffix
                         'Directory may be the mounted fileshare  drive eg: "e:\
                     ElseIf strFolderPath.Length = 3 AndAlso strFolderPath.EndsWith(Localization.Separators.Backslash) Then
-                        strPDLocalPath = Localization.StringResources2.Value051 & sComputerName & Localization.Separators.Backslash & strFolderPath.Substring(0, 1).ToUpper(System.Globalization.CultureInfo.CurrentCulture) & Localization.Separators.AdminShareSuffix
+                        strPDLocalPath = Localization.StringResources2.UncPrefix & sComputerName & Localization.Separators.Backslash & strFolderPath.Substring(0, 1).ToUpper(System.Globalization.CultureInfo.CurrentCulture) & Localization.Separators.AdminShareSuffix
                     Else
                         ' Expects the "X:\" form and appends everything after index 3. Example:
-                        ' "d:\data\x" ends with "D", the Value077 text, then "data\x". Other short
+                        ' "d:\data\x" ends with "D", the DriveShareSuffix, then "data\x". Other short
                         ' inputs throw here and return an empty string.
-                        strPDLocalPath = Localization.StringResources2.Value051 & sComputerName & Localization.Separators.Backslash & strFolderPath.Substring(0, 1).ToUpper(System.Globalization.CultureInfo.CurrentCulture) & Localization.StringResources2.Value077 & strFolderPath.Substring(3, strFolderPath.Length - 3)
+                        strPDLocalPath = Localization.StringResources2.UncPrefix & sComputerName & Localization.Separators.Backslash & strFolderPath.Substring(0, 1).ToUpper(System.Globalization.CultureInfo.CurrentCulture) & Localization.StringResources2.DriveShareSuffix & strFolderPath.Substring(3, strFolderPath.Length - 3)
                     End If
                 End If
             Catch ex As System.Exception

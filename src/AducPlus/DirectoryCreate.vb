@@ -309,7 +309,7 @@ Public Class DirectoryCreate
 
     Private Shared Function CreateDir_NoProfileDirStartsWithBackSlashes(ByVal d As WorkingSet) As Boolean
         ''test if the string start with two backslashes
-        If Not d.DirData.NewDirPath.StartsWith(Localization.StringResources2.Value051) Then
+        If Not d.DirData.NewDirPath.StartsWith(Localization.StringResources2.UncPrefix) Then
             CreateDir(d, d.DirData.Identifier, Localization.InterfaceStrings.strFrInterfaceValuefordoesnothavetherightformat(d.DirData.NewDirPath, d.DirData.Identifier))
             Return True
         End If

@@ -115,16 +115,16 @@ Public Class ErrControl
         End If
         If ErrString.Contains(SecondaryStrings2.AccessPart) Then
             If ErrString.Contains(SecondaryStrings2.IsDeniedPart) Then
-                Call New WriteOutput().WriteToOutputBox(StringResources2.Value025 & MyEx.Message)
+                Call New WriteOutput().WriteToOutputBox(StringResources2.OutputPrefix & MyEx.Message)
                 Return True
             End If
         End If
         If ErrString.Contains(SecondaryStrings2.IdentityReferencesNotTranslated) Then
-            Call New WriteOutput().WriteToOutputBox(StringResources2.Value025 & MyEx.Message)
+            Call New WriteOutput().WriteToOutputBox(StringResources2.OutputPrefix & MyEx.Message)
             Return True
         End If
         If ErrString.Contains(SecondaryStrings2.RpcServerUnavailable) Then
-            Call New WriteOutput().WriteToOutputBox(StringResources2.Value025 & MyEx.Message)
+            Call New WriteOutput().WriteToOutputBox(StringResources2.OutputPrefix & MyEx.Message)
             Return True
         End If
     End Function

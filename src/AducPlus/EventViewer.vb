@@ -536,7 +536,7 @@ Partial Public Class EventViewer
             NewFullMessage = NewFullMessage.Replace(ExtraPathStrings.ExtraPathSuffix, String.Empty)
             ' Splitting is case-sensitive with no limit on parts. Element 0 is the text before the
             ' first separator and is never shown.
-            Dim splitarray() As String = Split(NewFullMessage, StringResources2.Value025, -1, Microsoft.VisualBasic.CompareMethod.Binary)
+            Dim splitarray() As String = Split(NewFullMessage, StringResources2.OutputPrefix, -1, Microsoft.VisualBasic.CompareMethod.Binary)
             For b As Integer = 1 To splitarray.Length - 1
 
 
@@ -558,7 +558,7 @@ Partial Public Class EventViewer
                 sForm.myTreeView1.Nodes.Add(newnode)
                 ' The separator is put back in front, so each stored message starts the way it did
                 ' before the split.
-                sForm.ArrEventMessage.Add(String.Concat(StringResources2.Value025, newnode.Text))
+                sForm.ArrEventMessage.Add(String.Concat(StringResources2.OutputPrefix, newnode.Text))
 
             Next
         Catch ex As System.Exception

@@ -96,10 +96,10 @@ Public Class Exits
         Dim Is_strAdsPath_In_AddDomain As Boolean = False
         For Each Domain As AddDomain In Helpers.AppHelper.ArrDomains
             ' This test does not depend on Domain, so it gives the same result on every pass. A
-            ' SID that ends in StringResources2.Value104 never matches any domain, and the
+            ' SID that ends in StringResources2.AdministratorRidSuffix never matches any domain, and the
             ' function then returns True. The SID is upper-cased first, so the suffix only matches
             ' when it is written in upper case.
-            If Not strSid.ToUpper(CultureInfo.CurrentCulture).EndsWith(StringResources2.Value104) Then
+            If Not strSid.ToUpper(CultureInfo.CurrentCulture).EndsWith(StringResources2.AdministratorRidSuffix) Then
                 If strSid.ToLower(CultureInfo.CurrentCulture).StartsWith(Domain.SID.ToLower(CultureInfo.CurrentCulture)) Then
                     Is_strAdsPath_In_AddDomain = True
                     Exit For

@@ -54,7 +54,7 @@ Public Class Files
             ' Only the first character of strWinDir is used, e.g. "C:\Windows" contributes just
             ' "C". An empty strWinDir makes Substring throw, and the method then returns
             ' String.Empty.
-            strRepath = Localization.StringResources2.Value051 & slItem.Text & Localization.Separators.BackSlash & strWinDir.Substring(0, 1) & Localization.StringResources2.Value077 & strProfileRoot
+            strRepath = Localization.StringResources2.UncPrefix & slItem.Text & Localization.Separators.BackSlash & strWinDir.Substring(0, 1) & Localization.StringResources2.DriveShareSuffix & strProfileRoot
         Catch ex As Exception
             Dim x As New ErrControl(ex)
             x.FormErCon()
@@ -74,9 +74,9 @@ Public Class Files
 
             ' AndAlso short-circuits, so creation is only tried when the folder is missing.
             ' DirCreate is called with no message. If creation fails, strRepath stays empty.
-            If Not DirExists(strWinDir & Localization.StringResources2.Value078) AndAlso Not DirCreate(strWinDir & Localization.StringResources2.Value078, (New Naming(slItem)).ReturnDomainNamePlusSamAccountName(), slItem.AddDomain.DnsDomain, False) Then Exit Try
+            If Not DirExists(strWinDir & Localization.StringResources2.ProfilesFolder) AndAlso Not DirCreate(strWinDir & Localization.StringResources2.ProfilesFolder, (New Naming(slItem)).ReturnDomainNamePlusSamAccountName(), slItem.AddDomain.DnsDomain, False) Then Exit Try
 
-            strRepath = strWinDir & Localization.StringResources2.Value078
+            strRepath = strWinDir & Localization.StringResources2.ProfilesFolder
         Catch ex As Exception
             Dim x As New ErrControl(ex)
             x.FormErCon()
@@ -93,7 +93,7 @@ Public Class Files
         Dim stReadLines As String = Nothing
 
         Try
-            stReadLines = My.Computer.FileSystem.ReadAllText(strDirPath & Localization.Separators.BackSlash & strFileName & Localization.StringResources2.Value076)
+            stReadLines = My.Computer.FileSystem.ReadAllText(strDirPath & Localization.Separators.BackSlash & strFileName & Localization.StringResources2.TxtExtension)
         Catch ex As Exception
             Dim x As New ErrControl(ex)
             x.FormErCon()

@@ -100,7 +100,7 @@ Public Class FilterAdProps
                 ' IsWait stays True only during the search; AbortDevelop aborts the thread only in
                 ' that window.
                 Form.IsWait = True
-                sArrThreadItems = (New ADFind(SearchRoot.Replace(Localization.StringResources2.Value006, Localization.StringResources2.Value005), ObjCategory, String.Empty, String.Empty)).FindAllRetPathsToArray(True)
+                sArrThreadItems = (New ADFind(SearchRoot.Replace(Localization.StringResources2.LdapPrefixLower, Localization.StringResources2.LdapPrefix), ObjCategory, String.Empty, String.Empty)).FindAllRetPathsToArray(True)
                 Form.IsWait = False
                 ArrIsGathered = True
             End If

@@ -121,9 +121,9 @@ Public Class Form1
             keys.Add(kind & Localization.SecondaryStrings.Text001)
         Next
         For Each account As String In New String() {Localization.StringTableTwo.Message02, Localization.StringTableTwo.Message04, Localization.StringTableTwo.Message63}
-            keys.Add(Localization.StringResources2.Value001 & account & Localization.SecondaryStrings.Text001)
+            keys.Add(Localization.StringResources2.DisabledPrefix & account & Localization.SecondaryStrings.Text001)
         Next
-        For Each profile As String In New String() {Localization.StringTableTwo.Message02 & Localization.SecondaryStrings.Text001, Localization.StringResources2.Value001 & Localization.StringTableTwo.Message02 & Localization.SecondaryStrings.Text001, Localization.StringTableTwo.Message03 & Localization.SecondaryStrings.Text001, Localization.SecondaryStrings.Text011}
+        For Each profile As String In New String() {Localization.StringTableTwo.Message02 & Localization.SecondaryStrings.Text001, Localization.StringResources2.DisabledPrefix & Localization.StringTableTwo.Message02 & Localization.SecondaryStrings.Text001, Localization.StringTableTwo.Message03 & Localization.SecondaryStrings.Text001, Localization.SecondaryStrings.Text011}
             keys.Add(Localization.SecondaryStrings.Text004 & profile)
         Next
         For Each entryType As String In [Enum].GetNames(GetType(EventLogEntryType))

@@ -2174,7 +2174,7 @@ Partial Public Class FormAdSecurity
     Private Shared Function GetDirectoryEntry(strPath As String) As System.DirectoryServices.DirectoryEntry
         ' A Nothing user name and password make the entry bind with the current user's credentials
         ' and the AuthType from UiControls.
-        Return New System.DirectoryServices.DirectoryEntry(strPath.Replace(StringResources2.Value006, StringResources2.Value005), Nothing, Nothing, UiControls.AuthType)
+        Return New System.DirectoryServices.DirectoryEntry(strPath.Replace(StringResources2.LdapPrefixLower, StringResources2.LdapPrefix), Nothing, Nothing, UiControls.AuthType)
     End Function
 
     Private Shared Sub CloseEntry(sEntry As System.DirectoryServices.DirectoryEntry)

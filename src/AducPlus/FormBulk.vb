@@ -332,14 +332,14 @@ Public Class FormBulk
 #End Region
 #Region "Outputbox"
     ''' <summary>
-    ''' Only rows 1 to 10000 can be found. The first row number wrapped in Value015 and Value026
+    ''' Only rows 1 to 10000 can be found. The first row number wrapped in SingleSpace and CommaSpace
     ''' that appears in the selected line is used.
     ''' </summary>
     Public Sub GoToRow()
         If myInfo.OutPutBox.SelectedItem Is Nothing Then Exit Sub
         Dim strRow As String = myInfo.OutPutBox.SelectedItem.ToString
         For i As Integer = 1 To 10000
-            If strRow.Contains(StringResources2.Value015 & i.ToString & StringResources2.Value026) Then
+            If strRow.Contains(StringResources2.SingleSpace & i.ToString & StringResources2.CommaSpace) Then
                 myInfo.DataGridView.CurrentCell = myInfo.DataGridView.Rows(i).Cells(0)
                 Exit For
             End If

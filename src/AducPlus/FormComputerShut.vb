@@ -867,12 +867,12 @@ Public Class FormComputerShut
 
             Case Else
 
-                ' A different status replaces the text; the same status with Value016 is reset to
+                ' A different status replaces the text; the same status with RemainedPingableSuffix is reset to
                 ' the status alone; otherwise AndRemainedPingable is appended.
                 If Not myCellVal.StartsWith(IpStatus) Then
                     myCell.Value = IpStatus
 
-                ElseIf myCellVal = IpStatus & StringResources2.Value016 Then
+                ElseIf myCellVal = IpStatus & StringResources2.RemainedPingableSuffix Then
                     myCell.Value = IpStatus
 
                 Else

@@ -70,7 +70,7 @@ Public Class FormCopyToComputer
     Try
       Me.m_Info.RootNode = New ADEntry(Me.m_Info.InheritedItem.AdsPath).RetNode()
       Me.m_Info.RootNode.FolderData = New AddFolder()
-      Me.m_Info.RootNode.FolderData.Path = StringResources2.Value051 & Me.m_Info.ComputerName & Separators.iyw
+      Me.m_Info.RootNode.FolderData.Path = StringResources2.UncPrefix & Me.m_Info.ComputerName & Separators.iyw
       Me.m_Info.tView.Nodes.Add(Me.m_Info.RootNode)
     Catch ex As Exception
       Dim cErr As ErrControl = New ErrControl(ex)
@@ -197,21 +197,21 @@ Public Class FormCopyToComputer
 
 
       Dim strDestPathRoot As String = System.IO.Path.GetPathRoot(strDestFolderPath)
-      Dim strDestPathRootUnc As String = System.IO.Path.GetPathRoot(strDestFolderPath).Replace(StringResources2.Value080, Separators.A)
+      Dim strDestPathRootUnc As String = System.IO.Path.GetPathRoot(strDestFolderPath).Replace(StringResources2.DriveColon, Separators.A)
       Dim strDestDirPathNoRoot As String = System.IO.Path.GetDirectoryName(strDestFolderPath).Replace(strDestPathRoot, String.Empty)
       Dim strCopySourceName As String = sItem.Text
       Dim strCopySourceServer As String = sRunItem.Computer
       Dim strCopySourceExe As String = sRunItem.Data.CommandLine.Replace(StringTable.Ρ(), String.Empty).Trim
 
       Dim strSourcePathRoot As String = System.IO.Path.GetPathRoot(strCopySourceExe)
-      Dim strSourcePathRootUnc As String = System.IO.Path.GetPathRoot(strCopySourceExe).Replace(StringResources2.Value080, Separators.A)
+      Dim strSourcePathRootUnc As String = System.IO.Path.GetPathRoot(strCopySourceExe).Replace(StringResources2.DriveColon, Separators.A)
       Dim strSourceDirPathNoRoot As String = System.IO.Path.GetDirectoryName(sRunItem.Data.PathToExe).Replace(strSourcePathRoot, String.Empty)
       Dim strSourceExeNoPath As String = System.IO.Path.GetFileName(sRunItem.Data.PathToExe)
       ' This is the file's local path on the target computer, so the new command line works when
       ' run there.
       Dim strLocScriptPathOrg As String = CType(Me.m_Info.tView.SelectedNode, myTreeNode).FolderData.LocalPath & StringTable.kic() & strSourceExeNoPath
 
-      Dim strSourceFileUnc As String = StringResources2.Value051 & strCopySourceServer & Separators.iyw & strSourcePathRootUnc & Separators.iyw & strSourceDirPathNoRoot & Separators.iyw & strSourceExeNoPath
+      Dim strSourceFileUnc As String = StringResources2.UncPrefix & strCopySourceServer & Separators.iyw & strSourcePathRootUnc & Separators.iyw & strSourceDirPathNoRoot & Separators.iyw & strSourceExeNoPath
       Dim strDestFileUnc As String = strDestFolderPath & strSourceExeNoPath
 
       Dim bolIsRun As Boolean = Helpers.FilesHelper.FileCopy(strSourceFileUnc, strDestFileUnc, True, True)

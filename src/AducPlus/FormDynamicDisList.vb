@@ -316,7 +316,7 @@ Public Class FormDynamicDisList
     Public Sub WriteValue(ByVal sTreeNode As myTreeNode)
         If sTreeNode.Checked = False Then Exit Sub
         If sTreeNode.PropData.ArrNewValues Is Nothing Then Exit Sub
-        valuesBox.AppendText(String.Concat(sTreeNode.PropData.Identifier, Localization.StringResources2.Value081, sTreeNode.PropData.ArrNewValuesToString, Localization.StringTable.qmq))
+        valuesBox.AppendText(String.Concat(sTreeNode.PropData.Identifier, Localization.StringResources2.SpacedEquals, sTreeNode.PropData.ArrNewValuesToString, Localization.StringTable.qmq))
         valuesBox.MakeBlue(sTreeNode.PropData.Identifier, sTreeNode.PropData, 15)
     End Sub
 #End Region

@@ -450,7 +450,7 @@ Namespace AducPlus
         ''' <remarks></remarks>
         Public Sub LoadToModify(ByVal sForm As FormSecond)
             Try
-                sForm.myTextbox1.Text = sForm.AskingForm.myTextbox1.Text.Replace(StringResources2.Value034, String.Empty)
+                sForm.myTextbox1.Text = sForm.AskingForm.myTextbox1.Text.Replace(StringResources2.PrimarySmtpPrefix, String.Empty)
             Catch ex As Exception
                 Call New ErrControl(ex).FormErCon()
             End Try
@@ -768,14 +768,14 @@ Namespace AducPlus
                 Dim aProp4 As String = String.Empty
                 ' This mapping is read back by DoDeletedItemRetention. Neither box gives
                 ' ExchangeConstants.idx, box 5 on with or without box 6 gives
-                ' StringResources2.Value065, and only box 6 gives ExchangeConstants.idy. An empty
-                ' stored value loads like Value065 but is saved as Value065, never as empty.
+                ' StringResources2.ZeroText, and only box 6 gives ExchangeConstants.idy. An empty
+                ' stored value loads like ZeroText but is saved as ZeroText, never as empty.
                 If Not sForm.myCheckBox5.Checked And Not sForm.myCheckBox6.Checked Then
                     aProp4 = ExchangeConstants.idx
                 ElseIf sForm.myCheckBox5.Checked And sForm.myCheckBox6.Checked Then
-                    aProp4 = StringResources2.Value065
+                    aProp4 = StringResources2.ZeroText
                 ElseIf sForm.myCheckBox5.Checked Then
-                    aProp4 = StringResources2.Value065
+                    aProp4 = StringResources2.ZeroText
                 ElseIf sForm.myCheckBox6.Checked Then
                     aProp4 = ExchangeConstants.idy
                 End If
@@ -844,9 +844,9 @@ Namespace AducPlus
                 If sForm.myTextbox1.Text = String.Empty Then Exit Sub
 
                 Dim strSplitProxy As String = String.Empty
-                ' The new entry's type is StringResources2.Value053 when the subform's output text
-                ' starts with Value054, otherwise empty.
-                If sForm.OutPutText.StartsWith(StringResources2.Value054) Then strSplitProxy = StringResources2.Value053
+                ' The new entry's type is StringResources2.SmtpTypeLower when the subform's output text
+                ' starts with SmtpType, otherwise empty.
+                If sForm.OutPutText.StartsWith(StringResources2.SmtpType) Then strSplitProxy = StringResources2.SmtpTypeLower
                 Dim Domain As String = sForm.myTextbox1.Text
                 ' The address is checked twice: against this object's list by type and address
                 ' ignoring case, then domain-wide through Exits.ExitOnEmailExists. Either hit
@@ -884,10 +884,10 @@ Namespace AducPlus
             Try
                 If sForm.myTextbox1.Text = String.Empty Then Exit Sub
                 Dim strOutPutText As String = String.Empty
-                If sForm.OutPutText.ToLower(CultureInfo.CurrentCulture).StartsWith(StringResources2.Value053) Then strOutPutText = StringResources2.Value054
+                If sForm.OutPutText.ToLower(CultureInfo.CurrentCulture).StartsWith(StringResources2.SmtpTypeLower) Then strOutPutText = StringResources2.SmtpType
                 Dim Domain As String = sForm.myTextbox1.Text
-                ' Example: output text starting with StringResources2.Value053 and address "addr"
-                ' gives Value054 + Separators.izb + "addr", otherwise izb + "addr". The result
+                ' Example: output text starting with StringResources2.SmtpTypeLower and address "addr"
+                ' gives SmtpType + Separators.izb + "addr", otherwise izb + "addr". The result
                 ' goes to textbox 2, which CreateExchangeFromForm reads as the contact's target
                 ' address.
                 Dim myString As String = strOutPutText & Separators.izb & Domain
@@ -931,12 +931,12 @@ Namespace AducPlus
                 ' The proxy string is rebuilt from the whole list after the case changes, so the
                 ' save sees it as changed.
                 DoUpdateExchangeProp(myInfo, LocalizedStrings.strFrEmailAddresses, DoReadProxyAddresses(myInfo))
-                ' The type decides which single-value prop follows. StringResources2.Value053
-                ' updates the e-mail prop and Value059 the X400 prop. Other types change only the
+                ' The type decides which single-value prop follows. StringResources2.SmtpTypeLower
+                ' updates the e-mail prop and SipType the X400 prop. Other types change only the
                 ' proxy list.
-                If SelectedItem.SubItems(1).Text.ToLower(CultureInfo.CurrentCulture).StartsWith(StringResources2.Value053) Then
+                If SelectedItem.SubItems(1).Text.ToLower(CultureInfo.CurrentCulture).StartsWith(StringResources2.SmtpTypeLower) Then
                     DoUpdateExchangeProp(myInfo, LocalizedStrings.strFrEmail, SelectedPrimaryEmail)
-                ElseIf SelectedItem.SubItems(1).Text.ToLower(CultureInfo.CurrentCulture).StartsWith(StringResources2.Value059) Then
+                ElseIf SelectedItem.SubItems(1).Text.ToLower(CultureInfo.CurrentCulture).StartsWith(StringResources2.SipType) Then
                     DoUpdateExchangeProp(myInfo, LocalizedStrings.strFrPrimaryX400Address, SelectedPrimaryEmail)
                 End If
             Catch ex As Exception
@@ -988,20 +988,20 @@ Namespace AducPlus
                 Next
                 DoUpdateExchangeProp(myInfo, LocalizedStrings.strFrEmailAddresses, DoReadProxyAddresses(myInfo))
                 ' StartsWith here is case-sensitive, unlike the lowercased checks in OkSetPrim.
-                ' Only a type beginning exactly with StringResources2.Value054 updates the e-mail
-                ' prop, and only one beginning with Value060 updates the X400 prop.
-                If strSplitProxy.StartsWith(StringResources2.Value054) Then
+                ' Only a type beginning exactly with StringResources2.SmtpType updates the e-mail
+                ' prop, and only one beginning with EumType updates the X400 prop.
+                If strSplitProxy.StartsWith(StringResources2.SmtpType) Then
                     DoUpdateExchangeProp(myInfo, LocalizedStrings.strFrEmail, Domain)
-                ElseIf strSplitProxy.StartsWith(StringResources2.Value060) Then
+                ElseIf strSplitProxy.StartsWith(StringResources2.EumType) Then
                     DoUpdateExchangeProp(myInfo, LocalizedStrings.strFrPrimaryX400Address, Domain)
                 End If
                 If myInfo.lItem.IsContact Then
                     'Check on TargetAddress
                     If strProxyOld.ToLower(CultureInfo.CurrentCulture) = myInfo.Form.myTextbox1.Text.ToLower(CultureInfo.CurrentCulture) Then
                         ' The target address is replaced only when it equals the proxy value just
-                        ' edited, ignoring case. Value053 in the new value is replaced by
-                        ' Value054.
-                        myInfo.Form.myTextbox1.Text = strProxyNew.Replace(StringResources2.Value053, StringResources2.Value054)
+                        ' edited, ignoring case. SmtpTypeLower in the new value is replaced by
+                        ' SmtpType.
+                        myInfo.Form.myTextbox1.Text = strProxyNew.Replace(StringResources2.SmtpTypeLower, StringResources2.SmtpType)
                         DoUpdateExchangeProp(myInfo, LocalizedStrings.strFrTargetAddress, myInfo.Form.myTextbox1.Text)
                     End If
                 End If
@@ -1023,16 +1023,16 @@ Namespace AducPlus
                 Dim strMailoldAD As String = GetNewValue(myInfo, LocalizedStrings.strFrEmail)
                 Dim strTargetOldAD As String = GetNewValue(myInfo, LocalizedStrings.strFrTargetAddress)
                 Dim strMailNew As String = sForm.myTextbox1.Text
-                Dim strTargetNew As String = StringResources2.Value054 & Separators.izb & strMailNew
+                Dim strTargetNew As String = StringResources2.SmtpType & Separators.izb & strMailNew
                 'Check old data in code
                 Dim strMailOld As String = String.Empty
                 Dim strTargetOld As String = String.Empty
                 'Check on proxies to set proxies with new stuff
                 For Each aLitem As myListViewItem In myInfo.Form.myListView1.Items
-                    ' The proxy entry matching the current target, with StringResources2.Value034
+                    ' The proxy entry matching the current target, with StringResources2.PrimarySmtpPrefix
                     ' removed and case ignored, takes the new address. Only the first match
                     ' changes.
-                    If aLitem.SubItems(2).Text.ToLower(CultureInfo.CurrentCulture) = myInfo.Form.myTextbox1.Text.Replace(StringResources2.Value034, String.Empty).ToLower(CultureInfo.CurrentCulture) Then
+                    If aLitem.SubItems(2).Text.ToLower(CultureInfo.CurrentCulture) = myInfo.Form.myTextbox1.Text.Replace(StringResources2.PrimarySmtpPrefix, String.Empty).ToLower(CultureInfo.CurrentCulture) Then
                         strMailOld = aLitem.SubItems(1).Text & Separators.izb & aLitem.SubItems(2).Text
                         strTargetOld = aLitem.SubItems(1).Text & Separators.izb & strMailNew
                         aLitem.SubItems(2).Text = strMailNew
@@ -1044,8 +1044,8 @@ Namespace AducPlus
                 DoUpdateExchangeProp(myInfo, LocalizedStrings.strFrEmailAddresses, DoReadProxyAddresses(myInfo))
                 DoUpdateExchangeProp(myInfo, LocalizedStrings.strFrTargetAddress, strTargetNew)
                 'if targetaddress is the same as mailaddress do the same for mailaddress.
-                If strTargetOldAD.ToLower(CultureInfo.CurrentCulture) = (StringResources2.Value034 & strMailoldAD).ToLower(CultureInfo.CurrentCulture) Then
-                    ' The e-mail prop follows only when the old target was Value034 plus the old
+                If strTargetOldAD.ToLower(CultureInfo.CurrentCulture) = (StringResources2.PrimarySmtpPrefix & strMailoldAD).ToLower(CultureInfo.CurrentCulture) Then
+                    ' The e-mail prop follows only when the old target was PrimarySmtpPrefix plus the old
                     ' e-mail, that is, when both pointed to the same address.
                     DoUpdateExchangeProp(myInfo, LocalizedStrings.strFrEmail, strMailNew)
                 End If
@@ -1083,8 +1083,8 @@ Namespace AducPlus
                 'If this is a contact and the target address cotains old email adress this must be replaced
                 If myInfo.lItem.ObjCategory = StringTableTwo.Message05 Then
                     Dim strTarget As String = myInfo.Form.myTextbox1.Text
-                    If strTarget.Replace(StringResources2.Value034, String.Empty).ToLower(CultureInfo.CurrentCulture) = strOldEmail.ToLower(CultureInfo.CurrentCulture) Then
-                        DoUpdateExchangeProp(myInfo, LocalizedStrings.strFrTargetAddress, StringResources2.Value034 & strNewEmail)
+                    If strTarget.Replace(StringResources2.PrimarySmtpPrefix, String.Empty).ToLower(CultureInfo.CurrentCulture) = strOldEmail.ToLower(CultureInfo.CurrentCulture) Then
+                        DoUpdateExchangeProp(myInfo, LocalizedStrings.strFrTargetAddress, StringResources2.PrimarySmtpPrefix & strNewEmail)
                     End If
                 End If
             Catch ex As Exception
@@ -1098,7 +1098,7 @@ Namespace AducPlus
         ''' <returns></returns>
         ''' <remarks></remarks>
         Public Shared Function SplitProxyAddresses(ByVal strValue As String) As ArrayList
-            ' Splits on Separators.iza. An entry starting with StringResources2.Value037 may span
+            ' Splits on Separators.iza. An entry starting with StringResources2.SecondaryX400Prefix may span
             ' several parts: it is joined with the following parts until one holds no
             ' Separators.iyx. The remaining parts become single entries, empty parts are dropped,
             ' and the whole list is reversed at the end.
@@ -1112,7 +1112,7 @@ Namespace AducPlus
 
                 If arrEmails(0) <> String.Empty Then
                     For i As Integer = 0 To arrEmails.Length - 1
-                        If arrEmails(i).ToLower(CultureInfo.CurrentCulture).StartsWith(StringResources2.Value037) Then
+                        If arrEmails(i).ToLower(CultureInfo.CurrentCulture).StartsWith(StringResources2.SecondaryX400Prefix) Then
                             Dim Newmail As String = arrEmails(i)
                             ' A run that reaches the last part without finding one lacking
                             ' Separators.iyx is not added. Its parts then stay as separate entries
@@ -1142,7 +1142,7 @@ Namespace AducPlus
                         arrProxies.Add(arrEmails2(i))
                     End If
                 Next
-                ' Example: "a" + iza + "b" + iza + "c" with no Value037 entry gives c, b, a.
+                ' Example: "a" + iza + "b" + iza + "c" with no SecondaryX400Prefix entry gives c, b, a.
                 ' Joined entries were added first, so after the reverse they come last.
                 arrProxies.Reverse()
                 Return arrProxies
@@ -1233,7 +1233,7 @@ Namespace AducPlus
         Public Sub DeleteExchange(ByVal sBoolCloseMother As Boolean)
             Try
                 ' Every prop is reset. Display name and ShowinAddressBook keep their read values,
-                ' keep-deleted-days gets StringResources2.Value065, the legacy DN gets Labels.e,
+                ' keep-deleted-days gets StringResources2.ZeroText, the legacy DN gets Labels.e,
                 ' other booleans get ConfigTexts.ConfigTextSeven, and everything else is set
                 ' empty. A prop whose reset value equals its read value is not written.
                 Dim aProp As AddProp
@@ -1243,7 +1243,7 @@ Namespace AducPlus
                     ElseIf aProp.Identifier = LocalizedStrings.strFrShowinAddressBook Then
                         aProp.NewValue = aProp.OldValue
                     ElseIf aProp.Identifier = LocalizedStrings.strFrKeepdeleteditemsfordays Then
-                        aProp.NewValue = StringResources2.Value065
+                        aProp.NewValue = StringResources2.ZeroText
                     ElseIf aProp.Identifier = LocalizedStrings.strFrLegacyExchangeDistinguishedname Then
                         aProp.NewValue = Labels.e
                     ElseIf aProp.Type = TypeCode.Boolean Then
@@ -1481,7 +1481,7 @@ Namespace AducPlus
                         ' helpers return True on failure, hence the mixed Not.
                         If Not DoLoadToChange(globalInfo, LocalizedStrings.strFrMailboxLocation, globalInfo.Exchange.HomeMDB) _
                         Or Not DoLoadToChange(globalInfo, LocalizedStrings.strFrMessageTransferAgent, globalInfo.Exchange.HomeMTA) _
-                        Or Not DoLoadToChange(globalInfo, LocalizedStrings.strFrLegacyExchangeDistinguishedname, StringResources2.Value082 & globalInfo.Exchange.ExchOrganization & StringResources2.Value083 & globalInfo.Exchange.AdministrativeGroup & StringResources2.Value084 & globalInfo.lItem.Text) _
+                        Or Not DoLoadToChange(globalInfo, LocalizedStrings.strFrLegacyExchangeDistinguishedname, StringResources2.LegacyDnOrganization & globalInfo.Exchange.ExchOrganization & StringResources2.LegacyDnAdminGroup & globalInfo.Exchange.AdministrativeGroup & StringResources2.LegacyDnRecipients & globalInfo.lItem.Text) _
                         Or Not DoLoadToChange(globalInfo, LocalizedStrings.strFrAlias, globalInfo.nAlias) _
                         Or Not DoLoadToChange(globalInfo, LocalizedStrings.strFrUsemailboxstoredefaults, Boolean.TrueString) _
                         Or Not DoLoadToChange(globalInfo, LocalizedStrings.strFrExchangeHomeServer, globalInfo.Exchange.ExpansionServerName) _
@@ -1497,12 +1497,12 @@ Namespace AducPlus
                         End If
                     ElseIf globalInfo.lItem.IsGroup Then
                         ' Same chain rules as for users. The legacy DN is built as
-                        ' StringResources2.Value082 + ExchOrganization + Value083 +
-                        ' AdministrativeGroup + Value084 + item text. For organization Org1, group
+                        ' StringResources2.LegacyDnOrganization + ExchOrganization + LegacyDnAdminGroup +
+                        ' AdministrativeGroup + LegacyDnRecipients + item text. For organization Org1, group
                         ' Grp1 and item user1 the pieces follow in that order.
                         ' GetAdministrativeOrganization finds the organization again by the part
                         ' up to the group name.
-                        If Not DoLoadToChange(globalInfo, LocalizedStrings.strFrLegacyExchangeDistinguishedname, StringResources2.Value082 & globalInfo.Exchange.ExchOrganization & StringResources2.Value083 & globalInfo.Exchange.AdministrativeGroup & StringResources2.Value084 & globalInfo.lItem.Text) _
+                        If Not DoLoadToChange(globalInfo, LocalizedStrings.strFrLegacyExchangeDistinguishedname, StringResources2.LegacyDnOrganization & globalInfo.Exchange.ExchOrganization & StringResources2.LegacyDnAdminGroup & globalInfo.Exchange.AdministrativeGroup & StringResources2.LegacyDnRecipients & globalInfo.lItem.Text) _
                         Or Not DoLoadToChange(globalInfo, LocalizedStrings.strFrAlias, globalInfo.nAlias) _
                         Or DoLoadToChangeSvVersion(globalInfo) _
                         Or DoLoadToChangePoliciesIncluded(globalInfo) _
@@ -1515,7 +1515,7 @@ Namespace AducPlus
                         ' The filter helpers write Info.BaseDN, LDAPFilter, ExchangeFilter and
                         ' ExchQueryFilterMetadata, so those fields must hold the wanted values
                         ' before creation starts.
-                        If Not DoLoadToChange(globalInfo, LocalizedStrings.strFrLegacyExchangeDistinguishedname, StringResources2.Value082 & globalInfo.Exchange.ExchOrganization & StringResources2.Value083 & globalInfo.Exchange.AdministrativeGroup & StringResources2.Value084 & globalInfo.lItem.Text) _
+                        If Not DoLoadToChange(globalInfo, LocalizedStrings.strFrLegacyExchangeDistinguishedname, StringResources2.LegacyDnOrganization & globalInfo.Exchange.ExchOrganization & StringResources2.LegacyDnAdminGroup & globalInfo.Exchange.AdministrativeGroup & StringResources2.LegacyDnRecipients & globalInfo.lItem.Text) _
                         Or Not DoLoadToChange(globalInfo, LocalizedStrings.strFrAlias, globalInfo.nAlias) _
                         Or DoLoadToChangeSvVersion(globalInfo) _
                         Or DoLoadToChangePoliciesIncluded(globalInfo) _
@@ -1531,7 +1531,7 @@ Namespace AducPlus
                     ElseIf globalInfo.lItem.IsContact Then
                         ' The target address is written as given. CheckTargetAddress prepares it
                         ' on the list item path.
-                        If Not DoLoadToChange(globalInfo, LocalizedStrings.strFrLegacyExchangeDistinguishedname, StringResources2.Value082 & globalInfo.Exchange.ExchOrganization & StringResources2.Value083 & globalInfo.Exchange.AdministrativeGroup & StringResources2.Value084 & globalInfo.lItem.Text) _
+                        If Not DoLoadToChange(globalInfo, LocalizedStrings.strFrLegacyExchangeDistinguishedname, StringResources2.LegacyDnOrganization & globalInfo.Exchange.ExchOrganization & StringResources2.LegacyDnAdminGroup & globalInfo.Exchange.AdministrativeGroup & StringResources2.LegacyDnRecipients & globalInfo.lItem.Text) _
                         Or Not DoLoadToChange(globalInfo, LocalizedStrings.strFrTargetAddress, globalInfo.TargetAddress) _
                         Or Not DoLoadToChange(globalInfo, LocalizedStrings.strFrAlias, globalInfo.nAlias) _
                         Or DoLoadToChangeSvVersion(globalInfo) _
@@ -1647,8 +1647,8 @@ Namespace AducPlus
         Private Shared Function DoLoadToChangeUserAccountControl(ByVal globalInfo As Info) As Boolean
             If Not globalInfo.lItem.IsUser Then Return False
             If globalInfo.Exchange.Is2003 Then Return False
-            ' Disabled users get ExchangeConstants.iea, all others StringResources2.Value065.
-            Dim strNewUAC As String = StringResources2.Value065
+            ' Disabled users get ExchangeConstants.iea, all others StringResources2.ZeroText.
+            Dim strNewUAC As String = StringResources2.ZeroText
             If globalInfo.lItem.IsDisabled Then strNewUAC = ExchangeConstants.iea
             Return Not DoLoadToChange(globalInfo, LocalizedStrings.strFrmsExchUserAccountControl, strNewUAC)
         End Function
@@ -2298,7 +2298,7 @@ Namespace AducPlus
             End Try
         End Sub
         ''' <summary>
-        ''' Mirrors OkStoLim. An empty value or Value065 turns box 5 on and disables the days box.
+        ''' Mirrors OkStoLim. An empty value or ZeroText turns box 5 on and disables the days box.
         ''' ExchangeConstants.idy turns box 6 on and leaves the other controls as they are.
         ''' ExchangeConstants.idx turns box 5 off and enables the days box. Any other value leaves
         ''' the controls unchanged.
@@ -2317,7 +2317,7 @@ Namespace AducPlus
                     sForm.myCheckBox6.Enabled = False
                     sForm.myCheckBox6.Checked = False
                     sForm.myLabel3.Enabled = False
-                ElseIf strMailOptions = StringResources2.Value065 Then
+                ElseIf strMailOptions = StringResources2.ZeroText Then
                     'use the organisation defaults
                     sForm.myCheckBox5.Checked = True
                     sForm.myLabel2.Enabled = False
@@ -2439,14 +2439,14 @@ Namespace AducPlus
         ''' <remarks></remarks>
         Private Shared Function GetAdministrativeOrganization(ByVal globalInfo As Info) As AddExchange
             ' Matches by prefix of the cached legacyExchangeDN. The DN is lowercased but
-            ' StringResources2.Value082 and Value083 are not, so they match only if they hold no
+            ' StringResources2.LegacyDnOrganization and LegacyDnAdminGroup are not, so they match only if they hold no
             ' uppercase letters. The first match wins.
             GetAdministrativeOrganization = Nothing
             Try
                 For Each AdmOrg As AddExchange In globalInfo.lItem.AddDomain.arrAdministrativeOrganizations
-                    If globalInfo.legacyExchangeDN.ToLower(CultureInfo.CurrentCulture).StartsWith(StringResources2.Value082 _
+                    If globalInfo.legacyExchangeDN.ToLower(CultureInfo.CurrentCulture).StartsWith(StringResources2.LegacyDnOrganization _
                                     & AdmOrg.ExchOrganization.ToLower(CultureInfo.CurrentCulture) _
-                                    & StringResources2.Value083 _
+                                    & StringResources2.LegacyDnAdminGroup _
                                     & AdmOrg.AdministrativeGroup.ToLower(CultureInfo.CurrentCulture) _
                                     ) Then
                         GetAdministrativeOrganization = AdmOrg
@@ -2655,7 +2655,7 @@ Namespace AducPlus
                     ElseIf Not CheckAdministrativeOrganization(globalInfo) Then
                         Call Exits.IsEmailMissingProp(globalInfo.lItem, InterfaceStrings.strFrInterfaceAdministrativeOrganization, globalInfo.IsMessage, globalInfo.IsToOutPutBox)
                     ElseIf Not CheckTargetAddress(globalInfo) Then
-                        ' CheckTargetAddress may add StringResources2.Value034 in front of
+                        ' CheckTargetAddress may add StringResources2.PrimarySmtpPrefix in front of
                         ' lItem.MailTargetAddress. The list item is a reference, so the creation
                         ' call that follows receives the prefixed value.
                         Call Exits.IsEmailMissingProp(globalInfo.lItem, InterfaceStrings.strFrInterfaceExternalEmailAddressTargetAddress, globalInfo.IsMessage, globalInfo.IsToOutPutBox)
@@ -2734,8 +2734,8 @@ Namespace AducPlus
                 If globalInfo.lItem.MailTargetAddress = Nothing Then Exit Function
                 If globalInfo.lItem.MailTargetAddress = String.Empty Then Exit Function
                 ' This changes the list item itself, so the prefix stays for later calls.
-                If Not globalInfo.lItem.MailTargetAddress.StartsWith(StringResources2.Value034) Then
-                    globalInfo.lItem.MailTargetAddress = StringResources2.Value034 & globalInfo.lItem.MailTargetAddress
+                If Not globalInfo.lItem.MailTargetAddress.StartsWith(StringResources2.PrimarySmtpPrefix) Then
+                    globalInfo.lItem.MailTargetAddress = StringResources2.PrimarySmtpPrefix & globalInfo.lItem.MailTargetAddress
                 End If
                 Return True
             Catch ex As Exception

@@ -99,7 +99,7 @@ Public Class FormExchangeCondition
 		If sTreeNode.PropData.ArrNewValues Is Nothing Then
 			Exit Sub
 		End If
-		parentRichTextBox.AppendText(sTreeNode.PropData.Identifier & Localization.StringResources2.Value081 & _
+		parentRichTextBox.AppendText(sTreeNode.PropData.Identifier & Localization.StringResources2.SpacedEquals & _
 		sTreeNode.PropData.ArrNewValuesToString	 & CStr(Localization.StringTable.EntrySeparator()))
 		parentRichTextBox.MakeBlue(sTreeNode.PropData.Identifier,sTreeNode.PropData,15)
 	End Sub

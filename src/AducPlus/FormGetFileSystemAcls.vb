@@ -135,7 +135,7 @@ Public Class FormGetFileSystemAcls
         Try
             myInfo.RootNode = New ADEntry(myInfo.InheritedItem.AdsPath).RetNode
             myInfo.RootNode.FolderData = New AddFolder
-            myInfo.RootNode.FolderData.Path = Localization.StringResources2.Value051 & myInfo.ComputerName & Localization.Separators.iyw
+            myInfo.RootNode.FolderData.Path = Localization.StringResources2.UncPrefix & myInfo.ComputerName & Localization.Separators.iyw
         Catch ex As Exception
             Dim newEx As New ErrControl(ex)
             newEx.FormErCon()

@@ -351,7 +351,7 @@ Public Class FormHomeDirectory
     Private Sub Textbox12(ByVal a As myTextbox)
         ' A default drive letter is filled in only for paths with this prefix and only when no
         ' drive is chosen yet. Textbox13 and Textbox14 clear the drive for any other text.
-        If Not a.Text.StartsWith(StringResources2.Value051) Then Exit Sub
+        If Not a.Text.StartsWith(StringResources2.UncPrefix) Then Exit Sub
         If Me.myInfo.Form.myComboBox4.SelectedItem.ToString <> String.Empty Then Exit Sub
         Me.myInfo.Form.myComboBox4.SelectedItem = HomeDriveLetters.strChar
     End Sub
@@ -361,7 +361,7 @@ Public Class FormHomeDirectory
     End Sub
     Private Sub Textbox14(ByVal a As myTextbox)
         If a.Text = String.Empty Then Exit Sub
-        If a.Text.StartsWith(StringResources2.Value051) Then Exit Sub
+        If a.Text.StartsWith(StringResources2.UncPrefix) Then Exit Sub
         Me.myInfo.Form.myComboBox4.SelectedItem = String.Empty
     End Sub
 #End Region

@@ -480,7 +480,7 @@ Public Class PropsFromThread
         Get
             If _conn Is Nothing Then
                 ' Nothing for user name and password binds with the current security context.
-                _conn = New DirectoryEntry(myLitem.AdsPath.Replace(StringResources2.Value006, StringResources2.Value005), Nothing, Nothing, UiControls.AuthType)
+                _conn = New DirectoryEntry(myLitem.AdsPath.Replace(StringResources2.LdapPrefixLower, StringResources2.LdapPrefix), Nothing, Nothing, UiControls.AuthType)
             End If
             Return _conn
         End Get

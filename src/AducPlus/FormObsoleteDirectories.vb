@@ -268,7 +268,7 @@ Namespace AducPlus
         myInfo.Form.myDateTimePicker1.Visible = True
         ' The header shows the picker date. FilterFromDatePicker and SetPicker rewrite it in the
         ' same form when the date changes.
-        myLVCH.Text = myLVCH.PropData.Identifier & StringResources2.Value087 & CStr(myInfo.Form.myDateTimePicker1.Value) & Separators.B
+        myLVCH.Text = myLVCH.PropData.Identifier & StringResources2.OlderThanMarker & CStr(myInfo.Form.myDateTimePicker1.Value) & Separators.B
         TempListViewHeadersArray.Add(myLVCH)
        End If
       End If
@@ -329,7 +329,7 @@ NextAdd:
    Try
     For Each myLVCH As myListViewColumnHeader In myInfo.lView.Columns
      If myLVCH.PropData.Identifier = LocalizedStrings.strFrWrittenToSince Then
-      myLVCH.Text = myLVCH.PropData.Identifier & StringResources2.Value087 & CStr(myInfo.Form.myDateTimePicker1.Value) & Separators.B
+      myLVCH.Text = myLVCH.PropData.Identifier & StringResources2.OlderThanMarker & CStr(myInfo.Form.myDateTimePicker1.Value) & Separators.B
       Exit For
      End If
     Next myLVCH
@@ -551,7 +551,7 @@ NextAdd:
    Try
     For Each myLVCH As myListViewColumnHeader In myInfo.lView.Columns
      If myLVCH.PropData.Identifier = LocalizedStrings.strFrWrittenToSince Then
-      myLVCH.Text = myLVCH.PropData.Identifier & StringResources2.Value087 & CStr(myInfo.Form.myDateTimePicker1.Value) & Separators.B
+      myLVCH.Text = myLVCH.PropData.Identifier & StringResources2.OlderThanMarker & CStr(myInfo.Form.myDateTimePicker1.Value) & Separators.B
       Exit For
      End If
     Next myLVCH
@@ -575,7 +575,7 @@ NextAdd:
     ' the percentage label keeps its last text.
     If TotalSize = 0 Then Exit Sub
     ' For example, 300 MB deletable out of 1,200 MB total gives 25.
-    myInfo.Form.myLabel6.Text = Math.Round(DeleteSize / TotalSize * 100, 2).ToString & StringResources2.Value088
+    myInfo.Form.myLabel6.Text = Math.Round(DeleteSize / TotalSize * 100, 2).ToString & StringResources2.PercentSuffix
    Catch ex As Exception
     Dim MyErr As New ErrControl(ex)
     MyErr.FormErCon()

@@ -214,7 +214,7 @@ Public Class FormRemoteDesktopStart
             Case Me.PushProps.IsIconToFolder
                 Call Helpers.FilesHelper.FileDelete(Me.Props.ShortCutPathForEmail, False)
                 Call Helpers.FilesHelper.FileDelete(Me.Props.ZipPath, False)
-                Call Helpers.FilesHelper.FileDelete(Me.PushProps.UNCfolder & StringResources2.Value029 & ProcessNames.ProcessName03, False)
+                Call Helpers.FilesHelper.FileDelete(Me.PushProps.UNCfolder & StringResources2.SingleBackslash & ProcessNames.ProcessName03, False)
         End Select
         '==================================================================
     End Sub

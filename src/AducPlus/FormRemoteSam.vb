@@ -1100,7 +1100,7 @@ Public Class FormRemoteSam
 		Try
 			'Check value with the domain of the object
 			If strWinNTpath.ToLower(CultureInfo.CurrentCulture) _
-			.StartsWith(StringResources2.Value089 _
+			.StartsWith(StringResources2.WinNTPrefix _
 			.ToLower(CultureInfo.CurrentCulture) & sAddDomain.DomainName _
 			.ToLower(CultureInfo.CurrentCulture) & Separators.PathSeparator & strComputer.ToLower(CultureInfo.CurrentCulture) & Separators.PathSeparator) Then
 				strDomainAndUser = strComputer & Separators.NameSeparator & strName
@@ -1109,7 +1109,7 @@ Public Class FormRemoteSam
 			'Check value with the local computer
 			If strWinNTpath _
 			.ToLower(CultureInfo.CurrentCulture) _
-			.StartsWith(StringResources2.Value090 _
+			.StartsWith(StringResources2.WinNTWorkgroupPrefix _
 			.ToLower(CultureInfo.CurrentCulture)) Then
 				strDomainAndUser = strComputer & Separators.NameSeparator & strName
 				Return strDomainAndUser
@@ -1132,7 +1132,7 @@ Public Class FormRemoteSam
 		'On error should return it as nothing
 		Dim rConnRoot As DirectoryEntry = Nothing
 		Try
-			rConnRoot = New DirectoryEntry(StringResources2.Value089 & sComputer & StringResources2.Value091)
+			rConnRoot = New DirectoryEntry(StringResources2.WinNTPrefix & sComputer & StringResources2.ComputerClassSuffix)
 		Catch ex As Exception
 			Dim MyEr As New ErrControl(ex)
 			MyEr.FormErCon()
@@ -1656,11 +1656,11 @@ Public Class FormRemoteSam
 				End If
 			ElseIf strIdentifier = LocalizedStrings.strFrSamUserMustchangepasswordatnextlogon Then
 				Dim strIschangeOnNextLogon As String = RetString(ws.PropData, ws.ConnChild)
-				' Only Value065 and Value066 are mapped, to False and True. Any other stored text
+				' Only ZeroText and OneText are mapped, to False and True. Any other stored text
 				' gives an empty value.
-				If strIschangeOnNextLogon = StringResources2.Value065 Then
+				If strIschangeOnNextLogon = StringResources2.ZeroText Then
 					strValue = False.ToString
-				ElseIf strIschangeOnNextLogon = StringResources2.Value066 Then
+				ElseIf strIschangeOnNextLogon = StringResources2.OneText Then
 					strValue = True.ToString
 				End If
 			ElseIf strIdentifier = LocalizedStrings.strFrSamMembers Then
@@ -1721,7 +1721,7 @@ Public Class FormRemoteSam
 		Dim strDomain As String = ws.Computer
 		Try
 			If Not strOut.ToLower(CultureInfo.CurrentCulture) _
-			 .StartsWith(StringResources2.Value089 _
+			 .StartsWith(StringResources2.WinNTPrefix _
 			 .ToLower(CultureInfo.CurrentCulture) & ws.AddDomain.DomainName _
 			 .ToLower(CultureInfo.CurrentCulture) & Separators.PathSeparator & ws.Computer.ToLower(CultureInfo.CurrentCulture) & Separators.PathSeparator) Then
 				'Split domain from input
@@ -1761,22 +1761,22 @@ Public Class FormRemoteSam
 		Try
 			If strName.ToLower(CultureInfo.CurrentCulture) _
 			.StartsWith(ws.Computer.ToLower(CultureInfo.CurrentCulture) & Separators.NameSeparator) Then
-				strFullpath = StringResources2.Value089 & _
+				strFullpath = StringResources2.WinNTPrefix & _
 				ws.AddDomain.DomainName.ToLower(CultureInfo.CurrentCulture) & _
 				Separators.PathSeparator & ws.Computer.ToLower(CultureInfo.CurrentCulture) & Separators.PathSeparator & _
 				RetSamname(strName)
 			ElseIf strName.ToLower(CultureInfo.CurrentCulture) _
 			.StartsWith(ws.AddDomain.DomainName.ToLower(CultureInfo.CurrentCulture) & Separators.NameSeparator) Then
-				strFullpath = StringResources2.Value089 & ws.AddDomain.DomainName.ToLower(CultureInfo.CurrentCulture) & _
+				strFullpath = StringResources2.WinNTPrefix & ws.AddDomain.DomainName.ToLower(CultureInfo.CurrentCulture) & _
 				Separators.PathSeparator & RetSamname(strName)
 			Else
-				' Another qualifier becomes Value089, the qualifier, PathSeparator and the name. A
+				' Another qualifier becomes WinNTPrefix, the qualifier, PathSeparator and the name. A
 				' bare name is treated as local to ws.Computer.
 				If strName.Contains(Separators.NameSeparator) Then
 					Dim arrar() As String = Split(strName, Separators.NameSeparator)
-					strFullpath = StringResources2.Value089 & arrar(0) & Separators.PathSeparator & arrar(1)
+					strFullpath = StringResources2.WinNTPrefix & arrar(0) & Separators.PathSeparator & arrar(1)
 				Else
-					strFullpath = StringResources2.Value089 & ws.Computer.ToLower(CultureInfo.CurrentCulture) & Separators.PathSeparator & _
+					strFullpath = StringResources2.WinNTPrefix & ws.Computer.ToLower(CultureInfo.CurrentCulture) & Separators.PathSeparator & _
 					RetSamname(strName)
 				End If
 			End If

@@ -1798,10 +1798,10 @@ skip:
         '*** M
         Public Function ExitOnUncPath() As Boolean
             ' An empty folder is allowed. Otherwise the text must start with
-            ' StringResources2.Value051.
+            ' StringResources2.UncPrefix.
             If settingsForm.myTextBox8.Text = String.Empty Then
                 Exit Function
-            ElseIf settingsForm.myTextBox8.Text.StartsWith(StringResources2.Value051) Then
+            ElseIf settingsForm.myTextBox8.Text.StartsWith(StringResources2.UncPrefix) Then
                 Exit Function
             End If
             Dim sAsk As New MessageAsker(settingsForm)

@@ -718,7 +718,7 @@ Public Class LoadShareOkShareChangeOne
     End Function
 
     Private Function IsPathMissing() As Boolean
-        If UNCProps.UNCpath.StartsWith(StringResources2.Value051) Then Exit Function
+        If UNCProps.UNCpath.StartsWith(StringResources2.UncPrefix) Then Exit Function
         Dim objAsk As New AducPlus.Message(Form, mBolIsMessagebox)
         objAsk.Show(InterfaceStrings.strFrInterfaceLocalSharePath(UNCProps.UNCpath))
         Return True

@@ -363,10 +363,10 @@ Partial Public Class FormUsersAndPrinters
     Private Sub SetUserDirInfo(ByVal sWorkingSet As ThreadWorkingSet, ByVal sDirInfo As AddDirInfo)
         ' Built from the remote IP address, the drive letter in RemoteRoot, ProfileRoot and the
         ' profile dir name.
-        sDirInfo.NTuserLoc = Localization.StringResources2.Value051 + myThreadWorkingSet.RemoteMachine.Checker.IpAddress + Localization.Separators.Backslash + myThreadWorkingSet.RemoteRoot + Localization.StringResources2.Value077 + myThreadWorkingSet.ProfileRoot + Localization.Separators.Backslash + sDirInfo.ProfileDirName + Localization.StringResources2.Value097
+        sDirInfo.NTuserLoc = Localization.StringResources2.UncPrefix + myThreadWorkingSet.RemoteMachine.Checker.IpAddress + Localization.Separators.Backslash + myThreadWorkingSet.RemoteRoot + Localization.StringResources2.DriveShareSuffix + myThreadWorkingSet.ProfileRoot + Localization.Separators.Backslash + sDirInfo.ProfileDirName + Localization.StringResources2.NtUserDatFile
         ' The copy name includes the profile user and the remote machine name, so copies for
         ' different users or machines do not overwrite each other.
-        sDirInfo.CopiedDirLoc = myThreadWorkingSet.LocalCopyDir + Localization.Separators.Backslash + sDirInfo.ProfileDirUser + Localization.Separators.Dash + Localization.Labels.CurrentUser + Localization.Separators.Dash + myThreadWorkingSet.RemoteMachine.Text + Localization.StringResources2.Value096
+        sDirInfo.CopiedDirLoc = myThreadWorkingSet.LocalCopyDir + Localization.Separators.Backslash + sDirInfo.ProfileDirUser + Localization.Separators.Dash + Localization.Labels.CurrentUser + Localization.Separators.Dash + myThreadWorkingSet.RemoteMachine.Text + Localization.StringResources2.DatExtension
     End Sub
     ''' <summary>
     ''' ThreadWorkingSet is a Structure passed ByVal. Items added here reach the caller only because
@@ -394,7 +394,7 @@ Partial Public Class FormUsersAndPrinters
             ' Progress is also reported for every dir, including skipped ones. The second delete
             ' removes the file named by the copy path plus a fixed suffix.
             Localization.Helpers.FilesHelper.FileDelete(sDirInfo.CopiedDirLoc, False)
-            Localization.Helpers.FilesHelper.FileDelete(sDirInfo.CopiedDirLoc + Localization.StringResources2.Value098, False)
+            Localization.Helpers.FilesHelper.FileDelete(sDirInfo.CopiedDirLoc + Localization.StringResources2.LogExtension, False)
             ' The count of ArrItems grows as profile hives are read, so both the numerator and the
             ' denominator shift. For example, with 3 items and 2 dirs, the first dir reports
             ' (0+3+1)/5*100 = 80. If that dir added an item, the second dir reports (1+4+1)/6*100
@@ -499,7 +499,7 @@ Partial Public Class FormUsersAndPrinters
             If Not Reg.WriteSubkey(strComputerName, RegistryHive.Users, mypath) Then Exit Sub
             'Adds the string values to the new subkey.
             If Not Reg.WriteSubkeyValue(strComputerName, RegistryHive.Users, mypath + Localization.Separators.Backslash, Localization.RegistryStrings.LocationName, Localization.RegistryStrings.LocationValue) Then Exit Sub
-            If Not Reg.WriteSubkeyValue(strComputerName, RegistryHive.Users, mypath + Localization.Separators.Backslash, Localization.RegistryStrings.PrintServerName, Localization.StringResources2.Value051 + sPrinterItem.PrinterData.PrintServer) Then Exit Sub
+            If Not Reg.WriteSubkeyValue(strComputerName, RegistryHive.Users, mypath + Localization.Separators.Backslash, Localization.RegistryStrings.PrintServerName, Localization.StringResources2.UncPrefix + sPrinterItem.PrinterData.PrintServer) Then Exit Sub
             ' The test is on the computer running this program, not on the remote machine. Each
             ' write stores a fresh upper-case GUID wrapped in the brace separators.
             If Localization.Helpers.AppHelper.AppComputer.Litem.IsWin7 Then
@@ -698,7 +698,7 @@ Partial Public Class FormUsersAndPrinters
         sListviewItem.SubItems.Add(New mySubItem(sListviewItem.PrinterData.PrintServer, New AddProp(Localization.LocalizedStrings.strFrPrintServer)))
         sListviewItem.SubItems.Add(New mySubItem(sListviewItem.PrinterData.PrinterName, New AddProp(Localization.LocalizedStrings.strFrPrinterName)))
         sListviewItem.SubItems.Add(New mySubItem(sListviewItem.PrinterData.PrinterPath, New AddProp(Localization.LocalizedStrings.strFrPrinterUNCpad)))
-        sListviewItem.SubItems.Add(New mySubItem(sListviewItem.PrinterData(sListviewItem.ImageKey), New AddProp(Localization.StringResources2.Value099, Localization.StringResources2.Value099, TypeCode.String)))
+        sListviewItem.SubItems.Add(New mySubItem(sListviewItem.PrinterData(sListviewItem.ImageKey), New AddProp(Localization.StringResources2.DefaultProp, Localization.StringResources2.DefaultProp, TypeCode.String)))
         Return sListviewItem
     End Function
 #End Region
@@ -881,10 +881,10 @@ Partial Public Class FormUsersAndPrinters
                 If myProfileRoot Is Nothing Then
                     ' The profile root depends only on whether the OS string contains either of
                     ' two markers.
-                    If OS.ToLower(CultureInfo.CurrentCulture).Contains(Localization.StringResources2.Value064) Or OS.ToLower(CultureInfo.CurrentCulture).Contains(Localization.StringResources2.Value067) Then
-                        myProfileRoot = Localization.StringResources2.Value094
+                    If OS.ToLower(CultureInfo.CurrentCulture).Contains(Localization.StringResources2.OsVista) Or OS.ToLower(CultureInfo.CurrentCulture).Contains(Localization.StringResources2.OsWindows7) Then
+                        myProfileRoot = Localization.StringResources2.UsersProfileRoot
                     Else
-                        myProfileRoot = Localization.StringResources2.Value095
+                        myProfileRoot = Localization.StringResources2.DocumentsAndSettingsProfileRoot
                     End If
                 End If
                 Return myProfileRoot

@@ -798,7 +798,7 @@ Public Class FsSec
         Try
             ' Only an exact match, ignoring case, gives Allow; any other text, empty included,
             ' gives Deny. Null text throws and the Allow default is returned.
-            If strType.ToLower(CultureInfo.CurrentCulture) = StringResources2.Value050 Then
+            If strType.ToLower(CultureInfo.CurrentCulture) = StringResources2.AllowType Then
                 ct = AccessControlType.Allow
             Else
                 ct = AccessControlType.Deny

@@ -1,7 +1,7 @@
 Namespace AducPlus
 ''' <summary>
 ''' Builds a directory path from a distinguished name: the owning domain's Prefix followed by the
-''' name with Comma2 replaced by Value041.
+''' name with Comma2 replaced by EscapedSlash.
 ''' </summary>
 Public Class GetAdsPathFromDistName
 	Private ReadOnly _disName$
@@ -31,7 +31,7 @@ Public Class GetAdsPathFromDistName
 	Private Sub GetAdsPath()
 		Try
 			If Not NotEmpty() Then Exit Sub
-			' When no loaded domain owns the name, SameDomDis1 uses the Value005 prefix instead of
+			' When no loaded domain owns the name, SameDomDis1 uses the LdapPrefix instead of
 			' a domain Prefix, and building stops there.
 			If SameDomDis() Then Exit Sub
 
@@ -48,7 +48,7 @@ Public Class GetAdsPathFromDistName
 		End Try
 	End Sub
 	Private Sub GetAdsPath1()
-		_adsPath = GetDomain.Prefix & _disName.Replace(Localization.Separators.Comma2, Localization.StringResources2.Value041)
+		_adsPath = GetDomain.Prefix & _disName.Replace(Localization.Separators.Comma2, Localization.StringResources2.EscapedSlash)
 	End Sub
 	Private Sub GetAddPathFinally()
 		If _adsPath Is Nothing = False Then Exit Sub
@@ -65,8 +65,8 @@ Public Class GetAdsPathFromDistName
 	End Function
 	Private Sub SameDomDis1()
 		If _adsPath Is Nothing = False Then Exit Sub
-		_adsPath = _disName.Replace(Localization.Separators.Comma2, Localization.StringResources2.Value041)
-		_adsPath = Localization.StringResources2.Value005 & _adsPath
+		_adsPath = _disName.Replace(Localization.Separators.Comma2, Localization.StringResources2.EscapedSlash)
+		_adsPath = Localization.StringResources2.LdapPrefix & _adsPath
 	End Sub
 End Class
 End Namespace

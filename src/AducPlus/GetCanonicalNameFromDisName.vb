@@ -23,7 +23,7 @@ Public Class GetCanonicalNameFromDisName
 		Get
 			If _canonicalName Is Nothing Then
 				' There is no domain check here. If no domain owns the name, AdsPath falls back to
-				' the Value005 prefix and the read is still attempted.
+				' the LdapPrefix and the read is still attempted.
 				_canonicalName = _
 				New ADEntry(AdsPath).RetAttrToString(Localization.LocalizedStrings.strFrCanonicalName)
 			End If

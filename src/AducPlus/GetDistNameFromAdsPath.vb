@@ -1,6 +1,6 @@
 Namespace AducPlus
 ''' <summary>
-''' The reverse of GetAdsPathFromDistName. It strips the owning domain's Prefix and maps Value041
+''' The reverse of GetAdsPathFromDistName. It strips the owning domain's Prefix and maps EscapedSlash
 ''' back to Comma2.
 ''' </summary>
 Public Class GetDistNameFromAdsPath
@@ -48,7 +48,7 @@ Public Class GetDistNameFromAdsPath
 		' The Prefix is lowercased because _adsPath was lowercased in the constructor. Otherwise
 		' the Replace would find nothing.
 		_dname = _adsPath.Replace(GetDomain.Prefix.ToLower, String.Empty)
-		_dname = _dname.Replace(Localization.StringResources2.Value041, Localization.Separators.Comma2)
+		_dname = _dname.Replace(Localization.StringResources2.EscapedSlash, Localization.Separators.Comma2)
 	End Sub
 	Private Sub GetDnameFinally()
 		If _dname Is Nothing = False Then Exit Sub
@@ -66,9 +66,9 @@ Public Class GetDistNameFromAdsPath
 	End Function
 	Private Sub SameDomDis1()
 		If _dname Is Nothing = False Then Exit Sub
-		' With no owning domain, the Value006 prefix is removed in place of a domain Prefix.
-		_dname = _adsPath.Replace(Localization.StringResources2.Value006, String.Empty)
-		_dname = _dname.Replace(Localization.StringResources2.Value041, Localization.Separators.Comma2)
+		' With no owning domain, the LdapPrefixLower is removed in place of a domain Prefix.
+		_dname = _adsPath.Replace(Localization.StringResources2.LdapPrefixLower, String.Empty)
+		_dname = _dname.Replace(Localization.StringResources2.EscapedSlash, Localization.Separators.Comma2)
 	End Sub
 End Class
 End Namespace

@@ -34,15 +34,15 @@ Public Class GetDomainFromPath
 		End Get
 	End Property
 	''' <summary>
-	''' Cached after the first call. A path starting with the Value006 prefix has Value041 replaced
+	''' Cached after the first call. A path starting with the LdapPrefixLower has EscapedSlash replaced
 	''' by Comma2; any other input is used as it stands.
 	''' </summary>
 	Public ReadOnly Property DisName$()
 		Get
 			If _dname Is Nothing Then
 				_dname = _sPath
-				If _sPath.StartsWith(Localization.StringResources2.Value006) Then
-					_dname = _sPath.Replace(Localization.StringResources2.Value041, Localization.Separators.Comma2)
+				If _sPath.StartsWith(Localization.StringResources2.LdapPrefixLower) Then
+					_dname = _sPath.Replace(Localization.StringResources2.EscapedSlash, Localization.Separators.Comma2)
 				End If
 			End If
 			Return _dname
@@ -106,8 +106,8 @@ Public Class GetDomainFromPath
 		AndAlso DisName.EndsWith(dn) = False Then Return
 		Dim ts$ = TrimStart(dn)
 		' A candidate is rejected when the part of the path left after removing its name contains
-		' Value018.
-		If ts.Contains(Localization.StringResources2.Value018) Then Return
+		' DcPrefixLower.
+		If ts.Contains(Localization.StringResources2.DcPrefixLower) Then Return
 		_domain = iaddom
 	End Sub
 	Private Function TrimStart(ByVal iad$) As String

@@ -1,6 +1,6 @@
 Namespace AducPlus
 ''' <summary>
-''' Joins the DNS names of all loaded domains, separated by Value026, after waiting for loading to
+''' Joins the DNS names of all loaded domains, separated by CommaSpace, after waiting for loading to
 ''' finish.
 ''' </summary>
 Public Class GetDomainsAsString
@@ -32,12 +32,12 @@ Public Class GetDomainsAsString
 	End Sub
 	Private Sub GetStr1()
 		For Each iaddom In Localization.Helpers.MustHaveHelper.ArrDomains
-			_str &= Localization.StringResources2.Value026 & iaddom.DnsDomain
+			_str &= Localization.StringResources2.CommaSpace & iaddom.DnsDomain
 		Next
 		' Every name was prefixed with the separator, so removing only the first occurrence (start
 		' 1, count 1) leaves separators between names only. For example, a.local and b.local give
-		' a.local, Value026, b.local.
-		_str = Replace(_str, Localization.StringResources2.Value026, String.Empty, 1, 1)
+		' a.local, CommaSpace, b.local.
+		_str = Replace(_str, Localization.StringResources2.CommaSpace, String.Empty, 1, 1)
 	End Sub
 End Class
 End Namespace

@@ -31,9 +31,9 @@ Public Class GetIdentifier
             ' A host and identifier pair already in ArrDateItems is not added again, so a rerun
             ' adds no duplicates.
             If ContainsItem(a) = True Then Exit Sub
-            ' The path is uppercased, then Value005 is replaced by itself plus the host name and
+            ' The path is uppercased, then LdapPrefix is replaced by itself plus the host name and
             ' HostSuffix, so the entry is read through this server.
-            Thread.ArrDateItems.Add(New AddDateItem(a.DnsHostName, Identifier, New ADEntry(Thread.lItem.AdsPath.ToUpper(Globalization.CultureInfo.CurrentCulture).Replace(Localization.StringResources2.Value005, Localization.StringResources2.Value005 + a.DnsHostName + Localization.Separators.HostSuffix)).RetAttrToString(Identifier)))
+            Thread.ArrDateItems.Add(New AddDateItem(a.DnsHostName, Identifier, New ADEntry(Thread.lItem.AdsPath.ToUpper(Globalization.CultureInfo.CurrentCulture).Replace(Localization.StringResources2.LdapPrefix, Localization.StringResources2.LdapPrefix + a.DnsHostName + Localization.Separators.HostSuffix)).RetAttrToString(Identifier)))
         Catch ex As Exception
             Dim ErrorControl As New ErrControl(ex)
             ErrorControl.FormErCon()

@@ -639,7 +639,7 @@ Namespace AducPlus
       End Sub
       Private Sub SetUNCrootforNonDFS()
          If IsDfs = False Then
-            pRootshareUNCPath = AppGlobals.StringResources2.Value051 + ComputerString + AppGlobals.Separators.Backslash + RootShareName
+            pRootshareUNCPath = AppGlobals.StringResources2.UncPrefix + ComputerString + AppGlobals.Separators.Backslash + RootShareName
          End If
       End Sub
 
@@ -678,7 +678,7 @@ Namespace AducPlus
       Private Sub setLocalPath()
          ' The tail below the root share is joined onto the root share's server-side path. The
          ' tail comes from a lowercased UNC path, so that part of the result is lowercase.
-         pLocalPath = (RootShare.LocalPath + PathRestant).Replace(AppGlobals.StringResources2.Value051, AppGlobals.Separators.Backslash)
+         pLocalPath = (RootShare.LocalPath + PathRestant).Replace(AppGlobals.StringResources2.UncPrefix, AppGlobals.Separators.Backslash)
       End Sub
 
       Private ReadOnly Property PathRestant() As String
@@ -886,13 +886,13 @@ Namespace AducPlus
          End Get
       End Property
       ''' <summary>
-      ''' Valid means not Nothing, not empty, and starting with Value051. Every other case falls
+      ''' Valid means not Nothing, not empty, and starting with UncPrefix. Every other case falls
       ''' through to False.
       ''' </summary>
       Private Function UNCpathIsValid() As Boolean
          If UNCpath Is Nothing Then
          ElseIf UNCpath = String.Empty Then
-         ElseIf UNCpath.StartsWith(AppGlobals.StringResources2.Value051) = False Then
+         ElseIf UNCpath.StartsWith(AppGlobals.StringResources2.UncPrefix) = False Then
          Else
             Return True
          End If

@@ -203,7 +203,7 @@ End Function
 Private Function incorrectUNCfolder() As Boolean
   If IsIconToFolder Then
     ' Only the leading prefix is checked, not whether the folder exists.
-    If Not ThisForm.myTextBox9.Text.StartsWith(Localization.StringResources2.Value051) Then
+    If Not ThisForm.myTextBox9.Text.StartsWith(Localization.StringResources2.UncPrefix) Then
       Dim Ask As New MessageAsker(ThisForm)
       Ask.AskMessageBox(Localization.InterfaceStrings.strFrInterfaceUncSyntax, Localization.StringResources.LocalizedText01)
       Return True

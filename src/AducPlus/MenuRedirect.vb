@@ -149,18 +149,18 @@ Public Class MenuRedirect
             ' directly in front of the full path with no separator added.
             Case MenuText.strFrMenuOpeninWindowsExplorer
                 'open windows file explorer
-                Helpers.AppHelper.WindowsExplorer.Load(StringResources2.Value086 & lItem.DirInfo.FullName)
+                Helpers.AppHelper.WindowsExplorer.Load(StringResources2.ExplorerOpenSwitch & lItem.DirInfo.FullName)
 
             Case MenuText.strFrMenuOpenRemoteDesktop
                 'open Remote desktop to ip adress
-                Helpers.AppHelper.RemoteDesktop.Load(StringResources2.Value109 & lItem.Text)
+                Helpers.AppHelper.RemoteDesktop.Load(StringResources2.RemoteDesktopServerSwitch & lItem.Text)
 
             ' Unlike the case above, this one takes the target from the form's InheritedItem, not
             ' from the selection in Cache3. It therefore still works when nothing is selected, as
             ' long as InheritedItem is set.
             Case MenuText.strFrMenuOpenRemoteDesktopSpace
                 'open Remote desktop to ip adress
-                Helpers.AppHelper.RemoteDesktop.Load(StringResources2.Value109 & Me.sFor.InheritedItem.Text)
+                Helpers.AppHelper.RemoteDesktop.Load(StringResources2.RemoteDesktopServerSwitch & Me.sFor.InheritedItem.Text)
 
         End Select
 

@@ -33,14 +33,14 @@ Public Class MessageAsker
         Try
             Dim myDialog As New FormSecond(Form)
             myDialog.BuildForm(PrimaryStrings.Text277)
-            ' Messages containing StringResources2.Value100 get the error title and all others get
-            ' the information title. Value025 is stripped in both cases.
-            If strMessage.Contains(StringResources2.Value100) Then
+            ' Messages containing StringResources2.ErrorWord get the error title and all others get
+            ' the information title. OutputPrefix is stripped in both cases.
+            If strMessage.Contains(StringResources2.ErrorWord) Then
                 myDialog.Text = InterfaceStrings2.strFrInterfaceAnerrorhasoccurred
-                myDialog.myTextbox1.Text = strMessage.Replace(StringResources2.Value025, String.Empty)
+                myDialog.myTextbox1.Text = strMessage.Replace(StringResources2.OutputPrefix, String.Empty)
             Else
                 myDialog.Text = InterfaceStrings2.strFrInterfaceInformation
-                myDialog.myTextbox1.Text = strMessage.Replace(StringResources2.Value025, String.Empty)
+                myDialog.myTextbox1.Text = strMessage.Replace(StringResources2.OutputPrefix, String.Empty)
             End If
             ' Puts the caret after the last character with nothing selected, so the text is not
             ' shown highlighted when the box gets focus.
@@ -66,7 +66,7 @@ Public Class MessageAsker
             Dim myDialog As New FormSecond(Form)
             myDialog.BuildForm(PrimaryStrings.Text304)
             myDialog.Text = strFromText
-            myDialog.myTextbox1.Text = strMessage.Replace(StringResources2.Value025, String.Empty)
+            myDialog.myTextbox1.Text = strMessage.Replace(StringResources2.OutputPrefix, String.Empty)
             myDialog.myTextbox1.Select(myDialog.myTextbox1.Text.Length, 0)
             Dim Result As DialogResult = myDialog.ShowDialog()
         Catch ex As Exception

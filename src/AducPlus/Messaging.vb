@@ -443,7 +443,7 @@ Public Class Messaging
                 If aecCat.EventID = eid Then
 
                     ' Add information
-                    strEventMsg = Localization.StringResources2.Value025 & aecCat.Category & Localization.StringResources2.Value026 & strEventMsg
+                    strEventMsg = Localization.StringResources2.OutputPrefix & aecCat.Category & Localization.StringResources2.CommaSpace & strEventMsg
 
                     ' Only the first category with this ID is used, so a duplicate ID in the list
                     ' never adds a second prefix.
@@ -523,7 +523,7 @@ Public Class Messaging
                 If aecCat.EventID = eid Then
 
                     ' Add information
-                    strEventMsg = Localization.StringResources2.Value025 & aecCat.Category & Localization.StringResources2.Value026 & strEventMsg
+                    strEventMsg = Localization.StringResources2.OutputPrefix & aecCat.Category & Localization.StringResources2.CommaSpace & strEventMsg
 
                     Exit For
                 End If
@@ -590,7 +590,7 @@ Public Class Messaging
                 If aecCat.EventID = eid Then
 
                     ' Add information
-                    strEventMsg = Localization.StringResources2.Value025 & aecCat.Category & Localization.StringResources2.Value026 & strEventMsg
+                    strEventMsg = Localization.StringResources2.OutputPrefix & aecCat.Category & Localization.StringResources2.CommaSpace & strEventMsg
 
                     Exit For
                 End If

@@ -15,7 +15,7 @@ Public Class Misc
         Dim strDom As String = String.Empty
 
         Try
-            strDom = Localization.StringResources2.Value005 + sArr.DnsDomain + Localization.Separators.Slash + sArr.RootDSE
+            strDom = Localization.StringResources2.LdapPrefix + sArr.DnsDomain + Localization.Separators.Slash + sArr.RootDSE
 
         Catch eR As Exception
             Dim myErr As New ErrControl(eR)
@@ -37,19 +37,19 @@ Public Class Misc
         Try
             If strDisName = String.Empty Then Exit Try
 
-            ' Value030 and Value031 are swapped for the markers Value042 and Value043 first, so
+            ' EscapedComma and EscapedEquals are swapped for the markers CommaMarker and EqualsMarker first, so
             ' the later replacements cannot touch them. The markers are then put back as
             ' ComponentSeparator and EscapedSeparator. The markers must not change under ToLower
             ' and must not occur in the input.
-            strDisName = strDisName.Replace(Localization.StringResources2.Value030, Localization.StringResources2.Value042)
-            strDisName = strDisName.Replace(Localization.StringResources2.Value031, Localization.StringResources2.Value043)
+            strDisName = strDisName.Replace(Localization.StringResources2.EscapedComma, Localization.StringResources2.CommaMarker)
+            strDisName = strDisName.Replace(Localization.StringResources2.EscapedEquals, Localization.StringResources2.EqualsMarker)
             strDisName = strDisName.ToLower(Globalization.CultureInfo.CurrentCulture).Replace(Localization.Separators.ComponentSeparator, Localization.Separators.Dot)
-            strDisName = strDisName.ToLower(Globalization.CultureInfo.CurrentCulture).Replace(Localization.StringResources2.Value004, String.Empty)
-            strDisName = strDisName.ToLower(Globalization.CultureInfo.CurrentCulture).Replace(Localization.StringResources2.Value020, String.Empty)
-            strDisName = strDisName.ToLower(Globalization.CultureInfo.CurrentCulture).Replace(Localization.StringResources2.Value018, String.Empty)
+            strDisName = strDisName.ToLower(Globalization.CultureInfo.CurrentCulture).Replace(Localization.StringResources2.CnPrefixLower, String.Empty)
+            strDisName = strDisName.ToLower(Globalization.CultureInfo.CurrentCulture).Replace(Localization.StringResources2.OuPrefixLower, String.Empty)
+            strDisName = strDisName.ToLower(Globalization.CultureInfo.CurrentCulture).Replace(Localization.StringResources2.DcPrefixLower, String.Empty)
             'Replace back....
-            strDisName = strDisName.Replace(Localization.StringResources2.Value042, Localization.Separators.ComponentSeparator)
-            strDisName = strDisName.Replace(Localization.StringResources2.Value043, Localization.Separators.EscapedSeparator)
+            strDisName = strDisName.Replace(Localization.StringResources2.CommaMarker, Localization.Separators.ComponentSeparator)
+            strDisName = strDisName.Replace(Localization.StringResources2.EqualsMarker, Localization.Separators.EscapedSeparator)
 
             strRes = strDisName
 
@@ -74,7 +74,7 @@ Public Class Misc
 
         Try
             If sArr.DomainInLdap Then
-                strPath = Localization.StringResources2.Value005 + sArr.DnsDomain + Localization.StringResources.LocalizedText18 + sArr.RootDSE
+                strPath = Localization.StringResources2.LdapPrefix + sArr.DnsDomain + Localization.StringResources.LocalizedText18 + sArr.RootDSE
             Else
                 strPath = Localization.StringResources.LocalizedText19 + sArr.RootDSE
             End If

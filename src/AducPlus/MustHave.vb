@@ -269,7 +269,7 @@ Public Class MustHave
                     ' only in its upper-case form.
                     Using objDomain = Domain.GetComputerDomain()
                         Using objEntry = objDomain.GetDirectoryEntry
-                            strComputerDomainName = objEntry.Name.ToUpper.Replace(Localization.StringResources2.Value017, String.Empty).ToUpper
+                            strComputerDomainName = objEntry.Name.ToUpper.Replace(Localization.StringResources2.DcPrefix, String.Empty).ToUpper
                         End Using
                     End Using
                 End If
@@ -545,7 +545,7 @@ Public Class MustHave
             ' characters, for example the "C:" of "C:\Users\x\Documents". Replace swaps every
             ' occurrence of those two characters. A path shorter than two characters makes
             ' Substring throw.
-            If strMyDocumentsAsUNC Is Nothing Then strMyDocumentsAsUNC = MyDocuments.Replace(MyDocuments.Substring(0, 2), Localization.StringResources2.Value051 & Computer & Localization.StringResources2.Value029 & MyDocuments.Substring(0, 1) & Localization.Separators.Separator012)
+            If strMyDocumentsAsUNC Is Nothing Then strMyDocumentsAsUNC = MyDocuments.Replace(MyDocuments.Substring(0, 2), Localization.StringResources2.UncPrefix & Computer & Localization.StringResources2.SingleBackslash & MyDocuments.Substring(0, 1) & Localization.Separators.Separator012)
             Return strMyDocumentsAsUNC
         End Get
     End Property

@@ -615,9 +615,9 @@ Namespace AducPlus
                 If strGtLdapDomain IsNot Nothing Then Exit Sub
 
                 'Now creates the correct ldap domain name for easy ip address lookups
-                Dim strLdapDom As String = String.Concat(Localization.StringResources2.Value021, Replace(strDnsDomain, Localization.Separators.strDot, Localization.StringResources2.Value023, 1, -1, CompareMethod.Binary))
+                Dim strLdapDom As String = String.Concat(Localization.StringResources2.LdapDcPrefix, Replace(strDnsDomain, Localization.Separators.strDot, Localization.StringResources2.CommaDcPrefixLower, 1, -1, CompareMethod.Binary))
                 ' Replace with start 1 and count -1 swaps every separator with a binary compare. A
-                ' name with two separators becomes three labels joined by Value023.
+                ' name with two separators becomes three labels joined by CommaDcPrefixLower.
                 Dim objTestLdap As New MustHaveTestLdap(strLdapDom)
                 'if we aren't getting it exit here
                 If objTestLdap.IsConnected = False Then Exit Sub
@@ -635,8 +635,8 @@ Namespace AducPlus
                 If strGtLdapDomain IsNot Nothing Then Exit Sub
 
                 ' Only tried when the first form did not connect. It puts the full DNS name before
-                ' Value024, followed by the same converted labels.
-                Dim strLdapDom As String = String.Concat(Localization.StringResources2.Value005, strDnsDomain, Localization.StringResources2.Value024, Replace(strDnsDomain, Localization.Separators.strDot, Localization.StringResources2.Value023, 1, -1, CompareMethod.Binary))
+                ' SlashDcPrefix, followed by the same converted labels.
+                Dim strLdapDom As String = String.Concat(Localization.StringResources2.LdapPrefix, strDnsDomain, Localization.StringResources2.SlashDcPrefix, Replace(strDnsDomain, Localization.Separators.strDot, Localization.StringResources2.CommaDcPrefixLower, 1, -1, CompareMethod.Binary))
 
                 Dim objTestLdap As New MustHaveTestLdap(strLdapDom)
                 'if we aren't getting it exit here

@@ -18,7 +18,7 @@ Public Class RDPstayInIconFolder
 #End Region
 #Region "Function"
   Protected Overrides Function Prepare() As Boolean
-    Dim strPushLocation As String = Me.PushProps.UNCfolder & StringResources2.Value029 & ProcessNames.ProcessName03
+    Dim strPushLocation As String = Me.PushProps.UNCfolder & StringResources2.SingleBackslash & ProcessNames.ProcessName03
     If Not Me.PushClient(strPushLocation) Then Return False
     Return Me.MailShortcut(strPushLocation, Me.PushProps.UNCfolder)
   End Function

@@ -887,7 +887,7 @@ Namespace AducPlus
 		Private Sub SetNotSupport(ByVal oRbItem As AddRollBackData)
 			If oRbItem.Text.EndsWith(InterfaceStrings.strFrInterfaceActioniscurrentlynotsupported) Then
 				Dim tmp As New WriteOutput
-				tmp.WriteToOutputBox(StringResources2.Value025 & oRbItem.Text)
+				tmp.WriteToOutputBox(StringResources2.OutputPrefix & oRbItem.Text)
 			End If
 		End Sub
 

@@ -206,12 +206,12 @@ Public Class RollBackSAM
     End Function
 
     ''' <summary>
-    ''' For 7003, stops when the image key does not start with Value001 and reports the object as
+    ''' For 7003, stops when the image key does not start with DisabledPrefix and reports the object as
     ''' already enabled.
     ''' </summary>
     Public Function ExitOnDisable() As Boolean
         If mData.EventId = 7003 Then
-            If mSamItem.ImageKey.StartsWith(StringResources2.Value001) = False Then
+            If mSamItem.ImageKey.StartsWith(StringResources2.DisabledPrefix) = False Then
                 Dim WriteOutput As New WriteOutput
                 WriteOutput.WriteToOutputBox(InterfaceStrings.strFrInterfaceObjectalreadybeenenabled(mData.Name, mData.Computer))
 
@@ -222,12 +222,12 @@ Public Class RollBackSAM
     End Function
 
     ''' <summary>
-    ''' For 7004, stops when the image key starts with Value001 and reports the object as already
+    ''' For 7004, stops when the image key starts with DisabledPrefix and reports the object as already
     ''' disabled.
     ''' </summary>
     Public Function ExitOnEnable() As Boolean
         If mData.EventId = 7004 Then
-            If mSamItem.ImageKey.StartsWith(StringResources2.Value001) = True Then
+            If mSamItem.ImageKey.StartsWith(StringResources2.DisabledPrefix) = True Then
                 Dim WriteOutput As New WriteOutput
                 WriteOutput.WriteToOutputBox(InterfaceStrings.strFrInterfaceObjectalreadybeendisabled(mData.Name, mData.Computer))
 

@@ -22,9 +22,9 @@ Public Class SFGetUserDesktopLocation
         ' The path is built only when the user has no profile path in the directory. Otherwise
         ' m_Location stays Nothing and is set to empty afterwards.
         If Me.ProfilePath <> String.Empty Then Exit Sub
-        ' For computer PC1 and user user1 this is Value051 & "PC1" & Separator01 & drive &
+        ' For computer PC1 and user user1 this is UncPrefix & "PC1" & Separator01 & drive &
         ' Separator01 & profile dir & Separator01 & "user1".
-        Me.m_Location = StringResources2.Value051 & Me.m_Computer.Text & Separators.Separator01 & Me.SystemDrive & Separators.Separator01 & Me.ProfileDir & Separators.Separator01 & Me.m_User.SamAccountName
+        Me.m_Location = StringResources2.UncPrefix & Me.m_Computer.Text & Separators.Separator01 & Me.SystemDrive & Separators.Separator01 & Me.ProfileDir & Separators.Separator01 & Me.m_User.SamAccountName
     End Sub
     Private Sub LoadLocationIfEmpty()
         '==================================================================

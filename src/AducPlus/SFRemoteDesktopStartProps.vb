@@ -213,14 +213,14 @@ Public Class SFRemoteDesktopStartProps
         End Get
     End Property
     ''' <summary>
-    ''' The WMI value from the target with Value029 appended, so SystemTargetPath can append
+    ''' The WMI value from the target with SingleBackslash appended, so SystemTargetPath can append
     ''' ProcessName03 directly.
     ''' </summary>
     Public ReadOnly Property SystemWorkingDirectory() As String
         Get
             '==================================================================
             If Me.m_SystemWorkingDirectory Is Nothing Then _
-            Me.m_SystemWorkingDirectory = New WMIget(Me.Checker).WMIgeneric(StringTableThree.Text03, ShareTypeProperties.ShareTypeProperty01, String.Empty) & StringResources2.Value029
+            Me.m_SystemWorkingDirectory = New WMIget(Me.Checker).WMIgeneric(StringTableThree.Text03, ShareTypeProperties.ShareTypeProperty01, String.Empty) & StringResources2.SingleBackslash
             Return Me.m_SystemWorkingDirectory
             '==================================================================
         End Get
@@ -229,7 +229,7 @@ Public Class SFRemoteDesktopStartProps
         Get
             '==================================================================
             If Me.m_ProfileWorkingDirectory Is Nothing Then _
-            Me.m_ProfileWorkingDirectory = Me.DesktopLocation.RecentLocation & StringResources2.Value029
+            Me.m_ProfileWorkingDirectory = Me.DesktopLocation.RecentLocation & StringResources2.SingleBackslash
             Return Me.m_ProfileWorkingDirectory
             '==================================================================
         End Get
@@ -260,7 +260,7 @@ Public Class SFRemoteDesktopStartProps
         Get
             '==================================================================
             If Me.m_SystemPushLocation Is Nothing Then _
-            Me.m_SystemPushLocation = StringResources2.Value051 & Me.ComputerItem.Text & StringResources2.Value029 & _
+            Me.m_SystemPushLocation = StringResources2.UncPrefix & Me.ComputerItem.Text & StringResources2.SingleBackslash & _
                                       Me.SystemWorkingDirectory.Replace(Separators.Separator06, Separators.Separator012) & _
                                       ProcessNames.ProcessName03
             Return Me.m_SystemPushLocation

@@ -183,7 +183,7 @@ Public Class SamAccounts
             If Me.mainConn Is Nothing Then
                 ' Created lazily on first access from gen.ConString, placed between two resource
                 ' strings.
-                mainConn = New DirectoryServices.DirectoryEntry(Localization.StringResources2.Value089 & gen.ConString & Localization.StringResources2.Value091)
+                mainConn = New DirectoryServices.DirectoryEntry(Localization.StringResources2.WinNTPrefix & gen.ConString & Localization.StringResources2.ComputerClassSuffix)
             End If
             Return Me.mainConn
         End Get

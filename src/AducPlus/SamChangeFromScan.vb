@@ -703,20 +703,20 @@ Public Class SamChangeFromScan
 
         Try
             ' The computer prefix is tested before the domain prefix. The computer-name branch
-            ' gives the path: Value089, domain, izc, computer, izc, name. A domain prefix drops
+            ' gives the path: WinNTPrefix, domain, izc, computer, izc, name. A domain prefix drops
             ' the computer part. Any other prefix keeps its original case. A bare name is treated
             ' as local to the computer.
             If strStringToSet.ToLower(Globalization.CultureInfo.CurrentCulture).StartsWith(Checker.Computer.ToLower(Globalization.CultureInfo.CurrentCulture) & Separators.iyw) Then
-                strReturn = StringResources2.Value089 & Checker.AddDomain.DomainName.ToLower(Globalization.CultureInfo.CurrentCulture) & Separators.izc & Checker.Computer.ToLower(Globalization.CultureInfo.CurrentCulture) & Separators.izc & ModifyItem(strStringToSet)
+                strReturn = StringResources2.WinNTPrefix & Checker.AddDomain.DomainName.ToLower(Globalization.CultureInfo.CurrentCulture) & Separators.izc & Checker.Computer.ToLower(Globalization.CultureInfo.CurrentCulture) & Separators.izc & ModifyItem(strStringToSet)
             ElseIf strStringToSet.ToLower(Globalization.CultureInfo.CurrentCulture).StartsWith(Checker.AddDomain.DomainName.ToLower(Globalization.CultureInfo.CurrentCulture) & Separators.iyw) Then
-                strReturn = StringResources2.Value089 & Checker.AddDomain.DomainName.ToLower(Globalization.CultureInfo.CurrentCulture) & Separators.izc & ModifyItem(strStringToSet)
+                strReturn = StringResources2.WinNTPrefix & Checker.AddDomain.DomainName.ToLower(Globalization.CultureInfo.CurrentCulture) & Separators.izc & ModifyItem(strStringToSet)
             Else
                 'domain present
                 If strStringToSet.Contains(Separators.iyw) Then
                     Dim saSplitStringItem As String() = Split(strStringToSet, Separators.iyw)
-                    strReturn = StringResources2.Value089 & saSplitStringItem(0) & Separators.izc & saSplitStringItem(1)
+                    strReturn = StringResources2.WinNTPrefix & saSplitStringItem(0) & Separators.izc & saSplitStringItem(1)
                 Else
-                    strReturn = StringResources2.Value089 & Checker.Computer.ToLower(Globalization.CultureInfo.CurrentCulture) & Separators.izc & ModifyItem(strStringToSet)
+                    strReturn = StringResources2.WinNTPrefix & Checker.Computer.ToLower(Globalization.CultureInfo.CurrentCulture) & Separators.izc & ModifyItem(strStringToSet)
                 End If
             End If
 
@@ -1281,9 +1281,9 @@ Public Class SamChangeFromScan
     Public Property ConnRoot() As System.DirectoryServices.DirectoryEntry
         Get
             If rootEntry Is Nothing Then
-                ' The root entry is built once per instance from Value089, ConString and Value091,
+                ' The root entry is built once per instance from WinNTPrefix, ConString and ComputerClassSuffix,
                 ' and then reused.
-                rootEntry = New System.DirectoryServices.DirectoryEntry(StringResources2.Value089 & Checker.ConString & StringResources2.Value091)
+                rootEntry = New System.DirectoryServices.DirectoryEntry(StringResources2.WinNTPrefix & Checker.ConString & StringResources2.ComputerClassSuffix)
             End If
             Return rootEntry
         End Get

@@ -51,7 +51,7 @@ Public Class SaveDatagridToXLS
         Try
             'Write column headers:
             For Each myCurrentColumn As myDataGridViewColumn In Me._secondForm.myDataGridView1.Columns
-                Me._strLine.Append(myCurrentColumn.HeaderText.Replace(strCrLf, StringResources2.Value015))
+                Me._strLine.Append(myCurrentColumn.HeaderText.Replace(strCrLf, StringResources2.SingleSpace))
                 Me._strLine.Append(chrTab)
             Next
             Me._strLine.Append(strCrLf)
@@ -62,7 +62,7 @@ Public Class SaveDatagridToXLS
                     If Not myCell.Value Is Nothing Then
                         ' Each occurrence of the resource text is removed from cell values. Header
                         ' text is not filtered this way.
-                        Me._strLine.Append(myCell.Value.ToString.Replace(StringResources2.Value025, String.Empty))
+                        Me._strLine.Append(myCell.Value.ToString.Replace(StringResources2.OutputPrefix, String.Empty))
                         Me._strLine.Append(chrTab)
                     Else
                         Me._strLine.Append(String.Empty)

@@ -53,7 +53,7 @@ Public Class SaveDatagridsToTXT
 
                 ' Line breaks in header text are replaced so all headers stay on the one header
                 ' line.
-                strLine.Append(current.HeaderText.Replace(strCrLf, StringResources2.Value015))
+                strLine.Append(current.HeaderText.Replace(strCrLf, StringResources2.SingleSpace))
 
                 ' The counter follows enumeration order, so no delimiter follows the last header.
                 ' Hidden columns count too.

@@ -55,7 +55,7 @@ Public Class SaveDatagridsToXLS
         Try
             'Write column headers:
             For Each myCurrentColumn As myDataGridViewColumn In Me._secondForm.myDataGridView1.Columns
-                Me._strLine.Append(myCurrentColumn.HeaderText.Replace(strCrLf, StringResources2.Value015))
+                Me._strLine.Append(myCurrentColumn.HeaderText.Replace(strCrLf, StringResources2.SingleSpace))
                 ' Every field, the last included, is followed by a tab, so each line ends with a
                 ' tab before its break.
                 Me._strLine.Append(chrTab)

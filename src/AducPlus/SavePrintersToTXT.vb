@@ -43,7 +43,7 @@ Public Class SavePrintersToTXT
             ' row. Only the folder name comes from the row.
             Dim strPC As String = parentForm.InheritedItem.Text
             Dim strDirectory As String = strSelectedPathCREATEtxt & mlvPC.Text
-            Dim strfileName As String = parentForm.InheritedItem.Text & Localization.StringResources2.Value076
+            Dim strfileName As String = parentForm.InheritedItem.Text & Localization.StringResources2.TxtExtension
             ' A False result from either helper skips this row without writing any printers.
             If Not Localization.Helpers.FilesHelper.DirCreate(strDirectory, strPC, parentForm.InheritedItem.AddDomain.DnsDomain, True) Then
                 Exit Sub
@@ -62,7 +62,7 @@ Public Class SavePrintersToTXT
         Try
             CreateStringToRTData(ArrayListCREATEtxt)
             AddPrinterTextToTxtFile(StrDirectoryCREATEtxt, strPCCREATEtxt, Pass)
-            ' The message path names the file without the Value076 suffix.
+            ' The message path names the file without the TxtExtension.
             Dim messageAddPrinter As New Messaging(StrDirectoryCREATEtxt & Localization.Separators.PathSeparator & strPCCREATEtxt, strMessageCREATEtxt, Localization.StringTableOne.Text22)
             messageAddPrinter.DoAddMessage()
         Catch ex As Exception
@@ -80,9 +80,9 @@ Public Class SavePrintersToTXT
     Private Sub AddPrinterTextToTxtFile(ByVal strDirectoryTxtCREATEtxt As String, ByVal PcNameTxtCREATEtxt As String, ByVal intWritePass As Integer)
         ' 0 overwrites; any other pass appends.
         If intWritePass = 0 Then
-            My.Computer.FileSystem.WriteAllText(strDirectoryTxtCREATEtxt & Localization.Separators.PathSeparator & PcNameTxtCREATEtxt & Localization.StringResources2.Value076, printersText, False)
+            My.Computer.FileSystem.WriteAllText(strDirectoryTxtCREATEtxt & Localization.Separators.PathSeparator & PcNameTxtCREATEtxt & Localization.StringResources2.TxtExtension, printersText, False)
         Else
-            My.Computer.FileSystem.WriteAllText(strDirectoryTxtCREATEtxt & Localization.Separators.PathSeparator & PcNameTxtCREATEtxt & Localization.StringResources2.Value076, printersText, True)
+            My.Computer.FileSystem.WriteAllText(strDirectoryTxtCREATEtxt & Localization.Separators.PathSeparator & PcNameTxtCREATEtxt & Localization.StringResources2.TxtExtension, printersText, True)
         End If
     End Sub
 End Class

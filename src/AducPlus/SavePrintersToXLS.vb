@@ -41,13 +41,13 @@ Public Class SavePrintersToXLS
             For Each mlvFrExcelCREATEtxt As myListViewItem In sListView.Items
                 Me.excelText.Append(mlvFrExcelCREATEtxt.Text)
                 Me.excelText.Append(Localization.StringTable.CellSeparator())
-                ' Every path is followed by Value015 inside the same cell, so the second cell
+                ' Every path is followed by SingleSpace inside the same cell, so the second cell
                 ' holds all of them.
                 For Each mlvSPFrExcelCREATEtxt As myListViewItem In mlvFrExcelCREATEtxt.ArrPrintersAsItems
                     ' Only printers whose IsAdded is False are listed. A computer with none gets
                     ' an empty second cell.
                     If Not mlvSPFrExcelCREATEtxt.PrinterData.IsAdded Then
-                        Me.excelText.Append(mlvSPFrExcelCREATEtxt.PrinterData.PrinterPath & Localization.StringResources2.Value015)
+                        Me.excelText.Append(mlvSPFrExcelCREATEtxt.PrinterData.PrinterPath & Localization.StringResources2.SingleSpace)
                     End If
                 Next
                 Me.excelText.Append(Localization.StringTable.CellSeparator())

@@ -14,7 +14,7 @@ Public Class CheckMailAddress
     End Sub
     Public Function IsOk() As Boolean
         If Not IsNothing(Me.MailAddress) Then
-            If System.Text.RegularExpressions.Regex.IsMatch(Me.MailAddress, StringResources2.Value120) Then
+            If System.Text.RegularExpressions.Regex.IsMatch(Me.MailAddress, StringResources2.EmailPattern) Then
                 Return True
             End If
         End If

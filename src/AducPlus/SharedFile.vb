@@ -112,7 +112,7 @@ Public Class SharedFile
                     .Title = FileDialogStrings.strFrInterfaceSaveToXML
                     ' The default name is taken from the form's item text only when the dialog is
                     ' first built. Later changes to that text do not reach it.
-                    .FileName = Me._firstForm.InheritedItem.Text + StringResources2.Value079
+                    .FileName = Me._firstForm.InheritedItem.Text + StringResources2.XmlExtension
                     .CheckPathExists = True
                 End With
             End If

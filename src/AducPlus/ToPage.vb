@@ -38,7 +38,7 @@ Public Class ToPage
                             ' The image key prefix decides which of the two config values is
                             ' written. The same prefix test is repeated in the remote branch
                             ' below.
-                            If someObj.ImageKey.StartsWith(StringResources2.Value001) Then
+                            If someObj.ImageKey.StartsWith(StringResources2.DisabledPrefix) Then
                                 Dim editDisableAdProps As New ADChange(someObj, True)
                                 If editDisableAdProps.Change( _
                                     New AddProp(LocalizedStrings.strFrAdAccountisdisabled), _
@@ -54,7 +54,7 @@ Public Class ToPage
                                 End If
                             End If
                         ElseIf (someObj.ObjCategory = StringTableTwo.Message63) Then
-                            If someObj.ImageKey.StartsWith(StringResources2.Value001) Then
+                            If someObj.ImageKey.StartsWith(StringResources2.DisabledPrefix) Then
                                 If sForm.FormRemoteSam.ChangeEnaDis( _
                                     someObj, _
                                     ConfigTexts.ConfigTextSeven) Then

@@ -309,9 +309,9 @@ Public Class WMIcreate
     Private Sub RedirectAwayDFS()
         If myCurrentDirectory Is Nothing Then Exit Sub
         If myCurrentDirectory = String.Empty Then Exit Sub
-        ' Only a directory starting with the Value051 prefix is replaced by the local path that
+        ' Only a directory starting with the UncPrefix is replaced by the local path that
         ' GetUNCprops resolves. Any other directory is used as is.
-        If Not myCurrentDirectory.StartsWith(Localization.StringResources2.Value051) Then Exit Sub
+        If Not myCurrentDirectory.StartsWith(Localization.StringResources2.UncPrefix) Then Exit Sub
         myCurrentDirectory = New GetUNCprops(myCurrentDirectory).RetLocalPath()
     End Sub
     '------------------------------------------------------------------------

@@ -20,7 +20,7 @@ Public Class WriteOutput
             End If
             RollbackFlags.BoolIsStarted = True
             WriteToOutputBox(InterfaceStrings.strFrInterfaceSTARTINGAPPLICATION)
-            WriteToOutputBox(StringResources2.Value015)
+            WriteToOutputBox(StringResources2.SingleSpace)
         Catch ex As Exception
             Dim cs As New ErrControl(ex)
             cs.FormErCon()
@@ -112,15 +112,15 @@ Public Class WriteOutput
     End Sub
 
     ''' <summary>
-    ''' Adds the Value025 prefix unless the text already starts with Value027 or Value025, or is the
-    ''' Value015 banner, so the prefix is never doubled.
+    ''' Adds the OutputPrefix unless the text already starts with OutputDoublePrefix or OutputPrefix, or is the
+    ''' SingleSpace banner, so the prefix is never doubled.
     ''' </summary>
     Private Function BrushFormedString(ByVal strMessage As String) As String
-        If strMessage.StartsWith(StringResources2.Value027) = False Then
-            ' Reads as (strMessage = Value015) = False.
-            If strMessage = StringResources2.Value015 = False Then
-                If strMessage.StartsWith(StringResources2.Value025) = False Then
-                    strMessage = StringResources2.Value025 & strMessage
+        If strMessage.StartsWith(StringResources2.OutputDoublePrefix) = False Then
+            ' Reads as (strMessage = SingleSpace) = False.
+            If strMessage = StringResources2.SingleSpace = False Then
+                If strMessage.StartsWith(StringResources2.OutputPrefix) = False Then
+                    strMessage = StringResources2.OutputPrefix & strMessage
                 End If
             End If
         End If

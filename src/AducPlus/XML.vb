@@ -73,7 +73,7 @@ Public Class XML
         Get
             ' The stripped URL is written back to mUrl, so the removal is permanent for this
             ' instance.
-            If Localization.Web.Bugged = True Then mUrl = mUrl.Replace(Localization.StringResources2.Value028, String.Empty)
+            If Localization.Web.Bugged = True Then mUrl = mUrl.Replace(Localization.StringResources2.HttpPrefix, String.Empty)
             Return mUrl
         End Get
         Set(ByVal value As String)

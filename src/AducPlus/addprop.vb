@@ -329,7 +329,7 @@ Public Class AddProp
         End Set
     End Property
     ''' <summary>
-    ''' Separators.B inside each value is replaced by StringResources2.Value108 before the equality
+    ''' Separators.B inside each value is replaced by StringResources2.EscapedQuote before the equality
     ''' filter on ExchangeQueryName is built.
     ''' </summary>
     Private Sub CheckExchangeCondSolve1()
@@ -337,7 +337,7 @@ Public Class AddProp
             Exit Sub
         Else
             For Each str As String In Me.ArrNewValues
-                _ExchangeCondition = LdapFilterBuilder.strFrFiltereq(ExchangeQueryName, str.Replace(Separators.B, StringResources2.Value108))
+                _ExchangeCondition = LdapFilterBuilder.strFrFiltereq(ExchangeQueryName, str.Replace(Separators.B, StringResources2.EscapedQuote))
             Next
         End If
     End Sub
@@ -350,7 +350,7 @@ Public Class AddProp
             Exit Sub
         Else
             For Each str As String In Me.ArrNewValues
-                _ExchangeCondition &= LdapFilterBuilder.iyl & LdapFilterBuilder.strFrFiltereq(ExchangeQueryName, str.Replace(Separators.B, StringResources2.Value108))
+                _ExchangeCondition &= LdapFilterBuilder.iyl & LdapFilterBuilder.strFrFiltereq(ExchangeQueryName, str.Replace(Separators.B, StringResources2.EscapedQuote))
             Next
             _ExchangeCondition = LdapFilterBuilder.strFrFilterDoubleHooked(Replace(_ExchangeCondition, LdapFilterBuilder.iyl, String.Empty, 1, 1))
         End If

@@ -115,14 +115,14 @@ Public Class AddRemoteThreadItem
     End Sub
     ''' <summary>
     ''' Does nothing unless WMI is connected. State changes only when WmiShut returns
-    ''' StringResources2.Value065 and the form type is threaded shutdown, restart or logoff.
+    ''' StringResources2.ZeroText and the form type is threaded shutdown, restart or logoff.
     ''' </summary>
     Public Sub Shut(ByVal sFormType As BuildType, ByVal strType As String)
         If Not Checker.IsWmiConnected Then Exit Sub
         UpdateState(sFormType, WMIget.WmiShut(strType))
     End Sub
     Private Sub UpdateState(ByVal sFormType As BuildType, ByVal strReturn As String)
-        If strReturn = StringResources2.Value065 Then
+        If strReturn = StringResources2.ZeroText Then
             If sFormType.TypeIsThreadedAndShutdown Then
                 State = WmiMessages.strFrWmiShuttingDown
             ElseIf sFormType.TypeIsThreadedAndRestart Then
@@ -352,7 +352,7 @@ Public Class AddRemoteThreadItem
     Public ReadOnly Property DisabledText() As String
         Get
             _strDis = String.Empty
-            If Me.IsDisabled Then _strDis = StringResources2.Value001
+            If Me.IsDisabled Then _strDis = StringResources2.DisabledPrefix
             Return _strDis
         End Get
     End Property
@@ -388,8 +388,8 @@ Public Class AddRemoteThreadItem
     End Property
     ''' <summary>
     ''' Empty when the machine is not pingable, and the timed-out text when it is pingable but not
-    ''' up. Zero shows as Value111 before the unit Value112. A time of 12 shows as 12 followed by
-    ''' Value112.
+    ''' up. Zero shows as LessThanOne before the unit MillisecondsSuffix. A time of 12 shows as 12 followed by
+    ''' MillisecondsSuffix.
     ''' </summary>
     Public ReadOnly Property RoundTripTime() As String
         Get
@@ -397,9 +397,9 @@ Public Class AddRemoteThreadItem
             If Checker.IsPingable Then
                 If Checker.IsUp Then
                     If Checker.RoundTripTime = 0 Then
-                        _RoundTripTime = StringResources2.Value111 & StringResources2.Value112
+                        _RoundTripTime = StringResources2.LessThanOne & StringResources2.MillisecondsSuffix
                     Else
-                        _RoundTripTime = Checker.RoundTripTime.ToString & StringResources2.Value112
+                        _RoundTripTime = Checker.RoundTripTime.ToString & StringResources2.MillisecondsSuffix
                     End If
                 Else
                     _RoundTripTime = InterfaceStrings.strFrInterfaceRequestTimedOut

@@ -426,7 +426,7 @@ Public Class ADSec
         Try
             ' Nothing for user name and password, with Secure, binds with the current Windows
             ' credentials. On failure the error is shown and Nothing is returned.
-            tConn = New DirectoryEntry(strAdsPath.Replace(StringResources2.Value006, StringResources2.Value005), Nothing, Nothing, AuthenticationTypes.Secure)
+            tConn = New DirectoryEntry(strAdsPath.Replace(StringResources2.LdapPrefixLower, StringResources2.LdapPrefix), Nothing, Nothing, AuthenticationTypes.Secure)
         Catch ex As Exception
             Dim er As New ErrControl(ex)
             er.FormErCon()
@@ -866,9 +866,9 @@ Public Class ADSec
     Private Shared Function GetAccessControlType(ByVal s As String) As System.Security.AccessControl.AccessControlType
         Dim sAccess As System.Security.AccessControl.AccessControlType = System.Security.AccessControl.AccessControlType.Allow
         Try
-            ' Only the text equal to StringResources2.Value050 gives Allow. Any other text,
+            ' Only the text equal to StringResources2.AllowType gives Allow. Any other text,
             ' including an empty one, gives Deny.
-            If s.ToLower(CultureInfo.CurrentCulture) = StringResources2.Value050 Then
+            If s.ToLower(CultureInfo.CurrentCulture) = StringResources2.AllowType Then
                 sAccess = System.Security.AccessControl.AccessControlType.Allow
             Else
                 sAccess = System.Security.AccessControl.AccessControlType.Deny

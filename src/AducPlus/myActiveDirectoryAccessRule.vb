@@ -557,20 +557,20 @@ Namespace AducPlus
         Private Function GetRightsDisplayName() As String
             GetRightsDisplayName = String.Empty
             Try
-                ' The flags text of the rights is split on Value026. Each flag name that matches
-                ' an entry in ArrADGenericRights, ignoring case, adds Value026 and then its
+                ' The flags text of the rights is split on CommaSpace. Each flag name that matches
+                ' an entry in ArrADGenericRights, ignoring case, adds CommaSpace and then its
                 ' display name. Flag names with no entry add nothing.
-                Dim xArr() As String = Split(Me.ActiveDirectoryRights.ToString, Localization.StringResources2.Value026)
+                Dim xArr() As String = Split(Me.ActiveDirectoryRights.ToString, Localization.StringResources2.CommaSpace)
                 For Each xMember As String In xArr
                     For Each xAddAccess As AddRight In Arrs.ArrADGenericRights
                         If xMember.ToLower(System.Globalization.CultureInfo.CurrentCulture) = xAddAccess.RightName.ToLower(System.Globalization.CultureInfo.CurrentCulture) Then
-                            GetRightsDisplayName &= Localization.StringResources2.Value026 & xAddAccess.DisplayName
+                            GetRightsDisplayName &= Localization.StringResources2.CommaSpace & xAddAccess.DisplayName
                         End If
                     Next
                 Next
-                ' Removes only the first Value026. With matches A and B, the text built is
-                ' Value026+A+Value026+B, and this leaves A+Value026+B.
-                GetRightsDisplayName = Replace(GetRightsDisplayName, Localization.StringResources2.Value026, String.Empty, 1, 1)
+                ' Removes only the first CommaSpace. With matches A and B, the text built is
+                ' CommaSpace+A+CommaSpace+B, and this leaves A+CommaSpace+B.
+                GetRightsDisplayName = Replace(GetRightsDisplayName, Localization.StringResources2.CommaSpace, String.Empty, 1, 1)
                 ' For generic rights the joined list is the result. Other rights replace it with a
                 ' phrase built around Right.DisplayName.
                 If Me.Right.IsGenericRight Then Exit Function
@@ -592,9 +592,9 @@ Namespace AducPlus
                 ElseIf Me.ActiveDirectoryRights = (Me.ActiveDirectoryRights Or DirectoryServices.ActiveDirectoryRights.ExtendedRight) Then
                     Return Localization.SecurityPopularStrings.strFrSecurityPopularReadWrite(Me.Right.DisplayName)
                 Else
-                    ' No listed bit is set, so Value015 and the right's name are appended to the
+                    ' No listed bit is set, so SingleSpace and the right's name are appended to the
                     ' generic list.
-                    GetRightsDisplayName &= Localization.StringResources2.Value015 & Me.Right.DisplayName
+                    GetRightsDisplayName &= Localization.StringResources2.SingleSpace & Me.Right.DisplayName
                 End If
             Catch ex As Exception
                 Dim xErr As New ErrControl(ex)

@@ -751,10 +751,10 @@ Public Class myDataGridView
 
                 If myCurrentRow.PropData.Identifier = LocalizedStrings.strFrHomeDirectory Then
 
-                    ' When the home directory starts with StringResources2.Value051, the home
+                    ' When the home directory starts with StringResources2.UncPrefix, the home
                     ' drive is unlocked and set to the default letter. In every other case,
                     ' including an empty directory, the drive is cleared and locked.
-                    If Me.GetValue(LocalizedStrings.strFrHomeDirectory).StartsWith(StringResources2.Value051) Then
+                    If Me.GetValue(LocalizedStrings.strFrHomeDirectory).StartsWith(StringResources2.UncPrefix) Then
                         ' What homedir should get:
                         ' homedir = \\fsname\samaccountname$
                         Me.SetReadOnly(LocalizedStrings.strFrHomeDrive, False)
@@ -772,7 +772,7 @@ Public Class myDataGridView
                 ElseIf myCurrentRow.PropData.Identifier = LocalizedStrings.strFrHomeDrive Then
                     ' While the directory still has that prefix, the drive may be changed but not
                     ' left blank. A blank drive is refilled with the default.
-                    If Me.GetValue(LocalizedStrings.strFrHomeDirectory).StartsWith(StringResources2.Value051) Then
+                    If Me.GetValue(LocalizedStrings.strFrHomeDirectory).StartsWith(StringResources2.UncPrefix) Then
                         If Me.GetValue(LocalizedStrings.strFrHomeDrive) = String.Empty Then
                             Me.SetValue(LocalizedStrings.strFrHomeDrive, HomeDriveLetters.strHomeDrive)
                         End If
@@ -826,11 +826,11 @@ Public Class myDataGridView
                     Next
                     For Each myArow As myDataGridViewRow In Me.Rows
                         If myArow.PropData.Identifier = LocalizedStrings.strFrDisplayName Then
-                            ' The display name is rebuilt from surname, StringResources2.Value026
+                            ' The display name is rebuilt from surname, StringResources2.CommaSpace
                             ' and initials on every change to either field. Any hand edit of the
                             ' display name is overwritten. For example, surname "Smith" and
                             ' initials "J" give "Smith", then the separator, then "J".
-                            myArow.Cells(1).Value = strSurname & StringResources2.Value026 & strInitials
+                            myArow.Cells(1).Value = strSurname & StringResources2.CommaSpace & strInitials
                             Exit For
                         End If
                     Next

@@ -260,14 +260,14 @@ L0:
 
     ''' <summary>
     ''' Tests bit 2 of userAccountControl, the account-disabled flag. For example, 514 (512 + 2)
-    ''' gives Value001, and 512 gives an empty string.
+    ''' gives DisabledPrefix, and 512 gives an empty string.
     ''' </summary>
     Private Function GetAccountDisabled(ByVal intInp As Integer) As String
         Dim AccountEnabled As String = String.Empty
         Try
             Dim intFlags As Integer = intInp
             If (intFlags And CInt(ADS_USER_FLAG_ENUM.ADS_UF_ACCOUNTDISABLE)) <> 0 Then
-                AccountEnabled = Localization.StringResources2.Value001
+                AccountEnabled = Localization.StringResources2.DisabledPrefix
             End If
         Catch ex As Exception
             Dim sErr As New ErrControl(ex)
@@ -285,15 +285,15 @@ L0:
             End If
             ' The replacements run in this order, because each one works on the output of the
             ' previous one.
-            Me.strText = Me.strText.Replace(Localization.StringResources2.Value030, Localization.Separators.SeparatorA)
-            Me.strText = Me.strText.Replace(Localization.StringResources2.Value031, Localization.Separators.SeparatorB)
-            Me.strText = Me.strText.Replace(Localization.StringResources2.Value003, String.Empty)
-            Me.strText = Me.strText.Replace(Localization.StringResources2.Value017, String.Empty)
-            Me.strText = Me.strText.Replace(Localization.StringResources2.Value019, String.Empty)
-            Me.strText = Me.strText.Replace(Localization.StringResources2.Value004, String.Empty)
-            Me.strText = Me.strText.Replace(Localization.StringResources2.Value018, String.Empty)
-            Me.strText = Me.strText.Replace(Localization.StringResources2.Value020, String.Empty)
-            Me.strText = Me.strText.Replace(Localization.StringResources2.Value041, Localization.Separators.SeparatorC)
+            Me.strText = Me.strText.Replace(Localization.StringResources2.EscapedComma, Localization.Separators.SeparatorA)
+            Me.strText = Me.strText.Replace(Localization.StringResources2.EscapedEquals, Localization.Separators.SeparatorB)
+            Me.strText = Me.strText.Replace(Localization.StringResources2.CnPrefix, String.Empty)
+            Me.strText = Me.strText.Replace(Localization.StringResources2.DcPrefix, String.Empty)
+            Me.strText = Me.strText.Replace(Localization.StringResources2.OuPrefix, String.Empty)
+            Me.strText = Me.strText.Replace(Localization.StringResources2.CnPrefixLower, String.Empty)
+            Me.strText = Me.strText.Replace(Localization.StringResources2.DcPrefixLower, String.Empty)
+            Me.strText = Me.strText.Replace(Localization.StringResources2.OuPrefixLower, String.Empty)
+            Me.strText = Me.strText.Replace(Localization.StringResources2.EscapedSlash, Localization.Separators.SeparatorC)
             Me.Text = Me.strText
             Me.mCachedValue = Me.strText
             Me.ObjCategory = Me.ObjCategory

@@ -497,13 +497,13 @@ Public Class myFileSystemAccessRule
                 ' becomes separator, A, separator, B.
                 For Each r As AddRight In Arrs.ArrFSGenericRights()
                     If FileSystemRights() = (FileSystemRights() Or r.FileSystemRights) Then
-                        strdisplayname &= StringResources2.Value026 & r.DisplayName
+                        strdisplayname &= StringResources2.CommaSpace & r.DisplayName
                     End If
                 Next
             End If
             ' Removes only the first separator, leaving A, separator, B. With no match the result
             ' is an empty string.
-            strdisplayname = Replace(strdisplayname, StringResources2.Value026, String.Empty, 1, 1)
+            strdisplayname = Replace(strdisplayname, StringResources2.CommaSpace, String.Empty, 1, 1)
         Catch ex As Exception
             Dim ercon As New ErrControl(ex)
             ercon.FormErCon()

@@ -1103,7 +1103,7 @@ Public Class myListView : Inherits ListView
                 ' buttons. Exit For stops at it.
                 For Each itm As myListViewItem In Me.SelectedItems()
                     ' 0 sharename, 1 smtpaddress, and 2 is homemdb
-                    If itm.SubItems(1).Text.StartsWith(StringResources2.Value053) Then
+                    If itm.SubItems(1).Text.StartsWith(StringResources2.SmtpTypeLower) Then
                         Me.Form.myButton11.Enabled = True
                         ' myButton12 stays disabled when the text box already holds this share and
                         ' home database pair.
@@ -1113,23 +1113,23 @@ Public Class myListView : Inherits ListView
                         End If
                         Me.Form.myButton13.Enabled = True
                         Exit For
-                    ElseIf itm.SubItems(1).Text.StartsWith(StringResources2.Value054) Then
+                    ElseIf itm.SubItems(1).Text.StartsWith(StringResources2.SmtpType) Then
                         Me.Form.myButton11.Enabled = True
                         Exit For
-                    ElseIf itm.SubItems(1).Text.StartsWith(StringResources2.Value055) _
-                    Or itm.SubItems(1).Text.StartsWith(StringResources2.Value057) Then
+                    ElseIf itm.SubItems(1).Text.StartsWith(StringResources2.X400Type) _
+                    Or itm.SubItems(1).Text.StartsWith(StringResources2.X400TypeLower) Then
                         Me.Form.myButton12.Enabled = True
                         Me.Form.myButton13.Enabled = True
                         Exit For
-                    ElseIf itm.SubItems(1).Text.StartsWith(StringResources2.Value056) _
-                    Or itm.SubItems(1).Text.StartsWith(StringResources2.Value058) Then
+                    ElseIf itm.SubItems(1).Text.StartsWith(StringResources2.X500Type) _
+                    Or itm.SubItems(1).Text.StartsWith(StringResources2.X500TypeLower) Then
                         Me.Form.myButton12.Enabled = True
                         Exit For
-                    ElseIf itm.SubItems(1).Text.StartsWith(StringResources2.Value059) Then
+                    ElseIf itm.SubItems(1).Text.StartsWith(StringResources2.SipType) Then
                         Me.Form.myButton12.Enabled = True
                         Me.Form.myButton13.Enabled = True
                         Exit For
-                    ElseIf itm.SubItems(1).Text.StartsWith(StringResources2.Value060) Then
+                    ElseIf itm.SubItems(1).Text.StartsWith(StringResources2.EumType) Then
                         Exit For
                     End If
                 Next itm

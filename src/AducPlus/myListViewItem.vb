@@ -228,7 +228,7 @@ Public Class myListViewItem : Inherits ListViewItem
             ' the disabled prefix also depends on this order.
             If Me.IsLocalUser Then
                 Dim bDisabled As Boolean = CBool(sWorkingSet.ConnChild.InvokeGet(New AddProp(LocalizedStrings.strFrSamAccountisdisabled).PropName))
-                If bDisabled Then mDisabledPrefix = StringResources2.Value001
+                If bDisabled Then mDisabledPrefix = StringResources2.DisabledPrefix
             End If
             ' SecurityIdentifier throws when the value is not a valid binary SID. The Catch then
             ' leaves ImageKey unset for this item.
@@ -256,7 +256,7 @@ Public Class myListViewItem : Inherits ListViewItem
             Me.IsLocal = True
             If Me.IsLocalUser Then
                 Dim bDisabled As Boolean = CBool(sConnChild.InvokeGet(New AddProp(LocalizedStrings.strFrSamAccountisdisabled).PropName))
-                If bDisabled Then mDisabledPrefix = StringResources2.Value001
+                If bDisabled Then mDisabledPrefix = StringResources2.DisabledPrefix
             End If
             mSid = SidToString(CType(sConnChild.InvokeGet(New AddProp(LocalizedStrings.strFrObjectSID).PropName), Byte()))
             Me.ImageKey = mDisabledPrefix & mObjCategory & SecondaryStrings.Text001
@@ -284,7 +284,7 @@ Public Class myListViewItem : Inherits ListViewItem
             Me.IsLocal = True
             If Me.IsLocalUser Then
                 Dim bDisabled As Boolean = CBool(sConnChild.InvokeGet(New AddProp(LocalizedStrings.strFrSamAccountisdisabled).PropName))
-                If bDisabled Then mDisabledPrefix = StringResources2.Value001
+                If bDisabled Then mDisabledPrefix = StringResources2.DisabledPrefix
             End If
             mSid = SidToString(CType(sConnChild.InvokeGet(New AddProp(LocalizedStrings.strFrObjectSID).PropName), Byte()))
             Me.ImageKey = mDisabledPrefix & mObjCategory & SecondaryStrings.Text001
@@ -379,7 +379,7 @@ Public Class myListViewItem : Inherits ListViewItem
             ' userAccountControl.
             If mObjCategory = StringTableTwo.Message02 Or mObjCategory = StringTableTwo.Message04 Then
                 Dim bDisabled As Boolean = CBool(sResult.GetDirectoryEntry.InvokeGet(New AddProp(LocalizedStrings.strFrSamAccountisdisabled).PropName))
-                If bDisabled Then mDisabledPrefix = StringResources2.Value001
+                If bDisabled Then mDisabledPrefix = StringResources2.DisabledPrefix
             End If
             ' Takes the first value of the name property. A missing value throws, and the item is
             ' left without Text.
@@ -862,7 +862,7 @@ Public Class myListViewItem : Inherits ListViewItem
         Try
             ' Example: 514 (512 + 2) returns the disabled prefix, and 512 returns an empty string.
             If (intDisabled And CInt(ADS_USER_FLAG_ENUM.ADS_UF_ACCOUNTDISABLE)) <> 0 Then
-                strToRet = StringResources2.Value001
+                strToRet = StringResources2.DisabledPrefix
             End If
 
         Catch ex As Exception
@@ -884,15 +884,15 @@ Public Class myListViewItem : Inherits ListViewItem
 
             ' The replacements run in order, so each one sees the result of the ones before it. If
             ' mName is Nothing the first Replace throws and Text is never set.
-            mName = mName.Replace(StringResources2.Value030, Separators.iyv)
-            mName = mName.Replace(StringResources2.Value031, Separators.iyx)
-            mName = mName.Replace(StringResources2.Value003, String.Empty)
-            mName = mName.Replace(StringResources2.Value017, String.Empty)
-            mName = mName.Replace(StringResources2.Value019, String.Empty)
-            mName = mName.Replace(StringResources2.Value004, String.Empty)
-            mName = mName.Replace(StringResources2.Value018, String.Empty)
-            mName = mName.Replace(StringResources2.Value020, String.Empty)
-            mName = mName.Replace(StringResources2.Value041, Separators.izc)
+            mName = mName.Replace(StringResources2.EscapedComma, Separators.iyv)
+            mName = mName.Replace(StringResources2.EscapedEquals, Separators.iyx)
+            mName = mName.Replace(StringResources2.CnPrefix, String.Empty)
+            mName = mName.Replace(StringResources2.DcPrefix, String.Empty)
+            mName = mName.Replace(StringResources2.OuPrefix, String.Empty)
+            mName = mName.Replace(StringResources2.CnPrefixLower, String.Empty)
+            mName = mName.Replace(StringResources2.DcPrefixLower, String.Empty)
+            mName = mName.Replace(StringResources2.OuPrefixLower, String.Empty)
+            mName = mName.Replace(StringResources2.EscapedSlash, Separators.izc)
             Me.Text = mName
             If IsLocalUser Or IsLocalGroup Then
                 IsLocal = True
@@ -1200,7 +1200,7 @@ Public Class myListViewItem : Inherits ListViewItem
             ' The OS checks are lowercase substring matches against the directory's operating
             ' system attribute, and they latch like the type flags.
             Dim strLcase As String = OS.ToLower(System.Globalization.CultureInfo.CurrentCulture)
-            If strLcase.Contains(StringResources2.Value063) Then
+            If strLcase.Contains(StringResources2.OsWindowsXp) Then
                 mIsWinXp = True
             End If
             Return mIsWinXp
@@ -1213,7 +1213,7 @@ Public Class myListViewItem : Inherits ListViewItem
     Public Property IsWinVista() As Boolean
         Get
             Dim strLcase As String = OS.ToLower(System.Globalization.CultureInfo.CurrentCulture)
-            If strLcase.Contains(StringResources2.Value064) Then
+            If strLcase.Contains(StringResources2.OsVista) Then
                 mIsWinVista = True
             End If
             Return mIsWinVista
@@ -1226,7 +1226,7 @@ Public Class myListViewItem : Inherits ListViewItem
     Public Property IsWin7() As Boolean
         Get
             Dim strLcase As String = OS.ToLower(System.Globalization.CultureInfo.CurrentCulture)
-            If strLcase.Contains(StringResources2.Value067) Then
+            If strLcase.Contains(StringResources2.OsWindows7) Then
                 mIsWin7 = True
             End If
             Return mIsWin7
@@ -1239,7 +1239,7 @@ Public Class myListViewItem : Inherits ListViewItem
     Public Property IsWin2k() As Boolean
         Get
             Dim strLcase As String = OS.ToLower(System.Globalization.CultureInfo.CurrentCulture)
-            If strLcase.Contains(StringResources2.Value071) Then
+            If strLcase.Contains(StringResources2.Os2000) Then
                 mIsWin2k = True
             End If
             Return mIsWin2k
@@ -1252,7 +1252,7 @@ Public Class myListViewItem : Inherits ListViewItem
     Public Property IsWin2k3() As Boolean
         Get
             Dim strLcase As String = OS.ToLower(System.Globalization.CultureInfo.CurrentCulture)
-            If strLcase.Contains(StringResources2.Value072) Then
+            If strLcase.Contains(StringResources2.Os2003) Then
                 mIsWin2k3 = True
             End If
             Return mIsWin2k3
@@ -1265,7 +1265,7 @@ Public Class myListViewItem : Inherits ListViewItem
     Public Property IsWin2k8() As Boolean
         Get
             Dim strLcase As String = OS.ToLower(System.Globalization.CultureInfo.CurrentCulture)
-            If strLcase.Contains(StringResources2.Value073) Then
+            If strLcase.Contains(StringResources2.Os2008) Then
                 mIsWin2k8 = True
             End If
             Return mIsWin2k8
@@ -1680,10 +1680,10 @@ Public Class myListViewItem : Inherits ListViewItem
             mIsDisabled = False
             If IsAd Then
                 If IsUser Or IsComputer Or IsPrintQueue Then
-                    If ImageKey.StartsWith(StringResources2.Value001) Then mIsDisabled = True
+                    If ImageKey.StartsWith(StringResources2.DisabledPrefix) Then mIsDisabled = True
                 End If
             Else
-                If IsLocalUser AndAlso ImageKey.StartsWith(StringResources2.Value001) Then
+                If IsLocalUser AndAlso ImageKey.StartsWith(StringResources2.DisabledPrefix) Then
                     mIsDisabled = True
                 End If
             End If
@@ -1699,7 +1699,7 @@ Public Class myListViewItem : Inherits ListViewItem
             mIsDisabledPrintQueue = False
             If IsAd Then
                 If IsPrintQueue Then
-                    If ImageKey.StartsWith(StringResources2.Value001) Then mIsDisabledPrintQueue = True
+                    If ImageKey.StartsWith(StringResources2.DisabledPrefix) Then mIsDisabledPrintQueue = True
                 End If
             End If
             Return mIsDisabledPrintQueue

@@ -150,9 +150,9 @@ Public Class myOutputBoxItem
             ' Recomputed on every read, so a value given to the setter is overwritten.
             myShowText = StrippedMessage
             ' For example, a 6000-character message shows its first 4999 characters followed by
-            ' StringResources2.Value074.
+            ' StringResources2.Ellipsis.
             If StrippedMessage.Length > maxDisplay Then
-                myShowText = StrippedMessage.Substring(0, maxDisplay - 1) & StringResources2.Value074
+                myShowText = StrippedMessage.Substring(0, maxDisplay - 1) & StringResources2.Ellipsis
             End If
             Return myShowText
         End Get

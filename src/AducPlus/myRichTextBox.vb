@@ -158,9 +158,9 @@ Public Class myRichTextBox
         If Not HelpOptions.LocalHelp Then
             Return
         End If
-        ' Lowercases with the current culture, then removes Value028. The result is stored on the
+        ' Lowercases with the current culture, then removes HttpPrefix. The result is stored on the
         ' node, so later clicks reuse it.
-        Node.URL = Node.URL.ToLower(CultureInfo.CurrentCulture).Replace(StringResources2.Value028, String.Empty)
+        Node.URL = Node.URL.ToLower(CultureInfo.CurrentCulture).Replace(StringResources2.HttpPrefix, String.Empty)
     End Sub '    ChangeUriString
 
     ''' <summary>

@@ -145,7 +145,7 @@ Public Class myTreeNode
                 Dim strDisabled As String = String.Empty
                 ' Only Message63 objects are checked for the disabled property, so Message64
                 ' always gets the plain image key.
-                If ObjCategory = StringTableTwo.Message63 AndAlso sManObj.GetPropertyValue(New AddProp(LocalizedStrings.strFrDisabled).PropName) Then strDisabled = StringResources2.Value001
+                If ObjCategory = StringTableTwo.Message63 AndAlso sManObj.GetPropertyValue(New AddProp(LocalizedStrings.strFrDisabled).PropName) Then strDisabled = StringResources2.DisabledPrefix
                 ' For local accounts, AdsPath is the domain, the separator and the SAM name, while
                 ' CachedValue holds the bare SAM name.
                 Text = sSamName : CachedValue = sSamName : AdsPath = strDomain & Separators.iyw & sSamName : CachedAdsPath = AdsPath
@@ -501,7 +501,7 @@ Public Class myTreeNode
 
             ' For example, userAccountControl 514 (512 + 2) has the ADS_UF_ACCOUNTDISABLE bit 2
             ' set and yields the prefix, while 512 yields an empty string.
-            If (Kod And CInt(ADS_USER_FLAG_ENUM.ADS_UF_ACCOUNTDISABLE)) Then strDis = StringResources2.Value001
+            If (Kod And CInt(ADS_USER_FLAG_ENUM.ADS_UF_ACCOUNTDISABLE)) Then strDis = StringResources2.DisabledPrefix
 
         Catch ex As Exception
             Dim ER As New ErrControl(ex) : Call ER.FormErCon()
@@ -522,16 +522,16 @@ Public Class myTreeNode
 
             ' The replacements run in sequence and each one sees the output of the previous one,
             ' so reordering them can change the result.
-            strText = strText.Replace(StringResources2.Value030, Separators.iyv) 'Menu
-            strText = strText.Replace(StringResources2.Value031, Separators.iyx) 'Menu
-            strText = strText.Replace(StringResources2.Value003, String.Empty)
+            strText = strText.Replace(StringResources2.EscapedComma, Separators.iyv) 'Menu
+            strText = strText.Replace(StringResources2.EscapedEquals, Separators.iyx) 'Menu
+            strText = strText.Replace(StringResources2.CnPrefix, String.Empty)
 
-            strText = strText.Replace(StringResources2.Value017, String.Empty)
-            strText = strText.Replace(StringResources2.Value019, String.Empty)
-            strText = strText.Replace(StringResources2.Value004, String.Empty)
-            strText = strText.Replace(StringResources2.Value018, String.Empty)
-            strText = strText.Replace(StringResources2.Value020, String.Empty)
-            strText = strText.Replace(StringResources2.Value041, Separators.izc)
+            strText = strText.Replace(StringResources2.DcPrefix, String.Empty)
+            strText = strText.Replace(StringResources2.OuPrefix, String.Empty)
+            strText = strText.Replace(StringResources2.CnPrefixLower, String.Empty)
+            strText = strText.Replace(StringResources2.DcPrefixLower, String.Empty)
+            strText = strText.Replace(StringResources2.OuPrefixLower, String.Empty)
+            strText = strText.Replace(StringResources2.EscapedSlash, Separators.izc)
 
             Text = strText
 
