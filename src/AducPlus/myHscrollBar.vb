@@ -9,15 +9,15 @@ Public Sub New()
     ControlBuilder = New BuildControl(Me)
 End Sub
 
-Private Sub SourceForm_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
+Private Sub myHscrollBar_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
     Call MOveScrollBar(sender)
 End Sub
 
-Private Sub MySourceForm_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ValueChanged
+Private Sub myHscrollBar_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ValueChanged
     Call MOveScrollBar(sender)
 End Sub
 
-Private Sub MySourceForm_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles Me.Scroll
+Private Sub myHscrollBar_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles Me.Scroll
     Call MOveScrollBar(sender)
 End Sub
 

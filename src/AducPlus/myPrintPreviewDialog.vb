@@ -151,12 +151,12 @@ Public Class myPrintPreviewDialog
 #End Region
 
     ''' <summary>
-    ''' Private Sub Form1_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) After a form closes, we clean up the memory.
+    ''' Private Sub myPrintPreviewDialog_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) After a form closes, we clean up the memory.
     ''' </summary>
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     ''' <remarks></remarks>
-    Private Sub Form1_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+    Private Sub myPrintPreviewDialog_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
         ' The dialog disposes the document it was given when it is disposed, so callers must not
         ' reuse that document afterwards.
         If Not PrintDocument Is Nothing _

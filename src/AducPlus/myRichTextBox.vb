@@ -127,7 +127,7 @@ Public Class myRichTextBox
     ''' <summary>
     ''' myRichTextBoxClick
     ''' </summary>
-    Private Sub FClickh(ByVal sEnd As Object, ByVal eve As MouseEventArgs) Handles Me.MouseClick
+    Private Sub FClick(ByVal sEnd As Object, ByVal eve As MouseEventArgs) Handles Me.MouseClick
         If Form Is Nothing Then
             Return
         End If

@@ -52,7 +52,7 @@ Public Class myTimer
     ''' <summary>
     ''' myTimerTick
     ''' </summary>
-    Private Sub Tick(ByVal sEnds As Object, ByVal eveTimeScus As System.Timers.ElapsedEventArgs) Handles Me.Elapsed
+    Private Sub Tick(ByVal sEnds As Object, ByVal eve As System.Timers.ElapsedEventArgs) Handles Me.Elapsed
         ' Elapsed runs on a thread-pool thread because no SynchronizingObject is set. An exception
         ' skips the remaining handlers for this tick and goes to ErrControl.
         Try

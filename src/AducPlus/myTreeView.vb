@@ -462,7 +462,7 @@ Public Class myTreeView : Inherits TreeView
 		End Try
 	End Sub
 
-	Private Sub NODEselect(ByVal a As Object, ByVal b As TreeViewCancelEventArgs) Handles MyBase.BeforeCollapse
+	Private Sub NODEcollapsing(ByVal a As Object, ByVal b As TreeViewCancelEventArgs) Handles MyBase.BeforeCollapse
 		If Form Is Nothing Then Exit Sub
 		If Not (Form.FormType.IsTool Or Form.FormType.IsSecurity Or Form.FormType.IsNoShow Or Form.FormType.IsPickFromTreeview) Then Exit Sub
 		' Raised before the NodeMouseClick that caused the collapse; the flag tells that click
@@ -470,7 +470,7 @@ Public Class myTreeView : Inherits TreeView
 		Form.IsHasRun = True
 	End Sub
 
-	Private Sub NODEselect(ByVal a As Object, ByVal b As TreeViewEventArgs) Handles MyBase.AfterCollapse
+	Private Sub NODEcollapsed(ByVal a As Object, ByVal b As TreeViewEventArgs) Handles MyBase.AfterCollapse
 		Try
 			If Form Is Nothing Then Exit Sub
 			If Form.FormType.IsTwoLists Then
@@ -494,7 +494,7 @@ Public Class myTreeView : Inherits TreeView
 		End Try
 	End Sub
 
-	Private Sub NODEselecTing(ByVal a As Object, ByVal b As TreeViewCancelEventArgs) Handles MyBase.BeforeExpand
+	Private Sub NODEexpanding(ByVal a As Object, ByVal b As TreeViewCancelEventArgs) Handles MyBase.BeforeExpand
 		Try
 			If Form Is Nothing Then Exit Sub
 			If Not Form.IsCanRun Then Exit Sub
@@ -590,7 +590,7 @@ Public Class myTreeView : Inherits TreeView
 		End Try
 	End Sub
 
-	Private Sub NODEmouseDOWN(ByVal a As Object, ByVal b As MouseEventArgs) Handles MyBase.MouseUp
+	Private Sub NODEmouseUp(ByVal a As Object, ByVal b As MouseEventArgs) Handles MyBase.MouseUp
 		If Form Is Nothing Then Exit Sub
 		If Not Form.FormType.IsTreeviewRightClick Then Exit Sub
 		' Only forms that allow it get the right-click menu. IsHasRun is cleared on every
