@@ -929,10 +929,10 @@ Public Class ADEntry
 
             ' Either right is enough, and ManagerRightOne is tested first. If neither rule exists
             ' the function returns the default False.
-            If VerifyRuleMaust1(ApplyToNames.ManagerRightOne) Then Return True
+            If ManagerRuleExists(ApplyToNames.ManagerRightOne) Then Return True
 
 
-            If VerifyRuleMaust1(ApplyToNames.ManagerRightTwo) Then Return True
+            If ManagerRuleExists(ApplyToNames.ManagerRightTwo) Then Return True
 
 
         Catch ex As Exception
@@ -941,7 +941,7 @@ Public Class ADEntry
         End Try
     End Function
 
-    Private Function VerifyRuleMaust1(ByVal strright As String) As Boolean
+    Private Function ManagerRuleExists(ByVal strright As String) As Boolean
 
         Dim strRightsString As String
         Dim strKey As String

@@ -134,7 +134,7 @@ Public Class ADMembership
         If blnIsRestricted(MyItem) Then Exit Sub
 
         FillOldValue()
-        RedMSg()
+        RemoveFspMessages()
         If blnIsSame() Then Exit Sub
         RetGrpType()
         FillOther()
@@ -156,7 +156,7 @@ Public Class ADMembership
     End Sub
     Private Sub DoAdd()
         FillOldValue()
-        RedMSg()
+        RemoveFspMessages()
 
         If blnIsSame() Then Exit Sub
         FillOther()
@@ -189,7 +189,7 @@ Public Class ADMembership
     ''' Strips the FSP messages from both values before comparison, so that text is never diffed as
     ''' a member name.
     ''' </summary>
-    Private Sub RedMSg()
+    Private Sub RemoveFspMessages()
         Dim strArrPSPMsg As String
         For Each strArrPSPMsg In Arrs.ArrFSPmessages()
             myWorkingSet.OldValue = myWorkingSet.OldValue.Replace(strArrPSPMsg, String.Empty)

@@ -667,10 +667,10 @@ Public Class AdjustAd
         Next
     End Sub
     Private Sub TheForm(ByVal myform As FormSecond)
-        ' Each form is refreshed at most once. AddMembO is skipped once the removed-membership
+        ' Each form is refreshed at most once. RefreshForDrawnMemberships is skipped once the removed-membership
         ' check has already refreshed the form.
         If RemoveMembershipsFromMemberList(myform) Then Exit Sub
-        If AddMembO(myform) Then Exit Sub
+        If RefreshForDrawnMemberships(myform) Then Exit Sub
     End Sub
     Private Function RemoveMembershipsFromMemberList(ByVal myform As FormSecond) As Boolean
         ' These membership checks ignore IsDone and AdjustType. Any adjustment to members or
@@ -685,7 +685,7 @@ Public Class AdjustAd
         Next
 
     End Function
-    Private Function AddMembO(ByVal myform As FormSecond) As Boolean
+    Private Function RefreshForDrawnMemberships(ByVal myform As FormSecond) As Boolean
         For Each adjust As AddAdjust In ArrMemAdjusts
             For Each item As DrawAddMembership In myform.FormDrawAndMemberships.ArrDrawItems
                 If adjust.AdsPath.ToLower(CultureInfo.CurrentCulture) = item.Membership.AdsPath.ToLower(CultureInfo.CurrentCulture) Then

@@ -507,7 +507,7 @@ Public Class ApiShare
 
     Private Sub MakeSecurityBoxes()
 
-        ' This memory is freed by FreeSrd1 in each public method's Finally. The share info holds
+        ' This memory is freed by FreeOldAcl in each public method's Finally. The share info holds
         ' this pointer, so the API call that uses it must run inside the Try, before that free.
         myOldAcl = System.Runtime.InteropServices.Marshal.AllocCoTaskMem(System.Runtime.InteropServices.Marshal.SizeOf(mySecurityDescriptor))
 
@@ -879,12 +879,12 @@ Public Class ApiShare
 
     Private Sub MyFreeSrd()
 
-        FreeSrd1()
-        FreeSrd2()
+        FreeOldAcl()
+        FreeNewAcl()
 
     End Sub
 
-    Private Sub FreeSrd1()
+    Private Sub FreeOldAcl()
 
         If myOldAcl <> IntPtr.Zero Then
 
@@ -895,7 +895,7 @@ Public Class ApiShare
 
     End Sub
 
-    Private Sub FreeSrd2()
+    Private Sub FreeNewAcl()
 
         If myNewAcl <> IntPtr.Zero Then
 

@@ -177,12 +177,12 @@ Public Class FormComputerShut
 
         ' Computers handled in an earlier run get their rows and progress re-added without being
         ' shut, restarted or logged off again.
-        So1_SetItemsHasRanOnce()
-        So2_SetFormStart()
+        SetItemsHasRanOnce()
+        SetFormStart()
 
     End Sub
 
-    Private Sub So1_SetItemsHasRanOnce()
+    Private Sub SetItemsHasRanOnce()
         For Each myRemoteThreadItem As AddRemoteThreadItem In cArr
             If Not myRemoteThreadItem.IsHandled Then Continue For
 
@@ -190,7 +190,7 @@ Public Class FormComputerShut
         Next
     End Sub
 
-    Private Sub So2_SetFormStart()
+    Private Sub SetFormStart()
         StartTimer()
     End Sub
 

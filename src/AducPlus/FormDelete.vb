@@ -62,7 +62,7 @@ Namespace AducPlus
         End Sub
 
         Private Sub [Stop1]()
-            FinishHim()
+            InterruptDeleting()
         End Sub
 
 #End Region
@@ -105,7 +105,7 @@ Namespace AducPlus
         ''' Setting IsInterrupted makes RunAll skip every later item; the item in progress still
         ''' completes.
         ''' </summary>
-        Private Sub FinishHim()
+        Private Sub InterruptDeleting()
             frCur.IsInterrupted = True
             frCur.myProgressBar1.Value = 0
             frCur.myProgressBar1.Visible = False

@@ -64,7 +64,7 @@ Public Class FormFilterOnObsolete
 
     Public Sub Abort()
         ' The flag is set before the thread is aborted, so the loop in RunThread and the Finally
-        ' that calls ReprIre see it and make no further Form.Invoke.
+        ' that calls InvokeSetFormToProperties see it and make no further Form.Invoke.
         SetIsAborted()
         AbortThread()
     End Sub
@@ -226,10 +226,10 @@ Public Class FormFilterOnObsolete
         If Me.FilterAdProps.ArrIsGathered = False Then Return
         ' Refilters every gathered item on the UI thread with the current date and attribute.
         Me.FilterAdProps.PreRun()
-        ReprIreAll()
+        SetFormToGatheredItems()
     End Sub
 
-    Private Sub ReprIreAll()
+    Private Sub SetFormToGatheredItems()
         For Each threadData As FilterAdData In Me.FilterAdProps.ArrThreadItems
             SetFormToProperties(threadData)
         Next
@@ -258,7 +258,7 @@ Public Class FormFilterOnObsolete
         Dim myFilterAdRefreshOnRerun As New FilterAdRefreshOnRerun(Me.FilterAdProps)
         myFilterAdRefreshOnRerun.SetForm(Me.IsReRun)
 
-        ' The worker touches the form only through ReprIre.
+        ' The worker touches the form only through InvokeSetFormToProperties.
         myThread = New Thread(AddressOf Me.RunThread)
         myThread.Start()
     End Sub
@@ -293,14 +293,14 @@ Public Class FormFilterOnObsolete
         Finally
             ' Nothing is the end marker: SetFormToProperties skips filtering and only calls
             ' DoOther.
-            ReprIre(Nothing)
+            InvokeSetFormToProperties(Nothing)
         End Try
     End Sub
 
     'this is where Thread is run
     Private Sub RunThreadItem(ByVal threadData As FilterAdData)
         Try
-            ' Items of another category are not queried and not counted. ReprIre still runs for
+            ' Items of another category are not queried and not counted. InvokeSetFormToProperties still runs for
             ' them, where the same category check rejects them.
             If IsOtherObjCategory(threadData.lItem) = True Then Return
             DoOwnStuff(threadData)
@@ -312,7 +312,7 @@ Public Class FormFilterOnObsolete
             Dim myErrControl As New ErrControl(ex)
             myErrControl.FormErCon()
         Finally
-            ReprIre(threadData)
+            InvokeSetFormToProperties(threadData)
         End Try
     End Sub
 
@@ -339,7 +339,7 @@ Public Class FormFilterOnObsolete
         Me.FilterAdProps.SetProcessedCounter()
     End Sub
 
-    Private Sub ReprIre(ByVal sThreadData As FilterAdData)
+    Private Sub InvokeSetFormToProperties(ByVal sThreadData As FilterAdData)
         Try
             ' Nothing is marshalled after a stop or once the form is gone. Form.Invoke blocks the
             ' worker until the handler returns.

@@ -38,8 +38,8 @@ Public Class GetRuleChanges
 
             ' Adds come before removes. An item queued twice is harmless, because ArrayList.Remove
             ' does nothing when the item is no longer present.
-            AddAdedHerosItems()
-            RemoveRemovedHerosItems()
+            AddQueuedItems()
+            RemoveQueuedItems()
 
             'It would be weird if it wasn't needed, but it is worth a double check'
             FxAcl()
@@ -68,8 +68,8 @@ Public Class GetRuleChanges
 
             FxAce(inheritedLitem)
 
-            AddAdedHerosItems()
-            RemoveRemovedHerosItems()
+            AddQueuedItems()
+            RemoveQueuedItems()
 
             'It would be weird if it wasn't needed, but it is worth a double check'
             FxAcl()
@@ -572,7 +572,7 @@ Public Class GetRuleChanges
         End Try
     End Sub
     ''' <summary>
-    ''' Only queues the item. arrItems is untouched until RemoveRemovedHerosItems, which keeps the
+    ''' Only queues the item. arrItems is untouched until RemoveQueuedItems, which keeps the
     ''' loops over arrItems valid. The same item can be queued more than once.
     ''' </summary>
     Private Sub RemoveMyItem(ByVal MyLitem As myListViewItem)
@@ -634,7 +634,7 @@ Public Class GetRuleChanges
         End Try
     End Sub
 
-    Private Sub AddAdedHerosItems()
+    Private Sub AddQueuedItems()
         Dim MyLitem As myListViewItem
         Try
             'All aces are processed and need to be added.'
@@ -646,7 +646,7 @@ Public Class GetRuleChanges
             myEx.FormErCon()
         End Try
     End Sub
-    Private Sub RemoveRemovedHerosItems()
+    Private Sub RemoveQueuedItems()
         Dim MyLitem As myListViewItem
         Try
             'All aces are processed and need to be removed.'

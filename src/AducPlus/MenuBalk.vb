@@ -402,7 +402,7 @@ Public Class MenuBalk
         ' from the selected directory object.
         If CurForm.FormType.IsTool Then Exit Sub
 
-        LoadNoToolumSave0()      'Save
+        LoadNoToolMenuSave()      'Save
         LoadNoToolMenuLoad()      'Load
         LoadNoToolMenuOptions()      'Options
         LoadMenuProperties()      'Functions
@@ -410,7 +410,7 @@ Public Class MenuBalk
         LoadNoToolMenuHelp()       'Help
 
     End Sub
-    Private Sub LoadNoToolumSave0()      'Save
+    Private Sub LoadNoToolMenuSave()      'Save
         'reports are save to txt or excel
 
         Dim SubMenu As New ToolStripMenuItem(strFrMenuSave)

@@ -651,7 +651,7 @@ Namespace AducPlus
 
 				GetRollBackItems(sTreeView)
 
-				MD()
+				RunCollectedItems()
 
 			Catch ex As Exception
 				Dim Err As New ErrControl(ex)
@@ -798,33 +798,33 @@ Namespace AducPlus
 #End Region
 
 #Region "mtd"
-		Private Sub MD()
+		Private Sub RunCollectedItems()
 			If alDeleteADObjectItems Is Nothing Then Exit Sub
 			If alDeleteADObjectItems.Count = 0 Then Exit Sub
 
 			' The order matters. All rollbacks run first, the unhandled ones are reported next,
 			' and the profile reset comes last so it happens once after every item.
-			ST()
-			STone()
+			RollBackEachItem()
+			ReportUnhandledItems()
 			AdReset()
 
 		End Sub
-		Private Sub ST()
+		Private Sub RollBackEachItem()
 			'starts with the first collected item 
 			For Each oRbItem As AddRollBackData In alDeleteADObjectItems
-				SetDeleteADobject(oRbItem)
+				RollBackItem(oRbItem)
 			Next
 		End Sub
 
-		Private Sub SetDeleteADobject(ByVal oRbItem As AddRollBackData)
+		Private Sub RollBackItem(ByVal oRbItem As AddRollBackData)
 			' Each item has its own Try, so one failing item does not stop the rest.
 			Try
 
-				CreateAdobject(oRbItem)
+				SwitchToItemLanguage(oRbItem)
 
-				CreateSECobject(oRbItem)
+				RunHandlers(oRbItem)
 
-				SetRbItemRollBackAds(oRbItem)
+				CheckProfileGroupReset(oRbItem)
 
 			Catch ex As Exception
 				Dim Err As New ErrControl(ex)
@@ -833,14 +833,14 @@ Namespace AducPlus
 		End Sub
 
 
-		Private Sub CreateAdobject(ByVal oRbItem As AddRollBackData)
+		Private Sub SwitchToItemLanguage(ByVal oRbItem As AddRollBackData)
 			' This switches to the language recorded with this item before the handlers compare
 			' its localized text.
 			Helpers.AppHelper.ConvertLanguage(oRbItem)
 		End Sub
 
 
-		Private Sub CreateSECobject(ByVal oRbItem As AddRollBackData)
+		Private Sub RunHandlers(ByVal oRbItem As AddRollBackData)
 
 			' No filtering happens here. Every item is passed to each handler in this fixed order.
 			RollAD.RunItem(oRbItem)
@@ -853,7 +853,7 @@ Namespace AducPlus
 
 		End Sub
 
-		Private Sub SetRbItemRollBackAds(ByVal oRbItem As AddRollBackData)
+		Private Sub CheckProfileGroupReset(ByVal oRbItem As AddRollBackData)
 			' This runs after the handlers, so RollAD.lItem is read after RollAD has processed
 			' this item. Moves (1003) are excluded. Once a reset is due, later items are not
 			' checked. The group path is compared case-insensitively with the user's profile
@@ -870,13 +870,13 @@ Namespace AducPlus
 			bDoAdReset = True
 		End Sub
 
-		Private Sub STone()
+		Private Sub ReportUnhandledItems()
 			For Each oRbItem As AddRollBackData In alDeleteADObjectItems
-				SetRbItem(oRbItem)
+				ReportIfUnhandled(oRbItem)
 			Next
 		End Sub
 
-		Private Sub SetRbItem(ByVal oRbItem As AddRollBackData)
+		Private Sub ReportIfUnhandled(ByVal oRbItem As AddRollBackData)
 			' Only items no handler marked as handled are reported.
 			If oRbItem.IsHandled Then Exit Sub
 

@@ -22,13 +22,13 @@ Private Sub myHscrollBar_Scroll(ByVal sender As Object, ByVal e As System.Window
 End Sub
 
 ''' <summary>
-''' All three handlers pass Me, so the cast to myHscrollBar in MoveOldMothod holds.
+''' All three handlers pass Me, so the cast to myHscrollBar in SetOffSetFromValue holds.
 ''' </summary>
 Private Sub MOveScrollBar(ByVal sender As Object)
     Try
         If Me.Parent Is Nothing Then Exit Sub
-        Call MoveOldMothod(sender)
-        Call MoveNewMothod(sender)
+        Call SetOffSetFromValue(sender)
+        Call ResetOffSetWithoutMaximum(sender)
         ' Repaint the parent so it draws with the new OffSetX.
         Me.Parent.Invalidate()
     Catch ex As System.Exception
@@ -37,10 +37,10 @@ Private Sub MOveScrollBar(ByVal sender As Object)
     End Try
 End Sub
 
-Private Sub MoveOldMothod(ByVal sender As Object)
+Private Sub SetOffSetFromValue(ByVal sender As Object)
     Dim MyobjectScrollbar As myHscrollBar
 
-    ' A zero Maximum would divide by zero below; MoveNewMothod resets the offset instead.
+    ' A zero Maximum would divide by zero below; ResetOffSetWithoutMaximum resets the offset instead.
     If Me.Maximum = 0 Then Exit Sub
 
     Dim ThisValue As Integer 'This Value 
@@ -58,7 +58,7 @@ Private Sub MoveOldMothod(ByVal sender As Object)
     OffSetX = -MyRatio
 End Sub
 
-Private Sub MoveNewMothod(ByVal sender As Object)
+Private Sub ResetOffSetWithoutMaximum(ByVal sender As Object)
     If Not Me.Maximum = 0 Then Exit Sub
 
     OffSetX = 0
