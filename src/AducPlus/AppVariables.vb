@@ -12,7 +12,7 @@ Namespace AducPlus
     Public Class AppVariables
         Private apropsProfile As AddProfileProps
         Private psAddingValueToProfileDefaults As Boolean
-        Private zzParser As ToolDefaults
+        Private myToolDefaults As ToolDefaults
 
         ''' <summary>
         ''' Reading this property triggers the build, so callers never see the unfilled defaults.
@@ -40,10 +40,10 @@ Namespace AducPlus
             Get
                 ' Created on first use so the tool defaults are loaded only when prohibitions are
                 ' applied.
-                If zzParser Is Nothing Then
-                    zzParser = New ToolDefaults
+                If myToolDefaults Is Nothing Then
+                    myToolDefaults = New ToolDefaults
                 End If
-                Return zzParser
+                Return myToolDefaults
             End Get
         End Property
 

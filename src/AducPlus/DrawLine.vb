@@ -10,7 +10,7 @@ Public Class DrawLine
     Public GroupTo As DrawAddMembership
     Public PaintArgs As Windows.Forms.PaintEventArgs
     Public IsSelected As Boolean
-    Private BoringPen As Pen
+    Private CachedPen As Pen
     Private Slopevalue As Double
     Private IntPaintWidth As Integer
 
@@ -43,8 +43,8 @@ Public Class DrawLine
         IsSelected = sIsSelected
         ' Dropping the cached pen makes Pen build a new one with the new width and shade on the
         ' next paint.
-        If BoringPen IsNot Nothing Then BoringPen.Dispose()
-        BoringPen = Nothing
+        If CachedPen IsNot Nothing Then CachedPen.Dispose()
+        CachedPen = Nothing
     End Sub
 
     ''' <summary>
@@ -53,20 +53,20 @@ Public Class DrawLine
     ''' </summary>
     Public ReadOnly Property Pen() As Pen
         Get
-            If BoringPen Is Nothing Then
+            If CachedPen Is Nothing Then
                 If GroupTo.IsRed Then
-                    BoringPen = New Pen(Color.Red, PaintWidth)
+                    CachedPen = New Pen(Color.Red, PaintWidth)
                 ElseIf GroupTo.IsOrange Then
-                    BoringPen = New Pen(Color.Orange, PaintWidth)
+                    CachedPen = New Pen(Color.Orange, PaintWidth)
                 Else
                     If IsSelected Then
-                        BoringPen = New Pen(Color.DarkGray, PaintWidth)
+                        CachedPen = New Pen(Color.DarkGray, PaintWidth)
                     Else
-                        BoringPen = New Pen(Color.LightGray, PaintWidth)
+                        CachedPen = New Pen(Color.LightGray, PaintWidth)
                     End If
                 End If
             End If
-            Return BoringPen
+            Return CachedPen
         End Get
     End Property
 

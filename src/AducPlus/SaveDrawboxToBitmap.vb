@@ -4,14 +4,14 @@ Public Class SaveDrawboxToBitmap
     Private myFormSecond As FormSecond
 
     Private boolSaveAsIs As Boolean
-    Private DrawBoxSold As SharedBitMap
+    Private DrawBoxBitMap As SharedBitMap
     Private Size1 As Size
     Private Bm2 As Bitmap
 
     Public Sub New(ByVal sForm As FormSecond, ByVal sBoolSaveAsIs As Boolean)
         myFormSecond = sForm
         boolSaveAsIs = sBoolSaveAsIs
-        DrawBoxSold = New SharedBitMap(myFormSecond)
+        DrawBoxBitMap = New SharedBitMap(myFormSecond)
     End Sub
     Public Sub ToFile()
 
@@ -23,8 +23,8 @@ Public Class SaveDrawboxToBitmap
     Private Sub DoSave()
         Try
 
-            If DrawBoxSold.BitMapSaveDialog.ShowDialog <> DialogResult.OK Then Exit Sub
-            If DrawBoxSold.BitMapSaveDialog.FileName Is String.Empty Then Exit Sub
+            If DrawBoxBitMap.BitMapSaveDialog.ShowDialog <> DialogResult.OK Then Exit Sub
+            If DrawBoxBitMap.BitMapSaveDialog.FileName Is String.Empty Then Exit Sub
             SaveToBitmap()
 
             Exit Sub
@@ -60,12 +60,12 @@ Public Class SaveDrawboxToBitmap
             End If
             ' The panel is already restored here, so a failed save leaves the on-screen size as it
             ' was.
-            Bm2.Save(DrawBoxSold.BitMapSaveDialog.FileName)
+            Bm2.Save(DrawBoxBitMap.BitMapSaveDialog.FileName)
 
-            Dim MsgAdd As New Messaging(DrawBoxSold.BitMapSaveDialog.FileName, StringTableOne.Text18)
+            Dim MsgAdd As New Messaging(DrawBoxBitMap.BitMapSaveDialog.FileName, StringTableOne.Text18)
             MsgAdd.DoAddMessage()
         Catch ex As Exception
-            DrawBoxSold.OutPutMessage(ex)
+            DrawBoxBitMap.OutPutMessage(ex)
         Finally
             If Bm2 IsNot Nothing Then
                 Bm2.Dispose()
