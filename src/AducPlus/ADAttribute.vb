@@ -91,9 +91,9 @@ Public Class ADAttribute
         'Populate the string
         Try
             Dim strPropertyCritera As String
-            Dim intiiEnd As Integer
+            Dim intPageEnd As Integer
             Dim intCounter As Integer
-            Dim intIi As Integer = 1000
+            Dim intPageSize As Integer = 1000
             Dim intJ As Integer = 1
             Dim intProIterator As Integer
             ' Extra entries for members or memberOf are added before any page, so they always lead
@@ -102,13 +102,13 @@ Public Class ADAttribute
             PopValue()
             ' The first request covers indices 0 to 999. After RefreshCache the property cache
             ' holds only that page, so each PopAllStrInt call reads just the page loaded last.
-            strPropertyCritera = String.Format(Localization.WmiAdsiNames.RangedAttributeFormat, PropData.PropName, 0, intIi - 1)
+            strPropertyCritera = String.Format(Localization.WmiAdsiNames.RangedAttributeFormat, PropData.PropName, 0, intPageSize - 1)
             mConnToObj.RefreshCache(New String() {strPropertyCritera})
             intCounter = mConnToObj.Properties(PropData.PropName).Count
             ' Fewer than 1000 values means the first page held everything. A count of exactly 1000
             ' is treated as possibly more and goes to the paging loop.
             If intCounter > 0 AndAlso _
-                intCounter < intIi Then
+                intCounter < intPageSize Then
                 'Enumerate one time
                 PopAllStrInt()
             ElseIf intCounter = 0 Then
@@ -120,10 +120,10 @@ Public Class ADAttribute
                 ' range past the last value. Pages run from J*1000 to (J+1)*1000-1, so J=1 asks
                 ' for 1000 to 1999 and J=2 for 2000 to 2999.
                 Do
-                    intProIterator = intJ * intIi
-                    intiiEnd = ((intJ + 1) * intIi) - 1
+                    intProIterator = intJ * intPageSize
+                    intPageEnd = ((intJ + 1) * intPageSize) - 1
                     Try
-                        strPropertyCritera = String.Format(Localization.WmiAdsiNames.RangedAttributeFormat, PropData.PropName, intProIterator, intiiEnd)
+                        strPropertyCritera = String.Format(Localization.WmiAdsiNames.RangedAttributeFormat, PropData.PropName, intProIterator, intPageEnd)
                         mConnToObj.RefreshCache(New String() {strPropertyCritera})
                     Catch exRange As Exception
                         Exit Sub
@@ -226,17 +226,17 @@ Public Class ADAttribute
     Private Sub PopAllArrExt()
         Try
             Dim strPropertyCritera As String
-            Dim intiiEnd As Integer
+            Dim intPageEnd As Integer
             Dim intCounter As Integer
-            Dim intIi As Integer = 1000
+            Dim intPageSize As Integer = 1000
             Dim intJ As Integer = 1
             Dim intProIterator As Integer
             PopValueArr()
-            strPropertyCritera = String.Format(Localization.WmiAdsiNames.RangedAttributeFormat, PropData.PropName, 0, intIi - 1)
+            strPropertyCritera = String.Format(Localization.WmiAdsiNames.RangedAttributeFormat, PropData.PropName, 0, intPageSize - 1)
             mConnToObj.RefreshCache(New String() {strPropertyCritera})
             intCounter = mConnToObj.Properties(PropData.PropName).Count
             If intCounter > 0 AndAlso _
-                intCounter < intIi Then
+                intCounter < intPageSize Then
                 'Enumerate one time
                 PopAllArrInt()
             ElseIf intCounter = 0 Then
@@ -247,10 +247,10 @@ Public Class ADAttribute
                 ' Same paging as PopAllStrExt: the loop ends only when RefreshCache throws for a
                 ' range past the last value.
                 Do
-                    intProIterator = intJ * intIi
-                    intiiEnd = ((intJ + 1) * intIi) - 1
+                    intProIterator = intJ * intPageSize
+                    intPageEnd = ((intJ + 1) * intPageSize) - 1
                     Try
-                        strPropertyCritera = String.Format(Localization.WmiAdsiNames.RangedAttributeFormat, PropData.PropName, intProIterator, intiiEnd)
+                        strPropertyCritera = String.Format(Localization.WmiAdsiNames.RangedAttributeFormat, PropData.PropName, intProIterator, intPageEnd)
                         mConnToObj.RefreshCache(New String() {strPropertyCritera})
                     Catch exRange As Exception
                         Exit Sub
@@ -414,11 +414,11 @@ Public Class ADAttribute
             Case Localization.LocalizedStrings.strFrUPNSuffixes
                 mAdsPropVal = Localization.Separators.UpnPrefix & mAdsPropVal.ToString
             Case Localization.LocalizedStrings.strFrPasswordHistory
-                mAdsPropVal = mAdsPropVal.ToString & Localization.StringResources2.PasswordsRememberedSuffix
+                mAdsPropVal = mAdsPropVal.ToString & Localization.StringResources2.Value045
             Case Localization.LocalizedStrings.strFrMinimalPasswordLength
-                mAdsPropVal = mAdsPropVal.ToString & Localization.StringResources2.CharactersSuffix
+                mAdsPropVal = mAdsPropVal.ToString & Localization.StringResources2.Value046
             Case Localization.LocalizedStrings.strFrLockoutAttempts
-                mAdsPropVal = mAdsPropVal.ToString & Localization.StringResources2.AttemptsSuffix
+                mAdsPropVal = mAdsPropVal.ToString & Localization.StringResources2.Value047
             Case Localization.LocalizedStrings.strFrKeepdeleteditemsfordays
                 ' Converts seconds to days: 1209600 / 86400 = 14. The / operator gives a Double,
                 ' so 90000 yields 1.0416... CInt fails above Integer range, and the caller's
@@ -595,9 +595,9 @@ Public Class ADAttribute
             For Each objDom In Localization.Helpers.AppHelper.ArrDomains
                 If strUserPath.Contains(objDom.SID.ToLower(Globalization.CultureInfo.CurrentCulture)) Then
                     Dim strSID As String
-                    ' Element 1 of the split on CnPrefixLower is taken as the SID. A value without that
+                    ' Element 1 of the split on Value004 is taken as the SID. A value without that
                     ' separator throws, and the catch returns the path.
-                    arrTemp = Split(strUserPath, Localization.StringResources2.CnPrefixLower)
+                    arrTemp = Split(strUserPath, Localization.StringResources2.Value004)
                     strSID = arrTemp(1)
                     strSID = strSID.ToUpper(Globalization.CultureInfo.CurrentCulture).Replace(Localization.Separators.ForeignPrincipalSuffix, String.Empty)
                     Dim objADF As New ADFind(objDom.LdapDom, String.Empty, Localization.LocalizedStrings.strFrObjectSID, strSID)
@@ -610,10 +610,10 @@ Public Class ADAttribute
                             ' ArrFSPmessages(0).
                             strDistinguishedName = objDom.DomainName & Localization.Separators.DomainSeparator & strSID & Arrs.ArrFSPmessages(0).ToString
                         Else
-                            Dim arrReturnBuzz() As String
+                            Dim arrParts() As String
                             ' Only the part before NameSeparator is kept.
-                            arrReturnBuzz = Split(strDistinguishedName, Localization.StringTable.NameSeparator())
-                            strDistinguishedName = arrReturnBuzz(0)
+                            arrParts = Split(strDistinguishedName, Localization.StringTable.NameSeparator())
+                            strDistinguishedName = arrParts(0)
                             strDistinguishedName = objDom.DomainName & Localization.Separators.DomainSeparator & strDistinguishedName & Arrs.ArrFSPmessages(1).ToString
                         End If
                     Else
@@ -625,7 +625,7 @@ Public Class ADAttribute
             ' Reached only when no known domain SID appears in the path. A match returns that
             ' principal's fixed name.
             For Each objKnownSid As AddKnownSids In Arrs.ArrKnownForeignPrincipals
-                arrTemp = Split(strUserPath, Localization.StringResources2.CnPrefixLower)
+                arrTemp = Split(strUserPath, Localization.StringResources2.Value004)
                 Dim strSID As String = arrTemp(1)
                 strSID = strSID.ToUpper(Globalization.CultureInfo.CurrentCulture).Replace(Localization.Separators.ForeignPrincipalSuffix, String.Empty)
                 If strSID.ToLower(Globalization.CultureInfo.CurrentCulture) = objKnownSid.SID.ToLower(Globalization.CultureInfo.CurrentCulture) Then
@@ -635,7 +635,7 @@ Public Class ADAttribute
             ' A path containing Message07 returns the uppercased SID followed by
             ' ArrFSPmessages(2), with no directory lookup.
             If strUserPath.ToLower(Globalization.CultureInfo.CurrentCulture).Contains(Localization.StringTableTwo.Message07.ToLower(Globalization.CultureInfo.CurrentCulture)) Then
-                arrTemp = Split(strUserPath, Localization.StringResources2.CnPrefixLower)
+                arrTemp = Split(strUserPath, Localization.StringResources2.Value004)
                 strDistinguishedName = arrTemp(1)
                 strDistinguishedName = strDistinguishedName.ToUpper(Globalization.CultureInfo.CurrentCulture).Replace(Localization.Separators.ForeignPrincipalSuffix, _
                     String.Empty) & Arrs.ArrFSPmessages(2).ToString

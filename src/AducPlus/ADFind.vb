@@ -129,7 +129,7 @@ Public Class ADFind
 
     Public Function FindAllRetItems(ByVal sBoolGeneric As Boolean) As ArrayList
         'we declare the min info for the function
-        Dim ftex As New ArrayList
+        Dim arrFound As New ArrayList
         'here we start then with the creation of the collection
         'of the searcher.
         Try
@@ -156,10 +156,10 @@ Public Class ADFind
                 If objInfo.Searcher.IsInstring Then
                     If objEntry.RetAttrToString(objInfo.Searcher.PropData.Identifier).ToLower(Globalization.CultureInfo.CurrentCulture).Contains _
                         (objInfo.Searcher.CachedSearchEntry.ToLower(Globalization.CultureInfo.CurrentCulture)) Then
-                        ftex.Add(objEntry.RetItem)
+                        arrFound.Add(objEntry.RetItem)
                     End If
                 Else
-                    ftex.Add(objEntry.RetItem)
+                    arrFound.Add(objEntry.RetItem)
                 End If
                 'finally we dispose again our connection
                 objEntry.DoCloseConn()
@@ -172,7 +172,7 @@ Public Class ADFind
             Close_conn_searcher(Info:=objInfo)
         End Try
 finish:
-        Return ftex
+        Return arrFound
     End Function
 
     ''' <summary>
@@ -182,7 +182,7 @@ finish:
     Public Function FindAllRetItems(ByVal sListView As myListView, _
                                     ByVal sBoolGeneric As Boolean) As ArrayList
         'we declare the min info for the function
-        Dim ftex As New ArrayList
+        Dim arrFound As New ArrayList
         'here we start then with the creation of the collection
         'of the searcher.
         Try
@@ -203,12 +203,12 @@ finish:
                                    Ret_obcat(sresult:=adsresult, sTombstone:=objInfo.Searcher.Tombstone)).RetAttrToString _
                         (objInfo.Searcher.PropData.Identifier).ToLower(Globalization.CultureInfo.CurrentCulture).Contains _
                             (objInfo.Searcher.CachedSearchEntry.ToLower(Globalization.CultureInfo.CurrentCulture)) Then
-                        ftex.Add(New ADListView(adsresult, _
+                        arrFound.Add(New ADListView(adsresult, _
                                                 Ret_obcat(sresult:=adsresult, sTombstone:=objInfo.Searcher.Tombstone), _
                                                 sListView).RetItem)
                     End If
                 Else
-                    ftex.Add(New ADListView(adsresult, _
+                    arrFound.Add(New ADListView(adsresult, _
                                             Ret_obcat(sresult:=adsresult, sTombstone:=objInfo.Searcher.Tombstone), _
                                             sListView).RetItem)
                 End If
@@ -223,7 +223,7 @@ finish:
             Close_conn_searcher(Info:=objInfo)
         End Try
 finish:
-        Return ftex
+        Return arrFound
     End Function
 
     ''' <summary>
@@ -453,7 +453,7 @@ finish:
 
     Public Function FindAllRetRemoteThreadItems(ByVal sBoolGeneric As Boolean) As ArrayList
         'we declare the min info for the function
-        Dim urEx As New ArrayList
+        Dim arrFound As New ArrayList
         'here we start then with the creation of the collection
         'of the searcher.
         Try
@@ -467,7 +467,7 @@ finish:
                 ' Only the first value of userAccountControl is read. A result without that
                 ' attribute throws on (0), and the outer Catch then ends the whole loop, returning
                 ' only the items collected so far.
-                urEx.Add(New AddRemoteThreadItem _
+                arrFound.Add(New AddRemoteThreadItem _
                 (adsresult.Path, _
                  Hlp_check_useraccountcontrol(intUserAccountControl:=adsresult.Properties( _
                                               New AddProp(LocalizedStrings.strFrUserAccountControl).PropName)(0))))
@@ -478,7 +478,7 @@ finish:
         Finally
             Close_conn_searcher(Info:=objInfo)
         End Try
-        Return urEx
+        Return arrFound
     End Function
 
     ''' <summary>

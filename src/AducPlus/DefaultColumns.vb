@@ -69,8 +69,8 @@ Public Class DefaultColumns
             ' reading _DefaultColumnsAdded, which only the helpers above can set.
             AddNewWindow()
         Catch ex As Exception
-            Dim xxx As New ErrControl(ex)
-            xxx.FormErCon()
+            Dim errCon As New ErrControl(ex)
+            errCon.FormErCon()
         End Try
     End Sub
     Private Sub AddDelegatedAdministration()
@@ -806,8 +806,8 @@ Public Class DefaultColumns
             ' Must stay last. It reads _DefaultColumnsAdded, which the helpers above set.
             AddBulkViewer()
         Catch ex As Exception
-            Dim xxx As New ErrControl(ex)
-            xxx.FormErCon()
+            Dim errCon As New ErrControl(ex)
+            errCon.FormErCon()
         End Try
     End Sub
     ''' <summary>

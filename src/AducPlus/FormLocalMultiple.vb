@@ -121,8 +121,8 @@ Public Class FormLocalMultiple
 
         Try
 
-            Dim PrCo As New WriteOutput
-            PrCo.WriteArrayToBox()
+            Dim myWriteOutput As New WriteOutput
+            myWriteOutput.WriteArrayToBox()
 
             Dim AdjustFin As New Finish
             AdjustFin.DoImmediateAdjust()
@@ -175,8 +175,8 @@ Public Class FormLocalMultiple
 
                 If frm.IsInterrupted = True Then Return
 
-                Dim samChaFroSca As New SamChangeFromScan(frm, lItem)
-                samChaFroSca.EnaDisFromMenu(sThread)
+                Dim samChange As New SamChangeFromScan(frm, lItem)
+                samChange.EnaDisFromMenu(sThread)
 
             Next
 
@@ -207,8 +207,8 @@ Public Class FormLocalMultiple
 
                 If frm.IsInterrupted = True Then Return
 
-                Dim samChaFroSca As New SamChangeFromScan(frm, lItem)
-                samChaFroSca.PasswordFromMenu(sThread)
+                Dim samChange As New SamChangeFromScan(frm, lItem)
+                samChange.PasswordFromMenu(sThread)
 
             Next
 
@@ -235,8 +235,8 @@ Public Class FormLocalMultiple
 
                 If frm.IsInterrupted = True Then Return
 
-                Dim samChaFroSca As New SamChangeFromScan(frm, lItem)
-                samChaFroSca.MembershipFromMenu(sThread)
+                Dim samChange As New SamChangeFromScan(frm, lItem)
+                samChange.MembershipFromMenu(sThread)
 
             Next
 
@@ -261,8 +261,8 @@ Public Class FormLocalMultiple
 
                 If frm.IsInterrupted = True Then Return
 
-                Dim samChaFroSca As New SamChangeFromScan(frm, lItem)
-                samChaFroSca.DeleteFromMenu(sThread)
+                Dim samChange As New SamChangeFromScan(frm, lItem)
+                samChange.DeleteFromMenu(sThread)
 
             Next
 

@@ -781,9 +781,9 @@ NextAdd:
       sItem.IsActive = True
       Exit For
      End If
-     Dim TallaDt As DateTime = DateTime.Parse(expiresWhen)
+     Dim expiresDate As DateTime = DateTime.Parse(expiresWhen)
      ' IsActive is only ever set True here. An expired account keeps the value it had.
-     If DateTime.Now < TallaDt Then sItem.IsActive = True
+     If DateTime.Now < expiresDate Then sItem.IsActive = True
      Exit For
     Next myAddDomain
    Catch ex As Exception

@@ -204,15 +204,15 @@ Namespace AducPlus
 
         Private Sub ActivateRollbackOptions()
             Try
-                Dim meurolbackLp3 As New MenuToolStripRollBack(CurrentForm)
-                meurolbackLp3.ActivateRollBackButton()
-                Dim meurolbackLp4 As New MenuToolStripRollBack(CurrentForm)
-                meurolbackLp4.DeActivateRollBackButton()
+                Dim menuRollBackOn As New MenuToolStripRollBack(CurrentForm)
+                menuRollBackOn.ActivateRollBackButton()
+                Dim menuRollBackOff As New MenuToolStripRollBack(CurrentForm)
+                menuRollBackOff.DeActivateRollBackButton()
 
-                Dim meurolbackLp5 As New MenuToolStripRollBack(CurrentForm)
-                meurolbackLp5.ActivateUndoRollbackButton()
-                Dim meurolbackLp6 As New MenuToolStripRollBack(CurrentForm)
-                meurolbackLp6.DeActivateUndoRollbackButton()
+                Dim menuUndoOn As New MenuToolStripRollBack(CurrentForm)
+                menuUndoOn.ActivateUndoRollbackButton()
+                Dim menuUndoOff As New MenuToolStripRollBack(CurrentForm)
+                menuUndoOff.DeActivateUndoRollbackButton()
 
             Catch ex As Exception
                 Dim myError As New ErrControl(ex)

@@ -892,8 +892,8 @@ Public Class FsSec
             ' re-read into myInfo.Sec, so rules written in this session are not seen here.
             Dim fsar As AuthorizationRuleCollection = myInfo.RuleCollection
             For Each slItem In fsar
-                Dim crujo As New myFileSystemAccessRule(slItem)
-                If sRule.CompareTo(crujo, True) = True Then
+                Dim itemRule As New myFileSystemAccessRule(slItem)
+                If sRule.CompareTo(itemRule, True) = True Then
                     bool = True
                     Exit For
                 End If
@@ -915,8 +915,8 @@ Public Class FsSec
             Dim slItem As FileSystemAccessRule
             Dim fsar As AuthorizationRuleCollection = myInfo.RuleCollection
             For Each slItem In fsar
-                Dim crujo As New myFileSystemAccessRule(slItem)
-                If fsRule.CompareTo(crujo, True) = True Then
+                Dim itemRule As New myFileSystemAccessRule(slItem)
+                If fsRule.CompareTo(itemRule, True) = True Then
                     bBool = True
                     Exit For
                 End If

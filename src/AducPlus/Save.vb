@@ -328,8 +328,8 @@ Public Class ZipFile
         ' folders map to the same part.
         Dim strXName As String = Separators.SLASH_PRO & IO.Path.GetFileName(strNewPath)
         Dim uri As New Uri(strXName, UriKind.Relative)
-        Dim sMine As String = FileType.APPLICATION_OCTEC
-        Dim part As System.IO.Packaging.PackagePart = pack.CreatePart(uri, sMine, System.IO.Packaging.CompressionOption.Normal)
+        Dim sMime As String = FileType.APPLICATION_OCTEC
+        Dim part As System.IO.Packaging.PackagePart = pack.CreatePart(uri, sMime, System.IO.Packaging.CompressionOption.Normal)
         Dim bts As Byte() = IO.File.ReadAllBytes(path)
         part.GetStream().Write(bts, 0, bts.Length)
 

@@ -394,7 +394,7 @@ Namespace AducPlus
         Private Sub WmiDeleteService()
             ' A copy taken before the delete supplies the type and name for the log entry after
             ' the item leaves the list view.
-            Dim UsrSv As myListViewItem = DirectCast(Me._WmiService.Clone, myListViewItem)
+            Dim serviceCopy As myListViewItem = DirectCast(Me._WmiService.Clone, myListViewItem)
 
             Try
                 Me._MethodOutParameters = Me.ManObj.InvokeMethod(Localization.WmiAdsiNames.DeleteMethod, Nothing, Nothing)
@@ -409,7 +409,7 @@ Namespace AducPlus
 
                 Me.WmiAddAdjust()
 
-                Dim sMessHeader As New Messaging(UsrSv.PopularType, UsrSv.Text, Me.Checker.Computer, String.Empty, String.Empty, Localization.StringTableOne.Text35, Me.AddDomain.DnsDomain)
+                Dim sMessHeader As New Messaging(serviceCopy.PopularType, serviceCopy.Text, Me.Checker.Computer, String.Empty, String.Empty, Localization.StringTableOne.Text35, Me.AddDomain.DnsDomain)
                 sMessHeader.DoAddMessage()
 
             Catch ex As Exception
@@ -603,8 +603,8 @@ Namespace AducPlus
                 Exit Sub
             End If
 
-            Dim Wtw As New WriteOutput
-            Wtw.WriteToOutputBox(Localization.InterfaceStrings.strFrInterfaceServiceoncannotbe(Me._WmiService.Text, Me.Checker.Computer, strState))
+            Dim myWriteOutput As New WriteOutput
+            myWriteOutput.WriteToOutputBox(Localization.InterfaceStrings.strFrInterfaceServiceoncannotbe(Me._WmiService.Text, Me.Checker.Computer, strState))
         End Sub
 
         Private Sub WmiDispose()

@@ -460,8 +460,8 @@ Public Class WMIserviceHandle
         ' Silent when the service already has the requested state, so only a real refusal is
         ' reported.
         If itemServ.Data.State = strState Then Exit Sub
-        Dim NWr As New WriteOutput
-        NWr.WriteToOutputBox(InterfaceStrings.strFrInterfaceServiceoncannotbe(itemServ.Text, Checker.Computer, strState))
+        Dim myWriteOutput As New WriteOutput
+        myWriteOutput.WriteToOutputBox(InterfaceStrings.strFrInterfaceServiceoncannotbe(itemServ.Text, Checker.Computer, strState))
     End Sub
 
     Private Sub FlagItemAlreadyServiceState()

@@ -172,8 +172,8 @@ Public Class FormEventEnter
                 If EventViewer.CheckLogExists(lviTarget.Text, True) = Nothing Then
                     Return
                 End If
-                Dim resultea As Boolean = EventViewer.DelLogFile(lviTarget)
-                If resultea = Nothing Then
+                Dim bResult As Boolean = EventViewer.DelLogFile(lviTarget)
+                If bResult = Nothing Then
                     Return
                 End If
                 ' Deleting the log named by SettingEventComputer also closes the forms that show
@@ -210,8 +210,8 @@ Public Class FormEventEnter
                 If EventViewer.CheckLogExists(lviTarget.Text, True) = Nothing Then
                     Return
                 End If
-                Dim resultea As Boolean = EventViewer.ClearLogFile(lviTarget)
-                If resultea = Nothing Then Return
+                Dim bResult As Boolean = EventViewer.ClearLogFile(lviTarget)
+                If bResult = Nothing Then Return
 
                 ' Clearing the log named by SettingEventComputer also removes its events from the
                 ' open views.
@@ -305,13 +305,13 @@ Public Class FormEventOpen
         EventViewer.EventProps(ownerForm, ownerForm.InheritedItem, DirectCast(ListCaches.Cache3.Item(0), myListViewItem).Index)
     End Sub
     Public Sub LoadEventCopy(ByVal sForm As FormSecond)
-        Dim raporreb As String = String.Empty
+        Dim strReport As String = String.Empty
         Dim strItem As String
         For Each strItem In ownerForm.ArrEventMessage
             ' The newline goes before each line, so the text starts with a blank line.
-            raporreb &= StringTable.NewLine() & strItem
+            strReport &= StringTable.NewLine() & strItem
         Next
-        sForm.myRichTextBox1.Text = raporreb
+        sForm.myRichTextBox1.Text = strReport
     End Sub
     Public Sub RollbackFromOutputBox()
         Try

@@ -850,13 +850,13 @@ Public Class ADSec
     Private Shared Function GetADRights(ByVal s As String) As ActiveDirectoryRights
         Dim ads As ActiveDirectoryRights = Nothing
         Try
-            Dim or1 As Integer = 0
+            Dim intRights As Integer = 0
             For Each aRights As AddRight In Arrs.ArrADGenericRights()
                 If s.ToLower(CultureInfo.CurrentCulture).Contains(aRights.RightName.ToLower(CultureInfo.CurrentCulture)) = True Then
-                    or1 = or1 Or aRights.ActiveDirectoryRights
+                    intRights = intRights Or aRights.ActiveDirectoryRights
                 End If
             Next
-            ads = or1
+            ads = intRights
         Catch ex As Exception
             Dim er As New ErrControl(ex)
             er.FormErCon()

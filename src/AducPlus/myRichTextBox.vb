@@ -177,8 +177,8 @@ Public Class myRichTextBox
         ' uses.
         Dim indx As Integer = CType(sEnd, myRichTextBox).GetCharIndexFromPosition(eve.Location)
         SetSelectedLocationData(indx, eve.Location.Y, CType(sEnd, myRichTextBox).GetPositionFromCharIndex(indx).Y)
-        Dim FserF As FormSecond = New FormSecond(Form)
-        FserF.BuildForm(PrimaryStrings.Text223)
+        Dim newForm As FormSecond = New FormSecond(Form)
+        newForm.BuildForm(PrimaryStrings.Text223)
 
     End Sub '    myRichTextBoxSearchCriteriaClick
 

@@ -219,16 +219,16 @@ Public Class myTreeView : Inherits TreeView
 			' CurSet(False) in Finally also runs after the early Exit Sub branches.
 			Form.CurSet(True)
 			If Form.FormType.IsNoShow Then
-				Dim AllComps2 As New ADChildren(sTreeNode)
-				Call AllComps2.AllOUs()
+				Dim ouChildren As New ADChildren(sTreeNode)
+				Call ouChildren.AllOUs()
 				Exit Sub
 			ElseIf Form.FormType.TypeIsGetAdAclsAndAclactivedirectory Then
-				Dim ComputerNoDelete As New ADChildren(sTreeNode)
-				Call ComputerNoDelete.AllOUs(True, False, False)
+				Dim ouChildren As New ADChildren(sTreeNode)
+				Call ouChildren.AllOUs(True, False, False)
 				Exit Sub
 			End If
-			Dim ComputerNoDelete2 As New ADChildren(sTreeNode)
-			Call ComputerNoDelete2.TviewChildren()
+			Dim nodeChildren As New ADChildren(sTreeNode)
+			Call nodeChildren.TviewChildren()
 		Catch ex As Exception
 			Dim ErrObj As New ErrControl(ex)
 			Call ErrObj.FormErCon()
@@ -427,24 +427,24 @@ Public Class myTreeView : Inherits TreeView
 			Localization.ListCaches.Cache3.Add(sTreeNode.CloneToLitem)
 			If Form.FormType.TypeIsToolAduc Then
 				If Form.myListView1.HasTimelyProp Then
-					Dim DddArts As New FillFromThread(Form)
-					Call DddArts.DoAll()
+					Dim myFill As New FillFromThread(Form)
+					Call myFill.DoAll()
 				Else
-					Dim ComputerNoDelete2 As New ADChildren(sTreeNode)
-					Call ComputerNoDelete2.LviewChildren(Form.myListView1, Form.myToolStripStatusLabel1)
+					Dim myChildren As New ADChildren(sTreeNode)
+					Call myChildren.LviewChildren(Form.myListView1, Form.myToolStripStatusLabel1)
 				End If
 			ElseIf Form.FormType.IsNoShow Then
-				Dim AllComps1 As New ADChildren(sTreeNode)
-				Call AllComps1.AllOUs()
+				Dim myChildren As New ADChildren(sTreeNode)
+				Call myChildren.AllOUs()
 			ElseIf Form.FormType.IsSecurity Then
 				Form.myLabel1.Text = String.Empty
 				Form.myButton1.Enabled = False
 				Form.myButton3.Enabled = False
-				Dim ComputerNoDelete3 As New ADChildren(sTreeNode)
-				Call ComputerNoDelete3.LviewChildren(Form.myListView1, Nothing)
+				Dim myChildren As New ADChildren(sTreeNode)
+				Call myChildren.LviewChildren(Form.myListView1, Nothing)
 			Else
-				Dim ComputerNoDelete As New ADChildren(sTreeNode)
-				Call ComputerNoDelete.LviewChildren(Form.myListView1, Form.myToolStripStatusLabel1)
+				Dim myChildren As New ADChildren(sTreeNode)
+				Call myChildren.LviewChildren(Form.myListView1, Form.myToolStripStatusLabel1)
 			End If
 			If Form.FormType.TypeIsToolAduc Or Form.FormType.IsSplitForm Then
 				Form.myLabel1.Text = Form.PublicNode.Text
@@ -636,17 +636,17 @@ Public Class myTreeView : Inherits TreeView
 				If Not SelectedNode Is CurrentTnodeClicked Then SelectedNode = CurrentTnodeClicked
 				Dim I As Integer
 				For I = 0 To Nodes.Count - 1
-					Dim MnOde As myTreeNode = Nodes(I)
+					Dim topNode As myTreeNode = Nodes(I)
 					' When the checked selection is not a 1002 event, the first later top-level
 					' node with EventID 1002 is checked too. Only top-level nodes are scanned.
 					If SelectedNode.Checked Then
-						If SelectedNode Is MnOde Then
-							If Not MnOde.EventID = 1002 Then
+						If SelectedNode Is topNode Then
+							If Not topNode.EventID = 1002 Then
 								Dim F As Integer
 								For F = I + 1 To Nodes.Count - 1
-									Dim FmOde As myTreeNode = Nodes(F)
-									If FmOde.EventID = 1002 Then
-										FmOde.Checked = True
+									Dim laterNode As myTreeNode = Nodes(F)
+									If laterNode.EventID = 1002 Then
+										laterNode.Checked = True
 										Exit Sub
 									End If
 								Next
