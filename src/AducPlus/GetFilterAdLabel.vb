@@ -13,7 +13,7 @@ Public Class GetFilterAdLabel
         CountedThreadItems = sintCountedThreadItems
         ObjCategory = sObjCategory
         SetObjectType()
-        SetDo()
+        SetLabelText()
     End Sub
     ''' <summary>
     ''' A Nothing category falls back to the generic object text, and Message08 is shown as a
@@ -31,7 +31,7 @@ Public Class GetFilterAdLabel
     ''' given the count and category. A negative count matches no case and leaves the label
     ''' unchanged.
     ''' </summary>
-    Private Sub SetDo()
+    Private Sub SetLabelText()
         Select Case CountedThreadItems
             Case 0
                 If CountedThreadItems = 0 Then

@@ -294,13 +294,13 @@ Public Class WMIcreate
             ' different executable path. If no path was given, it stays Nothing and is retried on
             ' the next read.
             If myCurrentDirectory Is Nothing Then
-                Me.NewCD()
+                Me.SetCurrentDirectoryFromExe()
                 Me.RedirectAwayDFS()
             End If
             Return myCurrentDirectory
         End Get
     End Property
-    Private Sub NewCD()
+    Private Sub SetCurrentDirectoryFromExe()
         If strPathToExe Is Nothing Then Exit Sub
         If strPathToExe = String.Empty Then Exit Sub
         ' For example, "C:\Tools\app.exe" gives "C:\Tools".

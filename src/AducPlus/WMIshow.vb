@@ -15,7 +15,7 @@ Public Class WMIshow
 
 #Region "Добавление"
     Public Sub AddItem(ByVal sLview As myListView)
-        If Error3() Then Exit Sub
+        If IsItemMissing() Then Exit Sub
 
         ' The computer column must come before the property columns, because subitems are matched
         ' to columns by position.
@@ -25,7 +25,7 @@ Public Class WMIshow
         sLview.Items.Add(WmiItem)
     End Sub
     Public Sub AddItem(ByVal sLview As myListView, ByVal strText As String, ByVal arrFilter As ArrayList)
-        If Error3() Then Exit Sub
+        If IsItemMissing() Then Exit Sub
 
         If ShowErrText(strText) Then Exit Sub
         If NotShowExchangeCmdlets(strText) Then Exit Sub
@@ -48,7 +48,7 @@ Public Class WMIshow
 #Region "Обновления"
     Public Sub UpdateItem(ByVal sLview As myListView)
         Try
-            If Error3() Then Exit Sub
+            If IsItemMissing() Then Exit Sub
 
             ' BeginUpdate stops the list from redrawing while the subitems are rebuilt.
             sLview.BeginUpdate()
@@ -189,7 +189,7 @@ Public Class WMIshow
 #End Region
 
 #Region "Проверки фильтров"
-    Private Function Error3() As Boolean
+    Private Function IsItemMissing() As Boolean
         ' Returns False, meaning go on, for any item that is not Nothing.
         If WmiItem Is Nothing Then Return True
     End Function

@@ -192,7 +192,7 @@ Public Class myRichTextBox
         ' The first matching word wins. With no match, SelectedLocationData keeps whatever it held
         ' before.
         For Each Iti As LocationData In Me.arrLocationData
-            If SetThe(Iti, sIndex, sLocY, sPosY) Then
+            If IsInsideWord(Iti, sIndex, sLocY, sPosY) Then
                 Me.SelectedLocationData = Iti
                 Return
             End If
@@ -216,7 +216,7 @@ Public Class myRichTextBox
             Return
         End If
         Dim indx As Integer = CType(sEnd, myRichTextBox).GetCharIndexFromPosition(eve.Location)
-        If Not SetCId(indx, eve.Location.Y, CType(sEnd, myRichTextBox).GetPositionFromCharIndex(indx).Y) Then
+        If Not IsInsideAnyWord(indx, eve.Location.Y, CType(sEnd, myRichTextBox).GetPositionFromCharIndex(indx).Y) Then
             Return
         End If
         Me.Cursor = Cursors.Hand
@@ -225,9 +225,9 @@ Public Class myRichTextBox
     ''' <summary>
     ''' SetCursorIfInsideWord
     ''' </summary>
-    Private Function SetCId(ByVal sIndex As Integer, ByVal sLocY As Integer, ByVal sPosY As Integer) As Boolean
+    Private Function IsInsideAnyWord(ByVal sIndex As Integer, ByVal sLocY As Integer, ByVal sPosY As Integer) As Boolean
         For Each Item As LocationData In Me.arrLocationData
-            If SetThe(Item, sIndex, sLocY, sPosY) Then
+            If IsInsideWord(Item, sIndex, sLocY, sPosY) Then
                 Return True
             End If
         Next
@@ -237,7 +237,7 @@ Public Class myRichTextBox
     ''' <summary>
     ''' IsInsideWord
     ''' </summary>
-    Private Function SetThe(ByVal sItem As LocationData, ByVal sIndex As Integer, ByVal sLocY As Integer, ByVal sPosY As Integer) As Boolean
+    Private Function IsInsideWord(ByVal sItem As LocationData, ByVal sIndex As Integer, ByVal sLocY As Integer, ByVal sPosY As Integer) As Boolean
         ' The start index is inclusive and the other bounds are exclusive. Example: with start 10, end 15, Deviate 8 and line top 40,
         ' indices 10 to 14 and Y 33 to 47 count as inside.
         If sIndex >= sItem.startIndex AndAlso sIndex < sItem.endIndex AndAlso sLocY < sPosY + sItem.Deviate AndAlso sLocY > sPosY - sItem.Deviate Then
