@@ -3,10 +3,10 @@ Public Class AdjustWmi
     'this class adjust anchor list view items that used wmi .. example ports and shares 
     'after its adjustment.
 
-    Private alAn As ArrayList
+    Private alAdjusts As ArrayList
 
     Sub New(ByVal sArray As ArrayList)
-        alAn = sArray
+        alAdjusts = sArray
     End Sub
 
     'methods
@@ -27,7 +27,7 @@ Public Class AdjustWmi
 
     Private Sub AdjustToTrue()
         ' Every AdjustForWmi entry is marked done, including ones that matched no list entry.
-        For Each atAd As AddAdjust In alAn
+        For Each atAd As AddAdjust In alAdjusts
             If atAd.AdjustType = Localization.MiscTexts.MiscTextTwo Then
                 atAd.IsDone = True
             End If
@@ -85,7 +85,7 @@ Public Class AdjustWmi
     End Sub
 
     Private Sub AdjustAnchWItem(ByVal objAct As myListView, ByVal wmiItem As myListViewItem)
-        For Each atAd As AddAdjust In alAn
+        For Each atAd As AddAdjust In alAdjusts
             AdjustAnItm(objAct, wmiItem, atAd)
         Next
     End Sub

@@ -7,10 +7,10 @@ Namespace AducPlus
         ''' This is the single menu item this instance controls. It may be Nothing, and Deactivate
         ''' checks for that before using it.
         ''' </summary>
-        Private fm1 As ToolStripMenuItem
+        Private menuItem As ToolStripMenuItem
         Private boolAct As Boolean
         Public Sub New(ByVal sToolStripItem As ToolStripMenuItem)
-            fm1 = sToolStripItem
+            menuItem = sToolStripItem
         End Sub
         ''' <summary>
         ''' Disables the held menu item when the app is not enabled and strText names one of the
@@ -234,7 +234,7 @@ Namespace AducPlus
             End Select
         End Sub
         ''' <summary>
-        ''' Splitting the check from the action keeps the Nothing test on fm1 in one place.
+        ''' Splitting the check from the action keeps the Nothing test on menuItem in one place.
         ''' </summary>
         Private Sub DeactivateIfActivateFlagIsTrue()
             ' boolAct is only ever set to True and never cleared, so once one call on an instance
@@ -244,10 +244,10 @@ Namespace AducPlus
             Deactivate()
         End Sub
         Private Sub Deactivate()
-            If fm1 Is Nothing Then Return
+            If menuItem Is Nothing Then Return
             ' Only Enabled is changed. The item stays visible, and nothing in this class ever sets
             ' Enabled back to True.
-            fm1.Enabled = False
+            menuItem.Enabled = False
         End Sub
     End Class
 

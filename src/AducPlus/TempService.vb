@@ -26,9 +26,9 @@ Public Class TempService
 #End Region
 #Region " Fields "
 
-    Private flv As Info
+    Private myInfo As Info
     Public Sub New(ByVal sForm As FormSecond, ByVal sRemoteMachine As myListViewItem)
-        flv = New Info(sForm, sRemoteMachine)
+        myInfo = New Info(sForm, sRemoteMachine)
     End Sub
 
 #End Region
@@ -48,7 +48,7 @@ Public Class TempService
     ''' </summary>
     Public Function ExitOnStartService(ByVal strServiceDisPlayName As String) As Boolean
         '================================================================
-        flv.ServiceDisPlayName = strServiceDisPlayName
+        myInfo.ServiceDisPlayName = strServiceDisPlayName
         Return Exit_OnStartService()
         '================================================================
     End Function
@@ -57,8 +57,8 @@ Public Class TempService
     Public Function ExitOnStartService(ByVal strServiceDisPlayName As String, _
                                        ByVal sIsMessage As Boolean) As Boolean
         '================================================================
-        flv.ServiceDisPlayName = strServiceDisPlayName
-        flv.IsMessage = sIsMessage
+        myInfo.ServiceDisPlayName = strServiceDisPlayName
+        myInfo.IsMessage = sIsMessage
         Return Exit_OnStartService()
         '================================================================
     End Function
@@ -66,8 +66,8 @@ Public Class TempService
     Public Sub StopService()
         ' IsStopService is set only by a confirmed start in Exit_CheckReg, so a service that was
         ' already running is never stopped here.
-        If flv.IsStopService Then
-            Dim WmiHandler As New WMIservice(flv.ServiceItem)
+        If myInfo.IsStopService Then
+            Dim WmiHandler As New WMIservice(myInfo.ServiceItem)
             WmiHandler.WmiHandleService(MenuStrings.strFrMenuServiceStateStop)
         End If
     End Sub
@@ -109,9 +109,9 @@ Public Class TempService
         ' Returns True only when the requested name equals TextE and the target is this computer,
         ' both compared case-insensitively in the current culture. True skips all later checks and
         ' returns False to the caller.
-        If flv.ServiceDisPlayName.ToLower(System.Globalization.CultureInfo.CurrentCulture) = _
+        If myInfo.ServiceDisPlayName.ToLower(System.Globalization.CultureInfo.CurrentCulture) = _
             StringTableThree.TextE.ToLower(System.Globalization.CultureInfo.CurrentCulture) Then
-            If flv.RemoteMachine.Text.ToLower(System.Globalization.CultureInfo.CurrentCulture) <> _
+            If myInfo.RemoteMachine.Text.ToLower(System.Globalization.CultureInfo.CurrentCulture) <> _
                 Helpers.AppHelper.AppComputer.Computer.ToLower(System.Globalization.CultureInfo.CurrentCulture) Then
             Else
                 Return True
@@ -121,7 +121,7 @@ Public Class TempService
 
 
     Private Function Exit_CheckMachine() As Boolean
-        If flv.RemoteMachine.Checker.True_False(RType.True_False.SRVTrue, _
+        If myInfo.RemoteMachine.Checker.True_False(RType.True_False.SRVTrue, _
                                                          RType.True_False.SRVFalse) Then
             '------------------------------------------------------------------
         Else
@@ -132,8 +132,8 @@ Public Class TempService
 
     Private Function Exit_CheckWMIService() As Boolean
         '------------------------------------------------------------------
-        flv.ServiceItem = New WMIget(flv.RemoteMachine.Checker).GetServiceAsLitem(StringTableThree.TextE)
-        If flv.ServiceItem.Data.IsStarted Then
+        myInfo.ServiceItem = New WMIget(myInfo.RemoteMachine.Checker).GetServiceAsLitem(StringTableThree.TextE)
+        If myInfo.ServiceItem.Data.IsStarted Then
             Return True
         End If
     End Function
@@ -141,7 +141,7 @@ Public Class TempService
     Private Function Exit_CheckValue() As Boolean
         If RollbackFlags.gblBoolRegisterValue Then
         Else
-            Dim A As New MessageAsker(flv.Form)
+            Dim A As New MessageAsker(myInfo.Form)
             If A.AskReg() Then
             Else
                 Return True
@@ -150,12 +150,12 @@ Public Class TempService
     End Function
 
     Private Function Exit_CheckReg() As Boolean
-        Dim WmiHandler As New WMIservice(flv.ServiceItem)
+        Dim WmiHandler As New WMIservice(myInfo.ServiceItem)
         WmiHandler.WmiHandleService(MenuStrings.strFrMenuServiceStateStart)
         ' The state is read back after the start request. Only a confirmed start marks the service
         ' for StopService.
-        If flv.ServiceItem.Data.IsStarted Then
-            flv.IsStopService = True
+        If myInfo.ServiceItem.Data.IsStarted Then
+            myInfo.IsStopService = True
         Else
             Return True
         End If

@@ -4,7 +4,7 @@ Public Class myTreeView : Inherits TreeView
 	Private clickItem As AllClickItemGeneric
 	Private LocalPos As Point
 	Private TNodeRight As myTreeNode
-	Private ffForm As FormSecond
+	Private myForm As FormSecond
 	Private FRrootNode As myTreeNode
 
 	Public Sub New()
@@ -807,14 +807,14 @@ Public Class myTreeView : Inherits TreeView
 #Region " Public Properties "
 	Public Property Form As FormSecond
 		Get
-			If ffForm Is Nothing Then Me.ffForm = Me.FindForm
-			Return Me.ffForm
+			If myForm Is Nothing Then Me.myForm = Me.FindForm
+			Return Me.myForm
 		End Get
 		Set(value As FormSecond)
 			' Nothing falls back to the containing form, which is Nothing while the control is not
 			' on a form.
 			If value Is Nothing Then value = Me.FindForm
-			Me.ffForm = CType(value, FormSecond)
+			Me.myForm = CType(value, FormSecond)
 		End Set
 	End Property
 
