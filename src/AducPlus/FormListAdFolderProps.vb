@@ -326,12 +326,12 @@ Public Class PropsFromThread
         GetChildren(sub1)
     End Sub
 
-    Private Sub FormListviewItem(ByVal sooe As myListViewItem)
+    Private Sub FormListviewItem(ByVal sItem As myListViewItem)
         Try
             If Not WorkThreadAktiv() Then
                 Exit Sub
             End If
-            newmylvitem1(sooe)
+            SetNewMylistViewItem(sItem)
             InvokeFromThread()
         Catch ex As Exception
             Dim myErrControl As New ErrControl(ex)
@@ -339,10 +339,10 @@ Public Class PropsFromThread
         End Try
     End Sub
 
-    Private Sub newmylvitem1(ByVal sooe As myListViewItem)
+    Private Sub SetNewMylistViewItem(ByVal sItem As myListViewItem)
         ' The row is built on the worker thread. Only the add to the list happens on the UI
         ' thread.
-        NewMylistViewItem = New ADListView(sooe, myListView).RetItem
+        NewMylistViewItem = New ADListView(sItem, myListView).RetItem
     End Sub
 
     Private Sub InvokeFromThread()
@@ -624,7 +624,7 @@ Public Class PropsFromMenu
             If Not WorkThreadAktiv() Then
                 Exit Sub
             End If
-            newmylvitem1(myLitem)
+            SetNewMylistViewItem(myLitem)
             InvokeNewMlvi()
         Catch ex As Exception
             Dim myErrControl As New ErrControl(ex)
@@ -632,7 +632,7 @@ Public Class PropsFromMenu
         End Try
     End Sub
 
-    Private Sub newmylvitem1(ByVal myLitem As myListViewItem)
+    Private Sub SetNewMylistViewItem(ByVal myLitem As myListViewItem)
         NewMylistViewItem = New ADListView(myLitem.CloneAndStrip, myListView).RetItem
     End Sub
 

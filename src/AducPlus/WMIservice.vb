@@ -530,7 +530,7 @@ Namespace AducPlus
 
 #End Region
 
-        Private Sub WmiChangeState(ByVal strMNO As String, ByVal strMethod As String)
+        Private Sub WmiChangeState(ByVal strMenuOption As String, ByVal strMethod As String)
             Me._MethodOutParameters = Me.ManObj.InvokeMethod(strMethod, Nothing, Nothing)
 
             ' On error no wait and no log entry follow.
@@ -538,7 +538,7 @@ Namespace AducPlus
                 Exit Sub
             End If
 
-            Me.WmiWhile(strMNO)
+            Me.WmiWhile(strMenuOption)
 
             Me.WmiShowChanges()
         End Sub
