@@ -133,8 +133,8 @@ Namespace AducPlus
                 objEr.FormErCon()
             Finally
                 ' Runs after success, cancel or error alike.
-                Dim objeb As New Finish
-                objeb.DoFinish()
+                Dim myFinish As New Finish
+                myFinish.DoFinish()
             End Try
         End Sub
 

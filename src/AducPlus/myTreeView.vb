@@ -208,8 +208,8 @@ Public Class myTreeView : Inherits TreeView
 				If TreeExpanded IsNot Nothing Then TreeExpanded.Dispose()
 			End Try
 		Finally
-			Dim Finite As New Finish
-			Call Finite.DoFinish()
+			Dim myFinish As New Finish
+			Call myFinish.DoFinish()
 		End Try
 
 	End Sub
@@ -252,15 +252,15 @@ Public Class myTreeView : Inherits TreeView
 
 	Public Sub DoLoadHeaders(ByVal sListView As myListView)
 		Try
-			For Each ChildnOdeHeader As myListViewColumnHeader In sListView.Columns
-				For Each pOde As myTreeNode In RootNode.Nodes
+			For Each colHeader As myListViewColumnHeader In sListView.Columns
+				For Each pNode As myTreeNode In RootNode.Nodes
 					' Only group nodes hold column entries. Exit For stops at the first match
 					' within a group for each list column.
-					If (pOde.PropData.IsRootNode) Then
-						For Each SnOde As myTreeNode In pOde.Nodes
-							If (ChildnOdeHeader.PropData.Identifier = SnOde.PropData.Identifier) Then
-								SnOde.Checked = True
-								SnOde.Parent.Expand()
+					If (pNode.PropData.IsRootNode) Then
+						For Each sNode As myTreeNode In pNode.Nodes
+							If (colHeader.PropData.Identifier = sNode.PropData.Identifier) Then
+								sNode.Checked = True
+								sNode.Parent.Expand()
 								Exit For
 							End If
 						Next
@@ -279,16 +279,16 @@ Public Class myTreeView : Inherits TreeView
 	''' </summary>
 	Public Sub DoLoadParent(ByVal sTreeNode As myTreeNode)
 		Try
-			For Each SnOde As myTreeNode In sTreeNode.Nodes
-				If SnOde.PropData.IsRootNode Then
+			For Each sNode As myTreeNode In sTreeNode.Nodes
+				If sNode.PropData.IsRootNode Then
 					Dim Hasparents As Boolean = True
-					For Each ResOde As myTreeNode In SnOde.Nodes
-						If Not ResOde.Checked Then
+					For Each rNode As myTreeNode In sNode.Nodes
+						If Not rNode.Checked Then
 							Hasparents = False
 							Exit For
 						End If
 					Next
-					If Hasparents Then SnOde.Checked = True
+					If Hasparents Then sNode.Checked = True
 				End If
 			Next
 
@@ -306,9 +306,9 @@ Public Class myTreeView : Inherits TreeView
 		Try
 
 			Dim HasNodes As Boolean = True
-			For Each SnOde As myTreeNode In sTreeNode.Nodes
-				If SnOde.PropData.IsRootNode Then
-					If Not SnOde.Checked Then
+			For Each sNode As myTreeNode In sTreeNode.Nodes
+				If sNode.PropData.IsRootNode Then
+					If Not sNode.Checked Then
 						HasNodes = False
 						Exit For
 					End If
@@ -323,33 +323,33 @@ Public Class myTreeView : Inherits TreeView
 
 	Public Sub DoSaveColumns()
 		Try
-			Dim TvIew As String = String.Empty
-			For Each pOde As myTreeNode In RootNode.Nodes
-				If pOde.PropData.IsRootNode Then
-					For Each SnOde As myTreeNode In pOde.Nodes
-						If SnOde.Checked Then
+			Dim strColumns As String = String.Empty
+			For Each pNode As myTreeNode In RootNode.Nodes
+				If pNode.PropData.IsRootNode Then
+					For Each sNode As myTreeNode In pNode.Nodes
+						If sNode.Checked Then
 							' Contains tests a substring of the joined string, so a name that
 							' already occurs inside it, whole or as part of a longer name, is not
 							' added again.
-							If Not TvIew.Contains(SnOde.PropData.PropName) Then TvIew = TvIew + Localization.Separators.ColumnSeparator + SnOde.PropData.PropName
+							If Not strColumns.Contains(sNode.PropData.PropName) Then strColumns = strColumns + Localization.Separators.ColumnSeparator + sNode.PropData.PropName
 						End If
 					Next
 				End If
 			Next
-			If Not TvIew = String.Empty Then
+			If Not strColumns = String.Empty Then
 				' Replace with start 1 and count 1 removes only the first separator, which is the
 				' leading one. With "," as the separator, ",cn,mail" becomes "cn,mail". With no
 				' column checked the stored value is empty.
-				If TvIew.StartsWith(Localization.Separators.ColumnSeparator) Then TvIew = Replace(TvIew, Localization.Separators.ColumnSeparator, String.Empty, 1, 1)
+				If strColumns.StartsWith(Localization.Separators.ColumnSeparator) Then strColumns = Replace(strColumns, Localization.Separators.ColumnSeparator, String.Empty, 1, 1)
 			End If
-			Localization.Helpers.AppHelper.AppProps.DoSetProp(Localization.ControlNames.ColumnHeaders, TvIew)
+			Localization.Helpers.AppHelper.AppProps.DoSetProp(Localization.ControlNames.ColumnHeaders, strColumns)
 			Call Reg.SetRegistry(Localization.ControlNames.ColumnsValueName, Localization.ControlNames.RegistryKeyPath, Localization.Helpers.AppHelper.SettingAdColumns)
 		Catch ex As Exception
 			Dim ErrObj As New ErrControl(ex)
 			Call ErrObj.FormErCon()
 		Finally
-			Dim Finite As New Finish
-			Call Finite.DoFinish()
+			Dim myFinish As New Finish
+			Call myFinish.DoFinish()
 		End Try
 
 	End Sub
@@ -719,8 +719,8 @@ Public Class myTreeView : Inherits TreeView
 			Dim ErrObj As New ErrControl(ex)
 			Call ErrObj.FormErCon()
 		Finally
-			Dim Finite As New Finish
-			Call Finite.DoFinish()
+			Dim myFinish As New Finish
+			Call myFinish.DoFinish()
 		End Try
 	End Sub
 
