@@ -552,9 +552,9 @@ Public Class ADAttribute
                 If strStringSids.ToLower(Globalization.CultureInfo.CurrentCulture).StartsWith(sDom.SID.ToLower(Globalization.CultureInfo.CurrentCulture)) Then
                     Dim objADF As New ADFind(sDom.LdapDom, String.Empty, Localization.LocalizedStrings.strFrObjectSID, strStringSids)
                     Dim objANaming As New Naming(objADF.FindOneRetAttrToString(Localization.LocalizedStrings.strFrDistinguishedName))
-                    Dim strResultReturH As String = objANaming.ReturnDomainNamePlusSamAccountName
-                    If strResultReturH = String.Empty Then Exit For
-                    strResult = strResultReturH
+                    Dim strDomainSamName As String = objANaming.ReturnDomainNamePlusSamAccountName
+                    If strDomainSamName = String.Empty Then Exit For
+                    strResult = strDomainSamName
                     Exit For
                 End If
             Next

@@ -939,15 +939,15 @@ cleanup:
             'first we declare our variables
             Dim strObjCla As String
             Dim strObjCat As String
-            Dim strObjPl As String
-            Dim strSeEn As String
+            Dim strPropName As String
+            Dim strSearchEntry As String
             Dim boolIsGe As Boolean
             Dim boolTom As Boolean
             'here the variables are going to be filled
             strObjCla = searcher.ObjClass
             strObjCat = searcher.ObjCategory
-            strSeEn = searcher.SearchEntry
-            strObjPl = searcher.PropData.PropName
+            strSearchEntry = searcher.SearchEntry
+            strPropName = searcher.PropData.PropName
             boolIsGe = searcher.IsGeneric
             boolTom = searcher.Tombstone
             ' This is the Info flag, not the sTombstone argument. Loading the deleted-state
@@ -957,8 +957,8 @@ cleanup:
             End If
             '//  here we can start with the different cases/////////////////////////////////////////////////////
             If strObjCla IsNot String.Empty AndAlso _
-               strObjPl Is String.Empty AndAlso _
-               strSeEn Is String.Empty Then
+               strPropName Is String.Empty AndAlso _
+               strSearchEntry Is String.Empty Then
                 'here we have a constant
                 If boolIsGe Then
                     searcher.Filter = LdapFilterBuilder.strFrFilterObjClass(strObjCla)
@@ -972,8 +972,8 @@ cleanup:
             ' wildcard builder at the end when IsGeneric is True, and stops at the exact
             ' category-and-property builder when it is False.
             If strObjCat Is String.Empty AndAlso _
-               strObjPl Is String.Empty AndAlso _
-               strSeEn Is String.Empty Then
+               strPropName Is String.Empty AndAlso _
+               strSearchEntry Is String.Empty Then
                 'here we have a constant
                 If boolIsGe Then
                     'here we already heave a filter
@@ -981,8 +981,8 @@ cleanup:
                 End If
             End If
             If strObjCat Is String.Empty AndAlso _
-               strObjPl IsNot String.Empty AndAlso _
-               strSeEn Is String.Empty Then
+               strPropName IsNot String.Empty AndAlso _
+               strSearchEntry Is String.Empty Then
                 'here we have a constant
                 If boolIsGe Then
                     'here we already heave a filter
@@ -991,10 +991,10 @@ cleanup:
             End If
             'if we already have a stringfilter we don't need to do anything
             If strObjCat Is String.Empty AndAlso _
-               strObjPl IsNot String.Empty AndAlso _
-               strSeEn IsNot String.Empty Then
+               strPropName IsNot String.Empty AndAlso _
+               strSearchEntry IsNot String.Empty Then
                 If Not boolIsGe Then
-                    searcher.Filter = LdapFilterBuilder.strFrFilterPropname(strObjPl, strSeEn)
+                    searcher.Filter = LdapFilterBuilder.strFrFilterPropname(strPropName, strSearchEntry)
                     Return searcher
                 End If
             End If
@@ -1002,25 +1002,25 @@ cleanup:
             ' search, a non-generic property match filters on the property alone, without the
             ' category.
             If strObjCat = StringTableTwo.Message30 Then
-                If strObjPl IsNot String.Empty AndAlso _
-                       strSeEn IsNot String.Empty Then
+                If strPropName IsNot String.Empty AndAlso _
+                       strSearchEntry IsNot String.Empty Then
                     If Not boolIsGe Then
-                        searcher.Filter = LdapFilterBuilder.strFrFilterPropname(strObjPl, strSeEn)
+                        searcher.Filter = LdapFilterBuilder.strFrFilterPropname(strPropName, strSearchEntry)
                         Return searcher
                     End If
                 End If
             End If
             If strObjCat Is String.Empty AndAlso _
-               strObjPl IsNot String.Empty AndAlso _
-               strSeEn IsNot String.Empty Then
+               strPropName IsNot String.Empty AndAlso _
+               strSearchEntry IsNot String.Empty Then
                 If boolIsGe Then
-                    searcher.Filter = LdapFilterBuilder.strFrFilterNameSearchEntry(strObjPl, strSeEn)
+                    searcher.Filter = LdapFilterBuilder.strFrFilterNameSearchEntry(strPropName, strSearchEntry)
                     Return searcher
                 End If
             End If
             If strObjCat IsNot String.Empty AndAlso _
-               strObjPl Is String.Empty AndAlso _
-               strSeEn Is String.Empty Then
+               strPropName Is String.Empty AndAlso _
+               strSearchEntry Is String.Empty Then
                 If boolIsGe Then
                     searcher.Filter = LdapFilterBuilder.strFrFilterObjCategory(strObjCat)
                     Return searcher
@@ -1028,19 +1028,19 @@ cleanup:
             End If
             'here we need the  property
             If strObjCat IsNot String.Empty AndAlso _
-               strObjPl IsNot String.Empty AndAlso _
-               strSeEn IsNot String.Empty Then
+               strPropName IsNot String.Empty AndAlso _
+               strSearchEntry IsNot String.Empty Then
                 If Not boolIsGe Then
-                    searcher.Filter = LdapFilterBuilder.strFrFilterNameObjCategoryAndPropname(strObjCat, strObjPl, strSeEn)
+                    searcher.Filter = LdapFilterBuilder.strFrFilterNameObjCategoryAndPropname(strObjCat, strPropName, strSearchEntry)
                     Return searcher
                 End If
             End If
             'here we need the property
             If strObjCat IsNot String.Empty AndAlso _
-               strObjPl IsNot String.Empty AndAlso _
-               strSeEn IsNot String.Empty Then
+               strPropName IsNot String.Empty AndAlso _
+               strSearchEntry IsNot String.Empty Then
                 If boolIsGe Then
-                    searcher.Filter = LdapFilterBuilder.strFrFilterNameObjCategoryAndPropnameWildCard(strObjCat, strObjPl, strSeEn)
+                    searcher.Filter = LdapFilterBuilder.strFrFilterNameObjCategoryAndPropnameWildCard(strObjCat, strPropName, strSearchEntry)
                     Return searcher
                 End If
             End If
@@ -1234,7 +1234,7 @@ cleanup:
     ''' Strips a leading domain name joined by DomainDelimiter so only the remaining part is
     ''' searched. Entries without the delimiter are returned unchanged; otherwise the result is
     ''' lower-cased. Replace removes every occurrence of the prefix text, not only the leading one.
-    ''' The first matching domain wins. The BuiltinDomainPrefix test does not depend on the domain, so it is
+    ''' The first matching domain wins. The Value048 test does not depend on the domain, so it is
     ''' already tried on the first iteration, and with no domains in ArrDomains nothing is removed.
     ''' </summary>
     Private Shared Function Hlp_set_proptoad(ByVal searcher As myDirectorySearcher) As myDirectorySearcher
@@ -1264,22 +1264,22 @@ cleanup:
     ''' <summary>
     ''' Only CachedSearchEntry is written; SearchEntry stays as given, and the callers clear it
     ''' right after. When the domain is in LDAP form, the prefix with either the DNS domain or the
-    ''' domain name is removed; otherwise only the LdapPrefixLower part is removed. The cached value is
+    ''' domain name is removed; otherwise only the Value006 part is removed. The cached value is
     ''' lower-cased, and the Contains tests lower both sides, so case does not matter. If
     ''' GetDomainFromPath throws, CachedSearchEntry keeps its earlier value.
     ''' </summary>
     Private Shared Function Hlp_set_searchentry(ByVal searcher As myDirectorySearcher) As myDirectorySearcher
-        Dim strSeEn As String = searcher.SearchEntry
+        Dim strSearchEntry As String = searcher.SearchEntry
         Try
             'here we remove the ldap part
             Dim fdom As AddDomain = New ADDomain().GetDomainFromPath(searcher.SearchRoot.Path)
             If fdom.DomainInLdap Then
-                strSeEn = searcher.SearchEntry.ToLower(Globalization.CultureInfo.CurrentCulture).Replace(StringResources2.LdapPrefixLower & fdom.DnsDomain.ToLower(Globalization.CultureInfo.CurrentCulture) & Separators.PathDelimiter, String.Empty)
-                strSeEn = strSeEn.Replace(StringResources2.LdapPrefixLower & fdom.DomainName.ToLower(Globalization.CultureInfo.CurrentCulture) & Separators.PathDelimiter, String.Empty)
+                strSearchEntry = searcher.SearchEntry.ToLower(Globalization.CultureInfo.CurrentCulture).Replace(StringResources2.LdapPrefixLower & fdom.DnsDomain.ToLower(Globalization.CultureInfo.CurrentCulture) & Separators.PathDelimiter, String.Empty)
+                strSearchEntry = strSearchEntry.Replace(StringResources2.LdapPrefixLower & fdom.DomainName.ToLower(Globalization.CultureInfo.CurrentCulture) & Separators.PathDelimiter, String.Empty)
             Else
-                strSeEn = searcher.SearchEntry.ToLower(Globalization.CultureInfo.CurrentCulture).Replace(StringResources2.LdapPrefixLower, String.Empty)
+                strSearchEntry = searcher.SearchEntry.ToLower(Globalization.CultureInfo.CurrentCulture).Replace(StringResources2.LdapPrefixLower, String.Empty)
             End If
-            searcher.CachedSearchEntry = strSeEn
+            searcher.CachedSearchEntry = strSearchEntry
         Catch ex As Exception
             Dim errex As New ErrControl(ex)
             errex.FormErCon()

@@ -77,12 +77,12 @@ Public Class FSPtoSource
     End Function
     Private Function ReturnNameDeleted() As Boolean
         'return appended name (OBJECT_ADSI) for deleted accounts
-        Dim strOdAR() As String
+        Dim arrNameParts() As String
         'first add the pop name
         If NameDeleted Is Nothing Then Return Nothing
         ' Only the text before the first separator is kept as the name.
-        strOdAR = Split(NameDeleted, Localization.StringTable.vqt())
-        Dim strName As String = strOdAR(0)
+        arrNameParts = Split(NameDeleted, Localization.StringTable.vqt())
+        Dim strName As String = arrNameParts(0)
         sourceAdName = Domain.DomainName & Localization.Separators.iyw & strName & Arrs.ArrFSPmessages()(1).ToString
         Return True
     End Function

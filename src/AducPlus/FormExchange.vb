@@ -2443,13 +2443,13 @@ Namespace AducPlus
             ' uppercase letters. The first match wins.
             GetAdministrativeOrganization = Nothing
             Try
-                For Each AdmOrg As AddExchange In globalInfo.lItem.AddDomain.arrAdministrativeOrganizations
+                For Each adminOrg As AddExchange In globalInfo.lItem.AddDomain.arrAdministrativeOrganizations
                     If globalInfo.legacyExchangeDN.ToLower(CultureInfo.CurrentCulture).StartsWith(StringResources2.LegacyDnOrganization _
-                                    & AdmOrg.ExchOrganization.ToLower(CultureInfo.CurrentCulture) _
+                                    & adminOrg.ExchOrganization.ToLower(CultureInfo.CurrentCulture) _
                                     & StringResources2.LegacyDnAdminGroup _
-                                    & AdmOrg.AdministrativeGroup.ToLower(CultureInfo.CurrentCulture) _
+                                    & adminOrg.AdministrativeGroup.ToLower(CultureInfo.CurrentCulture) _
                                     ) Then
-                        GetAdministrativeOrganization = AdmOrg
+                        GetAdministrativeOrganization = adminOrg
                         Exit For
                     End If
                 Next
@@ -2467,11 +2467,11 @@ Namespace AducPlus
         Private Shared Function GetAdministrativeOrganization(ByVal globalInfo As Info, ByVal strAdministrativeOrganization As String) As AddExchange
             GetAdministrativeOrganization = Nothing
             Try
-                For Each AdmOrg As AddExchange In globalInfo.lItem.AddDomain.arrAdministrativeOrganizations
+                For Each adminOrg As AddExchange In globalInfo.lItem.AddDomain.arrAdministrativeOrganizations
                     ' Example: organization Org1 with group Grp1 matches the text "org1" +
                     ' Separators.izc + "grp1" in any case.
-                    If strAdministrativeOrganization.ToLower(CultureInfo.CurrentCulture) = AdmOrg.ExchOrganization.ToLower(CultureInfo.CurrentCulture) & Separators.izc & AdmOrg.AdministrativeGroup.ToLower(CultureInfo.CurrentCulture) Then
-                        GetAdministrativeOrganization = AdmOrg
+                    If strAdministrativeOrganization.ToLower(CultureInfo.CurrentCulture) = adminOrg.ExchOrganization.ToLower(CultureInfo.CurrentCulture) & Separators.izc & adminOrg.AdministrativeGroup.ToLower(CultureInfo.CurrentCulture) Then
+                        GetAdministrativeOrganization = adminOrg
                         Exit For
                     End If
                 Next
@@ -2711,8 +2711,8 @@ Namespace AducPlus
         ''' <remarks></remarks>
         Private Shared Function CheckAdministrativeOrganization(ByVal globalInfo As Info) As Boolean
             Try
-                For Each AdmORg As AddExchange In globalInfo.AddDomain.arrAdministrativeOrganizations
-                    If AdmORg.AdministrativeOrganization.ToLower(CultureInfo.CurrentCulture) = globalInfo.lItem.MailAdministrativeorganization.ToLower(CultureInfo.CurrentCulture) Then
+                For Each adminOrg As AddExchange In globalInfo.AddDomain.arrAdministrativeOrganizations
+                    If adminOrg.AdministrativeOrganization.ToLower(CultureInfo.CurrentCulture) = globalInfo.lItem.MailAdministrativeorganization.ToLower(CultureInfo.CurrentCulture) Then
                         'Existing administrative organization
                         Return True
                     End If
