@@ -609,12 +609,12 @@ Public Class ADMembership
     ByVal myCon As myListViewItem) As Boolean
         If myWorkingSet.IsTestRun Then Exit Function
         If myCon Is Nothing Then Exit Function
-        If rem_erIs(strAdP, dirMail, MyItem, myCon) Then
+        If RemoveInSameForest(strAdP, dirMail, MyItem, myCon) Then
             Return True
         End If
-        If rem_erMe(strAdP, dirMail, MyItem, myCon) Then Return True
+        If RemoveFromOtherForest(strAdP, dirMail, MyItem, myCon) Then Return True
     End Function
-    Private Function rem_erIs(ByVal strAttr As String, _
+    Private Function RemoveInSameForest(ByVal strAttr As String, _
     ByVal dirMail As DirectoryServices.DirectoryEntry, _
     ByVal MyItem As myListViewItem, _
     ByVal myCon As myListViewItem) As Boolean
@@ -637,7 +637,7 @@ Public Class ADMembership
             End If
         End Try
     End Function
-    Private Function rem_erMe(ByVal strAttr As String, _
+    Private Function RemoveFromOtherForest(ByVal strAttr As String, _
     ByVal dirMail As DirectoryServices.DirectoryEntry, _
     ByVal MyItem As myListViewItem, _
     ByVal myCon As myListViewItem) As Boolean

@@ -132,12 +132,12 @@ Public Class BulkItem
         If prop.Identifier = Localization.LocalizedStrings.strFrCreateProfileDir Or prop.Identifier = Localization.LocalizedStrings.strFrProfileDirMakeOwner Or _
          prop.Identifier = Localization.LocalizedStrings.strFrProfileDirInheritance Or prop.Identifier = Localization.LocalizedStrings.strFrProfileDirRights Or _
          prop.Identifier = Localization.LocalizedStrings.strFrProfileShareCreate Or prop.Identifier = Localization.LocalizedStrings.strFrProfileDirShareName Or prop.Identifier = Localization.LocalizedStrings.strFrCopyProfileFolder Then Exit Sub
-        Dim logsub As New mySubItem(cell.Value.ToString, prop)
+        Dim newSubItem As New mySubItem(cell.Value.ToString, prop)
         ' The cached value is the entry's current attribute when modifying, and empty on import
         ' except for group type. The later checks compare against it to skip values that did not
         ' change.
-        logsub.CachedValue = GetOriginalValue(prop.Identifier)
-        mItem.SubItems.Add(logsub)
+        newSubItem.CachedValue = GetOriginalValue(prop.Identifier)
+        mItem.SubItems.Add(newSubItem)
     End Sub
 
     ''' <summary>

@@ -83,10 +83,10 @@ Namespace AducPlus
 
             ' Clears NotifyHasBeenMade on every server before each run. Domains whose
             ' myArrAddServers is Nothing are skipped.
-            For Each igem As AddDomain In Localization.Helpers.AppHelper.ArrDomains
-                If (igem.myArrAddServers Is Nothing) = True Then Continue For
-                For Each icon As AddServer In igem.arrAddServers
-                    icon.NotifyHasBeenMade = False
+            For Each domainItem As AddDomain In Localization.Helpers.AppHelper.ArrDomains
+                If (domainItem.myArrAddServers Is Nothing) = True Then Continue For
+                For Each serverItem As AddServer In domainItem.arrAddServers
+                    serverItem.NotifyHasBeenMade = False
                 Next
             Next
 
