@@ -74,8 +74,8 @@ Public Class FormDependencies
     If Me.m_SeriveWorkType <> QuaternaryStrings.QuaternarySlot04 Then Exit Sub
     Dim i As AddDependency
     For Each i In Me.m_Deps
-      Dim prop As New WMIservice(i.WmiItem)
-      prop.ChangeServiceState(MenuStrings.strFrMenuServiceStateStart)
+      Dim service As New WMIservice(i.WmiItem)
+      service.ChangeServiceState(MenuStrings.strFrMenuServiceStateStart)
     Next
   End Sub
 
@@ -83,15 +83,15 @@ Public Class FormDependencies
     If Me.m_SeriveWorkType <> QuaternaryStrings.QuaternarySlot05 Then Exit Sub
     Dim i As AddDependency
     For Each i In Me.m_Deps
-      Dim prop As New WMIservice(i.WmiItem)
-      prop.ChangeServiceState(MenuStrings.strFrMenuServiceStateStop)
+      Dim service As New WMIservice(i.WmiItem)
+      service.ChangeServiceState(MenuStrings.strFrMenuServiceStateStop)
     Next
     If Me.m_StopOrStart <> MenuStrings.strFrMenuServiceStateRestart Then Exit Sub
     ' Restart brings services back in reverse of the stop order: a list A, B, C is stopped A, B, C
     ' and started C, B, A.
     For i1 As Integer = Me.m_Deps.Count - 1 To 0 Step -1
-      Dim prop As New WMIservice(CType(Me.m_Deps(i1), AddDependency).WmiItem)
-      prop.ChangeServiceState(MenuStrings.strFrMenuServiceStateStart)
+      Dim service As New WMIservice(CType(Me.m_Deps(i1), AddDependency).WmiItem)
+      service.ChangeServiceState(MenuStrings.strFrMenuServiceStateStart)
     Next
   End Sub
 

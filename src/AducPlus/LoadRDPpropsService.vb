@@ -163,8 +163,8 @@ Public Class LoadRDPpropsService
             ' Names that give no ReturnItem are skipped without a message.
             Dim Nm As New Naming(item, False, False)
             If Nm.ReturnItem IsNot Nothing Then
-                Dim Add7 As New ADListView(Nm.ReturnItem, frm.myListView1)
-                Add7.AddItem()
+                Dim lvAdd As New ADListView(Nm.ReturnItem, frm.myListView1)
+                lvAdd.AddItem()
             End If
         Next
     End Sub
@@ -175,8 +175,8 @@ Public Class LoadRDPpropsService
         For Each item As String In CommandItems.ComputerArray
             Dim Nm As New Naming(item, False, False)
             If Nm.ReturnItem IsNot Nothing Then
-                Dim Add8 As New ADListView(Nm.ReturnItem, frm.myListView2)
-                Add8.AddItem()
+                Dim lvAdd As New ADListView(Nm.ReturnItem, frm.myListView2)
+                lvAdd.AddItem()
             End If
         Next
     End Sub

@@ -413,8 +413,8 @@ Public Class MessageAsker
             End If
             Dim result As DialogResult = myDialog.ShowDialog()
             If result = Windows.Forms.DialogResult.OK Then
-                Dim myErr As New FormSecond(UiControls.SecondForm)
-                myErr.BuildForm(PrimaryStrings.Text234)
+                Dim newForm As New FormSecond(UiControls.SecondForm)
+                newForm.BuildForm(PrimaryStrings.Text234)
             End If
         Catch ex As Exception
             Dim myErr As New ErrControl(ex)

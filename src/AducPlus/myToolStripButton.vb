@@ -110,7 +110,7 @@ Namespace AducPlus
                 ' Exit Sub inside Try still runs Finally, so DoFinish runs on every click, even
                 ' when saving is off or cancelled.
                 If IsToBitmap = False Then Exit Sub
-                Dim sPath As Bitmap = PrintDocument.Image
+                Dim bmpImage As Bitmap = PrintDocument.Image
                 Using obSaveWin As New SaveFileDialog
                 With obSaveWin
                     .Filter = Localization.ExtraStringResources.Value001
@@ -121,7 +121,7 @@ Namespace AducPlus
 
                     If r = Windows.Forms.DialogResult.OK And obSaveWin.FileName <> String.Empty Then
                         ' Save(String) does not pick the image format from the chosen extension.
-                        sPath.Save(obSaveWin.FileName)
+                        bmpImage.Save(obSaveWin.FileName)
                         Dim objb As New Messaging(obSaveWin.FileName, Localization.StringTableOne.Text18)
                         objb.DoAddMessage()
                     End If
