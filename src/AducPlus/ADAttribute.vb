@@ -489,24 +489,25 @@ Public Class ADAttribute
         Dim strFunctName As String = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupGlobal
 
         Try
-            ' Scope bits are tested in the order 4, 2, 8, so only the first one set counts.
-            ' -2147483648 is bit 31: set gives a security name, clear gives a distribution name.
+            ' Scope bits are tested in the order local (4), global (2), universal (8), so only the
+            ' first one set counts. The security-enabled bit 31 set gives a security name, clear
+            ' gives a distribution name.
             ' Example: 0x80000002 passes bit 2 and bit 31 and gives
             ' strFrGroupTypeSecurityGroupGlobal.
-            If (intAdsPropVal And 4) Then
-                If intAdsPropVal And -2147483648 Then
+            If (intAdsPropVal And Localization.NativeConstants.ADS_GROUP_TYPE_LOCAL_GROUP) Then
+                If intAdsPropVal And Localization.NativeConstants.ADS_GROUP_TYPE_SECURITY_ENABLED Then
                     strFunctName = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupDomainLocal
                 Else
                     strFunctName = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupDomainLocal
                 End If
-            ElseIf (intAdsPropVal And 2) Then
-                If intAdsPropVal And -2147483648 Then
+            ElseIf (intAdsPropVal And Localization.NativeConstants.ADS_GROUP_TYPE_GLOBAL_GROUP) Then
+                If intAdsPropVal And Localization.NativeConstants.ADS_GROUP_TYPE_SECURITY_ENABLED Then
                     strFunctName = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupGlobal
                 Else
                     strFunctName = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupGlobal
                 End If
-            ElseIf (intAdsPropVal And 8) Then
-                If intAdsPropVal And -2147483648 Then
+            ElseIf (intAdsPropVal And Localization.NativeConstants.ADS_GROUP_TYPE_UNIVERSAL_GROUP) Then
+                If intAdsPropVal And Localization.NativeConstants.ADS_GROUP_TYPE_SECURITY_ENABLED Then
                     strFunctName = Localization.GroupTypeStrings.strFrGroupTypeSecurityGroupUniversal
                 Else
                     strFunctName = Localization.GroupTypeStrings.strFrGroupTypeDistributionGroupUniversal

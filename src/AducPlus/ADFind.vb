@@ -1295,7 +1295,7 @@ cleanup:
         Try
             Dim intaccountflg As Integer = intUserAccountControl
             'account control is disabled
-            If intaccountflg And 2 Then
+            If intaccountflg And ADS_USER_FLAG_ENUM.ADS_UF_ACCOUNTDISABLE Then
                 Return True
             End If
         Catch ex As Exception

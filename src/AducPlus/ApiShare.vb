@@ -528,7 +528,7 @@ Public Class ApiShare
         myShareInfo.shi502_reserved = 0
         myShareInfo.shi502_permissions = 0
 
-        myShareInfo.shi502_type = 0
+        myShareInfo.shi502_type = STYPE_DISKTREE
         myShareInfo.shi502_passwd = Nothing
 
     End Sub
@@ -1073,7 +1073,7 @@ Public Class ApiShare
 
 
         ' Error returned
-        If myStatus = 1332 Or myStatus <> 0 Then
+        If myStatus = ERROR_NONE_MAPPED Or myStatus <> 0 Then
 
             ' Failed to manipulaten
             FailMessage(InterfaceStrings.strFrInterfacesNoShareAccessRule(myAccessEntry.UserOrGroupName, myShareName, myLocalPath, myComputerItem.Text))
@@ -1102,7 +1102,7 @@ Public Class ApiShare
         If ntStatus = 0 AndAlso myPrevAcl <> IntPtr.Zero AndAlso myPrevAcl <> myNewAcl Then System.Runtime.InteropServices.Marshal.FreeHGlobal(myPrevAcl)
 
 
-        If ntStatus = 1332 Or ntStatus <> 0 Then
+        If ntStatus = ERROR_NONE_MAPPED Or ntStatus <> 0 Then
 
             ' Failed to manipulaten 
             FailMessage(InterfaceStrings.strFrInterfacesNoShareAccessRule(myAccessEntry.UserOrGroupName, myShareName, myLocalPath, myComputerItem.Text))
@@ -1309,7 +1309,7 @@ Public Class ExplicitRule
     Private Sub ExplicitBox3()
 
         ' Box6 
-        myExplicitAccess.grfInheritance = 0     ' NO_INHERITANCE
+        myExplicitAccess.grfInheritance = NO_INHERITANCE
 
         ' Box7 
         myExplicitAccess.Trustee = myTrustee

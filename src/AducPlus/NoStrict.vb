@@ -254,9 +254,8 @@ Public Class NoStrict
                     ' The compare is against the octet-string form, so the list must hold that
                     ' form, not S-1-... strings.
                     If objStrHold(0).ToString.ToUpper(CultureInfo.CurrentCulture) = strSidToCompare.ToUpper(CultureInfo.CurrentCulture) Then
-                        ' 4 is ADS_PROPERTY_DELETE, which removes only this value and keeps the
-                        ' rest.
-                        objUserRead.PutEx(4, Localization.WmiAdsiNames.SidHistoryAttribute, objStrHold)
+                        ' ADS_PROPERTY_DELETE removes only this value and keeps the rest.
+                        objUserRead.PutEx(Localization.NativeConstants.ADS_PROPERTY_DELETE, Localization.WmiAdsiNames.SidHistoryAttribute, objStrHold)
 
                         ' Each match is committed at once, so earlier removals stay even if a
                         ' later one fails.

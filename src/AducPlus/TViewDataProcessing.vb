@@ -702,7 +702,7 @@ Public Class UserDat
 
             ' The nonzero Int32 result converts to True. Zero means the token could not be opened,
             ' and the hive load is not attempted.
-            loadyes = OpenProcessToken(GetCurrentProcess, 40, lpTokenHandle)
+            loadyes = OpenProcessToken(GetCurrentProcess, TOKEN_ADJUST_PRIVILEGES Or TOKEN_QUERY, lpTokenHandle)
 
 
             If Not loadyes Then
@@ -715,7 +715,7 @@ Public Class UserDat
 
             Dim tp As TOKEN_PRIVILEGES
             tp.PrivilegeCount = 1
-            tp.Privileges.Attributes = 2
+            tp.Privileges.Attributes = SE_PRIVILEGE_ENABLED
             LookupPrivilegeValue(Nothing, "SeBackupPrivilege", tp.Privileges.pLuid)
             AdjustTokenPrivileges(lpTokenHandle, False, tp, 0, IntPtr.Zero, IntPtr.Zero)
             LookupPrivilegeValue(Nothing, "SeRestorePrivilege", tp.Privileges.pLuid)
@@ -724,9 +724,9 @@ Public Class UserDat
 
 
             Dim thing As Integer
-            ' &H80000003 is an Integer literal equal to -2147483645. Passed as the Int32 hKey, it
-            ' keeps the same 32-bit pattern, and UnLoadDatFile passes the same value.
-            thing = RegLoadKey(&H80000003, strKeyName, strDatFileName)
+            ' HKEY_USERS (&H80000003) is an Integer equal to -2147483645. Passed as the Int32 hKey,
+            ' it keeps the same 32-bit pattern, and UnLoadDatFile passes the same value.
+            thing = RegLoadKey(HKEY_USERS, strKeyName, strDatFileName)
 
             ' RegLoadKey returns zero on success and an error code otherwise, so any nonzero
             ' result counts as failure.
@@ -751,7 +751,7 @@ Public Class UserDat
         Try
             Dim thing As Integer
             ' This must name the same subkey that LoadDatFile loaded under the same root.
-            thing = RegUnLoadKey(&H80000003, strKeyName)
+            thing = RegUnLoadKey(HKEY_USERS, strKeyName)
 
         Catch ex As Exception
             Dim objErrorControl As New ErrControl(ex)
