@@ -211,17 +211,17 @@ Public Class FormDynamicDisList
         SelectCustomTypes()
     End Sub
     Private Sub SelectAllTypes()
-        If recipientTypeMask <> -1 Then Exit Sub
+        If recipientTypeMask <> Localization.NativeConstants.MetaAllRecipientTypes Then Exit Sub
         radioAll.Checked = True
         EnaDisCheckboxes(False)
     End Sub
     Private Sub SelectCustomTypes()
-        If recipientTypeMask = -1 Then Exit Sub
+        If recipientTypeMask = Localization.NativeConstants.MetaAllRecipientTypes Then Exit Sub
         radioCustom.Checked = True
         EnaDisCheckboxes(True)
     End Sub
     Private Sub LoadTypeChecks()
-        If recipientTypeMask = -1 Then Exit Sub
+        If recipientTypeMask = Localization.NativeConstants.MetaAllRecipientTypes Then Exit Sub
         CheckMailboxFromMask()
         CheckUsersFromMask()
         CheckResourceFromMask()
@@ -229,23 +229,23 @@ Public Class FormDynamicDisList
         CheckGroupFromMask()
     End Sub
     Private Sub CheckMailboxFromMask()
-        If CBool(1 And recipientTypeMask) = False Then Exit Sub 'Mail
+        If CBool(Localization.NativeConstants.MetaMailbox And recipientTypeMask) = False Then Exit Sub 'Mail
         checkMailbox.Checked = True
     End Sub
     Private Sub CheckUsersFromMask()
-        If CBool(16 And recipientTypeMask) = False Then Exit Sub 'Users
+        If CBool(Localization.NativeConstants.MetaUser And recipientTypeMask) = False Then Exit Sub 'Users
         checkUsers.Checked = True
     End Sub
     Private Sub CheckResourceFromMask()
-        If CBool(2 And recipientTypeMask) = False Then Exit Sub 'Resource
+        If CBool(Localization.NativeConstants.MetaResource And recipientTypeMask) = False Then Exit Sub 'Resource
         checkResource.Checked = True
     End Sub
     Private Sub CheckContactsFromMask()
-        If CBool(4 And recipientTypeMask) = False Then Exit Sub 'Contacts
+        If CBool(Localization.NativeConstants.MetaContact And recipientTypeMask) = False Then Exit Sub 'Contacts
         checkContacts.Checked = True
     End Sub
     Private Sub CheckGroupFromMask()
-        If CBool(8 And recipientTypeMask) = False Then Exit Sub 'Group
+        If CBool(Localization.NativeConstants.MetaGroup And recipientTypeMask) = False Then Exit Sub 'Group
         checkGroup.Checked = True
     End Sub
     Public Sub EnaDisCheckboxes(ByVal sIsEnabled As Boolean)
@@ -532,15 +532,15 @@ Public Class FormDynamicDisList
     End Sub
     Private Sub SetMetadataAllTypes()
         If radioAll.Checked = False Then Exit Sub
-        metadataTypeMask = -1
+        metadataTypeMask = Localization.NativeConstants.MetaAllRecipientTypes
     End Sub
     Private Sub AddMetadataCheckedTypes()
         If radioAll.Checked = True Then Exit Sub
-        AddMaskFlag(checkMailbox.Checked, 1)
-        AddMaskFlag(checkUsers.Checked, 16)
-        AddMaskFlag(checkResource.Checked, 2)
-        AddMaskFlag(checkContacts.Checked, 4)
-        AddMaskFlag(checkGroup.Checked, 8)
+        AddMaskFlag(checkMailbox.Checked, Localization.NativeConstants.MetaMailbox)
+        AddMaskFlag(checkUsers.Checked, Localization.NativeConstants.MetaUser)
+        AddMaskFlag(checkResource.Checked, Localization.NativeConstants.MetaResource)
+        AddMaskFlag(checkContacts.Checked, Localization.NativeConstants.MetaContact)
+        AddMaskFlag(checkGroup.Checked, Localization.NativeConstants.MetaGroup)
     End Sub
     Private Sub AddMaskFlag(ByVal isChecked As Boolean, ByVal flag As Integer)
         If isChecked = False Then Exit Sub
