@@ -919,7 +919,7 @@ Partial Public Class ADChange
             ElseIf tId = LocalizedStrings.strFrAdAccountisdisabled Then
                 ' Bit 0x2 of the user account control value: 514 becomes 512 when enabling, and
                 ' 512 becomes 514 when disabling.
-                i = Change_Disabled(i, 2)
+                i = Change_Disabled(i, ADS_USER_FLAG_ENUM.ADS_UF_ACCOUNTDISABLE)
 
             ElseIf tId = LocalizedStrings.strFrUserLogonName _
             Or tId = LocalizedStrings.strFrUserLogonNameSuffix _
