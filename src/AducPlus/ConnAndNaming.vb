@@ -882,7 +882,7 @@ Public Class Naming
     ''' </summary>
     Private ReadOnly Property IsDisName() As Boolean
         Get
-            ' Any path not starting with LdapPrefixLower counts as a distinguished name, so IsAdsPath and
+            ' Any path not starting with Value006 counts as a distinguished name, so IsAdsPath and
             ' IsDisName never hold together.
             If Me.IsPath _
                     AndAlso Not MyPassedInPathOrNameOrSid.ToLower(CultureInfo.CurrentCulture).StartsWith(StringResources2.LdapPrefixLower) Then
@@ -909,7 +909,7 @@ Public Class Naming
     Private ReadOnly Property IsSid() As Boolean
         Get
             ' Because of the length test, a string of 20 characters or fewer that starts with
-            ' SidPrefix is treated as a plain name.
+            ' Value007 is treated as a plain name.
             If Not Me.IsPath _
                     AndAlso Not Me.IsDomainAndName _
                     AndAlso MyPassedInPathOrNameOrSid.StartsWith(StringResources2.SidPrefix) _
@@ -1685,9 +1685,9 @@ Partial Public Class DrawAddMembership
                 If IsSelected Then
                     ' The font is 8.25 points with character set 0, and it stays cached until
                     ' SetBold clears it.
-                    DrawFontValue = New System.Drawing.Font(FontNames.ListFont, 8.25!, CType((System.Drawing.FontStyle.Bold), System.Drawing.FontStyle), System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+                    DrawFontValue = New System.Drawing.Font(FontNames.ListFont, 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
                 Else
-                    DrawFontValue = New System.Drawing.Font(FontNames.ListFont, 8.25!, CType((System.Drawing.FontStyle.Regular), System.Drawing.FontStyle), System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+                    DrawFontValue = New System.Drawing.Font(FontNames.ListFont, 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
                 End If
             End If
             Return DrawFontValue

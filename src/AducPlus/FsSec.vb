@@ -817,12 +817,12 @@ Public Class FsSec
     Private Shared Function GetFsInheritanceFlags(ByVal strFlag As String) As InheritanceFlags
         Dim ct As InheritanceFlags = InheritanceFlags.None
         Try
-            If strFlag.Contains(CType(InheritanceFlags.ContainerInherit, InheritanceFlags).ToString) Then
+            If strFlag.Contains(InheritanceFlags.ContainerInherit.ToString) Then
                 ct = InheritanceFlags.ContainerInherit
-            ElseIf strFlag.Contains(CType(InheritanceFlags.None, InheritanceFlags).ToString) Then
+            ElseIf strFlag.Contains(InheritanceFlags.None.ToString) Then
                 ct = InheritanceFlags.None
             End If
-            If strFlag.Contains(CType(InheritanceFlags.ObjectInherit, InheritanceFlags).ToString) Then
+            If strFlag.Contains(InheritanceFlags.ObjectInherit.ToString) Then
                 ct = ct Or InheritanceFlags.ObjectInherit
             End If
         Catch ex As Exception
@@ -839,13 +839,13 @@ Public Class FsSec
     Private Shared Function GetFsPropagationFlags(ByVal strFlag As String) As PropagationFlags
         Dim ct As PropagationFlags = PropagationFlags.None
         Try
-            If strFlag.Contains(CType(PropagationFlags.None, PropagationFlags).ToString) Then
+            If strFlag.Contains(PropagationFlags.None.ToString) Then
                 ct = PropagationFlags.None
             End If
-            If strFlag.Contains(CType(PropagationFlags.InheritOnly, PropagationFlags).ToString) Then
+            If strFlag.Contains(PropagationFlags.InheritOnly.ToString) Then
                 ct = ct Or PropagationFlags.InheritOnly
             End If
-            If strFlag.Contains(CType(PropagationFlags.NoPropagateInherit, PropagationFlags).ToString) Then
+            If strFlag.Contains(PropagationFlags.NoPropagateInherit.ToString) Then
                 ct = ct Or PropagationFlags.NoPropagateInherit
             End If
         Catch ex As Exception

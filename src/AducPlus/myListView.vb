@@ -73,8 +73,8 @@ Public Class myListView : Inherits ListView
             If Me.Form.FormType.TypeIsToolAduc Then
                 Me.Location = New Point(0, 25)
                 Me.Size = New Size(602, 624)
-                Me.Anchor = CType(AnchorStyles.Top Or AnchorStyles.Bottom _
-                Or AnchorStyles.Left Or AnchorStyles.Right, AnchorStyles)
+                Me.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom _
+                Or AnchorStyles.Left Or AnchorStyles.Right
 
             ElseIf Me.Form.FormType.TypeIsToolAdBulk _
             Or Me.Form.FormType.TypeIsToolCurrentUser _
@@ -84,8 +84,8 @@ Public Class myListView : Inherits ListView
 
                 Me.Location = New Point(0, 25)
                 Me.Size = New Size(395, 345)
-                Me.Anchor = CType(AnchorStyles.Top Or AnchorStyles.Bottom _
-                Or AnchorStyles.Left Or AnchorStyles.Right, AnchorStyles)
+                Me.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom _
+                Or AnchorStyles.Left Or AnchorStyles.Right
 
             ElseIf (Me.Form.FormType.IsAdSecurity Or Me.Form.FormType.IsFsSecurity) _
             AndAlso (Me.Form.FormType.TypeIsSecurityAndCopyObjectToObject _
@@ -94,8 +94,8 @@ Public Class myListView : Inherits ListView
 
                 Me.Location = New Point(0, 25)
                 Me.Size = New Size(395, 345)
-                Me.Anchor = CType(AnchorStyles.Top Or AnchorStyles.Bottom _
-                Or AnchorStyles.Left Or AnchorStyles.Right, AnchorStyles)
+                Me.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom _
+                Or AnchorStyles.Left Or AnchorStyles.Right
 
             Else
                 Me.Dock = DockStyle.Fill
@@ -741,7 +741,7 @@ Public Class myListView : Inherits ListView
 
         If Boolean.Equals(IsSorting, True) Then Exit Sub
 
-        Me.Sorting = CType(SortOrder.None, SortOrder)
+        Me.Sorting = SortOrder.None
     End Sub
     ''' <summary>
     ''' Turns off label editing for WMI, folder and event lists.
@@ -750,7 +750,7 @@ Public Class myListView : Inherits ListView
 
         ' wmi, folder and event listviews cannot be renamed
 
-        If Not CType(IsWmi Or IsFolder Or IsEvent, Boolean) Then Exit Sub
+        If Not (IsWmi Or IsFolder Or IsEvent) Then Exit Sub
 
         Me.LabelEdit = False
 
@@ -761,7 +761,7 @@ Public Class myListView : Inherits ListView
     ''' </summary>
     Private Sub gmCalledFormMakeUsable()
 
-        If Not CType(IsAd Or IsWmi Or IsSam Or IsSecurity Or IsEvent Or IsFolder, Boolean) Then Exit Sub
+        If Not (IsAd Or IsWmi Or IsSam Or IsSecurity Or IsEvent Or IsFolder) Then Exit Sub
 
         ListCaches.Cache5.Add(Me)
 
