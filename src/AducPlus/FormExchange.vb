@@ -596,7 +596,7 @@ Namespace AducPlus
                 ' unchanged cell leaves values staged by the subforms in place.
                 For Each aRow As myDataGridViewRow In myInfo.Form.myDataGridView1.Rows
                     aProp = CType(aRow.Cells(1).Value, String)
-                    aProp2 = CType(GetOldValue(myInfo, aRow.PropData.Identifier), String)
+                    aProp2 = GetOldValue(myInfo, aRow.PropData.Identifier)
                     If aProp <> aProp2 Then
                         ' The e-mail goes through OkMail so that the proxy list and a matching
                         ' target address change with it.

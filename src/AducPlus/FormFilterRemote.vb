@@ -41,25 +41,25 @@ Public Class FormFilterRemote
 			Dim scanType As Boolean = True
 			Select Case scanType
 				Case parentForm.FormType.TypeIsThreadedAndScanService
-					scanTitle = CStr(Localization.WmiMessages.strFrWmiservices)
+					scanTitle = Localization.WmiMessages.strFrWmiservices
 					arrProperties = Arrs.ArrWmiServiceView()
 					
 					' The removed properties are not offered as filter choices for this scan type.
 					RemoveProperty(Localization.WmiLabels.strFrServiceName)
 				Case parentForm.FormType.TypeIsThreadedAndScanProcess
-					scanTitle = CStr(Localization.WmiMessages.strFrWmiprocesses)
+					scanTitle = Localization.WmiMessages.strFrWmiprocesses
 					arrProperties = Arrs.ArrWmiProcessView()
 					
 					RemoveProperty(Localization.WmiLabels.strFrProcessName)
 					RemoveProperty(Localization.WmiLabels.strFrCPU)
 					RemoveProperty(Localization.WmiLabels.strFrMemoryUsage)
 				Case parentForm.FormType.TypeIsThreadedAndScanLocalUser
-					scanTitle = CStr(Localization.WmiMessages.strFrWmilocalusers)
+					scanTitle = Localization.WmiMessages.strFrWmilocalusers
 					arrProperties = Arrs.ArrSamFilterToLoad()
 					RemoveProperty(Localization.LocalizedStrings.strFrSamName)
 					RemoveProperty(Localization.LocalizedStrings.strFrType)
 				Case parentForm.FormType.TypeIsThreadedAndScanLocalGroup
-					scanTitle = CStr(Localization.WmiMessages.strFrWmilocalgroups)
+					scanTitle = Localization.WmiMessages.strFrWmilocalgroups
 					' Local groups use the same property source as local users.
 					arrProperties = Arrs.ArrSamFilterToLoad()
 					

@@ -278,7 +278,7 @@ Public Class WMIserviceHandle
             ObjPar_In = ManObj.GetMethodParameters(WmiAdsiNames.ChangeStartModeMethod) 'STARTMODE
             ' DoType maps the menu option to the start-mode value passed to WMI. An option without
             ' a mapping is passed on as its menu text.
-            ObjPar_In.Item(New AddProp(WmiLabels.strFrStartMode).PropName) = CStr(DoType) 'STARTMODE 
+            ObjPar_In.Item(New AddProp(WmiLabels.strFrStartMode).PropName) = DoType 'STARTMODE 
 
             '==Methode anwenden==================================================================
             ObjPar_Out = ManObj.InvokeMethod(WmiAdsiNames.ChangeStartModeMethod, ObjPar_In, Nothing)
