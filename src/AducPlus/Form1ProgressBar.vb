@@ -45,7 +45,7 @@ Public Class Form1ProgressBar
     ''' Aggiungi una coperta al conto totale della barra di caricamento
     ''' </summary>
     Private Sub IncrementTotal()
-        intTotalMessages = CInt(intTotalMessages + 1)
+        intTotalMessages = intTotalMessages + 1
     End Sub
     ''' <summary>
     ''' Aggiorna la barra di caricamento
@@ -67,7 +67,7 @@ Public Class Form1ProgressBar
     ''' Aggiungi una coperta all'utilizzo della barra di caricamento
     ''' </summary>
     Private Sub IncrementCount()
-        intCount = CInt(intCount + 1)
+        intCount = intCount + 1
     End Sub
     ''' <summary>
     ''' Aggiorna la coperta della barra di carico iniziando la coperta utilizzata attraverso il conto totale

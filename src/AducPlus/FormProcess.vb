@@ -125,9 +125,9 @@ Public Class FormProcess
             _addRemoteThreadItem.lItem.IsWin2k3 Or _
             _addRemoteThreadItem.lItem.IsWinXp Then
 
-            _addRemoteThreadItem.IntNrOfPcs = CType(New WMIget(_addRemoteThreadItem.Checker).GenericPropToInt(Localization.StringTableThree.Text01, Localization.ShareTypeProperties.LegacyProcessCountProperty), Integer)
+            _addRemoteThreadItem.IntNrOfPcs = New WMIget(_addRemoteThreadItem.Checker).GenericPropToInt(Localization.StringTableThree.Text01, Localization.ShareTypeProperties.LegacyProcessCountProperty)
         Else
-            _addRemoteThreadItem.IntNrOfPcs = CType(New WMIget(_addRemoteThreadItem.Checker).GenericPropToInt(Localization.StringTableThree.Text01, Localization.ShareTypeProperties.ProcessCountProperty), Integer)
+            _addRemoteThreadItem.IntNrOfPcs = New WMIget(_addRemoteThreadItem.Checker).GenericPropToInt(Localization.StringTableThree.Text01, Localization.ShareTypeProperties.ProcessCountProperty)
         End If
 
     End Sub

@@ -308,7 +308,7 @@ Public Class ToPage
                 End If
 
             Next
-            For n As Integer = 0 To CInt(arrDelete.Count - 1)
+            For n As Integer = 0 To arrDelete.Count - 1
                 sForm.myDataGridView1.Rows.Remove( _
                     CType(arrDelete(n), myDataGridViewRow))
             Next
@@ -316,7 +316,7 @@ Public Class ToPage
             If sForm.FormType.IsBulk Then
                 ' Bulk forms report one less than Rows.Count. Negative results are clamped to 0 in
                 ' the count overload.
-                ToolStrip(CInt(sForm.myDataGridView1.Rows.Count - 1), sForm.myToolStripStatusLabel1)
+                ToolStrip(sForm.myDataGridView1.Rows.Count - 1, sForm.myToolStripStatusLabel1)
             Else
                 ToolStrip(sForm.myDataGridView1, sForm.myToolStripStatusLabel1)
             End If
@@ -758,7 +758,7 @@ Public Class ToPage
             ' Trims trailing subitems beyond the current column count before attributes are added
             ' again. For example, 7 subitems and 5 columns removes indices 6 and then 5. When
             ' SubItems.Count is at or below Columns.Count, the loop does not run.
-            For n As Integer = CInt(slItem.SubItems.Count - 1) To sListView.Columns.Count Step -1
+            For n As Integer = slItem.SubItems.Count - 1 To sListView.Columns.Count Step -1
                 slItem.SubItems.RemoveAt(n)
             Next
 
@@ -800,7 +800,7 @@ Public Class ToPage
         Try
             ' The loop indexes the ArrayList, not the tree. Removing a node from the tree does not
             ' shift the indices used here.
-            For n As Integer = 0 To CInt(sArrAllNodes.Count - 1)
+            For n As Integer = 0 To sArrAllNodes.Count - 1
                 ' The key is lowercased with the current culture, so a node is removed when its
                 ' key contains any of the five markers in that form.
                 If CType(sArrAllNodes(n), myTreeNode) _
@@ -830,7 +830,7 @@ Public Class ToPage
             ' The order of this list defines the tree shape, so each root entry must come before
             ' its own child entries.
             Dim arrTemp As ArrayList = Arrs.ArrAdView()
-            For m As Integer = 0 To CInt(arrTemp.Count - 1)
+            For m As Integer = 0 To arrTemp.Count - 1
                 Dim sProp As AddProp = CType(arrTemp(m), AddProp)
 
                 If sProp.IsRootNode Then
@@ -842,7 +842,7 @@ Public Class ToPage
                     ' Entries after a root entry become its children until the next root entry.
                     ' For example, [R1, a, b, R2, c] gives R1 with a and b, and R2 with c. Entries
                     ' before the first root entry get no node.
-                    For l As Integer = CInt(m + 1) To CInt(arrTemp.Count - 1)
+                    For l As Integer = m + 1 To arrTemp.Count - 1
 
                         Dim tmpProp As AddProp = CType(arrTemp(l), AddProp)
                         If tmpProp.IsRootNode Then
