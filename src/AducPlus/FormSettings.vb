@@ -397,7 +397,7 @@ Namespace AducPlus
         '*** Separate
         Private Sub HandleLanguageComboBox(ByVal sComboBox As myComboBox)
             ' Only myCombobox5 is handled. The reference comparison ignores any other combo.
-            If CObj(sComboBox) Is DirectCast(settingsForm.myCombobox5, myComboBox) Then
+            If CObj(sComboBox) Is settingsForm.myCombobox5 Then
                 ' continue
             Else
                 Exit Sub

@@ -1163,7 +1163,7 @@ Namespace AducPlus
 						If (i = 2) Then OppColumn = 1
 						' A grayed cell in the opposite column is left unchanged. Otherwise allow
 						' and deny are made exclusive for this right.
-						If Not (CBool(DirectCast(Row.Cells(OppColumn), myDataGridViewCheckBoxCell).IsGray)) Then
+						If Not (DirectCast(Row.Cells(OppColumn), myDataGridViewCheckBoxCell).IsGray) Then
 							Row.Cells(OppColumn).Value = False
 						End If
 						' Each handler returns at once unless RightName is its own right.

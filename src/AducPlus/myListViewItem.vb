@@ -575,7 +575,7 @@ Public Class myListViewItem : Inherits ListViewItem
             For I As Integer = 1 To Me.SubItems.Count - 1
                 ' Subitems are cloned one by one, so editing a clone's columns does not change
                 ' this item's columns.
-                clItem.SubItems.Add(DirectCast(DirectCast(Me.SubItems.Item(I), mySubItem).Clone, mySubItem))
+                clItem.SubItems.Add(DirectCast(Me.SubItems.Item(I), mySubItem).Clone)
             Next
 
         Catch ex As Exception
@@ -590,7 +590,7 @@ Public Class myListViewItem : Inherits ListViewItem
         Try
             SetClone(clItem)
             For I As Integer = 1 To Me.SubItems.Count - 1
-                clItem.SubItems.Add(DirectCast(DirectCast(Me.SubItems.Item(I), mySubItem).Clone, mySubItem))
+                clItem.SubItems.Add(DirectCast(Me.SubItems.Item(I), mySubItem).Clone)
             Next
 
         Catch ex As Exception
