@@ -38,8 +38,7 @@ Public Class FormFilterRemote
 		Try
 			' Select Case True: the first FormType flag that is True picks the branch. If none
 			' matches, scanTitle stays Nothing and the property list stays empty.
-			Dim scanType As Boolean = True
-			Select Case scanType
+			Select Case True
 				Case parentForm.FormType.TypeIsThreadedAndScanService
 					scanTitle = Localization.WmiMessages.strFrWmiservices
 					arrProperties = Arrs.ArrWmiServiceView()

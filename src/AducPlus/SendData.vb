@@ -331,8 +331,7 @@ Public Class SendDataOverTCP
     End Try
   End Function
   Private Sub SendToServer()
-    Dim b As Boolean = True
-    Select Case b
+    Select Case True
       Case Me.SendData.IsMouseMove
         Dim oSendMouseMoveOverTCP As New TCPsendMouseMove(Me)
         oSendMouseMoveOverTCP.Send()
