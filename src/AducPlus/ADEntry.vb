@@ -713,11 +713,10 @@ Public Class ADEntry
         Dim strData As Object = String.Empty
         Try
 
-            Dim strInput As String = Attr
             ' Dispatch is by the localized attribute name, and the first matching Case wins. Two
             ' LocalizedStrings entries with equal text would make the later Case unreachable.
             ' Names not listed fall through to a plain attribute read.
-            Select Case (strInput)
+            Select Case (Attr)
                 Case LocalizedStrings.strFrAdName
                     '*******   Don't change - needed for other functions  *********
                     strData = AdName

@@ -1293,9 +1293,8 @@ cleanup:
     ''' </summary>
     Private Shared Function Hlp_check_useraccountcontrol(ByVal intUserAccountControl As Integer) As Boolean
         Try
-            Dim intaccountflg As Integer = intUserAccountControl
             'account control is disabled
-            If intaccountflg And ADS_USER_FLAG_ENUM.ADS_UF_ACCOUNTDISABLE Then
+            If intUserAccountControl And ADS_USER_FLAG_ENUM.ADS_UF_ACCOUNTDISABLE Then
                 Return True
             End If
         Catch ex As Exception

@@ -474,8 +474,7 @@ Public Class myDataGridView
     ''' entry returns.
     ''' </summary>
     Public Function AsItem() As myListViewItem
-        Dim myADentry = New ADEntry(AdsPath)
-        Return myADentry.RetItem()
+        Return New ADEntry(AdsPath).RetItem()
     End Function
     ''' <summary>
     ''' The fastest - best version 

@@ -260,13 +260,12 @@ L0:
 
     ''' <summary>
     ''' Tests bit 2 of userAccountControl, the account-disabled flag. For example, 514 (512 + 2)
-    ''' gives DisabledPrefix, and 512 gives an empty string.
+    ''' gives Value001, and 512 gives an empty string.
     ''' </summary>
     Private Function GetAccountDisabled(ByVal intInp As Integer) As String
         Dim AccountEnabled As String = String.Empty
         Try
-            Dim intFlags As Integer = intInp
-            If (intFlags And CInt(ADS_USER_FLAG_ENUM.ADS_UF_ACCOUNTDISABLE)) <> 0 Then
+            If (intInp And CInt(ADS_USER_FLAG_ENUM.ADS_UF_ACCOUNTDISABLE)) <> 0 Then
                 AccountEnabled = Localization.StringResources2.DisabledPrefix
             End If
         Catch ex As Exception
