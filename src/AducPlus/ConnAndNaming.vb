@@ -882,7 +882,7 @@ Public Class Naming
     ''' </summary>
     Private ReadOnly Property IsDisName() As Boolean
         Get
-            ' Any path not starting with Value006 counts as a distinguished name, so IsAdsPath and
+            ' Any path not starting with LdapPrefixLower counts as a distinguished name, so IsAdsPath and
             ' IsDisName never hold together.
             If Me.IsPath _
                     AndAlso Not MyPassedInPathOrNameOrSid.ToLower(CultureInfo.CurrentCulture).StartsWith(StringResources2.LdapPrefixLower) Then
@@ -909,7 +909,7 @@ Public Class Naming
     Private ReadOnly Property IsSid() As Boolean
         Get
             ' Because of the length test, a string of 20 characters or fewer that starts with
-            ' Value007 is treated as a plain name.
+            ' SidPrefix is treated as a plain name.
             If Not Me.IsPath _
                     AndAlso Not Me.IsDomainAndName _
                     AndAlso MyPassedInPathOrNameOrSid.StartsWith(StringResources2.SidPrefix) _

@@ -260,7 +260,7 @@ L0:
 
     ''' <summary>
     ''' Tests bit 2 of userAccountControl, the account-disabled flag. For example, 514 (512 + 2)
-    ''' gives Value001, and 512 gives an empty string.
+    ''' gives DisabledPrefix, and 512 gives an empty string.
     ''' </summary>
     Private Function GetAccountDisabled(ByVal intInp As Integer) As String
         Dim AccountEnabled As String = String.Empty

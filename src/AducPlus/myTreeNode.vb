@@ -361,31 +361,31 @@ Public Class myTreeNode
     ''' Copies largely the same fields as SetClone, with CachedAdsPath again taken from AdsPath.
     ''' </summary>
     Function CloneToLitem() As myListViewItem
-        Dim sNode As New myListViewItem
+        Dim sLitem As New myListViewItem
 
         Try
-            sNode.Checker = bChecker : sNode.Text = Text : sNode.ForeColor = ForeColor : sNode.ImageKey = ImageKey : sNode.SelectedImageKey = SelectedImageKey
-            sNode.CachedValue = CachedValue : sNode.AdsPath = AdsPath : sNode.CachedAdsPath = AdsPath : sNode.ObjCategory = ObjCategory : sNode.IsCouldNotConnect = IsCouldNotConnect
-            sNode.IsDoNotOpen = IsDoNotOpen
-            sNode.Domain = Domain : sNode.Computer = Computer : sNode.IsLocal = IsLocal : sNode.IsUnknown = IsUnknown : sNode.IsKnownSid = IsKnownSid : sNode.OldName = OldName
-            sNode.MotherAdsPath = MotherAdsPath : sNode.AddDomain = AddDomain
-            sNode.IsDoMailExtra = IsDoMailExtra : sNode.DoType = DoType : sNode.FormType = FormType : sNode.Header = Header : sNode.DisplayText = DisplayText
-            sNode.EventID = EventID : sNode.IsUserAndGroup = IsUserAndGroup : sNode.IsExchange = BoolIsExchange : sNode.IdentityReference = IdentityReference : sNode.FolderData = FolderData
-            sNode.IsIncluded = IsIncluded : sNode.IsExcluded = IsExcluded : sNode.IsGetAcl = IsGetAcl : sNode.IsOwner = IsOwner : sNode.IsRightsOwner = IsRightsOwner : sNode.IsChecked = IsChecked 'Ref search
-            sNode.IsFirstNode = IsFirstNode : sNode.SID = SID
+            sLitem.Checker = bChecker : sLitem.Text = Text : sLitem.ForeColor = ForeColor : sLitem.ImageKey = ImageKey : sLitem.SelectedImageKey = SelectedImageKey
+            sLitem.CachedValue = CachedValue : sLitem.AdsPath = AdsPath : sLitem.CachedAdsPath = AdsPath : sLitem.ObjCategory = ObjCategory : sLitem.IsCouldNotConnect = IsCouldNotConnect
+            sLitem.IsDoNotOpen = IsDoNotOpen
+            sLitem.Domain = Domain : sLitem.Computer = Computer : sLitem.IsLocal = IsLocal : sLitem.IsUnknown = IsUnknown : sLitem.IsKnownSid = IsKnownSid : sLitem.OldName = OldName
+            sLitem.MotherAdsPath = MotherAdsPath : sLitem.AddDomain = AddDomain
+            sLitem.IsDoMailExtra = IsDoMailExtra : sLitem.DoType = DoType : sLitem.FormType = FormType : sLitem.Header = Header : sLitem.DisplayText = DisplayText
+            sLitem.EventID = EventID : sLitem.IsUserAndGroup = IsUserAndGroup : sLitem.IsExchange = BoolIsExchange : sLitem.IdentityReference = IdentityReference : sLitem.FolderData = FolderData
+            sLitem.IsIncluded = IsIncluded : sLitem.IsExcluded = IsExcluded : sLitem.IsGetAcl = IsGetAcl : sLitem.IsOwner = IsOwner : sLitem.IsRightsOwner = IsRightsOwner : sLitem.IsChecked = IsChecked 'Ref search
+            sLitem.IsFirstNode = IsFirstNode : sLitem.SID = SID
 
-            sNode.IsLoadedFromXml = IsLoadedFromXml : sNode.URL = URL : sNode.IsAudioExists = IsAudioExists : sNode.IsFileExchange = IsFileExchange : sNode.DirInfo = DirInfo : sNode.FileObject = FileObject : sNode.TreeviewName = TreeviewName
-            sNode.Shares = Shares
+            sLitem.IsLoadedFromXml = IsLoadedFromXml : sLitem.URL = URL : sLitem.IsAudioExists = IsAudioExists : sLitem.IsFileExchange = IsFileExchange : sLitem.DirInfo = DirInfo : sLitem.FileObject = FileObject : sLitem.TreeviewName = TreeviewName
+            sLitem.Shares = Shares
             If IsExternal Then
                 ' External nodes get their extra fields copied by the helper after the common
                 ' ones.
-                Helpers.ToolsGeneralHelper.CloneNodeToLitem(sNode, Me)
+                Helpers.ToolsGeneralHelper.CloneNodeToLitem(sLitem, Me)
             End If
 
         Catch ex As Exception
             Dim ER As New ErrControl(ex) : Call ER.FormErCon()
         End Try
-        Return sNode
+        Return sLitem
     End Function
     Sub SetClone(ByVal sTreeNode As myTreeNode)
         Try

@@ -4,7 +4,7 @@ Public Class myTreeView : Inherits TreeView
 	Private clickItem As AllClickItemGeneric
 	Private LocalPos As Point
 	Private TNodeRight As myTreeNode
-	Private ffForm As FormSecond
+	Private myForm As FormSecond
 	Private FRrootNode As myTreeNode
 
 	Public Sub New()
@@ -208,8 +208,8 @@ Public Class myTreeView : Inherits TreeView
 				If TreeExpanded IsNot Nothing Then TreeExpanded.Dispose()
 			End Try
 		Finally
-			Dim Finite As New Finish
-			Call Finite.DoFinish()
+			Dim myFinish As New Finish
+			Call myFinish.DoFinish()
 		End Try
 
 	End Sub
@@ -219,16 +219,16 @@ Public Class myTreeView : Inherits TreeView
 			' CurSet(False) in Finally also runs after the early Exit Sub branches.
 			Form.CurSet(True)
 			If Form.FormType.IsNoShow Then
-				Dim AllComps2 As New ADChildren(sTreeNode)
-				Call AllComps2.AllOUs()
+				Dim ouChildren As New ADChildren(sTreeNode)
+				Call ouChildren.AllOUs()
 				Exit Sub
 			ElseIf Form.FormType.TypeIsGetAdAclsAndAclactivedirectory Then
-				Dim ComputerNoDelete As New ADChildren(sTreeNode)
-				Call ComputerNoDelete.AllOUs(True, False, False)
+				Dim ouChildren As New ADChildren(sTreeNode)
+				Call ouChildren.AllOUs(True, False, False)
 				Exit Sub
 			End If
-			Dim ComputerNoDelete2 As New ADChildren(sTreeNode)
-			Call ComputerNoDelete2.TviewChildren()
+			Dim nodeChildren As New ADChildren(sTreeNode)
+			Call nodeChildren.TviewChildren()
 		Catch ex As Exception
 			Dim ErrObj As New ErrControl(ex)
 			Call ErrObj.FormErCon()
@@ -252,15 +252,15 @@ Public Class myTreeView : Inherits TreeView
 
 	Public Sub DoLoadHeaders(ByVal sListView As myListView)
 		Try
-			For Each ChildnOdeHeader As myListViewColumnHeader In sListView.Columns
-				For Each pOde As myTreeNode In RootNode.Nodes
+			For Each colHeader As myListViewColumnHeader In sListView.Columns
+				For Each pNode As myTreeNode In RootNode.Nodes
 					' Only group nodes hold column entries. Exit For stops at the first match
 					' within a group for each list column.
-					If (pOde.PropData.IsRootNode) Then
-						For Each SnOde As myTreeNode In pOde.Nodes
-							If (ChildnOdeHeader.PropData.Identifier = SnOde.PropData.Identifier) Then
-								SnOde.Checked = True
-								SnOde.Parent.Expand()
+					If (pNode.PropData.IsRootNode) Then
+						For Each sNode As myTreeNode In pNode.Nodes
+							If (colHeader.PropData.Identifier = sNode.PropData.Identifier) Then
+								sNode.Checked = True
+								sNode.Parent.Expand()
 								Exit For
 							End If
 						Next
@@ -279,16 +279,16 @@ Public Class myTreeView : Inherits TreeView
 	''' </summary>
 	Public Sub DoLoadParent(ByVal sTreeNode As myTreeNode)
 		Try
-			For Each SnOde As myTreeNode In sTreeNode.Nodes
-				If SnOde.PropData.IsRootNode Then
+			For Each sNode As myTreeNode In sTreeNode.Nodes
+				If sNode.PropData.IsRootNode Then
 					Dim Hasparents As Boolean = True
-					For Each ResOde As myTreeNode In SnOde.Nodes
-						If Not ResOde.Checked Then
+					For Each rNode As myTreeNode In sNode.Nodes
+						If Not rNode.Checked Then
 							Hasparents = False
 							Exit For
 						End If
 					Next
-					If Hasparents Then SnOde.Checked = True
+					If Hasparents Then sNode.Checked = True
 				End If
 			Next
 
@@ -306,9 +306,9 @@ Public Class myTreeView : Inherits TreeView
 		Try
 
 			Dim HasNodes As Boolean = True
-			For Each SnOde As myTreeNode In sTreeNode.Nodes
-				If SnOde.PropData.IsRootNode Then
-					If Not SnOde.Checked Then
+			For Each sNode As myTreeNode In sTreeNode.Nodes
+				If sNode.PropData.IsRootNode Then
+					If Not sNode.Checked Then
 						HasNodes = False
 						Exit For
 					End If
@@ -323,33 +323,33 @@ Public Class myTreeView : Inherits TreeView
 
 	Public Sub DoSaveColumns()
 		Try
-			Dim TvIew As String = String.Empty
-			For Each pOde As myTreeNode In RootNode.Nodes
-				If pOde.PropData.IsRootNode Then
-					For Each SnOde As myTreeNode In pOde.Nodes
-						If SnOde.Checked Then
+			Dim strColumns As String = String.Empty
+			For Each pNode As myTreeNode In RootNode.Nodes
+				If pNode.PropData.IsRootNode Then
+					For Each sNode As myTreeNode In pNode.Nodes
+						If sNode.Checked Then
 							' Contains tests a substring of the joined string, so a name that
 							' already occurs inside it, whole or as part of a longer name, is not
 							' added again.
-							If Not TvIew.Contains(SnOde.PropData.PropName) Then TvIew = TvIew + Localization.Separators.ColumnSeparator + SnOde.PropData.PropName
+							If Not strColumns.Contains(sNode.PropData.PropName) Then strColumns = strColumns + Localization.Separators.ColumnSeparator + sNode.PropData.PropName
 						End If
 					Next
 				End If
 			Next
-			If Not TvIew = String.Empty Then
+			If Not strColumns = String.Empty Then
 				' Replace with start 1 and count 1 removes only the first separator, which is the
 				' leading one. With "," as the separator, ",cn,mail" becomes "cn,mail". With no
 				' column checked the stored value is empty.
-				If TvIew.StartsWith(Localization.Separators.ColumnSeparator) Then TvIew = Replace(TvIew, Localization.Separators.ColumnSeparator, String.Empty, 1, 1)
+				If strColumns.StartsWith(Localization.Separators.ColumnSeparator) Then strColumns = Replace(strColumns, Localization.Separators.ColumnSeparator, String.Empty, 1, 1)
 			End If
-			Localization.Helpers.AppHelper.AppProps.DoSetProp(Localization.ControlNames.ColumnHeaders, TvIew)
+			Localization.Helpers.AppHelper.AppProps.DoSetProp(Localization.ControlNames.ColumnHeaders, strColumns)
 			Call Reg.SetRegistry(Localization.ControlNames.ColumnsValueName, Localization.ControlNames.RegistryKeyPath, Localization.Helpers.AppHelper.SettingAdColumns)
 		Catch ex As Exception
 			Dim ErrObj As New ErrControl(ex)
 			Call ErrObj.FormErCon()
 		Finally
-			Dim Finite As New Finish
-			Call Finite.DoFinish()
+			Dim myFinish As New Finish
+			Call myFinish.DoFinish()
 		End Try
 
 	End Sub
@@ -427,24 +427,24 @@ Public Class myTreeView : Inherits TreeView
 			Localization.ListCaches.Cache3.Add(sTreeNode.CloneToLitem)
 			If Form.FormType.TypeIsToolAduc Then
 				If Form.myListView1.HasTimelyProp Then
-					Dim DddArts As New FillFromThread(Form)
-					Call DddArts.DoAll()
+					Dim myFill As New FillFromThread(Form)
+					Call myFill.DoAll()
 				Else
-					Dim ComputerNoDelete2 As New ADChildren(sTreeNode)
-					Call ComputerNoDelete2.LviewChildren(Form.myListView1, Form.myToolStripStatusLabel1)
+					Dim myChildren As New ADChildren(sTreeNode)
+					Call myChildren.LviewChildren(Form.myListView1, Form.myToolStripStatusLabel1)
 				End If
 			ElseIf Form.FormType.IsNoShow Then
-				Dim AllComps1 As New ADChildren(sTreeNode)
-				Call AllComps1.AllOUs()
+				Dim myChildren As New ADChildren(sTreeNode)
+				Call myChildren.AllOUs()
 			ElseIf Form.FormType.IsSecurity Then
 				Form.myLabel1.Text = String.Empty
 				Form.myButton1.Enabled = False
 				Form.myButton3.Enabled = False
-				Dim ComputerNoDelete3 As New ADChildren(sTreeNode)
-				Call ComputerNoDelete3.LviewChildren(Form.myListView1, Nothing)
+				Dim myChildren As New ADChildren(sTreeNode)
+				Call myChildren.LviewChildren(Form.myListView1, Nothing)
 			Else
-				Dim ComputerNoDelete As New ADChildren(sTreeNode)
-				Call ComputerNoDelete.LviewChildren(Form.myListView1, Form.myToolStripStatusLabel1)
+				Dim myChildren As New ADChildren(sTreeNode)
+				Call myChildren.LviewChildren(Form.myListView1, Form.myToolStripStatusLabel1)
 			End If
 			If Form.FormType.TypeIsToolAduc Or Form.FormType.IsSplitForm Then
 				Form.myLabel1.Text = Form.PublicNode.Text
@@ -462,7 +462,7 @@ Public Class myTreeView : Inherits TreeView
 		End Try
 	End Sub
 
-	Private Sub NODEselect(ByVal a As Object, ByVal b As TreeViewCancelEventArgs) Handles MyBase.BeforeCollapse
+	Private Sub NODEcollapsing(ByVal a As Object, ByVal b As TreeViewCancelEventArgs) Handles MyBase.BeforeCollapse
 		If Form Is Nothing Then Exit Sub
 		If Not (Form.FormType.IsTool Or Form.FormType.IsSecurity Or Form.FormType.IsNoShow Or Form.FormType.IsPickFromTreeview) Then Exit Sub
 		' Raised before the NodeMouseClick that caused the collapse; the flag tells that click
@@ -470,7 +470,7 @@ Public Class myTreeView : Inherits TreeView
 		Form.IsHasRun = True
 	End Sub
 
-	Private Sub NODEselect(ByVal a As Object, ByVal b As TreeViewEventArgs) Handles MyBase.AfterCollapse
+	Private Sub NODEcollapsed(ByVal a As Object, ByVal b As TreeViewEventArgs) Handles MyBase.AfterCollapse
 		Try
 			If Form Is Nothing Then Exit Sub
 			If Form.FormType.IsTwoLists Then
@@ -494,7 +494,7 @@ Public Class myTreeView : Inherits TreeView
 		End Try
 	End Sub
 
-	Private Sub NODEselecTing(ByVal a As Object, ByVal b As TreeViewCancelEventArgs) Handles MyBase.BeforeExpand
+	Private Sub NODEexpanding(ByVal a As Object, ByVal b As TreeViewCancelEventArgs) Handles MyBase.BeforeExpand
 		Try
 			If Form Is Nothing Then Exit Sub
 			If Not Form.IsCanRun Then Exit Sub
@@ -590,7 +590,7 @@ Public Class myTreeView : Inherits TreeView
 		End Try
 	End Sub
 
-	Private Sub NODEmouseDOWN(ByVal a As Object, ByVal b As MouseEventArgs) Handles MyBase.MouseUp
+	Private Sub NODEmouseUp(ByVal a As Object, ByVal b As MouseEventArgs) Handles MyBase.MouseUp
 		If Form Is Nothing Then Exit Sub
 		If Not Form.FormType.IsTreeviewRightClick Then Exit Sub
 		' Only forms that allow it get the right-click menu. IsHasRun is cleared on every
@@ -636,17 +636,17 @@ Public Class myTreeView : Inherits TreeView
 				If Not SelectedNode Is CurrentTnodeClicked Then SelectedNode = CurrentTnodeClicked
 				Dim I As Integer
 				For I = 0 To Nodes.Count - 1
-					Dim MnOde As myTreeNode = Nodes(I)
+					Dim topNode As myTreeNode = Nodes(I)
 					' When the checked selection is not a 1002 event, the first later top-level
 					' node with EventID 1002 is checked too. Only top-level nodes are scanned.
 					If SelectedNode.Checked Then
-						If SelectedNode Is MnOde Then
-							If Not MnOde.EventID = 1002 Then
+						If SelectedNode Is topNode Then
+							If Not topNode.EventID = 1002 Then
 								Dim F As Integer
 								For F = I + 1 To Nodes.Count - 1
-									Dim FmOde As myTreeNode = Nodes(F)
-									If FmOde.EventID = 1002 Then
-										FmOde.Checked = True
+									Dim laterNode As myTreeNode = Nodes(F)
+									If laterNode.EventID = 1002 Then
+										laterNode.Checked = True
 										Exit Sub
 									End If
 								Next
@@ -719,8 +719,8 @@ Public Class myTreeView : Inherits TreeView
 			Dim ErrObj As New ErrControl(ex)
 			Call ErrObj.FormErCon()
 		Finally
-			Dim Finite As New Finish
-			Call Finite.DoFinish()
+			Dim myFinish As New Finish
+			Call myFinish.DoFinish()
 		End Try
 	End Sub
 
@@ -807,14 +807,14 @@ Public Class myTreeView : Inherits TreeView
 #Region " Public Properties "
 	Public Property Form As FormSecond
 		Get
-			If ffForm Is Nothing Then Me.ffForm = Me.FindForm
-			Return Me.ffForm
+			If myForm Is Nothing Then Me.myForm = Me.FindForm
+			Return Me.myForm
 		End Get
 		Set(value As FormSecond)
 			' Nothing falls back to the containing form, which is Nothing while the control is not
 			' on a form.
 			If value Is Nothing Then value = Me.FindForm
-			Me.ffForm = value
+			Me.myForm = value
 		End Set
 	End Property
 

@@ -45,10 +45,10 @@ Public Class myVscrollBar
         If Me.Maximum = 0 Then
             Exit Sub
         End If
-        Dim vio As Integer = CType(a, myVscrollBar).Value
+        Dim intValue As Integer = CType(a, myVscrollBar).Value
         ' Offset is (ToTalHeight - Height) / Maximum * Value, so total 1000, height 200, Maximum
         ' 100, Value 50 gives 400 and OffSetY -400.
-        Dim off As Integer = CInt((ToTalHeight - Me.Height) / Me.Maximum * vio)
+        Dim off As Integer = CInt((ToTalHeight - Me.Height) / Me.Maximum * intValue)
         Me.OffSetY = -off
     End Sub
 
