@@ -414,11 +414,11 @@ Public Class ADAttribute
             Case Localization.LocalizedStrings.strFrUPNSuffixes
                 mAdsPropVal = Localization.Separators.UpnPrefix & mAdsPropVal.ToString
             Case Localization.LocalizedStrings.strFrPasswordHistory
-                mAdsPropVal = mAdsPropVal.ToString & Localization.StringResources2.Value045
+                mAdsPropVal = mAdsPropVal.ToString & Localization.StringResources2.PasswordsRememberedSuffix
             Case Localization.LocalizedStrings.strFrMinimalPasswordLength
-                mAdsPropVal = mAdsPropVal.ToString & Localization.StringResources2.Value046
+                mAdsPropVal = mAdsPropVal.ToString & Localization.StringResources2.CharactersSuffix
             Case Localization.LocalizedStrings.strFrLockoutAttempts
-                mAdsPropVal = mAdsPropVal.ToString & Localization.StringResources2.Value047
+                mAdsPropVal = mAdsPropVal.ToString & Localization.StringResources2.AttemptsSuffix
             Case Localization.LocalizedStrings.strFrKeepdeleteditemsfordays
                 ' Converts seconds to days: 1209600 / 86400 = 14. The / operator gives a Double,
                 ' so 90000 yields 1.0416... CInt fails above Integer range, and the caller's
@@ -598,7 +598,7 @@ Public Class ADAttribute
                     Dim strSID As String
                     ' Element 1 of the split on Value004 is taken as the SID. A value without that
                     ' separator throws, and the catch returns the path.
-                    arrTemp = Split(strUserPath, Localization.StringResources2.Value004)
+                    arrTemp = Split(strUserPath, Localization.StringResources2.CnPrefixLower)
                     strSID = arrTemp(1)
                     strSID = strSID.ToUpper(Globalization.CultureInfo.CurrentCulture).Replace(Localization.Separators.ForeignPrincipalSuffix, String.Empty)
                     Dim objADF As New ADFind(objDom.LdapDom, String.Empty, Localization.LocalizedStrings.strFrObjectSID, strSID)
@@ -626,7 +626,7 @@ Public Class ADAttribute
             ' Reached only when no known domain SID appears in the path. A match returns that
             ' principal's fixed name.
             For Each objKnownSid As AddKnownSids In Arrs.ArrKnownForeignPrincipals
-                arrTemp = Split(strUserPath, Localization.StringResources2.Value004)
+                arrTemp = Split(strUserPath, Localization.StringResources2.CnPrefixLower)
                 Dim strSID As String = arrTemp(1)
                 strSID = strSID.ToUpper(Globalization.CultureInfo.CurrentCulture).Replace(Localization.Separators.ForeignPrincipalSuffix, String.Empty)
                 If strSID.ToLower(Globalization.CultureInfo.CurrentCulture) = objKnownSid.SID.ToLower(Globalization.CultureInfo.CurrentCulture) Then
@@ -636,7 +636,7 @@ Public Class ADAttribute
             ' A path containing Message07 returns the uppercased SID followed by
             ' ArrFSPmessages(2), with no directory lookup.
             If strUserPath.ToLower(Globalization.CultureInfo.CurrentCulture).Contains(Localization.StringTableTwo.Message07.ToLower(Globalization.CultureInfo.CurrentCulture)) Then
-                arrTemp = Split(strUserPath, Localization.StringResources2.Value004)
+                arrTemp = Split(strUserPath, Localization.StringResources2.CnPrefixLower)
                 strDistinguishedName = arrTemp(1)
                 strDistinguishedName = strDistinguishedName.ToUpper(Globalization.CultureInfo.CurrentCulture).Replace(Localization.Separators.ForeignPrincipalSuffix, _
                     String.Empty) & Arrs.ArrFSPmessages(2).ToString
