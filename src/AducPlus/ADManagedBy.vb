@@ -897,19 +897,19 @@ ByVal IsManagerUpdateC As Boolean, ByVal IsMessage As Boolean, ByVal CompDomain 
             IdntEntry.DoCloseConn()
             ' Fragment order is fixed, and each fragment but the last is followed by Quote.
             ' Changing the order changes the rule text ADSec receives.
-            FixAccessrule = CStr(Localization.StringTable.AclText01()) & strManagerName & Localization.Labels.Quote & _
-                   CStr(Localization.StringTable.AclText02()) & Localization.Labels.Quote & _
-                   CStr(Localization.StringTable.AclText03()) & Localization.Labels.Quote & _
-                   CStr(Localization.StringTable.AclText04()) & Localization.Labels.Quote & _
-                   CStr(Localization.StringTable.AclText05()) & Localization.Labels.Quote & _
-                   CStr(Localization.StringTable.AclText06()) & strAccessBit & Localization.Labels.Quote & _
-                   CStr(Localization.StringTable.AclText07()) & Localization.Labels.Quote & _
-                   CStr(Localization.StringTable.AclText08()) & strManagerSID & Localization.Labels.Quote & _
-                   CStr(Localization.StringTable.AclText09()) & Localization.Labels.Quote & _
-                   CStr(Localization.StringTable.AclText10()) & Localization.Labels.Quote & _
-                   CStr(Localization.StringTable.AclText11()) & Localization.Labels.Quote & _
-                   CStr(Localization.StringTable.AclText12()) & Localization.Labels.Quote & _
-                   CStr(Localization.StringTable.AclText13())
+            FixAccessrule = Localization.StringTable.AclText01() & strManagerName & Localization.Labels.Quote & _
+                   Localization.StringTable.AclText02() & Localization.Labels.Quote & _
+                   Localization.StringTable.AclText03() & Localization.Labels.Quote & _
+                   Localization.StringTable.AclText04() & Localization.Labels.Quote & _
+                   Localization.StringTable.AclText05() & Localization.Labels.Quote & _
+                   Localization.StringTable.AclText06() & strAccessBit & Localization.Labels.Quote & _
+                   Localization.StringTable.AclText07() & Localization.Labels.Quote & _
+                   Localization.StringTable.AclText08() & strManagerSID & Localization.Labels.Quote & _
+                   Localization.StringTable.AclText09() & Localization.Labels.Quote & _
+                   Localization.StringTable.AclText10() & Localization.Labels.Quote & _
+                   Localization.StringTable.AclText11() & Localization.Labels.Quote & _
+                   Localization.StringTable.AclText12() & Localization.Labels.Quote & _
+                   Localization.StringTable.AclText13()
 
 
         Catch ex As Exception

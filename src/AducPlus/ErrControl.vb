@@ -54,7 +54,7 @@ Public Class ErrControl
         If Helpers.MustHaveHelper.IsIcon = True Then
         Else : Exit Sub
         End If
-        ProcessNames.ArrList.Add(New SendData(InterfaceStrings.strFrIntererrorinmethodRDP(MyEx.TargetSite.ToString, MyEx.StackTrace.ToString, MyEx.Message, DirectCast(StringTable.StrSendclass2(), String))))
+        ProcessNames.ArrList.Add(New SendData(InterfaceStrings.strFrIntererrorinmethodRDP(MyEx.TargetSite.ToString, MyEx.StackTrace.ToString, MyEx.Message, StringTable.StrSendclass2())))
     End Sub
 
     Private Sub HandleService()
@@ -64,7 +64,7 @@ Public Class ErrControl
         If Helpers.MustHaveHelper.IsService = True Then
         Else : Exit Sub
         End If
-        ProcessNames.ArrList.Add(New SendData(InterfaceStrings.strFrIntererrorinmethodRDP(MyEx.TargetSite.ToString, MyEx.StackTrace.ToString, MyEx.Message, DirectCast(StringTable.StrSendclass1(), String))))
+        ProcessNames.ArrList.Add(New SendData(InterfaceStrings.strFrIntererrorinmethodRDP(MyEx.TargetSite.ToString, MyEx.StackTrace.ToString, MyEx.Message, StringTable.StrSendclass1())))
     End Sub
 
     Private Sub HandleProcess()
@@ -74,7 +74,7 @@ Public Class ErrControl
         If Helpers.MustHaveHelper.IsProcess = True Then
         Else : Exit Sub
         End If
-        ProcessNames.ArrList.Add(New SendData(InterfaceStrings.strFrIntererrorinmethodRDP(MyEx.TargetSite.ToString, MyEx.StackTrace.ToString, MyEx.Message, DirectCast(StringTable.StrSendclass3(), String))))
+        ProcessNames.ArrList.Add(New SendData(InterfaceStrings.strFrIntererrorinmethodRDP(MyEx.TargetSite.ToString, MyEx.StackTrace.ToString, MyEx.Message, StringTable.StrSendclass3())))
     End Sub
 
     ''' <summary>

@@ -192,7 +192,7 @@ Public Class FormAdSearch
         
         Dim Sb As New StringBuilder
         For Each item As String In aBox.Lines
-            If item = DirectCast(StringTable.MemberLineMarker(), String) Then
+            If item = StringTable.MemberLineMarker() Then
                 Continue For
             End If
             

@@ -88,12 +88,12 @@ Public Class FormBulk
             End If
         End If
         ' The header line ends with ColumnEndProp, just as each record does in LoadDescendants.
-        Return strCollect & DirectCast(StringTable.ColumnEndProp(), String)
+        Return strCollect & StringTable.ColumnEndProp()
     End Function
     Private Function LoadDescendants(ByVal strItems As String) As String
         Dim strTemp As String = strItems
         For Each LI As myListViewItem In myInfo.Form.InheritedarrLitems
-            strTemp = strTemp & LI.SubItemsAsString & DirectCast(StringTable.ColumnEndProp(), String)
+            strTemp = strTemp & LI.SubItemsAsString & StringTable.ColumnEndProp()
         Next
         Return strTemp
     End Function
@@ -1192,7 +1192,7 @@ Public Class FormBulk
         strDelimInString = CType(myInfo.Form.myComboBox2.SelectedItem, AddDelimiters).PropName
         ' Every record ends with ColumnEndProp, so a text that ends with it yields an empty last
         ' record. DoRemoveEmptyRecords runs after the rows are added.
-        arrAllObjects = Split(str, DirectCast(StringTable.ColumnEndProp(), String), -1, CompareMethod.Binary)
+        arrAllObjects = Split(str, StringTable.ColumnEndProp(), -1, CompareMethod.Binary)
     End Sub
 #End Region
 #Region "RootRow"

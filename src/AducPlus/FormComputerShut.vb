@@ -845,7 +845,7 @@ Public Class FormComputerShut
         ' the grid.
         If cThreadItem.Row.Cells.Count = 0 Then
             Dim myOutput As New WriteOutput
-            myOutput.WriteToOutputBox(cThreadItem.lItem.Text & DirectCast(StringTable.UnableAccessWmi(), String))
+            myOutput.WriteToOutputBox(cThreadItem.lItem.Text & StringTable.UnableAccessWmi())
             Exit Sub
         End If
 

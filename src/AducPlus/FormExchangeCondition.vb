@@ -100,7 +100,7 @@ Public Class FormExchangeCondition
 			Exit Sub
 		End If
 		parentRichTextBox.AppendText(sTreeNode.PropData.Identifier & Localization.StringResources2.SpacedEquals & _
-		sTreeNode.PropData.ArrNewValuesToString	 & CStr(Localization.StringTable.EntrySeparator()))
+		sTreeNode.PropData.ArrNewValuesToString	 & Localization.StringTable.EntrySeparator())
 		parentRichTextBox.MakeBlue(sTreeNode.PropData.Identifier,sTreeNode.PropData,15)
 	End Sub
 	

@@ -54,7 +54,7 @@ Public Class LogHandler
 
     Private Sub HandleNormal()
         If EventString.Length <= NumericLimits.TimeoutLong Then
-            Dim Tmp As Boolean = EventViewer.WriteToEventLog(EventString & DirectCast(StringTable.StrN(), String) & ExtraPathStrings.ExtraPathPrefix, EventType, IntEvent)
+            Dim Tmp As Boolean = EventViewer.WriteToEventLog(EventString & StringTable.StrN() & ExtraPathStrings.ExtraPathPrefix, EventType, IntEvent)
             Dim tmpout As New WriteOutput
             tmpout.WriteToOutputBox(LocalizedStrings2.strFrInterfaceSingleWritten(Tmp.ToString))
         End If
@@ -79,7 +79,7 @@ Public Class LogHandler
 
     Private Sub CatchTooLong()
         If CatchString.Length > NumericLimits.TimeoutLong Then
-            Dim TmpBool As Boolean = EventViewer.WriteToEventLog(CatchString.Substring(0, NumericLimits.TimeoutLong) & DirectCast(StringTable.StrN(), String) & ExtraPathStrings.ExtraPathSuffix, EventType, IntEvent)
+            Dim TmpBool As Boolean = EventViewer.WriteToEventLog(CatchString.Substring(0, NumericLimits.TimeoutLong) & StringTable.StrN() & ExtraPathStrings.ExtraPathSuffix, EventType, IntEvent)
             If TmpBool = False Then
                 BoolWriteCatched = True
             End If
@@ -89,7 +89,7 @@ Public Class LogHandler
 
     Private Sub CatchTooShort()
         If CatchString.Length <= NumericLimits.TimeoutLong Then
-            Dim TmpBool As Boolean = EventViewer.WriteToEventLog(CatchString & DirectCast(StringTable.StrN(), String) & ExtraPathStrings.ExtraPathPrefix, EventType, IntEvent)
+            Dim TmpBool As Boolean = EventViewer.WriteToEventLog(CatchString & StringTable.StrN() & ExtraPathStrings.ExtraPathPrefix, EventType, IntEvent)
             If TmpBool = False Then
                 BoolWriteCatched = True
             End If
@@ -138,7 +138,7 @@ Public Class LogHandler
         Get
             If EventString1 Is Nothing Then
                 For Each TmpMessage As AddMessage In ListCaches.Cache10
-                    EventString1 = EventString1 & DirectCast(StringTable.StrN(), String) & TmpMessage.Message
+                    EventString1 = EventString1 & StringTable.StrN() & TmpMessage.Message
                 Next TmpMessage
             End If
             Return EventString1
@@ -154,7 +154,7 @@ Public Class LogHandler
             If RollBackString1 Is Nothing Then
                 For Each TmpMessage As AddMessage In ListCaches.Cache10
                     If TmpMessage.EventType <> EventLogEntryType.Warning Then
-                        RollBackString1 = RollBackString1 & DirectCast(StringTable.StrN(), String) & TmpMessage.Message
+                        RollBackString1 = RollBackString1 & StringTable.StrN() & TmpMessage.Message
                     End If
                 Next TmpMessage
             End If

@@ -104,7 +104,7 @@ Public Class MustHavePost
                     GV.myShCommonList = GV.myShCommonList.Replace(StringResources2.Value075, String.Empty)
                 End If
 
-                myPostAddress = New Uri(GV.myShCommonList + ShareUrlParts.mySHlsbStart + DirectCast(StringTable.GetText(), String) + strEmail + DirectCast(StringTable.GetText(), String) + ShareUrlParts.mySHlsbMid + ObjectStateFlags.strZero + ShareUrlParts.mySHlsbEnd + ShareSettings.glString)
+                myPostAddress = New Uri(GV.myShCommonList + ShareUrlParts.mySHlsbStart + StringTable.GetText() + strEmail + StringTable.GetText() + ShareUrlParts.mySHlsbMid + ObjectStateFlags.strZero + ShareUrlParts.mySHlsbEnd + ShareSettings.glString)
             End If
             Return myPostAddress
         End Get

@@ -279,7 +279,7 @@ L0:
             If Me.ObjCategory = Localization.StringTableTwo.Message30 Then
                 ' Keeps the text before the first suffix occurrence. If there is no suffix, the
                 ' whole text is kept.
-                Dim arrstr() As String = Split(Me.strText, DirectCast(Localization.StringTable.GetFspSuffix(), String))
+                Dim arrstr() As String = Split(Me.strText, Localization.StringTable.GetFspSuffix())
                 Me.strText = arrstr(0)
             End If
             ' The replacements run in this order, because each one works on the output of the
