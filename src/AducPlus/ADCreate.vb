@@ -159,7 +159,7 @@ Public Class ADCreate
             sw.ObjChild.Properties(New AddProp(LocalizedStrings.strFrSamAccountName).PropName).Value = sw.SamAccountName
             sw.ObjChild.Properties(New AddProp(LocalizedStrings.strFrUserPrincipalName).PropName).Value = sw.UserPrincipalName
             ' Written as one whole value on the first commit, before any password exists.
-            sw.ObjChild.Properties(New AddProp(LocalizedStrings.strFrUserAccountControl).PropName).Value = ADS_UF_NORMAL_ACCOUNT Or ADS_UF_PASSWD_NOTREQD
+            sw.ObjChild.Properties(New AddProp(LocalizedStrings.strFrUserAccountControl).PropName).Value = 544
 
             sw.ObjChild.CommitChanges()
             If SetPassword(b) = False Then Exit Function

@@ -702,7 +702,7 @@ Public Class UserDat
 
             ' The nonzero Int32 result converts to True. Zero means the token could not be opened,
             ' and the hive load is not attempted.
-            loadyes = OpenProcessToken(GetCurrentProcess, TOKEN_ADJUST_PRIVILEGES Or TOKEN_QUERY, lpTokenHandle)
+            loadyes = OpenProcessToken(GetCurrentProcess, 40, lpTokenHandle)
 
 
             If Not loadyes Then
