@@ -596,7 +596,7 @@ Public Class ADAttribute
             For Each objDom In Localization.Helpers.AppHelper.ArrDomains
                 If strUserPath.Contains(objDom.SID.ToLower(Globalization.CultureInfo.CurrentCulture)) Then
                     Dim strSID As String
-                    ' Element 1 of the split on Value004 is taken as the SID. A value without that
+                    ' Element 1 of the split on CnPrefixLower is taken as the SID. A value without that
                     ' separator throws, and the catch returns the path.
                     arrTemp = Split(strUserPath, Localization.StringResources2.CnPrefixLower)
                     strSID = arrTemp(1)

@@ -1234,7 +1234,7 @@ cleanup:
     ''' Strips a leading domain name joined by DomainDelimiter so only the remaining part is
     ''' searched. Entries without the delimiter are returned unchanged; otherwise the result is
     ''' lower-cased. Replace removes every occurrence of the prefix text, not only the leading one.
-    ''' The first matching domain wins. The Value048 test does not depend on the domain, so it is
+    ''' The first matching domain wins. The BuiltinDomainPrefix test does not depend on the domain, so it is
     ''' already tried on the first iteration, and with no domains in ArrDomains nothing is removed.
     ''' </summary>
     Private Shared Function Hlp_set_proptoad(ByVal searcher As myDirectorySearcher) As myDirectorySearcher
@@ -1264,7 +1264,7 @@ cleanup:
     ''' <summary>
     ''' Only CachedSearchEntry is written; SearchEntry stays as given, and the callers clear it
     ''' right after. When the domain is in LDAP form, the prefix with either the DNS domain or the
-    ''' domain name is removed; otherwise only the Value006 part is removed. The cached value is
+    ''' domain name is removed; otherwise only the LdapPrefixLower part is removed. The cached value is
     ''' lower-cased, and the Contains tests lower both sides, so case does not matter. If
     ''' GetDomainFromPath throws, CachedSearchEntry keeps its earlier value.
     ''' </summary>
