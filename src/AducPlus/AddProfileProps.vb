@@ -126,7 +126,7 @@ Public Class AddProfileProps
         _arrProps.Add(New AddProfileProp(ControlNames.AppOnNetbios, ControlNames.OnNetbios.ToString))
         _arrProps.Add(New AddProfileProp(ControlNames.AppOnIP, ControlNames.OnIP.ToString))
         _arrProps.Add(New AddProfileProp(ControlNames.AppNetbiosFirst, ControlNames.NBFirst.ToString))
-        _arrProps.Add(New AddProfileProp(ControlNames.AppShowMembersFirst, ControlNames.Shbmsdmmys.ToString))
+        _arrProps.Add(New AddProfileProp(ControlNames.AppShowMembersFirst, ControlNames.ShowMembersFirstDefault.ToString))
         _arrProps.Add(New AddProfileProp(ControlNames.AppObjectLimit, ControlNames.SettingsObjectLimit.ToString))
         _arrProps.Add(New AddProfileProp(ControlNames.AppPingTimeOut, ControlNames.StTimeOut.ToString))
         _arrProps.Add(New AddProfileProp(ControlNames.AppPingRetries, ControlNames.SettingsPingRetries.ToString))
@@ -574,37 +574,37 @@ Public Class AddProfileProps
     End Property
     Public ReadOnly Property SettingDisableInstallRDPservice() As Boolean
         Get
-            Return CBool(DoGetProp(ControlNames.resdinst))
+            Return CBool(DoGetProp(ControlNames.DisableInstallRDPService))
         End Get
     End Property
     Public ReadOnly Property SettingDisableChangeRDPservice() As Boolean
         Get
-            Return CBool(DoGetProp(ControlNames.resdchng))
+            Return CBool(DoGetProp(ControlNames.DisableChangeRDPService))
         End Get
     End Property
     Public ReadOnly Property SettingDisableRemoveRDPService() As Boolean
         Get
-            Return CBool(DoGetProp(ControlNames.resdrem))
+            Return CBool(DoGetProp(ControlNames.DisableRemoveRDPService))
         End Get
     End Property
     Public ReadOnly Property SettingDisableBulkInstallRDPService() As Boolean
         Get
-            Return CBool(DoGetProp(ControlNames.bresdinst))
+            Return CBool(DoGetProp(ControlNames.DisableBulkInstallRDPService))
         End Get
     End Property
     Public ReadOnly Property SettingDisableBulkChangeRDPService() As Boolean
         Get
-            Return CBool(DoGetProp(ControlNames.bresdchng))
+            Return CBool(DoGetProp(ControlNames.DisableBulkChangeRDPService))
         End Get
     End Property
     Public ReadOnly Property SettingDisableBulkRemovalRDPService() As Boolean
         Get
-            Return CBool(DoGetProp(ControlNames.bresdrem))
+            Return CBool(DoGetProp(ControlNames.DisableBulkRemovalRDPService))
         End Get
     End Property
     Public ReadOnly Property SettingDisableRDPpushAsIcon() As Boolean
         Get
-            Return CBool(DoGetProp(ControlNames.resdpush))
+            Return CBool(DoGetProp(ControlNames.DisableRDPPushAsIcon))
         End Get
     End Property
     Public ReadOnly Property SettingDisableADDelete() As Boolean
