@@ -4,12 +4,12 @@ Imports System.DirectoryServices
 Imports System.DirectoryServices.ActiveDirectory
 Namespace AducPlus
 ''' <summary>
-''' Applies a managed-by change and a manager-can-update change for the object in CNM, from either a
+''' Applies a managed-by change and a manager-can-update change for the object in myInfo, from either a
 ''' list item or a properties grid. It writes the attribute, adjusts access rules, and queues list
 ''' and message updates.
 ''' </summary>
 Public Class ADManagedBy
-    Private CNM As ADChange.Info
+    Private myInfo As ADChange.Info
     ''' <summary>
     ''' Set by GetManagedByNewValue or GetManagedByNewValueFromGrid, and read later by
     ''' ManagedByAddMessage and ManagedByAddAndRemoveMessage for the new manager's distinguished
@@ -17,14 +17,14 @@ Public Class ADManagedBy
     ''' </summary>
     Private SIDName As Naming
     Public Sub New(ByVal sInfo As ADChange.Info)
-        CNM = sInfo
+        myInfo = sInfo
     End Sub
 #Region "DO PROPERTIES"
  
     ''' <summary>
     ''' Handles groups, computers and dynamic distribution lists only. The managed item is set, and
     ''' its placeholder text cleared, before the values are read, since those reads use
-    ''' CNM.ManagedItem. The method then dispatches on which of the two subitems the item carries.
+    ''' myInfo.ManagedItem. The method then dispatches on which of the two subitems the item carries.
     ''' </summary>
     Public Sub DoPropertiesLitem(ByVal slItem As myListViewItem)
         Try
@@ -33,7 +33,7 @@ Public Class ADManagedBy
             End If
             
             'If SubItem is not created Exit.
-            If CNM.IsFromItem = False Then
+            If myInfo.IsFromItem = False Then
                 Exit Sub
             End If
             If slItem Is Nothing Then
@@ -55,7 +55,7 @@ Public Class ADManagedBy
 
             'IF ONLY MANAGED BY SubItem Exists
             If slItem.SubItemExists(Localization.LocalizedStrings.strFrManagedBy) = True AndAlso slItem.SubItemExists(Localization.LocalizedStrings.strFrManagerCanUpdate) = False Then
-                ChangeManagedBy(CNM.ManagedByNewValue, CNM.ManagedByCachedValue)
+                ChangeManagedBy(myInfo.ManagedByNewValue, myInfo.ManagedByCachedValue)
                 Exit Sub
             End If
             'IF ONLY MANAGED BY SubItem Exists END
@@ -69,7 +69,7 @@ Public Class ADManagedBy
 
             'BOTH SubItems EXISTS
             If slItem.SubItemExists(Localization.LocalizedStrings.strFrManagedBy) = True AndAlso slItem.SubItemExists(Localization.LocalizedStrings.strFrManagerCanUpdate) = True Then
-                ChangeBoth(CNM.ManagedByNewValue, CNM.ManagedByCachedValue)
+                ChangeBoth(myInfo.ManagedByNewValue, myInfo.ManagedByCachedValue)
             End If
             'BOTH SubItems EXISTS END
         Catch ex As Exception
@@ -86,12 +86,12 @@ Public Class ADManagedBy
     Public Sub GetDataFromLitem()
         Try
             ' The Distinguished Name of the listed item pointing to a user.
-            CNM.ManagedByNewValue = GetManagedByNewValue(CNM)
-            CNM.ManagedByCachedValue = GetManagedByCachedValue(CNM)
-            CNM.ManagerUpdateNewValue = GetManagerUpdateNewValue(CNM)
-            CNM.ManagerUpdateCachedValue = GetManagerUpdateCachedvalue(CNM)
-            CNM.IsManagedBy = GetIsManagedBy(CNM)
-            CNM.IsManagerUpdate = GetIsManagerUpdate(CNM)
+            myInfo.ManagedByNewValue = GetManagedByNewValue(myInfo)
+            myInfo.ManagedByCachedValue = GetManagedByCachedValue(myInfo)
+            myInfo.ManagerUpdateNewValue = GetManagerUpdateNewValue(myInfo)
+            myInfo.ManagerUpdateCachedValue = GetManagerUpdateCachedvalue(myInfo)
+            myInfo.IsManagedBy = GetIsManagedBy(myInfo)
+            myInfo.IsManagerUpdate = GetIsManagerUpdate(myInfo)
 
         Catch ex As Exception
             Dim ErrorCon As New ErrControl(ex)
@@ -108,11 +108,11 @@ Public Class ADManagedBy
         Try
             ' Only the three object categories named by these messages are handled; any other
             ' category exits.
-            If CNM.ObjCategory <> Localization.StringTableTwo.Message03 And CNM.ObjCategory <> Localization.StringTableTwo.Message04 And CNM.ObjCategory <> Localization.StringTableTwo.Message08 Then
+            If myInfo.ObjCategory <> Localization.StringTableTwo.Message03 And myInfo.ObjCategory <> Localization.StringTableTwo.Message04 And myInfo.ObjCategory <> Localization.StringTableTwo.Message08 Then
                 Exit Sub
             End If
 
-            If CNM.IsFromGrid = False Then
+            If myInfo.IsFromGrid = False Then
                 Exit Sub
             End If
             If sDataGrid Is Nothing Then
@@ -123,9 +123,9 @@ Public Class ADManagedBy
             ' flags set here is True.
             GetDataFromPropertiesGrid()
             GetItemFromGrid()
-            ChangeManagedBy(CNM.ManagedByNewValue, CNM.ManagedByCachedValue)
+            ChangeManagedBy(myInfo.ManagedByNewValue, myInfo.ManagedByCachedValue)
             ChangeManagerUpdate()
-            ChangeBoth(CNM.ManagedByNewValue, CNM.ManagedByCachedValue)
+            ChangeBoth(myInfo.ManagedByNewValue, myInfo.ManagedByCachedValue)
             RefreshRows(sDataGrid)
         Catch ex As Exception
             Dim ErrorCon As New ErrControl(ex)
@@ -136,12 +136,12 @@ Public Class ADManagedBy
  
     Public Sub GetDataFromPropertiesGrid()
         Try
-            CNM.ManagedByNewValue = GetManagedByNewValueFromGrid(CNM)
-            CNM.ManagedByCachedValue = GetManagedByCachedValueFromGrid(CNM)
-            CNM.ManagerUpdateNewValue = GetManagerUpdateNewValueFromGrid(CNM)
-            CNM.ManagerUpdateCachedValue = GetManagerUpdateCachedvalueFromGrid(CNM)
-            CNM.IsManagedBy = GetIsManagedBy(CNM)
-            CNM.IsManagerUpdate = GetIsManagerUpdate(CNM)
+            myInfo.ManagedByNewValue = GetManagedByNewValueFromGrid(myInfo)
+            myInfo.ManagedByCachedValue = GetManagedByCachedValueFromGrid(myInfo)
+            myInfo.ManagerUpdateNewValue = GetManagerUpdateNewValueFromGrid(myInfo)
+            myInfo.ManagerUpdateCachedValue = GetManagerUpdateCachedvalueFromGrid(myInfo)
+            myInfo.IsManagedBy = GetIsManagedBy(myInfo)
+            myInfo.IsManagerUpdate = GetIsManagerUpdate(myInfo)
         Catch ex As Exception
             Dim ErrorCon As New ErrControl(ex)
             ErrorCon.FormErCon()
@@ -155,7 +155,7 @@ Public Class ADManagedBy
     Public Sub RefreshRows(ByVal sDataGrid As myDataGridView)
         Try
             Dim MangrdDirectReports As ADEntry
-            MangrdDirectReports = New ADEntry(CNM.Conn.Path, True)
+            MangrdDirectReports = New ADEntry(myInfo.Conn.Path, True)
             Dim strManagedBy As String = MangrdDirectReports.RetAttrToString(Localization.LocalizedStrings.strFrManagedBy)
             Dim strManagerCanUpdate As String = MangrdDirectReports.RetAttrToString(Localization.LocalizedStrings.strFrManagerCanUpdate)
 
@@ -183,9 +183,9 @@ Public Class ADManagedBy
     'GET ITEM
     Private Sub GetItemFromLitem()
         Try
-            CNM.ManagedItem = CNM.lItem
-            CNM.IsToOutPutBox = True
-            LiSubItemMngBy(CNM)
+            myInfo.ManagedItem = myInfo.lItem
+            myInfo.IsToOutPutBox = True
+            LiSubItemMngBy(myInfo)
 
 
         Catch ex As Exception
@@ -216,8 +216,8 @@ Public Class ADManagedBy
                     ' Lowercases the text and removes every occurrence of DomainName plus
                     ' DomainSeparator, so only the account part is compared with NoneText. For
                     ' example, with DomainName "Corp", "CORP" + separator + "None" becomes "none".
-                    strValue = slSbItem.Text.ToLower(System.Globalization.CultureInfo.CurrentCulture).Replace(CNM.DomainClass.DomainName.ToLower(System.Globalization.CultureInfo.CurrentCulture) + Localization.Separators.DomainSeparator, String.Empty)
-                    strChachedValue = slSbItem.CachedValue.ToLower(System.Globalization.CultureInfo.CurrentCulture).Replace(CNM.DomainClass.DomainName.ToLower(System.Globalization.CultureInfo.CurrentCulture) + Localization.Separators.DomainSeparator, String.Empty)
+                    strValue = slSbItem.Text.ToLower(System.Globalization.CultureInfo.CurrentCulture).Replace(myInfo.DomainClass.DomainName.ToLower(System.Globalization.CultureInfo.CurrentCulture) + Localization.Separators.DomainSeparator, String.Empty)
+                    strChachedValue = slSbItem.CachedValue.ToLower(System.Globalization.CultureInfo.CurrentCulture).Replace(myInfo.DomainClass.DomainName.ToLower(System.Globalization.CultureInfo.CurrentCulture) + Localization.Separators.DomainSeparator, String.Empty)
                     ' Clears the NoneText placeholder so the value read later is empty, which the
                     ' change routines treat as no manager.
                     If strValue.ToLower(System.Globalization.CultureInfo.CurrentCulture) = Localization.Labels.NoneText.ToLower(System.Globalization.CultureInfo.CurrentCulture) Then
@@ -315,11 +315,11 @@ Public Class ADManagedBy
         ' Skips loading when neither flag is set; the change routines then all exit on the same
         ' flags.
         Try
-            If CNM.IsManagerUpdate = False AndAlso CNM.IsManagedBy = False Then
+            If myInfo.IsManagerUpdate = False AndAlso myInfo.IsManagedBy = False Then
                 Exit Sub
             End If
-            Dim itemEntry As New ADEntry(CNM.Conn.Path)
-            CNM.ManagedItem = itemEntry.RetItem
+            Dim itemEntry As New ADEntry(myInfo.Conn.Path)
+            myInfo.ManagedItem = itemEntry.RetItem
         Catch ex As Exception
             Dim ErrorCon As New ErrControl(ex)
             ErrorCon.FormErCon()
@@ -431,32 +431,32 @@ Public Class ADManagedBy
         ' below at most one acts: removal needs an empty new value, add needs an empty cached
         ' value, and the combined call needs both non-empty.
         Try
-            If CNM.IsManagedBy = False Then
+            If myInfo.IsManagedBy = False Then
                 Exit Sub
             End If
-            If CNM.IsManagerUpdate = True Then
+            If myInfo.IsManagerUpdate = True Then
                 Exit Sub
             End If
 
-            If Exits.ExitonNotInSameDomain(strManagedByNewValue, CNM.DomainClass, CNM.IsToOutPutBox) = True Then
+            If Exits.ExitonNotInSameDomain(strManagedByNewValue, myInfo.DomainClass, myInfo.IsToOutPutBox) = True Then
                 Exit Sub
             End If
 
             ' Remove the value if the new value is empty
-            ManagedByRemoveMessage(strManagedByNewValue, CNM.ManagerUpdateNewValue)
+            ManagedByRemoveMessage(strManagedByNewValue, myInfo.ManagerUpdateNewValue)
             ' Add the value if there was no value before
-            ManagedByAddMessage(strManagedByCachedValue, CNM.ManagerUpdateNewValue, CNM.IsToOutPutBox, CNM.DomainClass)
+            ManagedByAddMessage(strManagedByCachedValue, myInfo.ManagerUpdateNewValue, myInfo.IsToOutPutBox, myInfo.DomainClass)
 
             ' Combine Changes in one Message if it is Possible
             'both True
-            If CNM.ManagerUpdateNewValue = True Then
+            If myInfo.ManagerUpdateNewValue = True Then
                 ' The unchanged flag is passed as both its new and cached value. With both True
                 ' the rule moves from the old to the new manager; with both False no rule changes.
-                ManagedByAddAndRemoveMessage(strManagedByNewValue, strManagedByCachedValue, True, True, CNM.IsToOutPutBox, CNM.DomainClass)
+                ManagedByAddAndRemoveMessage(strManagedByNewValue, strManagedByCachedValue, True, True, myInfo.IsToOutPutBox, myInfo.DomainClass)
             End If
             'both false
-            If CNM.ManagerUpdateNewValue = False Then
-                ManagedByAddAndRemoveMessage(strManagedByNewValue, strManagedByCachedValue, False, False, CNM.IsToOutPutBox, CNM.DomainClass)
+            If myInfo.ManagerUpdateNewValue = False Then
+                ManagedByAddAndRemoveMessage(strManagedByNewValue, strManagedByCachedValue, False, False, myInfo.IsToOutPutBox, myInfo.DomainClass)
             End If
 
         Catch ex As Exception
@@ -472,23 +472,23 @@ Public Class ADManagedBy
     ''' </summary>
     Private Sub ChangeManagerUpdate()
         Try
-            If CNM.IsManagedBy = True Then
+            If myInfo.IsManagedBy = True Then
                 Exit Sub
             End If
-            If CNM.IsManagerUpdate = False Then
+            If myInfo.IsManagerUpdate = False Then
                 Exit Sub
             End If
             'GET VALUE
-            Dim managedEntry As New ADEntry(CNM.Conn.Path)
+            Dim managedEntry As New ADEntry(myInfo.Conn.Path)
             Dim strManagedBy As String = managedEntry.RetAttrToString(Localization.LocalizedStrings.strFrManagedBy, True)
 
-            If CNM.ManagerUpdateNewValue = True Then
-                ManagedByAddSecurityandMessage(CNM, strManagedBy)
+            If myInfo.ManagerUpdateNewValue = True Then
+                ManagedByAddSecurityandMessage(myInfo, strManagedBy)
             End If
 
             'one false
-            If CNM.ManagerUpdateNewValue = False Then
-                ManagedByRemoveSecurityandMessage(CNM, strManagedBy)
+            If myInfo.ManagerUpdateNewValue = False Then
+                ManagedByRemoveSecurityandMessage(myInfo, strManagedBy)
             End If
 
         Catch ex As Exception
@@ -506,27 +506,27 @@ Public Class ADManagedBy
     ''' </summary>
     Private Sub ChangeBoth(ByVal strManagedByNewValue As String, ByVal strManagedByCachedValue As String)
         Try
-            If CNM.IsManagerUpdate = False Then
+            If myInfo.IsManagerUpdate = False Then
                 Exit Sub
             End If
-            If CNM.IsManagedBy = False Then
+            If myInfo.IsManagedBy = False Then
                 Exit Sub
             End If
 
-            If Exits.ExitonNotInSameDomain(strManagedByNewValue, CNM.DomainClass, CNM.IsToOutPutBox) = True Then
+            If Exits.ExitonNotInSameDomain(strManagedByNewValue, myInfo.DomainClass, myInfo.IsToOutPutBox) = True Then
                 Exit Sub
             End If
             ' Delegates and Messages Changes to ONE Change
-            If CNM.ManagerUpdateNewValue = True Then
+            If myInfo.ManagerUpdateNewValue = True Then
                 ManagedByAddMessageChecked(strManagedByNewValue, strManagedByCachedValue, True)
             End If
-            If CNM.ManagerUpdateNewValue = False Then
+            If myInfo.ManagerUpdateNewValue = False Then
                 ManagedByRemoveMessageChecked(strManagedByNewValue, strManagedByCachedValue, True)
             End If
-            If CNM.ManagerUpdateNewValue = True Then
+            If myInfo.ManagerUpdateNewValue = True Then
                 ManagedByAddAndRemoveMessageChecked(strManagedByNewValue, strManagedByCachedValue, True, False)
             End If
-            If CNM.ManagerUpdateNewValue = False Then
+            If myInfo.ManagerUpdateNewValue = False Then
                 ManagedByReplaceMessageChecked(strManagedByNewValue, strManagedByCachedValue, False, True)
             End If
 
@@ -542,17 +542,17 @@ Public Class ADManagedBy
 ByVal strManagedByCachedValue As String, ByVal IsManagerUpdate As Boolean)
         ' strManagedByNewValue is not used here; the add reads the new manager from SIDName.
         Try
-            If CNM.IsManagerUpdate = False Then
+            If myInfo.IsManagerUpdate = False Then
                 Exit Sub
             End If
-            If CNM.IsManagedBy = False Then
+            If myInfo.IsManagedBy = False Then
                 Exit Sub
             End If
 
             If strManagedByCachedValue <> String.Empty Then
                 Exit Sub
             End If
-            ManagedByAddMessage(strManagedByCachedValue, IsManagerUpdate, CNM.IsToOutPutBox, CNM.DomainClass)
+            ManagedByAddMessage(strManagedByCachedValue, IsManagerUpdate, myInfo.IsToOutPutBox, myInfo.DomainClass)
 
         Catch ex As Exception
             Dim ErrorCon As New ErrControl(ex)
@@ -564,10 +564,10 @@ ByVal strManagedByCachedValue As String, ByVal IsManagerUpdate As Boolean)
     Private Sub ManagedByRemoveMessageChecked(ByVal strManagedByNewValue As String, _
 ByVal strManagedByCachedValue As String, ByVal IsManagerUpdate As Boolean)
         Try
-            If CNM.IsManagerUpdate = False Then
+            If myInfo.IsManagerUpdate = False Then
                 Exit Sub
             End If
-            If CNM.IsManagedBy = False Then
+            If myInfo.IsManagedBy = False Then
                 Exit Sub
             End If
 
@@ -587,10 +587,10 @@ ByVal strManagedByCachedValue As String, ByVal IsManagerUpdate As Boolean)
     Private Sub ManagedByAddAndRemoveMessageChecked(ByVal strManagedByNewValue As String, _
 ByVal strManagedByCachedValue As String, ByVal IsManagerUpdateN As Boolean, ByVal IsManagerUpdateC As Boolean)
         Try
-            If CNM.IsManagerUpdate = False Then
+            If myInfo.IsManagerUpdate = False Then
                 Exit Sub
             End If
-            If CNM.IsManagedBy = False Then
+            If myInfo.IsManagedBy = False Then
                 Exit Sub
             End If
 
@@ -601,7 +601,7 @@ ByVal strManagedByCachedValue As String, ByVal IsManagerUpdateN As Boolean, ByVa
                 Exit Sub
             End If
 
-            ManagedByAddAndRemoveMessage(strManagedByNewValue, strManagedByCachedValue, IsManagerUpdateN, IsManagerUpdateC, CNM.IsToOutPutBox, CNM.DomainClass)
+            ManagedByAddAndRemoveMessage(strManagedByNewValue, strManagedByCachedValue, IsManagerUpdateN, IsManagerUpdateC, myInfo.IsToOutPutBox, myInfo.DomainClass)
 
         Catch ex As Exception
             Dim ErrorCon As New ErrControl(ex)
@@ -613,10 +613,10 @@ ByVal strManagedByCachedValue As String, ByVal IsManagerUpdateN As Boolean, ByVa
     Private Sub ManagedByReplaceMessageChecked(ByVal strManagedByNewValue As String, _
 ByVal strManagedByCachedValue As String, ByVal IsManagerUpdateN As Boolean, ByVal IsManagerUpdateC As Boolean)
         Try
-            If CNM.IsManagerUpdate = False Then
+            If myInfo.IsManagerUpdate = False Then
                 Exit Sub
             End If
-            If CNM.IsManagedBy = False Then
+            If myInfo.IsManagedBy = False Then
                 Exit Sub
             End If
 
@@ -627,7 +627,7 @@ ByVal strManagedByCachedValue As String, ByVal IsManagerUpdateN As Boolean, ByVa
                 Exit Sub
             End If
 
-            ManagedByAddAndRemoveMessage(strManagedByNewValue, strManagedByCachedValue, IsManagerUpdateN, IsManagerUpdateC, CNM.IsToOutPutBox, CNM.DomainClass)
+            ManagedByAddAndRemoveMessage(strManagedByNewValue, strManagedByCachedValue, IsManagerUpdateN, IsManagerUpdateC, myInfo.IsToOutPutBox, myInfo.DomainClass)
 
         Catch ex As Exception
             Dim ErrorCon As New ErrControl(ex)
@@ -639,24 +639,24 @@ ByVal strManagedByCachedValue As String, ByVal IsManagerUpdateN As Boolean, ByVa
     Private Sub ManagedByRemoveMessage(ByVal strManagedByNewValue As String, _
 ByVal IsManagerUpdate As Boolean)
         Try
-            If CNM.IsManagedBy = False Then
+            If myInfo.IsManagedBy = False Then
                 Exit Sub
             End If
             'ManagedBy Value=0
             If strManagedByNewValue <> String.Empty Then
                 Exit Sub
             End If
-            Dim itemEntry As New ADEntry(CNM.Conn.Path)
+            Dim itemEntry As New ADEntry(myInfo.Conn.Path)
             ' Read before the attribute is cleared, so the revoke below targets the manager being
             ' removed.
             Dim strManagedBy As String = itemEntry.RetAttrToString(Localization.LocalizedStrings.strFrManagedBy, True)
 
-            If ManagedByAddAttributeToOutputBox(CNM, String.Empty, strManagedBy) = False Then
+            If ManagedByAddAttributeToOutputBox(myInfo, String.Empty, strManagedBy) = False Then
                 Exit Sub
             End If
 
             If IsManagerUpdate = True Then
-                ManagedByRemoveSecurityandMessage(CNM, strManagedBy)
+                ManagedByRemoveSecurityandMessage(myInfo, strManagedBy)
             End If
 
         Catch ex As Exception
@@ -676,7 +676,7 @@ ByVal IsManagerUpdate As Boolean, ByVal IsMessage As Boolean, ByVal CompDomain A
         Dim ManagedByDisName As String
         Try
 
-            If CNM.IsManagedBy = False Then
+            If myInfo.IsManagedBy = False Then
                 Exit Sub
             End If
             If strManagedByCachedValue <> String.Empty Then
@@ -701,12 +701,12 @@ ByVal IsManagerUpdate As Boolean, ByVal IsMessage As Boolean, ByVal CompDomain A
             End If
             'GETDISTINGUISHINGNAME END
 
-            If ManagedByAddAttributeToOutputBox(CNM, ManagedByDisName, String.Empty) = False Then
+            If ManagedByAddAttributeToOutputBox(myInfo, ManagedByDisName, String.Empty) = False Then
                 Exit Sub
             End If
 
             If IsManagerUpdate = True Then
-                ManagedByAddSecurityandMessage(CNM, ManagedByDisName)
+                ManagedByAddSecurityandMessage(myInfo, ManagedByDisName)
             End If
 
         Catch ex As Exception
@@ -721,7 +721,7 @@ ByVal strManagedByCachedValue As String, ByVal IsManagerUpdateN As Boolean, _
 ByVal IsManagerUpdateC As Boolean, ByVal IsMessage As Boolean, ByVal CompDomain As AddDomain)
 
         Try
-            If CNM.IsManagedBy = False Then
+            If myInfo.IsManagedBy = False Then
                 Exit Sub
             End If
             If strManagedByNewValue = String.Empty Then
@@ -731,7 +731,7 @@ ByVal IsManagerUpdateC As Boolean, ByVal IsMessage As Boolean, ByVal CompDomain 
                 Exit Sub
             End If
             Dim ManagedByDisName As String
-            Dim itemEntry As New ADEntry(CNM.Conn.Path)
+            Dim itemEntry As New ADEntry(myInfo.Conn.Path)
             ' Read before ManagedByAddAttributeToOutputBox commits the new value, so strManagedBy
             ' still holds the previous manager, whose rights are revoked below.
             Dim strManagedBy As String = itemEntry.RetAttrToString(Localization.LocalizedStrings.strFrManagedBy, True)
@@ -756,21 +756,21 @@ ByVal IsManagerUpdateC As Boolean, ByVal IsMessage As Boolean, ByVal CompDomain 
             'GETDISTINGUISHINGNAME END
 
             ' Set the new value and add it to the outputbox.
-            If ManagedByAddAttributeToOutputBox(CNM, ManagedByDisName, strManagedBy) = False Then
+            If ManagedByAddAttributeToOutputBox(myInfo, ManagedByDisName, strManagedBy) = False Then
                 Exit Sub
             End If
             ' if managedby false then remove managercanupdate
             If IsManagerUpdateC = True AndAlso IsManagerUpdateN = False Then
-                ManagedByRemoveSecurityandMessage(CNM, strManagedBy)
+                ManagedByRemoveSecurityandMessage(myInfo, strManagedBy)
             End If
             ' if managedby true then add managercanupdate
             If IsManagerUpdateN = True AndAlso IsManagerUpdateC = False Then
-                ManagedByAddSecurityandMessage(CNM, ManagedByDisName)
+                ManagedByAddSecurityandMessage(myInfo, ManagedByDisName)
             End If
             'both True
             If IsManagerUpdateN = True Then
                 If IsManagerUpdateC = True Then
-                    ManagedByAddAndRemoveSecurityandMessage(CNM, ManagedByDisName, strManagedBy)
+                    ManagedByAddAndRemoveSecurityandMessage(myInfo, ManagedByDisName, strManagedBy)
                 End If
             End If
 

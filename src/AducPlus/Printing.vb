@@ -3,14 +3,14 @@ Imports Localization.InterfaceStrings
 Namespace AducPlus
 ''' <summary>
 ''' Prints or previews a list view, tree view or draw box as one bitmap spread over several pages.
-''' Each public call builds its working state in flv, and DisposeAll releases it at the end.
+''' Each public call builds its working state in myInfo, and DisposeAll releases it at the end.
 ''' </summary>
 Public Class Printing
 #Region " Fields "
 
-    Private flv As Info
+    Private myInfo As Info
     Public Sub New(ByVal sForm As FormSecond)
-        flv = New Info(sForm)
+        myInfo = New Info(sForm)
     End Sub
 
 #End Region
@@ -51,17 +51,17 @@ Public Class Printing
     Public Sub PreviewListView(ByVal sListView As myListView)
         Try
             ' CheckAll has to run before GetArea, because CheckConnection is where
-            ' flv.PrintDocument is created. True means a printer outside ArrDefaultPrinters
+            ' myInfo.PrintDocument is created. True means a printer outside ArrDefaultPrinters
             ' answered.
             If CheckAll() = False Then Exit Sub
 
             ' GetArea supplies IntAreaWidth and IntAreaHeight. The widening step and SetArea both
             ' read them, so GetArea must come before SetListView.
-            flv.PrintDocument.GetArea()
+            myInfo.PrintDocument.GetArea()
 
             SetListView(sListView)
 
-            flv.PrintDocument.PrintBitMapPreview()
+            myInfo.PrintDocument.PrintBitMapPreview()
 
         Catch ex As Exception
 
@@ -85,11 +85,11 @@ Public Class Printing
 
             If CheckAll() = False Then Exit Sub
 
-            flv.PrintDocument.GetArea()
+            myInfo.PrintDocument.GetArea()
 
             SetListView(sListView)
 
-            flv.PrintDocument.PrintBitMap()
+            myInfo.PrintDocument.PrintBitMap()
 
         Catch ex As Exception
 
@@ -107,11 +107,11 @@ Public Class Printing
         Try
             If CheckAll() = False Then Exit Sub
 
-            flv.PrintDocument.GetArea()
+            myInfo.PrintDocument.GetArea()
 
             SetTreeView(sTreeView)
 
-            flv.PrintDocument.PrintBitMapPreview()
+            myInfo.PrintDocument.PrintBitMapPreview()
 
         Catch ex As Exception
 
@@ -129,11 +129,11 @@ Public Class Printing
         Try
             If CheckAll() = False Then Exit Sub
 
-            flv.PrintDocument.GetArea()
+            myInfo.PrintDocument.GetArea()
 
             SetTreeView(sTreeView)
 
-            flv.PrintDocument.PrintBitMap()
+            myInfo.PrintDocument.PrintBitMap()
 
         Catch ex As Exception
 
@@ -151,11 +151,11 @@ Public Class Printing
         Try
             If CheckAll() = False Then Exit Sub
 
-            flv.PrintDocument.GetArea()
+            myInfo.PrintDocument.GetArea()
 
             SetDrawBox(sDrawbox)
 
-            flv.PrintDocument.PrintBitMapPreview()
+            myInfo.PrintDocument.PrintBitMapPreview()
 
         Catch ex As Exception
 
@@ -173,11 +173,11 @@ Public Class Printing
         Try
             If CheckAll() = False Then Exit Sub
 
-            flv.PrintDocument.GetArea()
+            myInfo.PrintDocument.GetArea()
 
             SetDrawBox(sDrawbox)
 
-            flv.PrintDocument.PrintBitMap()
+            myInfo.PrintDocument.PrintBitMap()
 
 
         Catch ex As Exception
@@ -198,7 +198,7 @@ Public Class Printing
 #Region "Private Subs"
 
     Private Sub SetDefaultPrinter()
-        flv.IntDefaultPrinters = Drawing.Printing.PrinterSettings.InstalledPrinters.Count
+        myInfo.IntDefaultPrinters = Drawing.Printing.PrinterSettings.InstalledPrinters.Count
     End Sub
 
 
@@ -209,7 +209,7 @@ Public Class Printing
         ' SetPrinters reads the list with the new printer in it.
         If FormUsersAndPrinters.IsPrinterAdded = False Then Exit Sub
         Do Until Drawing.Printing.PrinterSettings.InstalledPrinters.Count _
-                          > flv.IntDefaultPrinters Or a = 30
+                          > myInfo.IntDefaultPrinters Or a = 30
             System.Threading.Thread.Sleep(1000)
             a += 1
         Loop
@@ -217,7 +217,7 @@ Public Class Printing
 
     Private Sub SetPrinters()
         ' Snapshot used by CheckInstalled, CheckInstalledUserPrinters and CheckConnection.
-        flv.InstalledPrinters = System.Drawing.Printing.PrinterSettings.InstalledPrinters
+        myInfo.InstalledPrinters = System.Drawing.Printing.PrinterSettings.InstalledPrinters
     End Sub
 
     Private Sub SetTreeView(ByVal a As myTreeView)
@@ -228,7 +228,7 @@ Public Class Printing
             InecrementWidth()
             SetTreeBitMap()
             ' The page count uses the widened size, so this must follow InecrementWidth.
-            SetArea(flv.tView.Width, flv.tView.Height)
+            SetArea(myInfo.tView.Width, myInfo.tView.Height)
 
         Catch ex As Exception
 
@@ -240,8 +240,8 @@ Public Class Printing
 
     Private Sub SetTreeViewClone(ByVal a As myTreeView)
         Try
-            flv.tView = a.Clone
-            flv.tView.Expand()
+            myInfo.tView = a.Clone
+            myInfo.tView.Expand()
         Catch ex As Exception
 
             Dim erc As New ErrControl(ex)
@@ -255,8 +255,8 @@ Public Class Printing
             ' Widens the control to at least one printable page width. For example, a 600-pixel
             ' tree on a 750-pixel area becomes 750 wide. A wider tree keeps its width and is
             ' spread over several pages.
-            If flv.tView.Width < flv.PrintDocument.IntAreaWidth Then
-                flv.tView.Width = flv.PrintDocument.IntAreaWidth
+            If myInfo.tView.Width < myInfo.PrintDocument.IntAreaWidth Then
+                myInfo.tView.Width = myInfo.PrintDocument.IntAreaWidth
             End If
         Catch ex As Exception
 
@@ -270,10 +270,10 @@ Public Class Printing
         Try
             ' The bitmap and the capture rectangle both use the clone's full size, so the whole
             ' control is drawn from the top-left of the image.
-            flv.PrintDocument.Image = New Drawing.Bitmap(flv.tView.Width, flv.tView.Height)
-            flv.tView.DrawToBitmap(flv.PrintDocument.Image, _
+            myInfo.PrintDocument.Image = New Drawing.Bitmap(myInfo.tView.Width, myInfo.tView.Height)
+            myInfo.tView.DrawToBitmap(myInfo.PrintDocument.Image, _
                                    New Drawing.Rectangle(New Drawing.Point(0, 0), _
-                                                         flv.tView.Size))
+                                                         myInfo.tView.Size))
         Catch ex As Exception
 
             Dim erc As New ErrControl(ex)
@@ -287,7 +287,7 @@ Public Class Printing
             SetListViewClone(a)
             InecrementWidth_lw()
             SetListBitMap()
-            SetArea(flv.lView.Width, flv.lView.Height)
+            SetArea(myInfo.lView.Width, myInfo.lView.Height)
 
         Catch ex As Exception
 
@@ -303,8 +303,8 @@ Public Class Printing
 
             ' As with the tree view, the clone is expanded and widened instead of the on-screen
             ' list.
-            flv.lView = a.Clone
-            flv.lView.Expand()
+            myInfo.lView = a.Clone
+            myInfo.lView.Expand()
 
         Catch ex As Exception
 
@@ -317,8 +317,8 @@ Public Class Printing
 
     Private Sub InecrementWidth_lw()
         Try
-            If flv.lView.Width < flv.PrintDocument.IntAreaWidth Then
-                flv.lView.Width = flv.PrintDocument.IntAreaWidth
+            If myInfo.lView.Width < myInfo.PrintDocument.IntAreaWidth Then
+                myInfo.lView.Width = myInfo.PrintDocument.IntAreaWidth
             End If
         Catch ex As Exception
 
@@ -331,10 +331,10 @@ Public Class Printing
     Private Sub SetListBitMap()
         Try
 
-            flv.PrintDocument.Image = New Drawing.Bitmap(flv.lView.Width, flv.lView.Height)
-            flv.lView.DrawToBitmap(flv.PrintDocument.Image, _
+            myInfo.PrintDocument.Image = New Drawing.Bitmap(myInfo.lView.Width, myInfo.lView.Height)
+            myInfo.lView.DrawToBitmap(myInfo.PrintDocument.Image, _
                                    New Drawing.Rectangle(New Drawing.Point(0, 0), _
-                                                         flv.lView.Size))
+                                                         myInfo.lView.Size))
         Catch ex As Exception
 
             Dim erc As New ErrControl(ex)
@@ -351,7 +351,7 @@ Public Class Printing
             IncrementDrawBox()
             SetDrawBoxBitMap()
             ' Must run before FlipDrawBoxInfo so the page count uses the enlarged size.
-            SetArea(flv.DrawBox.Width, flv.DrawBox.Height)
+            SetArea(myInfo.DrawBox.Width, myInfo.DrawBox.Height)
             FlipDrawBoxInfo()
 
         Catch ex As Exception
@@ -364,10 +364,10 @@ Public Class Printing
 
     Private Sub SetDrawBoxInfo(ByVal a As myDrawBox)
         Try
-            flv.DrawBox = a
-            flv.DrawBoxWidth = a.Width
-            flv.DrawBoxHeught = a.Height
-            flv.DrawBoxSize = a.Size
+            myInfo.DrawBox = a
+            myInfo.DrawBoxWidth = a.Width
+            myInfo.DrawBoxHeught = a.Height
+            myInfo.DrawBoxSize = a.Size
         Catch ex As Exception
 
             Dim erc As New ErrControl(ex)
@@ -378,16 +378,16 @@ Public Class Printing
     Private Sub IncrementDrawBox()
         ' Enlarges the box to ToTalWidth by ToTalHeight so DrawToBitmap captures that whole
         ' extent, not just the current size.
-        flv.DrawBox.Width = flv.DrawBox.ToTalWidth
-        flv.DrawBox.Height = flv.DrawBox.ToTalHeight
-        flv.DrawBox.Size = New Drawing.Size(flv.DrawBox.Width, flv.DrawBox.Height)
+        myInfo.DrawBox.Width = myInfo.DrawBox.ToTalWidth
+        myInfo.DrawBox.Height = myInfo.DrawBox.ToTalHeight
+        myInfo.DrawBox.Size = New Drawing.Size(myInfo.DrawBox.Width, myInfo.DrawBox.Height)
     End Sub
     Private Sub SetDrawBoxBitMap()
         Try
-            flv.PrintDocument.Image = New Drawing.Bitmap(flv.DrawBox.Width, flv.DrawBox.Height)
-            flv.DrawBox.DrawToBitmap(flv.PrintDocument.Image, _
+            myInfo.PrintDocument.Image = New Drawing.Bitmap(myInfo.DrawBox.Width, myInfo.DrawBox.Height)
+            myInfo.DrawBox.DrawToBitmap(myInfo.PrintDocument.Image, _
                                    New Drawing.Rectangle(New Drawing.Point(0, 0), _
-                                                         flv.DrawBox.Size))
+                                                         myInfo.DrawBox.Size))
         Catch ex As Exception
 
             Dim erc As New ErrControl(ex)
@@ -396,9 +396,9 @@ Public Class Printing
         End Try
     End Sub
     Private Sub FlipDrawBoxInfo()
-        flv.DrawBox.Width = flv.DrawBoxWidth
-        flv.DrawBox.Height = flv.DrawBoxHeught
-        flv.DrawBox.Size = flv.DrawBoxSize
+        myInfo.DrawBox.Width = myInfo.DrawBoxWidth
+        myInfo.DrawBox.Height = myInfo.DrawBoxHeught
+        myInfo.DrawBox.Size = myInfo.DrawBoxSize
     End Sub
 
     ''' <summary>
@@ -412,15 +412,15 @@ Public Class Printing
         Dim a, b As Integer
         Try
             Do While a < sHeigh
-                flv.PrintDocument.IntNumberOfHeightPages += 1
-                a += flv.PrintDocument.IntAreaHeight
+                myInfo.PrintDocument.IntNumberOfHeightPages += 1
+                a += myInfo.PrintDocument.IntAreaHeight
             Loop
             Do While b < sWidth
-                flv.PrintDocument.IntNumberOfWidthPages += 1
-                b += flv.PrintDocument.IntAreaWidth
+                myInfo.PrintDocument.IntNumberOfWidthPages += 1
+                b += myInfo.PrintDocument.IntAreaWidth
             Loop
-            flv.PrintDocument.IntTotalPages = _
-                flv.PrintDocument.IntNumberOfHeightPages * flv.PrintDocument.IntNumberOfWidthPages
+            myInfo.PrintDocument.IntTotalPages = _
+                myInfo.PrintDocument.IntNumberOfHeightPages * myInfo.PrintDocument.IntNumberOfWidthPages
         Catch ex As Exception
 
             Dim erc As New ErrControl(ex)
@@ -435,14 +435,14 @@ Public Class Printing
     Private Sub DisposeAll()
         Try
 
-            If Not flv.PrintDocument Is Nothing Then
-                flv.PrintDocument.Dispose()
+            If Not myInfo.PrintDocument Is Nothing Then
+                myInfo.PrintDocument.Dispose()
             End If
-            If Not flv.lView Is Nothing Then
-                flv.lView.Dispose()
+            If Not myInfo.lView Is Nothing Then
+                myInfo.lView.Dispose()
             End If
-            If Not flv.tView Is Nothing Then
-                flv.tView.Dispose()
+            If Not myInfo.tView Is Nothing Then
+                myInfo.tView.Dispose()
             End If
         Catch ex As Exception
 
@@ -483,7 +483,7 @@ Public Class Printing
     ''' </summary>
     Private Function CheckForm() As Boolean
         '----------------------------------------------------------
-        If flv.Form.FormUsersAndPrinters.InstallMissingPrinters(Helpers.AppHelper.AppComputer.Litem, _
+        If myInfo.Form.FormUsersAndPrinters.InstallMissingPrinters(Helpers.AppHelper.AppComputer.Litem, _
                                                                 Helpers.AppHelper.AppUser.Litem) = True Then
         Else
             Return True
@@ -494,9 +494,9 @@ Public Class Printing
 
     Private Function CheckInstalled() As Boolean
         ' With an empty list, the user is asked to install a printer and printing stops.
-        If flv.InstalledPrinters.Count = 0 Then
+        If myInfo.InstalledPrinters.Count = 0 Then
             '------------------------------------------------------------
-            Dim A As New MessageAsker(flv.Form)
+            Dim A As New MessageAsker(myInfo.Form)
             A.AskPrinterInstall(strFrInterfaceTherearenoprintersinstalledforuserFSAppAppUserUseronFSAppAppComputerComputer)
             '------------------------------------------------------------
             Return True
@@ -509,14 +509,14 @@ Public Class Printing
     Private Function CheckInstalledUserPrinters() As Boolean
         ' Returns False at the first printer not listed in ArrDefaultPrinters. If every installed
         ' printer is a listed default, the user is asked to install one and printing stops.
-        For Each i As String In flv.InstalledPrinters
+        For Each i As String In myInfo.InstalledPrinters
             If Arrs.ArrDefaultPrinters.Contains(i) Then
             Else
                 Return False
             End If
         Next
         '------------------------------------------------------------
-        Dim A As New MessageAsker(flv.Form)
+        Dim A As New MessageAsker(myInfo.Form)
         A.AskPrinterInstall(strFrInterfaceTherearenoprintersinstalledforuserFSAppAppUserUseronFSAppAppComputerComputer)
         '------------------------------------------------------------
         Return True
@@ -528,15 +528,15 @@ Public Class Printing
             ' This is the print document that GetArea and printing use later. Printers in
             ' ArrDefaultPrinters are never tried, and the first Connect that returns True ends the
             ' search.
-            flv.PrintDocument = New myPrintDocument()
-            For Each Printer As String In flv.InstalledPrinters
+            myInfo.PrintDocument = New myPrintDocument()
+            For Each Printer As String In myInfo.InstalledPrinters
                 If Arrs.ArrDefaultPrinters.Contains(Printer) Then
                 Else
-                    If flv.PrintDocument.Connect(Printer) Then Return False
+                    If myInfo.PrintDocument.Connect(Printer) Then Return False
                 End If
             Next
             '------------------------------------------------------------
-            Dim A As New MessageAsker(flv.Form)
+            Dim A As New MessageAsker(myInfo.Form)
             A.AskPrinterInstall(strFrInterfaceNoneoftheprintersthatareinstalledforuserFSAppAppUserUsercouldbecontacted)
             Return True
             '------------------------------------------------------------
