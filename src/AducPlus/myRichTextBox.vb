@@ -223,7 +223,7 @@ Public Class myRichTextBox
     End Sub '    myRichTextBoxMouseMove
 
     ''' <summary>
-    ''' SetCursorIfInsideWord
+    ''' IsInsideAnyWord
     ''' </summary>
     Private Function IsInsideAnyWord(ByVal sIndex As Integer, ByVal sLocY As Integer, ByVal sPosY As Integer) As Boolean
         For Each Item As LocationData In Me.arrLocationData
@@ -232,7 +232,7 @@ Public Class myRichTextBox
             End If
         Next
         Return False
-    End Function '    SetCursorIfInsideWord
+    End Function '    IsInsideAnyWord
 
     ''' <summary>
     ''' IsInsideWord
