@@ -242,7 +242,7 @@ Partial Module InterfaceStrings2
         Get
             If Helpers.AppHelper.IsDutchInterface = True Then _
                 Return S2(7298) & strFrAdMembers & S2(7299) & strFrPopularObjTypeGroups & S2(7311)
-            Return S2(7300) & strFrAdMembers & S2(7903) & strFrPopularObjTypeGroups & S2(4585)
+            Return S2(7300) & strFrAdMembers & S2(7302) & strFrPopularObjTypeGroups & S2(4585)
         End Get
     End Property
     ''' <summary>
