@@ -65,12 +65,13 @@ Public Class FormService
     End Sub
 
     ''' <summary>
-    ''' Skips when a scan is already running, the host is down or WMI is unreachable. The Finally
+    ''' Leaves a scan that is already running alone, without a notify: that scan's own notify ends
+    ''' the wait and fills the list. Skips when the host is down or WMI is unreachable; the Finally
     ''' block still notifies, so the wait state ends.
     ''' </summary>
     Public Sub RunThread(ByVal FSAllThreads As AllThreads)
+        If SkipThread() Then Exit Sub
         Try
-            If SkipThread() Then Exit Sub
             If SkipThreadIfRemoteComputerIsTurnedOff() Then Exit Sub
             If SkipThreadIfHasNoWmiConnect() Then Exit Sub
             SetItemRunState()
