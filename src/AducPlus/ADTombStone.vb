@@ -5,7 +5,8 @@ Imports Localization
 Namespace AducPlus
 ''' <summary>
 ''' Looks up one deleted object by the name taken from its AdsPath and shows or returns its
-''' attributes; every public method runs one search through myInfo and closes it in Finally.
+''' attributes; every public method runs one search through myInfo and closes it in Finally,
+''' unless the instance was made to keep its connection open until DoCloseConn.
 ''' </summary>
 Public Class ADTombStone
     Private myInfo As Info
@@ -308,6 +309,7 @@ Public Class ADTombStone
             Try
                 If Not .Conn Is Nothing Then .Conn.Close()
                 If Not .Conn Is Nothing Then .Conn.Dispose()
+                If Not .Searcher Is Nothing Then .Searcher.Dispose()
             Catch ex As Exception
                 Dim ER As New ErrControl(ex) : ER.FormErCon()
             End Try
@@ -630,11 +632,13 @@ Public Class ADTombStone
 
     ''' <summary>
     ''' Runs in the Finally of every public query, including the not-found returns, so the
-    ''' connection and searcher are released after each one.
+    ''' connection and searcher are released after each one, unless IsKeepConnOpen is set; then
+    ''' DoCloseConn releases them.
     ''' </summary>
     Private Shared Sub DoClose(ByVal m_s_Common As Info)
         With m_s_Common
             Try
+                If .IsKeepConnOpen Then Exit Sub
                 If Not .Conn Is Nothing Then .Conn.Close()
                 If Not .Conn Is Nothing Then .Conn.Dispose()
                 If Not .Searcher Is Nothing Then .Searcher.Dispose()
