@@ -98,11 +98,11 @@ Public Class AddDomain
     Public ReadOnly Property MinPwLength() As Integer
         Get
             If mMinPwLengthLoaded = False Then
-                ' Flag set before the read, so a failed read leaves 0 and is not retried. Only the
-                ' first character of the attribute text is converted, so a successful result is a
-                ' single digit, 0 to 9.
+                ' Flag set before the read, so a failed read leaves 0 and is not retried. The
+                ' attribute text carries StringResources2.CharactersSuffix after the number, which
+                ' is cut off before the number is converted.
                 mMinPwLengthLoaded = True
-                mMinPwLength = CInt((New ADEntry(LdapDom)).RetAttrToString(LocalizedStrings.strFrMinimalPasswordLength).Substring(0, 1))
+                mMinPwLength = CInt((New ADEntry(LdapDom)).RetAttrToString(LocalizedStrings.strFrMinimalPasswordLength).Replace(StringResources2.CharactersSuffix, String.Empty))
             End If
             Return mMinPwLength
         End Get

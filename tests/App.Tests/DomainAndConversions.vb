@@ -44,6 +44,25 @@ Public Class DomainAndConversionTests
         Assert.Null(New ADDomain().GetDomainFromPath("LDAP://CN=Someone,DC=elsewhere,DC=example"))
     End Sub
 
+    ''' <summary>
+    ''' A domain policy of 10 or more characters is read as its whole number; the policy is put
+    ''' back afterwards.
+    ''' </summary>
+    <Fact>
+    Public Sub MinimalPasswordLengthKeepsAllItsDigits()
+        Dim d As AddDomain = New ADDomain().GetDomainFromPath(DirectoryTests.PathOf("OU=Company"))
+        Dim root As New DirectoryServices.DirectoryEntry(d.LdapDom)
+        Dim old As Object = root.Properties("minPwdLength").Value
+        root.Properties("minPwdLength").Value = 12
+        root.CommitChanges()
+        Try
+            Assert.Equal(12, New AddDomain(d.DnsDomain, d.LdapDom, d.IsFamily).MinPwLength)
+        Finally
+            root.Properties("minPwdLength").Value = old
+            root.CommitChanges()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub SidBytesBecomeSidText()
         Dim c As New Conversions()
