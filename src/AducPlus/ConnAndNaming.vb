@@ -1484,12 +1484,14 @@ Public Class ConvertNaming
         Try
             ' A Nothing input compares equal to String.Empty here, so it returns String.Empty.
             If strDisName <> String.Empty Then
-                Dim MySplitArray As String() = Split(strDisName, Separators.strcomma)
+                ' Escaped commas are parked under CommaMarker so they do not end the first
+                ' component.
+                Dim MySplitArray As String() = Split(strDisName.Replace(StringResources2.EscapedComma, StringResources2.CommaMarker), Separators.strcomma)
                 ' Removes the first component and its separator; with a comma separator,
-                ' CN=Bob,OU=Staff,DC=corp gives OU=Staff,DC=corp. Replace removes every occurrence
-                ' of that text, and input with no separator comes back unchanged.
-                GetParentFromDistNameValue = strDisName.Replace(MySplitArray(0) & Separators.strcomma, _
-                                                                String.Empty)
+                ' CN=Bob,OU=Staff,DC=corp gives OU=Staff,DC=corp. Only the leading occurrence of
+                ' that text is removed, and input with no separator comes back unchanged.
+                GetParentFromDistNameValue = Replace(strDisName, MySplitArray(0).Replace(StringResources2.CommaMarker, StringResources2.EscapedComma) & Separators.strcomma, _
+                                                     String.Empty, 1, 1)
             End If
         Catch ex As Exception
             Dim ErrEx As New ErrControl(ex)

@@ -63,6 +63,17 @@ Public Class DomainAndConversionTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The parent is everything after the first component, also when that component holds an
+    ''' escaped comma or comes again higher up.
+    ''' </summary>
+    <Fact>
+    Public Sub ParentIsAllAfterTheFirstComponent()
+        Dim c As New ConvertNaming()
+        Assert.Equal("OU=Staff,DC=test,DC=local", c.GetParentFromDistName("CN=Doe\, John,OU=Staff,DC=test,DC=local"))
+        Assert.Equal("OU=Staff,OU=Company,DC=test", c.GetParentFromDistName("OU=Staff,OU=Staff,OU=Company,DC=test"))
+    End Sub
+
     <Fact>
     Public Sub SidBytesBecomeSidText()
         Dim c As New Conversions()
