@@ -45,6 +45,18 @@ Public Class DomainAndConversionTests
     End Sub
 
     ''' <summary>
+    ''' A DNS name asked first whether it lies in a domain still gives that domain's LDAP path
+    ''' afterwards.
+    ''' </summary>
+    <Fact>
+    Public Sub DnsNameGivesItsLdapPathAfterItsDomain()
+        Dim g As New GetDomainFromDnsName(Environment.GetEnvironmentVariable("ADSTUB_DOMAIN"))
+        Assert.True(g.DomainFound)
+        Assert.False(String.IsNullOrEmpty(g.LdapDom))
+        Assert.Equal(g.GetDomain.LdapDom, g.LdapDom)
+    End Sub
+
+    ''' <summary>
     ''' A domain policy of 10 or more characters is read as its whole number; the policy is put
     ''' back afterwards.
     ''' </summary>
