@@ -19,7 +19,7 @@ End Sub
 Public Sub Ok()
   Try
     ' HasChanged must be computed before SetPushProps, because SetPushProps overwrites the stored
-    ' values it compares against.
+    ' values it compares against; the user, computer and subnet lists are compared at its end.
     SetHasChanged()
     SetPushProps()
     ' When this check fails, PushProps already holds the form's values; only closing the dialog is
@@ -76,17 +76,11 @@ Private Sub SetHasChanged()
     PushProps.HasChanged = True
   End If
 
-  If Not PushProps.UserString = OldUserString Then
-    PushProps.HasChanged = True
-  End If
-
-  If Not PushProps.ComputerString = OldComputerString Then
-    PushProps.HasChanged = True
-  End If
-
-  If Not PushProps.SubnetString = OldSubnetString Then
-    PushProps.HasChanged = True
-  End If
+  ' The lists are kept as stored here and compared with the form's in SetPushProps, once they
+  ' have been replaced.
+  OldUserString = PushProps.UserString
+  OldComputerString = PushProps.ComputerString
+  OldSubnetString = PushProps.SubnetString
 End Sub
 
 Private Sub SetPushProps()
@@ -101,9 +95,17 @@ Private Sub SetPushProps()
   SetLview1Items()
   SetLview2Items()
   SetLboxItems()
-  OldUserString = PushProps.UserString
-  OldComputerString = PushProps.ComputerString
-  OldSubnetString = PushProps.SubnetString
+  If Not PushProps.UserString = OldUserString Then
+    PushProps.HasChanged = True
+  End If
+
+  If Not PushProps.ComputerString = OldComputerString Then
+    PushProps.HasChanged = True
+  End If
+
+  If Not PushProps.SubnetString = OldSubnetString Then
+    PushProps.HasChanged = True
+  End If
 End Sub
 
 Private Sub SetLview1Items()

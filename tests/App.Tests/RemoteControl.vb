@@ -135,6 +135,43 @@ Public Class RemoteControlTests
         IO.Directory.Delete(root, True)
     End Sub
 
+    ''' <summary>
+    ''' The service settings of the distribute window (J73): Ok marks them changed the first time,
+    ''' unchanged when pressed again with nothing changed, and changed when a subnet is added.
+    ''' </summary>
+    <Fact>
+    Public Sub J73_ServiceSettingsCountAsChangedOnlyWhenChanged()
+        Dim dist As New FormSecond(WindowTests.Tool)
+        dist.BuildForm(PrimaryStrings.Text328)
+        Try
+            SaveServiceSettings(dist, "10.0.0.0/8")
+            Assert.True(dist.FormRemoteDesktopDistribute.PushProps.HasChanged)
+            SaveServiceSettings(dist, Nothing)
+            Assert.False(dist.FormRemoteDesktopDistribute.PushProps.HasChanged)
+            SaveServiceSettings(dist, "10.1.0.0/16")
+            Assert.True(dist.FormRemoteDesktopDistribute.PushProps.HasChanged)
+        Finally
+            If Not dist.IsDisposed Then dist.Close() : dist.Dispose()
+            WindowTests.Tool.Enabled = True
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Opens the service settings, adds the subnet on the session restrictions page unless
+    ''' Nothing, and presses Ok.
+    ''' </summary>
+    Private Shared Sub SaveServiceSettings(ByVal sDist As FormSecond, ByVal strSubnet As String)
+        Dim f As New FormSecond(sDist)
+        f.BuildForm(PrimaryStrings.Text331)
+        If strSubnet IsNot Nothing Then
+            f.FormRemoteDesktopProps.NodeReact(CType(f.myTreeView1.Nodes(2), myTreeNode))
+            f.myTextbox2.Text = strSubnet
+            f.myButton7.PerformClick()
+        End If
+        f.myButton1.PerformClick()
+        Assert.True(f.IsDisposed)
+    End Sub
+
     ''' <summary>A message whose first read brings fewer bytes than a header is read on to its header.</summary>
     <Fact>
     Public Sub MessageInShortFirstPartIsReadWhole()
