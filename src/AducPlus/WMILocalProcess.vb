@@ -22,12 +22,12 @@ Public Class WMILocalProcess
     End Sub
 
     ''' <summary>
-    ''' Returns the property from the last object the query returned. With no results the value from
-    ''' the previous call stays, or Nothing on the first call.
+    ''' Returns the property from the last object the query returned, or Nothing with no results.
     ''' </summary>
     Default Public ReadOnly Property WMIgeneric(ByVal strPropname As String) As String
         Get
             sCommandLine = strPropname
+            sRetString = Nothing
             DoGetSearchObject()
             Return sRetString
         End Get
@@ -55,6 +55,7 @@ Public Class WMILocalProcess
     Public ReadOnly Property ProcessID(ByVal strCommandLine As String) As String
         Get
             sProcessName = strCommandLine
+            sRetInt = Nothing
             DoGetProcessId()
             Return sRetInt
         End Get
