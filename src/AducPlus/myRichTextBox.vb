@@ -108,7 +108,8 @@ Public Class myRichTextBox
             EXCon.FormErCon()
 
         Finally
-            myForm.CurSet(False)
+            ' Without a window, or when the window could not be read, there is no cursor to reset.
+            If myForm IsNot Nothing Then myForm.CurSet(False)
         End Try
 
     End Sub '    myRichTextBoxKeyDown

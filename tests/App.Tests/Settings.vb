@@ -101,6 +101,18 @@ Public Class SettingsTests
     End Sub
 
     ''' <summary>
+    ''' A key pressed in a rich text box that stands in no window reports no error and throws
+    ''' nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub J01_KeyInRichTextBoxOutsideAWindowThrowsNothing()
+        Using box As New myRichTextBox()
+            Assert.Empty(ReportedErrors.During(Sub() GetType(Windows.Forms.Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+                .Invoke(box, New Object() {New Windows.Forms.KeyEventArgs(Windows.Forms.Keys.Enter)})))
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' A member of Domain Admins passes the administrator test that SID-history work asks of the
     ''' logged-on user (J26); a user outside it does not.
     ''' </summary>
