@@ -8,6 +8,7 @@ Namespace AducPlus
     Public QueueNumber As Int32
     Public RootTargetPath As String
     Public ByteCount As Int32
+    Public TotalCount As Int32
 
     ''' <summary>
     ''' Copies the identifying fields but not BytePart, so a receipt names the same part and queue
@@ -21,6 +22,7 @@ Namespace AducPlus
         Me.QueueNumber = sSendPart.QueueNumber
         Me.RootTargetPath = sSendPart.RootTargetPath
         Me.ByteCount = sSendPart.ByteCount
+        Me.TotalCount = sSendPart.TotalCount
 
     End Sub
 

@@ -189,15 +189,16 @@ Public Class FormRemoteDesktopConfirmDownload
         End If
 
         ' A refused file still counts as processed, so intCopiedFiles can reach the total and the
-        ' dialog can close.
-        IncrementProhibitCount()
+        ' dialog can close. It carries the total too, for when it comes before any sent part.
+        IncrementProhibitCount(sReceivePart)
         UpdateProgressbar()
 
     End Sub
 
-    Private Sub IncrementProhibitCount()
+    Private Sub IncrementProhibitCount(ByVal sReceivePart As AddReceivePart)
 
         intCopiedFiles = intCopiedFiles + 1
+        intCopiableFiles = sReceivePart.TotalCount
 
     End Sub
 
@@ -348,8 +349,8 @@ Public Class FormRemoteDesktopConfirmDownload
 
         Get
 
-            ' Example: 3 of 4 files gives 75. Before any part sets intCopiableFiles it is 0, the
-            ' division gives Infinity, and CInt throws inside UpdateValue's Try.
+            ' Example: 3 of 4 files gives 75. Every part, sent or refused, sets intCopiableFiles
+            ' before this is read.
             Return CInt((intCopiedFiles / intCopiableFiles) * 100)
 
         End Get

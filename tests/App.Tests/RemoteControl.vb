@@ -172,6 +172,39 @@ Public Class RemoteControlTests
         Assert.True(f.IsDisposed)
     End Sub
 
+    ''' <summary>
+    ''' A download (J73) whose only file the other side refuses: the refusal comes before any sent
+    ''' part, the dialog reports no error and closes.
+    ''' </summary>
+    <Fact>
+    Public Sub J73_DownloadWhoseFilesAreAllRefusedCloses()
+        ' The dialog as BuildForm lays it out; the session, target and queue number its start
+        ' takes from the file window are given to it directly.
+        Dim f As New FormSecond(WindowTests.Tool)
+        f.BuildForm(PrimaryStrings.Text334)
+        f.Show()
+        Dim target As New AddFilSysObj("dst", IO.Path.GetTempPath(), IO.Path.GetTempPath(), True)
+        Dim session As New ViewerSession With {.FormSecond = f}
+        Dim dl As New FormRemoteDesktopConfirmDownload(f)
+        Dim bf As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        GetType(FormRemoteDesktopConfirmDownload).GetField("m_Control", bf).SetValue(dl, session)
+        GetType(FormRemoteDesktopConfirmDownload).GetField("m_TargetFileObject", bf).SetValue(dl, target)
+        GetType(FormRemoteDesktopConfirmDownload).GetField("intQueueNumber", bf).SetValue(dl, 5)
+        Dim part As New AddSendPart(New Byte() {}, "refused.txt", 0, True, target, True, False) With {
+            .TotalCount = 1, .QueueNumber = 5, .RootTargetPath = target.Path}
+        Try
+            Assert.Empty(ReportedErrors.During(Sub() dl.AddProhibit(New AddReceivePart(part))))
+            Assert.True(f.IsDisposed)
+        Finally
+            If Not f.IsDisposed Then f.Close() : f.Dispose()
+            WindowTests.Tool.Enabled = True
+        End Try
+    End Sub
+
+    Private Class ViewerSession
+        Inherits RDP
+    End Class
+
     ''' <summary>A message whose first read brings fewer bytes than a header is read on to its header.</summary>
     <Fact>
     Public Sub MessageInShortFirstPartIsReadWhole()
