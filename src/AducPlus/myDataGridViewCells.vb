@@ -16,12 +16,12 @@ Inherits DataGridViewCheckBoxCell
   Dim bVal As Boolean
   ' Empty text, or text equal to ConfigTextSeven (case ignored in the current culture), gives
   ' False. Any other text gives True.
-  If (strValue = String.Empty) Or (strValue.ToString.ToLower(Globalization.CultureInfo.CurrentCulture) = Localization.ConfigTexts.ConfigTextSeven.ToLower(Globalization.CultureInfo.CurrentCulture)) Then bVal = False Else bVal = True
+  If (strValue = String.Empty) OrElse (strValue.ToString.ToLower(Globalization.CultureInfo.CurrentCulture) = Localization.ConfigTexts.ConfigTextSeven.ToLower(Globalization.CultureInfo.CurrentCulture)) Then bVal = False Else bVal = True
   Me.Value = bVal
  End Sub
  Public Sub New(ByVal strValue As String, ByVal sBoolGray As Boolean)
   Dim bVal As Boolean
-  If (strValue = String.Empty) Or (strValue.ToString.ToLower(Globalization.CultureInfo.CurrentCulture) = Localization.ConfigTexts.ConfigTextSeven.ToLower(Globalization.CultureInfo.CurrentCulture)) Then bVal = False Else bVal = True
+  If (strValue = String.Empty) OrElse (strValue.ToString.ToLower(Globalization.CultureInfo.CurrentCulture) = Localization.ConfigTexts.ConfigTextSeven.ToLower(Globalization.CultureInfo.CurrentCulture)) Then bVal = False Else bVal = True
   Me.Value = bVal
   IsGray = sBoolGray
  End Sub
@@ -30,7 +30,7 @@ Inherits DataGridViewCheckBoxCell
  ''' </summary>
  Public Sub New(ByVal strValue As String, ByVal sBoolGray As Boolean, ByVal sOffSet As Integer)
   Dim bVal As Boolean
-  If (strValue = String.Empty) Or (strValue.ToString.ToLower(Globalization.CultureInfo.CurrentCulture) = Localization.ConfigTexts.ConfigTextSeven.ToLower(Globalization.CultureInfo.CurrentCulture)) Then bVal = False Else bVal = True
+  If (strValue = String.Empty) OrElse (strValue.ToString.ToLower(Globalization.CultureInfo.CurrentCulture) = Localization.ConfigTexts.ConfigTextSeven.ToLower(Globalization.CultureInfo.CurrentCulture)) Then bVal = False Else bVal = True
   Me.Value = bVal
   IsGray = sBoolGray
   OffSet = sOffSet
