@@ -725,12 +725,12 @@ Namespace AducPlus
 				' The SID is read from the account's object SID attribute. A missing attribute
 				' throws here, and the account is not added.
 				Dim mySID As New SecurityIdentifier(myADEntry.RetAttrToString(LocalizedStrings.strFrObjectSID))
-				' A new account starts with a single GenericRead Allow entry with no inheritance.
+				' A new account starts with a single Read Allow entry with no inheritance.
 				' The user edits it from there.
-				Dim myActiveDirectoryAccessRule As New myActiveDirectoryAccessRule(mySID, ActiveDirectoryRights.GenericRead, AccessControlType.Allow, Nothing, ActiveDirectorySecurityInheritance.None, Nothing)
-				myActiveDirectoryAccessRule.SetPropsAndBind(slItem)
+				Dim myFileSystemAccessRule As New myFileSystemAccessRule(mySID, FileSystemRights.Read, AccessControlType.Allow, InheritanceFlags.None, PropagationFlags.None, False)
+				myFileSystemAccessRule.SetPropsAndBind(slItem)
 				Helpers.ToPageHelper.RegenerateItem(slItem, myInfo.Form.myListView1)
-				slItem.ActiveDirectoryRule.IsAdded = True
+				slItem.FileSystemRule.IsAdded = True
 				myFsSec.arrItems.Add(slItem)
 				myArrCheck.CheckArrItems(myFsSec, slItem)
 				RefillListViews()

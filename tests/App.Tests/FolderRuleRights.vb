@@ -1,4 +1,5 @@
 Imports System.DirectoryServices
+Imports System.Security.AccessControl
 Imports System.Windows.Forms
 Imports AducPlus
 Imports Localization
@@ -39,6 +40,53 @@ Public Class FolderRuleRightsTests
                 Dim names As String() = Arrs.ArrFSGenericRights().Cast(Of AddRight)().Select(Function(a) a.DisplayName).ToArray()
                 Assert.Equal(names, r.myDataGridView1.Rows.Cast(Of DataGridViewRow)().Select(Function(w) w.Cells(0).Value?.ToString()).ToArray())
                 Done(r)
+            Finally
+                Done(f)
+            End Try
+        Finally
+            ListCaches.Cache3.Clear()
+            fs.Dispose()
+            IO.Directory.Delete(dir, True)
+            top.DeleteTree()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' An account added to the folder's permissions gets one Read rule, listed with the account.
+    ''' </summary>
+    <Fact>
+    Public Sub J41_AddedAccountListsItsReadRule()
+        InFolderWindow(Sub(f, account)
+                           Dim shown As myListViewItem = Assert.Single(f.myListView2.Items.Cast(Of myListViewItem)())
+                           Assert.Equal(FileSystemRights.Read, shown.FileSystemRule.FileSystemRights)
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Opens the permissions window of a new folder, adds a new user to it by a double click in
+    ''' the search and hands the window and the user's name to sAct.
+    ''' </summary>
+    Private Sub InFolderWindow(ByVal sAct As Action(Of FormSecond, String))
+        Dim name As String = "fsr" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim top As DirectoryEntry = MenuTests.MakeOus(name, 0)
+        MenuTests.MakeUser(top, name & "u")
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "apptests-" & name)
+        IO.Directory.CreateDirectory(dir)
+        Dim fs As New FormSecond(WindowTests.Tool) With {.FormType = New BuildType(PrimaryStrings.Text095)}
+        Try
+            Dim folder As New myListViewItem(New IO.DirectoryInfo(dir))
+            folder.FolderData.Path = dir
+            fs.myConMenuStrip = New myContextMenuStrip(fs)
+            MenuTests.ClickItemMenu(fs, folder, MenuText.strFrMenuDirProperties)
+            Dim f = MenuTests.Opened(Function(t) t.TypeIsFsSecAndChange)
+            Try
+                f.FormFsSecurity.DoButton(f.myButton4)
+                Dim s = MenuTests.Opened(Function(t) t.TypeIsSearchAdAndSecurityAddObject)
+                s.myRichTextBox6.Text = name & "u"
+                s.myButton1.PerformClick()
+                Dim at As Drawing.Rectangle = Assert.Single(s.myListView1.Items.Cast(Of myListViewItem)()).Bounds
+                Call New ExportOnDoubleClick(s).HandleDoubleClick(New MouseEventArgs(MouseButtons.Left, 2, at.X + 2, at.Y + 2, 0))
+                sAct(f, name & "u")
             Finally
                 Done(f)
             End Try
