@@ -24,6 +24,7 @@ Public Class GetRuleChanges
         Try
 
             myActDirSec = ActDirSec
+            myFsSec = Nothing
             ' Both staging lists are rebuilt on every call, so nothing queued by an earlier call
             ' carries over.
             myArrAdd = New ArrayList
@@ -54,12 +55,14 @@ Public Class GetRuleChanges
         End Try
     End Sub
     ''' <summary>
-    ''' Runs the same steps, in the same order, as the overload above.
+    ''' Runs the same steps, in the same order, as the overload above, on the folder's rule list.
+    ''' The pairing step leaves file-system rules as they are, so only exact twins are removed.
     ''' </summary>
     Public Sub CheckArrItems(ByVal FsSec As AducPlus.FsSec, ByVal inheritedLitem As myListViewItem)
         Try
 
             myFsSec = FsSec
+            myActDirSec = Nothing
             myArrAdd = New ArrayList
             myArrRemove = New ArrayList
 
@@ -82,6 +85,16 @@ Public Class GetRuleChanges
         End Try
     End Sub
     ''' <summary>
+    ''' The rule list of the object given to the running call. Each overload clears the field of
+    ''' the other kind, so a list of an earlier call is never used.
+    ''' </summary>
+    Private ReadOnly Property arrItems() As ArrayList
+        Get
+            If myFsSec IsNot Nothing Then Return myFsSec.arrItems
+            Return myActDirSec.arrItems
+        End Get
+    End Property
+    ''' <summary>
     ''' Pairs every rule of the given account with every other rule of that account. Each pair is
     ''' visited in both orders, but the guards act only when the first item is newly added and the
     ''' second is not inherited.
@@ -90,12 +103,15 @@ Public Class GetRuleChanges
         Dim MyLitem, SecLitem As myListViewItem
         Dim Idx As Integer
         Try
+            ' The pairing below reads rights, object types and inheritance types of directory
+            ' rules, which file-system rules do not have.
+            If myFsSec IsNot Nothing Then Exit Sub
             ' Nothing is removed from arrItems inside this loop; removals are only queued through
             ' RemoveMyItem.
-            For Idx = (myActDirSec.arrItems.Count - 1) To 0 Step -1
-                MyLitem = myActDirSec.arrItems.Item(Idx)
+            For Idx = (arrItems.Count - 1) To 0 Step -1
+                MyLitem = arrItems.Item(Idx)
                 If MyLitem.Text.ToLower(Globalization.CultureInfo.CurrentCulture) = OrgLitem.Text.ToLower(Globalization.CultureInfo.CurrentCulture) Then
-                    For Each SecLitem In myActDirSec.arrItems
+                    For Each SecLitem In arrItems
                         If SecLitem.Text.ToLower(Globalization.CultureInfo.CurrentCulture) = OrgLitem.Text.ToLower(Globalization.CultureInfo.CurrentCulture) Then
 
                             ' True means the pair was already settled as a duplicate or a
@@ -563,8 +579,12 @@ Public Class GetRuleChanges
     Private Sub DeleteExediusItems()
         Dim MyLitem As myListViewItem
         Try
-            For Each MyLitem In myActDirSec.arrItems
-                MyLitem.ActiveDirectoryRule.IsAdded = False
+            For Each MyLitem In arrItems
+                If myFsSec IsNot Nothing Then
+                    MyLitem.FileSystemRule.IsAdded = False
+                Else
+                    MyLitem.ActiveDirectoryRule.IsAdded = False
+                End If
             Next
         Catch ex As Exception
             Dim myEx As New ErrControl(ex)
@@ -639,7 +659,7 @@ Public Class GetRuleChanges
         Try
             'All aces are processed and need to be added.'
             For Each MyLitem In myArrAdd
-                myActDirSec.arrItems.Add(MyLitem)
+                arrItems.Add(MyLitem)
             Next
         Catch ex As Exception
             Dim myEx As New ErrControl(ex)
@@ -651,7 +671,7 @@ Public Class GetRuleChanges
         Try
             'All aces are processed and need to be removed.'
             For Each MyLitem In myArrRemove
-                myActDirSec.arrItems.Remove(MyLitem)
+                arrItems.Remove(MyLitem)
             Next
         Catch ex As Exception
             Dim myEx As New ErrControl(ex)
@@ -668,22 +688,24 @@ Public Class GetRuleChanges
         Dim ItemToRemove As Boolean
         Dim Idx As Integer
         Try
-            For Idx = (myActDirSec.arrItems.Count - 1) To 0 Step -1
-                MyLitem = myActDirSec.arrItems.Item(Idx)
+            For Idx = (arrItems.Count - 1) To 0 Step -1
+                MyLitem = arrItems.Item(Idx)
                 ItemToRemove = False
-                For Each SecLitem In myActDirSec.arrItems
+                For Each SecLitem In arrItems
                     If SecLitem.Text.ToLower(Globalization.CultureInfo.CurrentCulture) = MyLitem.Text.ToLower(Globalization.CultureInfo.CurrentCulture) Then
                         If SecLitem IsNot MyLitem Then
                             ' Of equal rules the one at the higher index is removed first, so when
                             ' the lower one is reached its twin is gone. With three equal copies
                             ' at 0, 1 and 2, copies 2 and 1 are removed and copy 0 survives.
-                            If SecLitem.ActiveDirectoryRule.CompareTo(MyLitem.ActiveDirectoryRule, True) = True Then
+                            If myFsSec IsNot Nothing Then
+                                If SecLitem.FileSystemRule.CompareTo(MyLitem.FileSystemRule, True) = True Then ItemToRemove = True
+                            ElseIf SecLitem.ActiveDirectoryRule.CompareTo(MyLitem.ActiveDirectoryRule, True) = True Then
                                 ItemToRemove = True
                             End If
                         End If
                     End If
                 Next
-                If ItemToRemove = True Then myActDirSec.arrItems.Remove(MyLitem)
+                If ItemToRemove = True Then arrItems.Remove(MyLitem)
             Next
         Catch ex As Exception
             Dim myEx As New ErrControl(ex)

@@ -63,6 +63,22 @@ Public Class FolderRuleRightsTests
     End Sub
 
     ''' <summary>
+    ''' The same right given twice through the Add rule window is kept once.
+    ''' </summary>
+    <Fact>
+    Public Sub J41_RuleAddedTwiceIsKeptOnce()
+        InFolderWindow(Sub(f, account)
+                           For n As Integer = 1 To 2
+                               f.FormFsSecurity.DoButton(f.myButton6)
+                               Dim r = MenuTests.Opened(Function(t) t.TypeIsFsSecAndAddRight)
+                               CheckAllow(r, FileSystemRights.Write)
+                               r.myButton1.PerformClick()
+                           Next
+                           Assert.Equal({FileSystemRights.Read, FileSystemRights.Write}, RightsOf(f, account))
+                       End Sub)
+    End Sub
+
+    ''' <summary>
     ''' Opens the permissions window of a new folder, adds a new user to it by a double click in
     ''' the search and hands the window and the user's name to sAct.
     ''' </summary>
@@ -97,5 +113,15 @@ Public Class FolderRuleRightsTests
             top.DeleteTree()
         End Try
     End Sub
+
+    ''' <summary>Checks Allow on the rule window's first row of the right sRights.</summary>
+    Private Shared Sub CheckAllow(ByVal r As FormSecond, ByVal sRights As FileSystemRights)
+        r.myDataGridView1.Rows.Cast(Of myDataGridViewRow)().First(Function(w) w.Right.FileSystemRights = sRights).Cells(1).Value = True
+    End Sub
+
+    ''' <summary>The rights of every pending rule of sAccount in the permissions window f, in order.</summary>
+    Private Shared Function RightsOf(ByVal f As FormSecond, ByVal sAccount As String) As FileSystemRights()
+        Return f.FormFsSecurity.myFsSec.arrItems.Cast(Of myListViewItem)().Where(Function(i) i.Text = sAccount).Select(Function(i) i.FileSystemRule.FileSystemRights).ToArray()
+    End Function
 
 End Class
