@@ -1410,11 +1410,14 @@ Namespace AducPlus
 		End Sub
 		Private Sub DoEditRight(ByVal sForm As FormSecond)
 			Try
-				' Nothing for ActiveDirectoryRights is 0, so each mask starts empty and collects
+				' The edited rule gives way to the rules built from the checked rows.
+				myApply = New Apply(myFsSec.arrItems, sForm)
+				CheckRemove(sForm.InheritedItem.FileSystemRule)
+				' Nothing for FileSystemRights is 0, so each mask starts empty and collects
 				' the rights of every checked row. Example: Allow checked on rows 0x10 and 0x4
 				' gives 0x14.
-				Dim sAllowRight As ActiveDirectoryRights = Nothing
-				Dim sDenyRight As ActiveDirectoryRights = Nothing
+				Dim sAllowRight As FileSystemRights = Nothing
+				Dim sDenyRight As FileSystemRights = Nothing
 				For Each row As myDataGridViewRow In sForm.myDataGridView1.Rows
 					For y As Integer = 1 To 2
 						Dim CheckBoxes As myDataGridViewCheckBoxCell = DirectCast(row.Cells(y), myDataGridViewCheckBoxCell)
@@ -1422,28 +1425,32 @@ Namespace AducPlus
 							If (CBool(CheckBoxes.Value) = True) Then
 								' Grayed cells are left out, so only rights that can be edited go
 								' into the new mask.
-								If Not (CheckBoxes.IsGray) Then sAllowRight = row.Right.ActiveDirectoryRights Or sAllowRight
+								If Not (CheckBoxes.IsGray) Then sAllowRight = row.Right.FileSystemRights Or sAllowRight
 							End If
 						Else
 							If (CBool(CheckBoxes.Value) = True) Then
-								If Not (CheckBoxes.IsGray) Then sDenyRight = row.Right.ActiveDirectoryRights Or sDenyRight
+								If Not (CheckBoxes.IsGray) Then sDenyRight = row.Right.FileSystemRights Or sDenyRight
 							End If
 						End If
 					Next y
 				Next row
 				DoAddItem(Nothing, sAllowRight, AccessControlType.Allow)
 				DoAddItem(Nothing, sDenyRight, AccessControlType.Deny)
+				myArrCheck.CheckArrItems(myFsSec, myApply.InheritedLItem)
+				Reload(sForm)
 			Catch ex As Exception
 				Dim myErrorHandler = New ErrControl(ex)
 				myErrorHandler.FormErCon()
 			End Try
 		End Sub
-		Private Sub DoAddItem(ByVal sGuid As Guid, ByVal sRightType As ActiveDirectoryRights, ByVal sControlType As AccessControlType)
+		Private Sub DoAddItem(ByVal sGuid As Guid, ByVal sRightType As FileSystemRights, ByVal sControlType As AccessControlType)
 			Try
 				' A mask of 0 means no box was checked in that column, so no entry is added for
 				' that access type.
 				If (sRightType = Nothing) Then Exit Sub
 				Dim myItemStrip As myListViewItem = myApply.InheritedLItem.CloneAndStrip
+				Dim myRule As New myFileSystemAccessRule(myApply.Ref, sRightType, sControlType, myApply.sInheritanceFlags, myApply.sPropagationFlags, False)
+				myRule.SetPropsAndBind(myItemStrip)
 				DoAddToList(myItemStrip)
 			Catch ex As Exception
 				Dim myErrorHandler = New ErrControl(ex)
@@ -1453,20 +1460,20 @@ Namespace AducPlus
 		Private Sub DoAddToList(ByVal sItem As myListViewItem)
 			Try
 				Helpers.ToPageHelper.RegenerateItem(sItem, myInfo.Form.myListView1)
-				sItem.ActiveDirectoryRule.IsAdded = True
+				sItem.FileSystemRule.IsAdded = True
 				myFsSec.arrItems.Add(sItem)
 			Catch ex As Exception
 				Dim myErrorHandler = New ErrControl(ex)
 				myErrorHandler.FormErCon()
 			End Try
 		End Sub
-		Private Sub CheckRemove(ByVal sAd As myActiveDirectoryAccessRule)
+		Private Sub CheckRemove(ByVal sAd As myFileSystemAccessRule)
 			Try
 				' Inherited rules are never removed here, and only the first match is removed.
 				If (sAd.IsInherited) Then Exit Sub
 				For i As Int32 = myFsSec.arrItems.Count - 1 To 0 Step -1
 					Dim myRemoveItem As myListViewItem = CType(myFsSec.arrItems(i), myListViewItem)
-					If (myRemoveItem.ActiveDirectoryRule.CompareTo(sAd, True)) Then
+					If (myRemoveItem.FileSystemRule.CompareTo(sAd, True)) Then
 						myFsSec.arrItems.RemoveAt(i)
 						Exit Sub
 					End If

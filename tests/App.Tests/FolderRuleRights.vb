@@ -79,6 +79,22 @@ Public Class FolderRuleRightsTests
     End Sub
 
     ''' <summary>
+    ''' Editing the account's rule and checking one more right replaces the rule by one holding
+    ''' both its rights and the new one.
+    ''' </summary>
+    <Fact>
+    Public Sub J41_EditedRuleHoldsTheCheckedRights()
+        InFolderWindow(Sub(f, account)
+                           f.myListView2.Items(0).Selected = True
+                           f.FormFsSecurity.DoButton(f.myButton7)
+                           Dim r = MenuTests.Opened(Function(t) t.TypeIsFsSecAndEditRight)
+                           CheckAllow(r, FileSystemRights.Write)
+                           r.myButton1.PerformClick()
+                           Assert.Equal({FileSystemRights.Read Or FileSystemRights.Write}, RightsOf(f, account))
+                       End Sub)
+    End Sub
+
+    ''' <summary>
     ''' Opens the permissions window of a new folder, adds a new user to it by a double click in
     ''' the search and hands the window and the user's name to sAct.
     ''' </summary>
