@@ -489,9 +489,9 @@ Namespace AducPlus
 				' Inherited entries become explicit in memory only. Preserve makes the next apply
 				' choose Copy and not Remove.
 				For Each myAdIt In myFsSec.arrItems
-					If (myAdIt.ActiveDirectoryRule.IsInherited) Then
-						myAdIt.ActiveDirectoryRule.IsInherited = False
-						myAdIt.ActiveDirectoryRule.InheritedFrom = Labels.strFrNone
+					If (myAdIt.FileSystemRule.IsInherited) Then
+						myAdIt.FileSystemRule.IsInherited = False
+						myAdIt.FileSystemRule.InheritedFrom = Labels.strFrNone
 					End If
 				Next myAdIt
 				myInfo.IsinheritancePreserve = True
@@ -521,7 +521,7 @@ Namespace AducPlus
 				' The list is walked backwards so RemoveAt does not skip entries.
 				For i As Integer = myFsSec.arrItems.Count - 1 To 0 Step -1
 					Dim myAdIt As myListViewItem = myFsSec.arrItems(i)
-					If (myAdIt.ActiveDirectoryRule.IsInherited) Then
+					If (myAdIt.FileSystemRule.IsInherited) Then
 						myFsSec.arrItems.RemoveAt(i)
 					End If
 				Next
@@ -748,7 +748,7 @@ Namespace AducPlus
 				' removed.
 				For Each myFsEntry As myListViewItem In myFsSec.arrItems
 					If (myFsEntry.Text = mySel.Text) Then
-						If (myFsEntry.ActiveDirectoryRule.IsInherited) Then
+						If (myFsEntry.FileSystemRule.IsInherited) Then
 							Dim myAsk As New MessageAsker(myInfo.Form)
 							myAsk.AskMessageBox(InterfaceStrings.strFrInterfacecannotberemovedbecausetheobjecthasinheritedrights(myFsEntry.Text), InterfaceStrings2.strFrInterfaceInformation)
 							Exit Sub
@@ -773,7 +773,7 @@ Namespace AducPlus
 			Try
 				If (myInfo.Form.myListView2.SelectedItems.Count = 0) Then Exit Sub
 				For Each myLSubitem As myListViewItem In myInfo.Form.myListView2.SelectedItems
-					If (myLSubitem.ActiveDirectoryRule.IsInherited) Then
+					If (myLSubitem.FileSystemRule.IsInherited) Then
 						Dim myAsk As New MessageAsker(myInfo.Form)
 						myAsk.AskMessageBox(InterfaceStrings.strFrInterfaceTherightcannotberemovedbecauseitisinherited, InterfaceStrings2.strFrInterfaceInformation)
 					Else
@@ -781,7 +781,7 @@ Namespace AducPlus
 							Dim myLsub As myListViewItem = myFsSec.arrItems(i)
 							' Only the first matching entry is removed for each selected rule, so
 							' one identical duplicate remains.
-							If (myLsub.ActiveDirectoryRule.CompareTo(myLSubitem.ActiveDirectoryRule, True)) Then
+							If (myLsub.FileSystemRule.CompareTo(myLSubitem.FileSystemRule, True)) Then
 								myFsSec.arrItems.RemoveAt(i)
 								Exit For
 							End If

@@ -95,6 +95,18 @@ Public Class FolderRuleRightsTests
     End Sub
 
     ''' <summary>
+    ''' Removing the account's only rule leaves the account without rules.
+    ''' </summary>
+    <Fact>
+    Public Sub J41_RemovedRuleIsGone()
+        InFolderWindow(Sub(f, account)
+                           f.myListView2.Items(0).Selected = True
+                           f.FormFsSecurity.DoButton(f.myButton8)
+                           Assert.Empty(RightsOf(f, account))
+                       End Sub)
+    End Sub
+
+    ''' <summary>
     ''' Opens the permissions window of a new folder, adds a new user to it by a double click in
     ''' the search and hands the window and the user's name to sAct.
     ''' </summary>
