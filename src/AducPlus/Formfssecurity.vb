@@ -848,7 +848,7 @@ Namespace AducPlus
 			Try
 				If (myInfo.Form.myListView2.SelectedItems.Count = 0) Then Exit Sub
 				For Each mySubItem As myListViewItem In myInfo.Form.myListView2.SelectedItems
-					Dim myld As myActiveDirectoryAccessRule = GetRule(slItem, mySubItem)
+					Dim myld As myFileSystemAccessRule = GetRule(slItem, mySubItem)
 					AddRules(slItem, myld)
 				Next mySubItem
 				myArrCheck.CheckArrItems(myFsSec, slItem)
@@ -863,7 +863,7 @@ Namespace AducPlus
 			Try
 				If (myInfo.Form.myListView2.SelectedItems.Count = 0) Then Exit Sub
 				For Each mySubItem As myListViewItem In myInfo.Form.myListView2.SelectedItems
-					Dim myld As myActiveDirectoryAccessRule = GetRule(slItem, mySubItem)
+					Dim myld As myFileSystemAccessRule = GetRule(slItem, mySubItem)
 					' The copy is added before RemoveRight, which removes the selected rules from
 					' the source.
 					AddRules(slItem, myld)
@@ -894,17 +894,17 @@ Namespace AducPlus
 			End Try
 			Return (MyArr)
 		End Function
-		Private Function GetRule(ByVal slItem As myListViewItem, ByVal lsSelItem As myListViewItem) As myActiveDirectoryAccessRule
-			Dim myac As myActiveDirectoryAccessRule = Nothing
+		Private Function GetRule(ByVal slItem As myListViewItem, ByVal lsSelItem As myListViewItem) As myFileSystemAccessRule
+			Dim myac As myFileSystemAccessRule = Nothing
 			Try
 				Dim myADEntry As New ADEntry(slItem)
 				Dim mySID As New SecurityIdentifier(myADEntry.RetAttrToString(LocalizedStrings.strFrObjectSID))
 				Dim mySInfo As AddDomain = lsSelItem.AddDomain
-				Dim myAdAccessRule As myActiveDirectoryAccessRule = lsSelItem.ActiveDirectoryRule
-				' Only the SID changes. Rights, access type, object types and inheritance type
+				Dim myFsAccessRule As myFileSystemAccessRule = lsSelItem.FileSystemRule
+				' Only the SID changes. Rights, access type and inheritance and propagation flags
 				' come from the source rule, so the copy grants the same thing to another account.
 				' The result is Nothing if the SID cannot be read.
-				myac = New myActiveDirectoryAccessRule(mySID, myAdAccessRule.ActiveDirectoryRights, myAdAccessRule.AccessControlType, myAdAccessRule.ObjectType, myAdAccessRule.InheritanceType, myAdAccessRule.InheritedObjectType)
+				myac = New myFileSystemAccessRule(mySID, myFsAccessRule.FileSystemRights, myFsAccessRule.AccessControlType, myFsAccessRule.InheritanceFlags, myFsAccessRule.PropagationFlags, False)
 			Catch ex As Exception
 				Dim myErrorHandler = New ErrControl(ex)
 				myErrorHandler.FormErCon()
@@ -913,7 +913,7 @@ Namespace AducPlus
 		End Function
 		Private Sub AddRules(ByVal slItem As myListViewItem, ByVal sArr As ArrayList)
 			Try
-				For Each mySubItem As myActiveDirectoryAccessRule In sArr
+				For Each mySubItem As myFileSystemAccessRule In sArr
 					AddRules(slItem, mySubItem)
 				Next mySubItem
 			Catch ex As Exception
@@ -921,7 +921,7 @@ Namespace AducPlus
 				myErrorHandler.FormErCon()
 			End Try
 		End Sub
-		Private Sub AddRules(ByVal slItem As myListViewItem, ByVal sAd As myActiveDirectoryAccessRule)
+		Private Sub AddRules(ByVal slItem As myListViewItem, ByVal sAd As myFileSystemAccessRule)
 			Try
 				' Each rule gets its own stripped clone of the target item, so the target can hold
 				' several separate entries.
@@ -929,7 +929,7 @@ Namespace AducPlus
 				Helpers.ToPageHelper.RegenerateItem(myToAddItem, myInfo.Form.myListView1)
 				sAd.SetPropsAndBind(myToAddItem)
 				' IsAdded marks the entry as new, not read from the object.
-				myToAddItem.ActiveDirectoryRule.IsAdded = True
+				myToAddItem.FileSystemRule.IsAdded = True
 				myFsSec.arrItems.Add(myToAddItem)
 			Catch ex As Exception
 				Dim myErrorHandler = New ErrControl(ex)

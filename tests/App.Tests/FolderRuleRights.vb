@@ -107,13 +107,28 @@ Public Class FolderRuleRightsTests
     End Sub
 
     ''' <summary>
+    ''' Copying the account to a second account gives the second one the account's rule.
+    ''' </summary>
+    <Fact>
+    Public Sub J41_CopiedAccountGivesItsRuleToTheOther()
+        InFolderWindow(Sub(f, account)
+                           Dim other As String = account.TrimEnd("u"c) & "v"
+                           f.FormFsSecurity.DoButton(f.myButton9)
+                           PickInSearch(MenuTests.Opened(Function(t) t.TypeIsSearchAdAndSecurityCopyObject), other)
+                           Assert.Equal({FileSystemRights.Read}, RightsOf(f, other))
+                       End Sub)
+    End Sub
+
+    ''' <summary>
     ''' Opens the permissions window of a new folder, adds a new user to it by a double click in
-    ''' the search and hands the window and the user's name to sAct.
+    ''' the search and hands the window and the user's name to sAct. A second user, named alike
+    ''' with v for the last letter, is made beside it.
     ''' </summary>
     Private Sub InFolderWindow(ByVal sAct As Action(Of FormSecond, String))
         Dim name As String = "fsr" & Guid.NewGuid().ToString("N").Substring(0, 8)
         Dim top As DirectoryEntry = MenuTests.MakeOus(name, 0)
         MenuTests.MakeUser(top, name & "u")
+        MenuTests.MakeUser(top, name & "v")
         Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "apptests-" & name)
         IO.Directory.CreateDirectory(dir)
         Dim fs As New FormSecond(WindowTests.Tool) With {.FormType = New BuildType(PrimaryStrings.Text095)}
@@ -125,11 +140,7 @@ Public Class FolderRuleRightsTests
             Dim f = MenuTests.Opened(Function(t) t.TypeIsFsSecAndChange)
             Try
                 f.FormFsSecurity.DoButton(f.myButton4)
-                Dim s = MenuTests.Opened(Function(t) t.TypeIsSearchAdAndSecurityAddObject)
-                s.myRichTextBox6.Text = name & "u"
-                s.myButton1.PerformClick()
-                Dim at As Drawing.Rectangle = Assert.Single(s.myListView1.Items.Cast(Of myListViewItem)()).Bounds
-                Call New ExportOnDoubleClick(s).HandleDoubleClick(New MouseEventArgs(MouseButtons.Left, 2, at.X + 2, at.Y + 2, 0))
+                PickInSearch(MenuTests.Opened(Function(t) t.TypeIsSearchAdAndSecurityAddObject), name & "u")
                 sAct(f, name & "u")
             Finally
                 Done(f)
@@ -140,6 +151,14 @@ Public Class FolderRuleRightsTests
             IO.Directory.Delete(dir, True)
             top.DeleteTree()
         End Try
+    End Sub
+
+    ''' <summary>The search window s finds sAccount, which is double-clicked.</summary>
+    Private Shared Sub PickInSearch(ByVal s As FormSecond, ByVal sAccount As String)
+        s.myRichTextBox6.Text = sAccount
+        s.myButton1.PerformClick()
+        Dim at As Drawing.Rectangle = Assert.Single(s.myListView1.Items.Cast(Of myListViewItem)()).Bounds
+        Call New ExportOnDoubleClick(s).HandleDoubleClick(New MouseEventArgs(MouseButtons.Left, 2, at.X + 2, at.Y + 2, 0))
     End Sub
 
     ''' <summary>Checks Allow on the rule window's first row of the right sRights.</summary>
