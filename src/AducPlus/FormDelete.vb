@@ -19,6 +19,7 @@ Namespace AducPlus
 
         Private CounterDeleteItems As Integer
         Private frCurDeleteArrItems As ArrayList
+        Private CurRun As AllThreads
 
 #End Region
 
@@ -77,6 +78,7 @@ Namespace AducPlus
             PrepareVariables()
 
             Dim Obj As New AllThreads(frCur, New AllThreads.NotifyAdThreadItem(AddressOf ProcessDelegate))
+            CurRun = Obj
             Obj.Start()
         End Sub
 
@@ -103,10 +105,12 @@ Namespace AducPlus
 
         ''' <summary>
         ''' Setting IsInterrupted makes RunAll skip every later item; the item in progress still
-        ''' completes.
+        ''' completes. The stopped run is marked as well, so after a new Yes it neither goes on
+        ''' with later items nor reports the item it was on: the new run counts that item.
         ''' </summary>
         Private Sub InterruptDeleting()
             frCur.IsInterrupted = True
+            If CurRun IsNot Nothing Then CurRun.BoolIsInterrupted = True
             frCur.myProgressBar1.Value = 0
             frCur.myProgressBar1.Visible = False
             frCur.myButton1.Text = InterfaceStrings2.strFrInterfaceYes
@@ -129,6 +133,7 @@ Namespace AducPlus
             ' Checked before each item, so a stop takes effect between items. Skipped items send
             ' no notification, so the counter never reaches the total and the form stays open.
             If Not CheckThreadItem() Then Exit Sub
+            If FSAllThreads.BoolIsInterrupted Then Exit Sub
             RunAd(sThreadItem, FSAllThreads)
             RunLocal(sThreadItem, FSAllThreads)
         End Sub

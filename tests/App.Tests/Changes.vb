@@ -195,6 +195,44 @@ Public Class ChangeTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Stop pressed while an object is being deleted and Yes pressed again at once: the stopped run
+    ''' does not go on beside the new one, so the window closes only when every object is deleted.
+    ''' </summary>
+    <Fact>
+    Public Sub J10_StopAndYesAgainDeletesEveryObjectOnce()
+        Dim u As String() = Enumerable.Range(0, 6).Select(Function(n) Make("chgj10s")).ToArray()
+        Dim list As myListView = WindowTests.Tool.myListView1
+        Dim f As FormSecond = Nothing
+        Try
+            Call New ADChildren(DirectoryTests.PathOf(Staff)).LviewChildren(list, Nothing)
+            Dim items As myListViewItem() = u.Select(Function(r) list.Items.Cast(Of myListViewItem)().First(Function(i) i.AdsPath.EndsWith(r & "," & DirectoryTests.Base, StringComparison.OrdinalIgnoreCase))).ToArray()
+            Dim ui As New Threading.Thread(Sub()
+                                               ListCaches.Cache3.AddRange(items)
+                                               f = New FormSecond(WindowTests.Tool)
+                                               f.BuildForm(PrimaryStrings.Text145)
+                                               ListCaches.Cache3.Clear()
+                                               f.FormDelete.Buttons(f.myButton1)
+                                               ' Stop is pressed just after the first object is counted, while the run deletes the next.
+                                               Dim until As Date = Date.Now.AddSeconds(30)
+                                               While f.myProgressBar1.Value = 0 AndAlso Date.Now < until
+                                                   Application.DoEvents()
+                                               End While
+                                               Threading.Thread.Sleep(5)
+                                               f.FormDelete.Buttons(f.myButton1)
+                                               f.FormDelete.Buttons(f.myButton1)
+                                               WaitFor(Function() f.IsDisposed)
+                                           End Sub) With {.Name = Software.Threads.strMainThreadName}
+            ui.SetApartmentState(Threading.ApartmentState.STA)
+            ui.Start() : ui.Join()
+            Assert.True(f.IsDisposed)
+            Assert.Equal(New Boolean(5) {}, u.Select(Function(r) Exists(r)).ToArray())
+        Finally
+            Remove(u)
+            WindowTests.Tool.Enabled = True
+        End Try
+    End Sub
+
     ''' <summary>The object is moved into the container picked in the window's tree.</summary>
     <Fact>
     Public Sub J11_MoveWindowMovesTheObject()
