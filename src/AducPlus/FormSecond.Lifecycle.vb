@@ -536,10 +536,11 @@ Partial Public Class FormSecond
         If FormType.IsOutPutBox = False Then Exit Sub
         If FormBulk Is Nothing Then Exit Sub
 
-        ' The caption is reset before EndRun so the bulk form's button no longer shows the running
-        ' state.
+        ' The stop caption makes EndRun stop the running job instead of starting one; afterwards the
+        ' button gets its test-run caption back, so it no longer shows the running state.
         FormBulk.myInfo.Form.myButton7.Text = AppGlobals.InterfaceStrings2.strFrInterfaceStop
         FormBulk.EndRun()
+        FormBulk.myInfo.Form.myButton7.Text = AppGlobals.InterfaceStrings2.strFrInterfaceTestRun
 
     End Sub
 

@@ -233,6 +233,38 @@ Public Class ChangeTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' After a test run and a modify run from a file, closing the test run's output window stops
+    ''' whatever still runs and leaves the test run button ready for the next test run.
+    ''' </summary>
+    <Fact>
+    Public Sub J28_ClosingTheTestRunWindowGivesTheTestRunButtonBack()
+        Dim u As String = Make("chgj28")
+        ListCaches.Cache3.Clear()
+        ListCaches.Cache3.Add(ItemOf(Staff))
+        Dim f As New FormSecond(WindowTests.Tool)
+        f.BuildForm(PrimaryStrings.Text014)
+        ListCaches.Cache3.Clear()
+        Dim sep As String = CType(f.myComboBox1.SelectedItem, AddDelimiters).PropName
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "apptests-" & Guid.NewGuid().ToString("N") & ".txt")
+        IO.File.WriteAllText(file, LocalizedStrings.strFrAdName & sep & LocalizedStrings.strFrDescription & StringTable.ColumnEndProp & u.Substring(3, u.IndexOf(","c) - 3) & sep & "j28")
+        Try
+            Dialogs.Answering(Sub(d) Dialogs.PickFile(d, file), Sub() f.myButton3.PerformClick())
+            f.myCheckBox1.Checked = True
+            f.myButton7.PerformClick()
+            Assert.True(WaitFor(Function() f.myButton7.Text = InterfaceStrings2.strFrInterfaceTestRun))
+            f.myButton1.PerformClick()
+            Assert.True(WaitFor(Function() f.myButton1.Text = InterfaceStrings2.strFrInterfaceModify))
+            Assert.Equal("j28", Attr(u, "description"))
+            Application.OpenForms.OfType(Of FormSecond)().First(Function(w) w.FormType.IsOutPutBox).Close()
+            Assert.Equal(InterfaceStrings2.strFrInterfaceTestRun, f.myButton7.Text)
+        Finally
+            IO.File.Delete(file)
+            Done(f)
+            Remove(u)
+        End Try
+    End Sub
+
     ''' <summary>The object is moved into the container picked in the window's tree.</summary>
     <Fact>
     Public Sub J11_MoveWindowMovesTheObject()
