@@ -328,10 +328,9 @@ Public Class myTreeView : Inherits TreeView
 				If pNode.PropData.IsRootNode Then
 					For Each sNode As myTreeNode In pNode.Nodes
 						If sNode.Checked Then
-							' Contains tests a substring of the joined string, so a name that
-							' already occurs inside it, whole or as part of a longer name, is not
-							' added again.
-							If Not strColumns.Contains(sNode.PropData.PropName) Then strColumns = strColumns + Localization.Separators.ColumnSeparator + sNode.PropData.PropName
+							' The joined string and the name are both closed by separators, so only
+							' a name already added whole is not added again.
+							If Not (strColumns + Localization.Separators.ColumnSeparator).Contains(Localization.Separators.ColumnSeparator + sNode.PropData.PropName + Localization.Separators.ColumnSeparator) Then strColumns = strColumns + Localization.Separators.ColumnSeparator + sNode.PropData.PropName
 						End If
 					Next
 				End If

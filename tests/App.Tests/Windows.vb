@@ -88,6 +88,24 @@ Public Class WindowTests
         Assert.Contains(col.PropData.PropName, saved)
     End Sub
 
+    ''' <summary>A checked column whose name is part of an earlier checked column's name is saved as well.</summary>
+    <Fact>
+    Public Sub J04_ColumnNamedInsideAnEarlierColumnIsSaved()
+        Dim f = Open(PrimaryStrings.Text195)
+        Dim cols As List(Of myTreeNode) = f.myTreeView1.RootNode.Nodes.Cast(Of myTreeNode)().Where(Function(n) n.PropData.IsRootNode).SelectMany(Function(n) n.Nodes.Cast(Of myTreeNode)()).ToList()
+        Dim pair = (From o In cols, c In cols Where cols.IndexOf(o) < cols.IndexOf(c) AndAlso o.PropData.PropName <> c.PropData.PropName AndAlso o.PropData.PropName.Contains(c.PropData.PropName)).First()
+        Dim outer As myTreeNode = pair.o
+        Dim inner As myTreeNode = pair.c
+        outer.Checked = True
+        inner.Checked = True
+        Call New MenuRedirect(f).TextFunctions(MenuText.strFrMenuSelectionToRegistryforApplicationStartup)
+        Done(f)
+        Dim saved As String = Reg.GetSubkeyValue(Helpers.MustHaveHelper.Computer, UiControls.RegistryRoot, ControlNames.RegistryKeyPath, ControlNames.ColumnsValueName, False)
+        Microsoft.Win32.Registry.CurrentUser.OpenSubKey(ControlNames.RegistryKeyPath, True)?.DeleteValue(ControlNames.ColumnsValueName, False)
+        Assert.Contains(outer.PropData.PropName, saved.Split(Separators.ColumnSeparator(0)))
+        Assert.Contains(inner.PropData.PropName, saved.Split(Separators.ColumnSeparator(0)))
+    End Sub
+
     <Fact>
     Public Sub J05_FindButtonOpensSearch()
         Dim f = Open(PrimaryStrings.Text296)
