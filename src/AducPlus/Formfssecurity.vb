@@ -1499,24 +1499,14 @@ Namespace AducPlus
 					If CBool(myAllowCell.Value) AndAlso Not myAllowCell.IsGray Then myAllowRights = myAllowRights Or myrow.Right.FileSystemRights
 					If CBool(myDenyCell.Value) AndAlso Not myDenyCell.IsGray Then myDenyRights = myDenyRights Or myrow.Right.FileSystemRights
 				Next myrow
-				AddFsRule(myAllowRights, AccessControlType.Allow)
-				AddFsRule(myDenyRights, AccessControlType.Deny)
+				DoAddItem(Nothing, myAllowRights, AccessControlType.Allow)
+				DoAddItem(Nothing, myDenyRights, AccessControlType.Deny)
 				myArrCheck.CheckArrItems(myFsSec, myApply.InheritedLItem)
 				Reload(sForm)
 			Catch ex As Exception
 				Dim myErrorHandler = New ErrControl(ex)
 				myErrorHandler.FormErCon()
 			End Try
-		End Sub
-		Private Sub AddFsRule(ByVal sRights As FileSystemRights, ByVal sControlType As AccessControlType)
-			' An empty mask means no box of that column was checked.
-			If (sRights = 0) Then Exit Sub
-			Dim myItemStrip As myListViewItem = myApply.InheritedLItem.CloneAndStrip
-			Dim myRule As New myFileSystemAccessRule(myApply.Ref, sRights, sControlType, myApply.sInheritanceFlags, myApply.sPropagationFlags, False)
-			myRule.SetPropsAndBind(myItemStrip)
-			Helpers.ToPageHelper.RegenerateItem(myItemStrip, myInfo.Form.myListView1)
-			myItemStrip.FileSystemRule.IsAdded = True
-			myFsSec.arrItems.Add(myItemStrip)
 		End Sub
 		''' <summary>
 		''' The copy window browses to the target; the selections of the root window say what is
