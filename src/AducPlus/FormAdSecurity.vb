@@ -1432,23 +1432,37 @@ Partial Public Class FormAdSecurity
 
     Public Sub GenericRead(sForm As FormSecond, strRightName As String, sIntColumn As Integer, sIntOther As Integer, sBoolCheck As Boolean)
         If strRightName <> HomeRightsSets.ixq Then Exit Sub
-        ' Checking ixq checks its parts ixr, ixs, ixt and ixu. ixw follows only when ixv is also
-        ' checked in this column.
-        SetOneGenericChecked(sForm.myDataGridView1, HomeRightsSets.ixr, sIntColumn)
-        SetOneGenericChecked(sForm.myDataGridView1, HomeRightsSets.ixs, sIntColumn)
-        SetOneGenericChecked(sForm.myDataGridView1, HomeRightsSets.ixt, sIntColumn)
-        SetOneGenericChecked(sForm.myDataGridView1, HomeRightsSets.ixu, sIntColumn)
-        If IsGenericChecked(sForm.myDataGridView1, HomeRightsSets.ixv, sIntColumn) Then SetOneGenericChecked(sForm.myDataGridView1, HomeRightsSets.ixw, sIntColumn)
+        ' Checking ixq checks its parts ixr, ixs, ixt and ixu, and ixw follows only when ixv is
+        ' also checked in this column. Unchecking ixq clears the same parts.
+        If sBoolCheck Then
+            SetOneGenericChecked(sForm.myDataGridView1, HomeRightsSets.ixr, sIntColumn)
+            SetOneGenericChecked(sForm.myDataGridView1, HomeRightsSets.ixs, sIntColumn)
+            SetOneGenericChecked(sForm.myDataGridView1, HomeRightsSets.ixt, sIntColumn)
+            SetOneGenericChecked(sForm.myDataGridView1, HomeRightsSets.ixu, sIntColumn)
+            If IsGenericChecked(sForm.myDataGridView1, HomeRightsSets.ixv, sIntColumn) Then SetOneGenericChecked(sForm.myDataGridView1, HomeRightsSets.ixw, sIntColumn)
+        Else
+            SetOneGenericUnChecked(sForm.myDataGridView1, HomeRightsSets.ixr, sIntColumn)
+            SetOneGenericUnChecked(sForm.myDataGridView1, HomeRightsSets.ixs, sIntColumn)
+            SetOneGenericUnChecked(sForm.myDataGridView1, HomeRightsSets.ixt, sIntColumn)
+            SetOneGenericUnChecked(sForm.myDataGridView1, HomeRightsSets.ixu, sIntColumn)
+        End If
         SetOneGenericUnChecked(sForm.myDataGridView1, HomeRightsSets.ixw, sIntOther)
     End Sub
 
     Public Sub GenericWrite(sForm As FormSecond, strRightName As String, sIntColumn As Integer, sIntOther As Integer, sBoolCheck As Boolean)
         If strRightName <> HomeRightsSets.ixv Then Exit Sub
-        ' Checking ixv checks a, ixu and A. ixw follows only when ixq is also checked.
-        SetOneGenericChecked(sForm.myDataGridView1, HomeRightsSets.a, sIntColumn)
-        SetOneGenericChecked(sForm.myDataGridView1, HomeRightsSets.ixu, sIntColumn)
-        SetOneGenericChecked(sForm.myDataGridView1, HomeRightsSets.A, sIntColumn)
-        If IsGenericChecked(sForm.myDataGridView1, HomeRightsSets.ixq, sIntColumn) Then SetOneGenericChecked(sForm.myDataGridView1, HomeRightsSets.ixw, sIntColumn)
+        ' Checking ixv checks a, ixu and A, and ixw follows only when ixq is also checked.
+        ' Unchecking ixv clears a, ixu and A.
+        If sBoolCheck Then
+            SetOneGenericChecked(sForm.myDataGridView1, HomeRightsSets.a, sIntColumn)
+            SetOneGenericChecked(sForm.myDataGridView1, HomeRightsSets.ixu, sIntColumn)
+            SetOneGenericChecked(sForm.myDataGridView1, HomeRightsSets.A, sIntColumn)
+            If IsGenericChecked(sForm.myDataGridView1, HomeRightsSets.ixq, sIntColumn) Then SetOneGenericChecked(sForm.myDataGridView1, HomeRightsSets.ixw, sIntColumn)
+        Else
+            SetOneGenericUnChecked(sForm.myDataGridView1, HomeRightsSets.a, sIntColumn)
+            SetOneGenericUnChecked(sForm.myDataGridView1, HomeRightsSets.ixu, sIntColumn)
+            SetOneGenericUnChecked(sForm.myDataGridView1, HomeRightsSets.A, sIntColumn)
+        End If
         SetOneGenericUnChecked(sForm.myDataGridView1, HomeRightsSets.ixw, sIntOther)
     End Sub
 
@@ -1456,13 +1470,15 @@ Partial Public Class FormAdSecurity
         ' Composite rows in this column follow their parts: ixq needs ixs, ixt and ixu; ixv needs
         ' a, ixu and A; ixr needs ixs and ixu.
         If strRightName <> HomeRightsSets.ixr Then Exit Sub
-        SetOneGenericChecked(sForm.myDataGridView1, HomeRightsSets.ixs, sIntColumn)
-        SetOneGenericChecked(sForm.myDataGridView1, HomeRightsSets.ixu, sIntColumn)
         If sBoolCheck Then
+            SetOneGenericChecked(sForm.myDataGridView1, HomeRightsSets.ixs, sIntColumn)
+            SetOneGenericChecked(sForm.myDataGridView1, HomeRightsSets.ixu, sIntColumn)
             If IsGenericChecked(sForm.myDataGridView1, HomeRightsSets.ixt, sIntColumn) Then SetOneGenericChecked(sForm.myDataGridView1, HomeRightsSets.ixq, sIntColumn)
             If IsGenericChecked(sForm.myDataGridView1, HomeRightsSets.a, sIntColumn) AndAlso
             IsGenericChecked(sForm.myDataGridView1, HomeRightsSets.A, sIntColumn) Then SetOneGenericChecked(sForm.myDataGridView1, HomeRightsSets.ixv, sIntColumn)
         Else
+            SetOneGenericUnChecked(sForm.myDataGridView1, HomeRightsSets.ixs, sIntColumn)
+            SetOneGenericUnChecked(sForm.myDataGridView1, HomeRightsSets.ixu, sIntColumn)
             SetOneGenericUnChecked(sForm.myDataGridView1, HomeRightsSets.ixq, sIntColumn)
             SetOneGenericUnChecked(sForm.myDataGridView1, HomeRightsSets.ixv, sIntColumn)
         End If
